@@ -1,0 +1,9 @@
+Public Class clsBelrezaSubgradeWidthLeft
+    Inherits clsBelrezaSubgradeExtendBoth0
+    ''' <summary>
+    ''' Same fields as the base rule; only the record ID differs.
+    ''' </summary>
+    Public Overrides Function fid() As String
+        fid = modUtilStandard.DataID.subgradeWidthSpecLeft4006
+    End Function
+End Class

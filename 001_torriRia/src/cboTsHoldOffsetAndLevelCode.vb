@@ -1,0 +1,52 @@
+''' <summary>
+''' Only slots 1 to UBound of pList are read; slot 0 stays unused.
+''' </summary>
+Public Class cboTsHoldOffsetAndLevelCode
+
+    Private pList() As Integer
+
+    Public Function makePipeList() As String
+        'esternally set it
+        Return makePipeListH(pList)
+    End Function
+
+
+    Public Function subsNumber(ByRef tStr As String) As String
+        'esternally set it
+        Return makeNumberH(pList, tStr)
+    End Function
+
+    Public Function subsText(ByRef tStr As String) As String
+        'esternally set it
+        Return makeTextH(pList, tStr)
+    End Function
+
+    Private Sub Class_Initialize_Renamed()
+        'indexes here
+        'esternally set it
+        ReDim pList(5)
+        ' Slot order sets combo order, so ts(127) is at index 0 and ts(125) is at index 1.
+        pList(1) = 127
+        pList(2) = 125
+        pList(3) = 129
+        pList(4) = 130
+        pList(5) = 131
+
+    End Sub
+
+    Public Sub New()
+        MyBase.New()
+        Class_Initialize_Renamed()
+    End Sub
+
+    Sub combo(ByRef cbo As ComboBox)
+        Dim x As Integer
+        cbo.Items.Clear()
+        For x = 1 To UBound(pList)
+            ' A failed lookup skips that item, so later items move up one index.
+            On Error Resume Next
+            cbo.Items.Add(ts(pList(x)).t)
+        Next
+    End Sub
+
+End Class

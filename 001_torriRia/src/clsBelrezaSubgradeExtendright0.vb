@@ -1,0 +1,9 @@
+Public Class clsBelrezaSubgradeExtendright0
+    Inherits clsBelrezaSubgradeExtendBoth0
+    ''' <summary>
+    ''' Same fields as the base rule; only the record ID differs.
+    ''' </summary>
+    Public Overrides Function fid() As String
+        fid = modUtilStandard.DataID.subgradeSlopeSpecRight4003
+    End Function
+End Class

@@ -1,0 +1,100 @@
+Option Compare Text
+
+Imports System.IO
+Imports RoadsDrainsCommunicator
+
+Public Class clsDummyRoad
+    ''' <summary>
+    ''' speedTable is given this road and read immediately, after the field initializers below have
+    ''' run.
+    ''' </summary>
+    Sub New()
+        speedTable = New clsSpeedTable1(Me)
+        speedTable.read()
+    End Sub
+
+    ''' <summary>
+    ''' Each instance gets a fresh GUID.
+    ''' </summary>
+    Public name As New clsGUIDNameRecord(DataID.ROADName100) With {.guid = System.Guid.NewGuid.ToString}
+    Public parentClass As clsALLData
+    Public readOK As Boolean
+    Public testfrmUSProfileChainage As New DATfrmUSProfileChainage
+    Public vc As clsvcdotnot
+    Public chainageList As clsChainageLists
+    Public superChainages As List(Of Double)
+    Public startChainage As Double
+    Public endChainage As Double
+    Public testfrmRoadSightDist7 As New DATfrmRoadSightDist7
+    Public profileManager As New clsProfileTempBands1
+    Public profilesData As New clsVGEProfilesDictionary
+    Public verticalCheck As New clsVerticalStandard1
+    Public horizCheck As New clsHorizontalStandard1
+    Public chainageCheck As New clsChainageStandard1
+    Public roadType As String
+    Public isOnlyAlignment As Boolean
+    Public speedTable As clsSpeedTable1
+    Sub lookupguid(ByVal gather As List(Of String), ByVal testGUID As String, ByVal itemID As Integer)
+        Dim data As New List(Of String)
+        For Each item In data
+
+            gather.Add(name.userName & "|" & item)
+        Next
+
+    End Sub
+    ''' <summary>
+    ''' Writes Settings.Obj in a folder named after the road, as sight distance lines, then profile
+    ''' dictionaries, then profile bands. Any exception is discarded, so a failed save gives the
+    ''' caller no signal.
+    ''' </summary>
+    Public Sub save(ByVal specFile As String)
+        Dim fileName As String = pbFixed(zdat.filePaths.newRoadsfolder) & Me.name.userName & "\"
+        Try
+            My.Computer.FileSystem.CreateDirectory(fileName)
+            fileName &= "Settings.Obj"
+            Dim wstr As New List(Of String)
+            testfrmRoadSightDist7.makestring(wstr)
+            profilesData.makestring(wstr)
+            profileManager.makestring(wstr)
+            File.WriteAllLines(fileName, wstr.ToArray)
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Sub read(ByVal specFile As String)
+        Dim fileName As String = pbFixed(zdat.filePaths.newRoadsfolder) & Me.name.userName & "\Settings.Obj"
+        If PBFileExists(fileName) = False Then Exit Sub
+        Dim wstring As String() = File.ReadAllLines(fileName)
+        Dim items() As String
+        For Each item In wstring
+            If Trim(item) = "" Then Continue For
+            items = Split(item, "|")
+            ' Each line starts with a numeric record ID; unknown IDs and non-numeric prefixes (Val
+            ' gives 0) are ignored.
+            Select Case CInt(Val(items(0)))
+                Case 2010
+                    testfrmRoadSightDist7.breakstring(items)
+                Case 2011
+                    testfrmRoadSightDist7.breakGrid(items)
+                Case 3045
+                    Dim newform As New DATfrmProfileManagerSimple
+                    newform.breakstring(items)
+                    ' Appended to the existing list, which is not cleared first.
+                    profileManager.formBandlist.Add(newform)
+                Case 3051
+                    profilesData.addDictionary(items)
+                Case 3050
+                    ' The whole line goes to the dictionary added by the most recent 3051 line, so
+                    ' line order matters.
+                    profilesData.addLineToCurrentDict(item)
+                Case 3032
+                Case 3033
+            End Select
+        Next
+
+    End Sub
+    Sub dataCompare(ByVal lastRoad As clsDummyRoad, ByVal changeList As List(Of clsDataChecker), item As DataID)
+
+    End Sub
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' This class declares no members and filters nothing.
+''' </summary>
+Public Class clsFilterCode
+
+End Class

@@ -1,0 +1,46 @@
+''' <summary>
+''' One control point that pairs a coordinate with a national chainage. AlignmentChainage is
+''' computed on demand and is never written by makeString.
+''' </summary>
+Public Class clsNationalCh0 : Implements IComparable
+    Public x As Double
+    Public y As Double
+    Public natChainage As Double
+    Public AlignmentChainage As Double
+
+    Public Function makeString()
+        Return x.ToString & "|" & y.ToString & "|" & natChainage
+    End Function
+
+    Public Sub breakString(data As String)
+        Dim dd As String() = Split(data, "|", , vbTextCompare)
+        ' Missing fields leave the earlier values in place. A third field that fails conversion
+        ' leaves natChainage unchanged.
+        On Error Resume Next
+        x = Val(dd(0))
+        y = Val(dd(1))
+        natChainage = dd(2)
+    End Sub
+
+    Public Sub breakStringComma(data As String)
+        Dim dd As String() = Split(data, ",", , vbTextCompare)
+        On Error Resume Next
+        x = Val(dd(0))
+        y = Val(dd(1))
+        natChainage = dd(2)
+    End Sub
+
+    Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
+        If obj Is Nothing Then Return -1
+        Dim theOtherObject As clsNationalCh0 = CType(obj, clsNationalCh0)
+        ' Equal chainages return 1 rather than 0, so the order of ties is not defined.
+        If Me.AlignmentChainage < theOtherObject.AlignmentChainage Then
+            Return -1
+        Else
+
+            Return 1
+
+        End If
+    End Function
+
+End Class

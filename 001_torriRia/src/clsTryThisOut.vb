@@ -1,0 +1,6 @@
+''' <summary>
+''' Holds one public string field, tryThis, and nothing else.
+''' </summary>
+Public Class clsTryThisOut
+    Public tryThis As String
+End Class

@@ -1,0 +1,17 @@
+Public Class clsXyzPointBear
+    Implements IComparable
+
+    Public x, y, z, bearing As Double
+    ''' <summary>
+    ''' Sorts by bearing, largest first. It never returns 0, so equal bearings report 1.
+    ''' </summary>
+    Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
+        If obj Is Nothing Then Return -1
+        Dim otherPoint As clsXyzPointBear = CType(obj, clsXyzPointBear)
+        If bearing > otherPoint.bearing Then
+            Return -1
+        Else
+            Return 1
+        End If
+    End Function
+End Class

@@ -1,0 +1,21 @@
+''' <summary>
+''' Public fields with no validation; any checks on heights or decimals fall to the caller.
+''' </summary>
+Public Class clsraw76Data
+    Public txtsHeading1 As String
+    Public txtsHeading2 As String
+    Public txtIDrawingID As Integer
+
+    Public cboTextLayer As String
+    Public cboTextStyle As String
+    Public txtDTextHeight As Double
+    Public txtSTextPrefix As String
+    Public cboDecimals As String
+    Public txtSTextSuffix As String
+    Public txtDRowHeight As Double
+
+    Public cboHeadingLayer As String
+    Public cboHeadingStyle As String
+    Public txtDHeadingHeight As Double
+
+End Class

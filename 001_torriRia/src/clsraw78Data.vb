@@ -1,0 +1,19 @@
+''' <summary>
+''' Plain field holder. makeString writes these fields in this order and breakString reads them back
+''' by position.
+''' </summary>
+Public Class clsraw78Data
+    Public txtsHeading1 As String
+    Public txtsHeading2 As String
+    Public txtIDrawingID As Integer
+    Public cboTextLayer As String
+    Public cboTextStyle As String
+    Public txtDTextHeight As Double
+    Public txtSTextPrefix As String
+    Public cboDecimals As String
+    Public txtSTextSuffix As String
+    Public txtDRowHeight As Double
+    Public cboHeadingLayer As String
+    Public cboHeadingStyle As String
+    Public txtDHeadingHeight As Double
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmXsectPlotMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdLoadStyle As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdSaveAs As System.Windows.Forms.Button
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblLayerPrefix As System.Windows.Forms.Label
+    Public WithEvents cmdLayerPrefix As System.Windows.Forms.Button
+    Friend WithEvents cboUpdateMethod As System.Windows.Forms.ComboBox
+    Friend WithEvents cmdPlotToLayout As System.Windows.Forms.Button
+    Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Public WithEvents cmdDelete As System.Windows.Forms.Button
+    Public WithEvents cmdEdit As System.Windows.Forms.Button
+    Public WithEvents cmdDown As System.Windows.Forms.Button
+    Public WithEvents cmdUP As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdFile As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents cboPage As System.Windows.Forms.ComboBox
+    Public WithEvents cboChainage As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents cboAnnotation As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents cmdVcZoomAll As System.Windows.Forms.Button
+    Public WithEvents cmdUpdate As System.Windows.Forms.Button
+    Friend WithEvents cboAdvanced As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cboStandard As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents cboEndChain As System.Windows.Forms.ComboBox
+    Public WithEvents cboStartChain As System.Windows.Forms.ComboBox
+    Public WithEvents chkploteverything As System.Windows.Forms.CheckBox
+    Public WithEvents cboStartChNoRange As System.Windows.Forms.ComboBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents TreeView1 As System.Windows.Forms.TreeView
+    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents HelloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cboselection As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
+    Friend WithEvents cmdGlobalUpdate As System.Windows.Forms.Button
+    Friend WithEvents cmdLocalUpdate As System.Windows.Forms.Button
+    Friend WithEvents cmdAddBand As System.Windows.Forms.Button
+    Friend WithEvents chainageLists As System.Windows.Forms.Button
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Public WithEvents cbochainagelist As System.Windows.Forms.ComboBox
+    Friend WithEvents chkApplyStartEnd As System.Windows.Forms.CheckBox
+    Friend WithEvents cmdProfileSheets As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,7 @@
+''' <summary>
+''' Pairs a text label with an integer timing value.
+''' </summary>
+Public Class testtiming0
+    Public text As String
+    Public timing As Integer
+End Class

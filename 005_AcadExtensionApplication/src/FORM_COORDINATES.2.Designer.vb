@@ -1,0 +1,57 @@
+Partial Class FORM_COORDINATES
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents list_coords As System.Windows.Forms.DataGridView
+    Public WithEvents CMD_PRINT_COORDS As System.Windows.Forms.Button
+    Public WithEvents com_points As System.Windows.Forms.Button
+    Public WithEvents cmd_closecoords As System.Windows.Forms.Button
+    Friend WithEvents CMD_save_COORDS As System.Windows.Forms.Button
+    Friend WithEvents cd_savecoordsSave As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Public WithEvents CMD_DIFFERENT_FILE As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cmd_selectcontrol As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cmd_appendrw5file As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cmd_collate As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents collateshots As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cmd_acadcontrol As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents cb_replacenumcodes As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents space_Renamed As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents resection As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents spaceremover As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Public WithEvents controloptions As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem21 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem22 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem23 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem24 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem25 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem26 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem27 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem28 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem29 As System.Windows.Forms.ToolStripMenuItem
+    Public WithEvents ToolStripMenuItem30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents listrecords As System.Windows.Forms.DataGridView
+End Class

@@ -1,0 +1,54 @@
+Partial Class FORM_COORDINATES
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Public WithEvents Combo_angle As System.Windows.Forms.ComboBox
+    Public WithEvents Command2 As System.Windows.Forms.Button
+    Public WithEvents Command1 As System.Windows.Forms.Button
+    Public WithEvents tb_scalefactor As System.Windows.Forms.TextBox
+    Public WithEvents chk_curvaturecorrection As System.Windows.Forms.CheckBox
+    Public WithEvents chk_storextra As System.Windows.Forms.CheckBox
+    Public WithEvents moveactive As System.Windows.Forms.Label
+    Public WithEvents Frame_occpt As System.Windows.Forms.GroupBox
+    Public WithEvents txb_att3 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att2 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att1 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att0 As System.Windows.Forms.TextBox
+    Public WithEvents TextBox_op_ptnum As System.Windows.Forms.TextBox
+    Public WithEvents TextBox_op_east As System.Windows.Forms.TextBox
+    Public WithEvents TextBox_op_north As System.Windows.Forms.TextBox
+    Public WithEvents TextBox_op_rl As System.Windows.Forms.TextBox
+    Public WithEvents TextBox_op_code As System.Windows.Forms.TextBox
+    Public WithEvents cb_op_ok As System.Windows.Forms.Button
+    Public WithEvents oc_pt_cancel As System.Windows.Forms.Button
+    Public WithEvents lab_attributes As System.Windows.Forms.Label
+    Public WithEvents Label1 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents Label4 As System.Windows.Forms.Label
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents FRM_SEARCHREP As System.Windows.Forms.GroupBox
+    Public WithEvents CMD_UNDO_PREV As System.Windows.Forms.Button
+    Public WithEvents cmd_txt_rep_cancel As System.Windows.Forms.Button
+    Public WithEvents cmd_txtrep_proceed As System.Windows.Forms.Button
+    Public WithEvents txt_replace As System.Windows.Forms.TextBox
+    Public WithEvents txt_searchfor As System.Windows.Forms.TextBox
+    Public WithEvents lbl_replacewith As System.Windows.Forms.Label
+    Public WithEvents lbl_searchfor As System.Windows.Forms.Label
+    Public WithEvents Frame_ss As System.Windows.Forms.GroupBox
+    Public WithEvents txb_att7 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att6 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att5 As System.Windows.Forms.TextBox
+    Public WithEvents txb_att4 As System.Windows.Forms.TextBox
+    Public WithEvents ss_dist As System.Windows.Forms.TextBox
+    Public WithEvents ss_cancel As System.Windows.Forms.Button
+    Public WithEvents ss_ok As System.Windows.Forms.Button
+    Public WithEvents ss_code As System.Windows.Forms.TextBox
+    Public WithEvents ss_ptnum As System.Windows.Forms.TextBox
+End Class
