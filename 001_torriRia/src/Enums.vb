@@ -155,6 +155,18 @@ Public Module modEnums
         profileChainageRanges200 = 200
         profileStyles201
         pageData
+        ' The same items under the names the profile objects use.
+        designProfile1 = 1
+        existing2 = 2
+        profileGrid3 = 3
+        profileScales4 = 4
+        profileSetting5 = 5
+        profileBand6 = 6
+        offset7 = 7
+        pipes34 = 34
+        profileAnnotationStyles201 = 201
+        page202 = 202
+        USprofilePoles_3025 = 3025
     End Enum
     ''' <summary>
     ''' Each implicit member continues from the one before, so every suffix matches its value,
@@ -774,6 +786,12 @@ Public Module modEnums
         planLabels16
         objectplanLabels17
         objectPlateLabels18
+        noType = 0
+        plan_label = planLabels16
+        plateData_label = objectPlateLabels18
+        plan_CGM_label = 19
+        Profile_Text = 20
+        distPoints = 21
     End Enum
     Public Enum sourceForDictionary
         pipenetwork1 = 1

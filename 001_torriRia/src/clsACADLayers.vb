@@ -31,8 +31,8 @@ Public Class clsACADLayers
     ''' Settings are applied only to a layer this call creates. An existing layer is returned
     ''' unchanged. A blank name returns the active layer.
     ''' </summary>
-    Function makeV5Layers(ByRef layerName As String, ByRef colour As myColourRec, ByRef lineType As String,
-                          ByRef LineWeight As Integer, Optional ByRef plottable As Boolean = True) As BricscadDb.AcadLayer
+    Function makeV5Layers(ByRef layerName As String, ByRef colour As myColourRec, Optional ByRef lineType As String = "Continuous",
+                          Optional ByRef LineWeight As Integer = -1, Optional ByRef plottable As Boolean = True) As BricscadDb.AcadLayer
         Dim thislayer As BricscadDb.AcadLayer
         Dim thislay As BricscadDb.AcadLayer
         Dim acadApp As BricscadApp.AcadApplication

@@ -1,7 +1,6 @@
 Option Compare Text
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports System.Runtime.InteropServices
-Imports Microsoft.VisualBasic
 Imports Bricscad.Windows
 Imports Teigha.Colors
 Imports Teigha.Geometry

@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports BricscadApp = Bricscad.ApplicationServices.Application
 
 ''' <summary>
 ''' One road and the IDs of the roads linked to it.
@@ -134,18 +133,18 @@ Public Class clsAutocadDrawingName
         If clsACW.drawingHasBeenSaved = False Then Return False
 
         If currentDrawing = "" Or currentDrawing = "???***" Then
-            currentDrawing = BricscadApp.DocumentManager.MdiActiveDocument.Name
+            currentDrawing = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Name
             Return False
         End If
         ' Option Compare Text makes this comparison case-insensitive, so names that differ only in
         ' case count as the same drawing.
-        If BricscadApp.DocumentManager.MdiActiveDocument.Name = currentDrawing Then
+        If Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Name = currentDrawing Then
             Return False
         End If
         ' The names are recorded before the roads are unloaded. After "*$?*", this path is always
         ' taken.
         lastDrawing = currentDrawing
-        currentDrawing = BricscadApp.DocumentManager.MdiActiveDocument.Name
+        currentDrawing = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Name
         'N.B. need to unload any roads as drawing has changed
         roadBridge.cleanUpDrawingE()
         Return True
@@ -162,7 +161,7 @@ Public Class clsAutocadDrawingName
         If currentDrawing = "" Then
             Return False
         End If
-        If BricscadApp.DocumentManager.MdiActiveDocument.Name = currentDrawing Then
+        If Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Name = currentDrawing Then
             Return False
         End If
 

@@ -5,6 +5,9 @@ Option Compare Text
 ''' plus a constant-width flag stored as "1" or "0".
 ''' </summary>
 Public Class clsBatterDat19 : Implements IDataStore, IComparable
+    Private Function cSep() As String ' the separator the other batter records use
+        Return zdat.cSep
+    End Function
     Public txtD019StartChainage_x1 As Double
     Public txtD019EndChainage_x2 As Double
     Public txtS019LeftWidth_x3 As Double

@@ -2,7 +2,6 @@ Option Compare Text
 
 Partial Public Class clsDelaunay
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
 
     Public Sub processKerbCl()
         Dim ptNo As Integer

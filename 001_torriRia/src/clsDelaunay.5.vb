@@ -7,10 +7,6 @@ Imports torriRia.modPublics
 
 Partial Public Class clsDelaunay
 
-    ''' <summary>
-    ''' calcbearing uses these to bring bearings into the range 0 to 2π.
-    ''' </summary>
-    Const gPI As Double = 3.14159265358979, g2PI As Double = 6.28318530717958
     'MaximumSideLength allows us to delete any triangle which is less than 0.5cm diag from a corner in a triangle
     'MaxSideLength value is specified int pipeNetwork as machine minimum width /2.  This means  that the long side must be less than the machine width
     'This creates a polygon representing the convex hull of the triangles on the network.  If you look at a group of spoil heaps this polygon jumps

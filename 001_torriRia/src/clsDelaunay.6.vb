@@ -8,7 +8,6 @@ Imports Teigha.GraphicsInterface
 Imports Teigha.GraphicsSystem
 
 Partial Public Class clsDelaunay
-    Const gPI As Double = 3.14159265358979#
 
 
 #Region "Labelling Fast Contours"

@@ -14,7 +14,6 @@ Imports brivaRix
 
 Partial Public Class clsDelaunay
 
-    Const gPI As Double = 3.14159265358979
 
     Public Sub drawTrianglesOR(ByVal wd As Teigha.GraphicsInterface.WorldDraw, ByVal br As Mline, ByVal dtmLabelSettings As clsDTMLabelling)
         Dim i As Integer

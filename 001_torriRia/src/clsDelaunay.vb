@@ -1,4 +1,5 @@
 Option Compare Text
+Imports GeoAPI = NetTopologySuite
 
 Partial Public Class clsDelaunay
     Private Declare Function GetTickCount Lib "kernel32" () As Integer
@@ -173,11 +174,11 @@ Partial Public Class clsDelaunay
         For n As Integer = 1 To NumTri
             If visible(n) = True And deletedINT(n) = 0 Then
                 Dim triCoords = New List(Of GeoAPI.Geometries.Coordinate)
-                triCoords.Add(New GeoAPI.Geometries.Coordinate(x(v(1, n)), y(v(1, n)), z(v(1, n))))
-                triCoords.Add(New GeoAPI.Geometries.Coordinate(x(v(2, n)), y(v(2, n)), z(v(2, n))))
-                triCoords.Add(New GeoAPI.Geometries.Coordinate(x(v(3, n)), y(v(3, n)), z(v(3, n))))
+                triCoords.Add(New GeoAPI.Geometries.CoordinateZ(x(v(1, n)), y(v(1, n)), z(v(1, n))))
+                triCoords.Add(New GeoAPI.Geometries.CoordinateZ(x(v(2, n)), y(v(2, n)), z(v(2, n))))
+                triCoords.Add(New GeoAPI.Geometries.CoordinateZ(x(v(3, n)), y(v(3, n)), z(v(3, n))))
                 ' A LinearRing must be closed, so the first vertex is repeated.
-                triCoords.Add(New GeoAPI.Geometries.Coordinate(x(v(1, n)), y(v(1, n)), z(v(1, n))))
+                triCoords.Add(New GeoAPI.Geometries.CoordinateZ(x(v(1, n)), y(v(1, n)), z(v(1, n))))
                 Dim tri = New NetTopologySuite.Geometries.LinearRing(triCoords.ToArray)
                 Dim triPoly = New NetTopologySuite.Geometries.Polygon(tri)
                 triPoly.UserData = n

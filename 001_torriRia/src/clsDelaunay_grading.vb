@@ -143,7 +143,6 @@ Partial Public Class clsDelaunay
 
 #Region "grading boundary logic"
 
-    Private Const gPI As Double = 3.14159265358979
 
     Private Structure stringType
         Dim s As String

@@ -51,12 +51,19 @@ Partial Public Class clsDrainNetwork1
     Public counters As clsNetworkCOunters
     Public hasLoop As clsDataStorage
 
+    ''' <summary>
+    ''' Record order matters to the reader: each pit and pipe record must come before the extra
+    ''' records that belong to it.
+    ''' </summary>
     Public pits As List(Of clsDrainPits)
     Public pipes As List(Of clsDrainPipes)
     Private loops As List(Of clsDrainPipes)
     Public profilePipes As List(Of clsDrainPipes)
     Private networkUP As List(Of clsDrainPipes)
 
+    ''' <summary>
+    ''' Keyed by globalPitID; rebuilt after the pits file is read, so it can be stale until then.
+    ''' </summary>
     Public pitListByNumber As Dictionary(Of Integer, clsDrainPits)
     Public pipeListByNumber As Dictionary(Of Integer, clsDrainPipes)
     Public pipeListByUSPit As Dictionary(Of Integer, clsDrainPipes)
@@ -64,7 +71,14 @@ Partial Public Class clsDrainNetwork1
     Public rationalCatchments As List(Of clsDrainRationalData)
     Public swmmCatchments As List(Of clsDrainCatchmentSWMM)
     Public exportInformation As clsexporttoswmm
+    ''' <summary>
+    ''' Keyed by createCatchmentPitKey(pit ID, return period), so results for several return periods
+    ''' can sit here together.
+    ''' </summary>
     Public catchmentFlows As Dictionary(Of String, clsDrainRational1)
+    ''' <summary>
+    ''' Keyed by the globalPitID of the pit the pipes flow into.
+    ''' </summary>
     Public nodeIncomingPipeList As Dictionary(Of Integer, clsDrainNodePipes)
     Private tempPitNumbers As Integer
     Public specifiedFlows As clsPitSpecifiedFlow2
@@ -172,7 +186,7 @@ Partial Public Class clsDrainNetwork1
         ' entries.
         computeOverlapsAllNetworksWithThisNetwork()
         updateforeighElevations()
-        Dim dsPit As clsDrainPits
+        Dim dsPit As clsDrainPipes
 
         Dim txt As New List(Of String)
         Dim mypolyLine As clsAutocadPolyLine

@@ -24,48 +24,6 @@ Partial Public Class clsDrainNetwork1
     Implements IGenericDraw
 
 
-    Public txtsNetworkName As clsDataStorage
-    Public cboNetworkType As clsDataStorage
-    Public cboDefaultClass As clsDataStorage
-    Public cboDefaultSize As clsDataStorage
-    Public cboDesignSurface As clsDataStorage
-    Public cboExistingSUrface As clsDataStorage
-    Public cboLocation As clsDataStorage
-    Public cboReturnPeriodMinor As clsDataStorage
-    Public networkGUID As clsDataStorage
-    Public counters As clsNetworkCOunters
-
-    ''' <summary>
-    ''' Record order matters to the reader: each pit and pipe record must come before the extra
-    ''' records that belong to it.
-    ''' </summary>
-    Public pits As List(Of clsDrainPits)
-    Public pipes As List(Of clsDrainPipes)
-
-    ''' <summary>
-    ''' Keyed by globalPitID; rebuilt after the pits file is read, so it can be stale until then.
-    ''' </summary>
-    Public pitListByNumber As Dictionary(Of Integer, clsDrainPits)
-
-    Public rationalCatchments As List(Of clsDrainRationalData)
-    ''' <summary>
-    ''' Keyed by createCatchmentPitKey(pit ID, return period), so results for several return periods
-    ''' can sit here together.
-    ''' </summary>
-    Public catchmentFlows As Dictionary(Of String, clsDrainRational1)
-
-    ''' <summary>
-    ''' Keyed by the globalPitID of the pit the pipes flow into.
-    ''' </summary>
-    Public nodeIncomingPipeList As Dictionary(Of Integer, clsDrainNodePipes)
-    Public specifiedFlows As clsPitSpecifiedFlow2
-
-    Public exportToEPANET As clsWaterexporttoepanet
-
-    Public VGESettings As clsDynamicVGESettings
-    Public vgeDepths As clsVGEDpeths1
-    Public vgeSUrfaces As clsVGESurface1
-
     Public Sub computeProfiles()
 
         Dim surfaceName As String

@@ -95,7 +95,7 @@ Partial Public Class clsMyAlignment
     ''' Both arrays are read from index 1, so element 0 of each is never tested. Crossings are
     ''' appended to finalList, which is neither cleared nor de-duplicated here.
     ''' </summary>
-    Public Sub intersectWith(ByVal oSegs() As modStructFromRoads.AlignmentPtTYP, finalList As List(Of clsXYPoint))
+    Public Overloads Sub intersectWith(ByVal oSegs() As modStructFromRoads.AlignmentPtTYP, finalList As List(Of clsXYPoint))
         Dim mySeg As modStructFromRoads.AlignmentPtTYP
         Dim i As Integer
         Dim px As Double

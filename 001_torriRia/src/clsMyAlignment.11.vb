@@ -15,7 +15,6 @@ Imports HatchStyle = Bricscad.DatabaseServices.HatchStyle
 Imports System.IO
 Partial Public Class clsMyAlignment
 
-    Private Const RTAngle As Double = cPI / 2
 
     ''' <summary>
     ''' Builds the sorted list of chainages to label. It draws on the alignment geometry, the major

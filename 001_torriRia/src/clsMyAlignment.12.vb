@@ -20,7 +20,6 @@ Partial Public Class clsMyAlignment
     'from non verticalIP and 
     'intermediates
 
-    Const RTAngle As Double = Math.PI / 2
 
     Public Sub createAlignFromElements(ByVal ele As List(Of AlignmentPtTYP), Optional editable As Boolean = False, Optional fromXML As Boolean = False, Optional ByVal IPS As List(Of BELVETECGeom.point) = Nothing)
         'create a full and simplified alignment from a list of alignment elements - not used in road Editor'

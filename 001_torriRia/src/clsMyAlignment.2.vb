@@ -6,7 +6,6 @@ Partial Public Class clsMyAlignment
 
 #Region "Declare French Variables"
 
-    Private Const RTAngle = cPI / 2
 
     '   Could not find  a method to improve arc re-location based on the resulting tangent lengths
     '   Difficulty was maintaining the control points, spiral parameters and intersection angles.

@@ -7,10 +7,6 @@ Imports grassedAreas
 
 Partial Public Class clsMyAlignment
 
-    ''' <summary>
-    ''' Bisection tolerance for the along-track offset, in alignment units.
-    ''' </summary>
-    Private Const XsectTol As Double = 5.0E-04
 
 
 

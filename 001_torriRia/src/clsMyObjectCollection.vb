@@ -119,8 +119,8 @@ Public Class clsMyObjectCollection
 
     End Function
 
-    Public Sub linesADD(aLine As clsAutocadLine)
-        lines.Add(aLine)
+    Public Sub linesADD(line As clsAutocadLine)
+        lines.Add(line)
     End Sub
     ''' <summary>
     ''' Only the lines list is drawn. Each end is shifted by xTrans and yTrans and flattened to z =

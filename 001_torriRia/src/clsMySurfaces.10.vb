@@ -6,8 +6,6 @@ Imports Bricscad.EditorInput
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports BricscadGeometry = Teigha.Geometry
-Imports BricscadDb = Teigha.DatabaseServices
-Imports BricscadApp = Bricscad.ApplicationServices
 Imports System.IO
 Imports System.Xml
 Imports ardAssemblyOne

@@ -8,7 +8,6 @@ Imports RoadsDrainsCommunicator
 
 Partial Public Class clsMySurfaces
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
 
     ''' <summary>
     ''' resetMaxVals reads zdat.myDefaults without checking it, so check this first.

@@ -3,10 +3,8 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Math
-Imports BricscadApp = Bricscad.ApplicationServices
 Imports Teigha.Runtime
 Imports Bricscad.EditorInput
-Imports BricscadDb = Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports ardAssemblyOne.brivaRix
 Imports devDept.Eyeshot.Entities
@@ -29,9 +27,9 @@ Partial Public Class clsMySurfaces
         ' cache IDs keep SurfaceList(surf_no).name.
         If isGUID(surfaceName) Then surfaceName = roadBridge.nameForGradingGUID(surfaceName)
         Dim mTextID As String, cval As Double, c1 As Double, pt As Double
-        Dim CAnno As BricscadDb.AnnotationScale
+        Dim CAnno As Teigha.DatabaseServices.AnnotationScale
 
-        CAnno = BricscadApp.Application.DocumentManager.MdiActiveDocument.Database.Cannoscale
+        CAnno = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.Cannoscale
 
         ' The current annotation scale divides every label size in addContourLabels; with a Scale
         ' of 0.01 a size of 2.5 becomes 250 drawing units.
@@ -106,21 +104,21 @@ Partial Public Class clsMySurfaces
                 If omitXData Then mTextID = System.Guid.NewGuid.ToString
                 myList.updatePolyLines = True
                 myList.polyLines = conMajor100
-                zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+                zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
                 myList = New clsMyObjectCollection
                 mTextID = garsaTor.contourIDMinor(SurfaceList(surf_no).name)
                 If omitXData Then mTextID = System.Guid.NewGuid.ToString
                 myList.updatePolyLines = True
                 myList.polyLines = conMinor100
-                zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+                zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
                 myList = New clsMyObjectCollection
                 mTextID = garsaTor.contourIDUser(SurfaceList(surf_no).name)
                 If omitXData Then mTextID = System.Guid.NewGuid.ToString
                 myList.updatePolyLines = True
                 myList.polyLines = conUser100
-                zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+                zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
             End If
         End If
 
@@ -145,7 +143,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         Else
             ' With no contours of this type an empty list is still passed under the same ID.
             Dim myList As New clsMyObjectCollection, mList As List(Of clsAutocadMText)
@@ -155,7 +153,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         End If
 
         If conMajor100.Count > 0 Then
@@ -172,7 +170,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         Else
             Dim myList As New clsMyObjectCollection, mList As List(Of clsAutocadMText)
             myList.updateMtext = True
@@ -181,7 +179,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         End If
 
         If conUser100.Count > 0 Then
@@ -198,7 +196,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         Else
             Dim myList As New clsMyObjectCollection, mList As List(Of clsAutocadMText)
             myList.updateMtext = True
@@ -207,7 +205,7 @@ Partial Public Class clsMySurfaces
             If exploding Then mTextID = "X" & mTextID
             If omitXData Then mTextID = System.Guid.NewGuid.ToString
             myList.mText = mList
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         End If
 
         ' Both the readable name and the internal surface name are passed.
@@ -291,9 +289,9 @@ Partial Public Class clsMySurfaces
                     ' The attachment side switches when planReadableSoAngleChanged reports a
                     ' changed angle, keeping the text on the same side of the point.
                     If mdl Then
-                        .attachmentPoint = BricscadDb.AttachmentPoint.MiddleLeft
+                        .attachmentPoint = Teigha.DatabaseServices.AttachmentPoint.MiddleLeft
                     Else
-                        .attachmentPoint = BricscadDb.AttachmentPoint.MiddleRight
+                        .attachmentPoint = Teigha.DatabaseServices.AttachmentPoint.MiddleRight
                     End If
                     .textHeight = 0.01
                     .textLayer = labelLayer
@@ -324,7 +322,7 @@ Partial Public Class clsMySurfaces
                     ' Centred text needs no side switch, so the returned flag is not used.
                     planReadableSoAngleChanged(.textAngle)
                     .backGroundFill = True
-                    .attachmentPoint = BricscadDb.AttachmentPoint.MiddleCenter
+                    .attachmentPoint = Teigha.DatabaseServices.AttachmentPoint.MiddleCenter
                     .textHeight = 0.01
                     .textLayer = labelLayer
                 End With
@@ -365,9 +363,9 @@ Partial Public Class clsMySurfaces
                         mdl = planReadableSoAngleChanged(.textAngle)
                         .backGroundFill = True
                         If mdl Then
-                            .attachmentPoint = BricscadDb.AttachmentPoint.MiddleLeft
+                            .attachmentPoint = Teigha.DatabaseServices.AttachmentPoint.MiddleLeft
                         Else
-                            .attachmentPoint = BricscadDb.AttachmentPoint.MiddleRight
+                            .attachmentPoint = Teigha.DatabaseServices.AttachmentPoint.MiddleRight
                         End If
                         .textHeight = 0.01
                         .textLayer = labelLayer
@@ -453,21 +451,21 @@ Partial Public Class clsMySurfaces
             If omitxdata Then mTextID = System.Guid.NewGuid.ToString
             myList.updatePolyLines = True
             myList.polyLines = conMajor100
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
             myList = New clsMyObjectCollection
             mTextID = garsaTor.contourIDMinor(surfaceName)
             If omitxdata Then mTextID = System.Guid.NewGuid.ToString
             myList.updatePolyLines = True
             myList.polyLines = conMinor100
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
             myList = New clsMyObjectCollection
             mTextID = garsaTor.contourIDUser(surfaceName)
             If omitxdata Then mTextID = System.Guid.NewGuid.ToString
             myList.updatePolyLines = True
             myList.polyLines = conUser100
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         End If
         ' 2D and 3D sets use different IDs, so both may be written in one call.
         If saveas3d Then
@@ -480,7 +478,7 @@ Partial Public Class clsMySurfaces
             Dim lst3d As New List(Of clsAutocad3dPolyLine)
             make3d(conMajor100, lst3d)
             myList.polyLine3D = lst3d
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
             myList = New clsMyObjectCollection
             mTextID = garsaTor.contourIDMinor3d(surfaceName)
@@ -489,7 +487,7 @@ Partial Public Class clsMySurfaces
             Dim lst3d2 As New List(Of clsAutocad3dPolyLine)
             make3d(conMinor100, lst3d2)
             myList.polyLine3D = lst3d2
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
 
             myList = New clsMyObjectCollection
             mTextID = garsaTor.contourIDUser3d(surfaceName)
@@ -498,7 +496,7 @@ Partial Public Class clsMySurfaces
             Dim lst3d3 As New List(Of clsAutocad3dPolyLine)
             make3d(conUser100, lst3d3)
             myList.polyLine3D = lst3d3
-            zdat.myCache.addEntities(mTextID, False, BricscadDb.LineWeight.LnWt000, myList)
+            zdat.myCache.addEntities(mTextID, False, Teigha.DatabaseServices.LineWeight.LnWt000, myList)
         End If
 
 
@@ -588,7 +586,7 @@ Partial Public Class clsMySurfaces
                 ' layers.
                 spt = Split(bdyName, "|")
                 first = first + 1
-                intCode(0) = BricscadDb.DxfCode.LayerName
+                intCode(0) = Teigha.DatabaseServices.DxfCode.LayerName
                 If first = 0 Then
                     datavalue(0) = Trim(spt(0))
                 Else

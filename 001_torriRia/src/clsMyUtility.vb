@@ -1103,7 +1103,7 @@ Public Class clsMyUtility
     Public Sub computeLevel(ByRef x1 As Double, ByRef y1 As Double, ByRef z1 As Double, _
                           ByRef x2 As Double, ByRef y2 As Double, ByRef z2 As Double, _
                           ByRef x3 As Double, ByRef y3 As Double, _
-                          ByRef level As Double, ByRef fnum As List(Of String))
+                          ByRef level As Double, Optional ByRef fnum As List(Of String) = Nothing)
 
         ' Interpolates on x when the x values differ, otherwise on y. When both points coincide in
         ' plan, it uses the mean level.

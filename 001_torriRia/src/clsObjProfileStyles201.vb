@@ -746,7 +746,7 @@ Public Class clsObjProfileStyles201
         Dim plotsettings As New clsPlotSettings99
         Dim labelPlot As List(Of clsMyObjectCollection)
         Dim key As String
-        Dim bucket As clsAutocadIxneTo
+        Dim bucket As clsAutocadARDApplication
         Dim startLine, endLine As clsPlotDrawLines4
         Dim startDictionary As clsDictionaryDraw = Nothing
         Dim endDictionary As clsDictionaryDraw = Nothing
@@ -790,7 +790,7 @@ Public Class clsObjProfileStyles201
                         key = detailsDictionary.makeLookUpKey(detailsLine.uniqueID)
                         bucket = alldata.returnOneBucket(key)
                         If bucket Is Nothing Then
-                            bucket = New clsAutocadIxneTo
+                            bucket = New clsAutocadARDApplication
                             bucket.dictionaryDataAndKey = detailsDictionary
                             alldata.addbucket(key, bucket)
                             detailsAdded = True
@@ -837,7 +837,7 @@ Public Class clsObjProfileStyles201
                             ' edits stored in it survive a replot. Its leader is copied in only if
                             ' its polyline is empty.
                             If bucket Is Nothing Then
-                                bucket = New clsAutocadIxneTo
+                                bucket = New clsAutocadARDApplication
                                 bucket.dictionaryDataAndKey = startDictionary
                                 startDictionary.copyPolyline(startLine)
                                 startAdded = True
@@ -869,7 +869,7 @@ Public Class clsObjProfileStyles201
                         key = endDictionary.makeLookUpKey(endLine.uniqueID)
                         bucket = alldata.returnOneBucket(key)
                         If bucket Is Nothing Then
-                            bucket = New clsAutocadIxneTo
+                            bucket = New clsAutocadARDApplication
                             bucket.dictionaryDataAndKey = endDictionary
                             alldata.addbucket(key, bucket)
                             endDictionary.copyPolyline(endLine)
@@ -901,7 +901,7 @@ Public Class clsObjProfileStyles201
                         key = detailsDictionary.makeLookUpKey(detailsLine.uniqueID)
                         bucket = alldata.returnOneBucket(key)
                         If bucket Is Nothing Then
-                            bucket = New clsAutocadIxneTo
+                            bucket = New clsAutocadARDApplication
                             bucket.dictionaryDataAndKey = detailsDictionary
                             alldata.addbucket(key, bucket)
                             detailsAdded = True

@@ -57,7 +57,7 @@ Public Class clsDataStorage
         converter.currentunits = units
         Value = converter.numericValue(text, defaultV)
     End Sub
-    Public Sub setTextAndCompute(dTxt As String, defaultV As Double)
+    Public Sub setTextAndCompute(dTxt As String, Optional defaultV As Double = 0)
         text = dTxt
         computeValue(defaultV)
     End Sub
@@ -71,7 +71,7 @@ Public Class clsDataStorage
         End If
 
     End Sub
-    Public Sub computeValue(defaultv As Double)
+    Public Sub computeValue(Optional defaultv As Double = 0)
         Dim a As New clsUnitsConvert
         a.currentunits = units
         Value = a.numericValue(text, defaultv)
@@ -84,8 +84,8 @@ Public Class clsDataStorage
         text = sval
         units = sunits
     End Sub
-    Public Sub New(pcontrolname As String, punits As String,
-                    ptype As controltype)
+    Public Sub New(pcontrolname As String, Optional punits As String = "",
+                    Optional ptype As controltype = controltype.textbox)
         controlName = pcontrolname
         units = punits
         controltype = ptype
@@ -116,7 +116,7 @@ Public Class clsDataStorage
             Return text
         End Get
     End Property
-    Public Sub computeVal(defaultV As Double) Implements IDataSource.computeVal
+    Public Sub computeVal(Optional defaultV As Double = 0) Implements IDataSource.computeVal
         computeValue(defaultV)
     End Sub
     Public Property controlProp As String Implements IDataSource.controlProp

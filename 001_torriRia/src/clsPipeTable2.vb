@@ -13,7 +13,7 @@ Public Class clsPipeTable2
 
     Public isglobal As Boolean
 
-    Public pipedataorder As List(Of clsPipeDataOrder1)
+    Public pipedataorder As List(Of clsPipeDataorder0)
     Public Sub LoadLineTypes()
         Dim converterList As New List(Of String)
 
@@ -226,7 +226,7 @@ Public Class clsPipeTable2
     Public Sub New(oldPipes As Double, thisIsGlobal As Boolean)
         isglobal = thisIsGlobal
         classes = New Dictionary(Of String, clsPipeTable1)
-        pipedataorder = New List(Of clsPipeDataOrder1)
+        pipedataorder = New List(Of clsPipeDataorder0)
         If Me.isglobal Then
             ' The global table is read from the common folder only.
             read(pbFixed(zdat.filePaths.commonFolder) & "pipeDrafting.oldDraft")
@@ -246,7 +246,7 @@ Public Class clsPipeTable2
     Public Sub New(thisISGlobal As Boolean)
         isglobal = thisISGlobal
         classes = New Dictionary(Of String, clsPipeTable1)
-        pipedataorder = New List(Of clsPipeDataOrder1)
+        pipedataorder = New List(Of clsPipeDataorder0)
         ' An empty name makes read use getFileName, which depends on isglobal.
         read("")
         If Not isglobal Then
@@ -296,7 +296,7 @@ Public Class clsPipeTable2
         ' Reading replaces the whole library.
         classes.Clear()
         pipedataorder.Clear()
-        Dim newOrder As clsPipeDataOrder1
+        Dim newOrder As clsPipeDataorder0
         Dim lines() As String
         Dim item() As String
         Dim newClass As clsPipeTable1 = Nothing
@@ -316,7 +316,7 @@ Public Class clsPipeTable2
                     Select Case CInt(Val(item(0)))
 
                         Case 6000
-                            newOrder = New clsPipeDataOrder1
+                            newOrder = New clsPipeDataorder0
                             pipedataorder.Add(newOrder)
                             newOrder.breakstring(item(1))
 

@@ -56,7 +56,7 @@ Public Class clsVehicleShape1
             .txtbackWheelX = txtbackWheelX
             .txtfrontWheelX = txtfrontWheelX
             .vehicleName = Me.vehicleName
-            For Each sln In lines
+            For Each sln As clsVehicleShape0 In lines
                 ln = New clsVehicleShape0
                 ln.breakString(sln.makeString)
                 .lines.Add(ln)
@@ -69,7 +69,7 @@ Public Class clsVehicleShape1
     ''' </summary>
     Public Sub cloneClashedVehicle(ByVal clashShape As clsVehicleShape1)
         Dim ln As clsVehicleShape0
-        For Each sln In rotatedLines
+        For Each sln As clsVehicleShape0 In rotatedLines
             ln = New clsVehicleShape0
             sln.deepClone(ln, 0, 0)
             ln.x1 = ln.x1
@@ -79,7 +79,7 @@ Public Class clsVehicleShape1
             clashShape.rotatedLines.Add(ln)
         Next
 
-        For Each sln In rotatedWheels
+        For Each sln As clsVehicleShape0 In rotatedWheels
             ln = New clsVehicleShape0
             sln.deepClone(ln, 0, 0)
             ln.x1 = ln.x1
@@ -101,7 +101,7 @@ Public Class clsVehicleShape1
 
 
         Dim ln As clsVehicleShape0
-        For Each sln In lines
+        For Each sln As clsVehicleShape0 In lines
             ln = New clsVehicleShape0
             sln.deepClone(ln, -txtbackWheelX, 0)
             rotMat.multiplyBy(ln.x1, ln.y1)
@@ -125,7 +125,7 @@ Public Class clsVehicleShape1
         rotatedWheels = New List(Of clsVehicleShape0)
 
         Dim ln As clsVehicleShape0
-        For Each sln In wheelList
+        For Each sln As clsVehicleShape0 In wheelList
             ln = New clsVehicleShape0
             sln.deepClone(ln, -txtbackWheelX, 0)
             rotMat.multiplyBy(ln.x1, ln.y1)

@@ -433,7 +433,7 @@ Public Class clsEpaTable0
         Dim tstr() As String = Split(data, "\#@", -1, CompareMethod.Text)
         items.Clear()
         Dim item As clsEpaTable0Grid
-        For Each Str In tstr
+        For Each Str As String In tstr
             If Trim(Str) = "" Then Continue For
             item = New clsEpaTable0Grid
             item.breakString(Str)
@@ -647,7 +647,7 @@ Public Class clsEpaTable1
         alldata = System.IO.File.ReadAllLines(clsWaterNetworkFiles.waterepaTables)
         Dim table As clsEpaTable0
         ' Each line holds one table record.
-        For Each Str In alldata
+        For Each Str As String In alldata
             table = New clsEpaTable0
             tables.Add(table)
             table.breakstring(Str)

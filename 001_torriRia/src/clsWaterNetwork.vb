@@ -4,8 +4,6 @@ Imports Teigha.Colors
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports System.Text
-Imports BricscadDb = Bricscad.DatabaseServices
-Imports BricscadApp = Bricscad.ApplicationServices
 Imports ArdApplication
 Imports torriRia.pipesNameSpace
 ''' <summary>

@@ -38,18 +38,18 @@ Public Class clsfrmPolyLineLotSide
     Private frames As List(Of GroupBox)
     Private currentlocation As location
     Private lastframe As GroupBox = Nothing
-    Public frontPoint As clsPolylineLotsPoint
-    Public buildPoint As clsPolylineLotsPoint
-    Public backPoint As clsPolylineLotsPoint
-    Public swalePoint As clsPolylineLotsPoint
-    Public currentpoint As clsPolylineLotsPoint
+    Public frontPoint As clsPolylineLotsPoint0
+    Public buildPoint As clsPolylineLotsPoint0
+    Public backPoint As clsPolylineLotsPoint0
+    Public swalePoint As clsPolylineLotsPoint0
+    Public currentpoint As clsPolylineLotsPoint0
     Public controldict As Dictionary(Of String, Windows.Forms.Control)
     Private combodict As clsComboDict
     Private currentdrawing As clsALLData
     Private ignoreEvents As Boolean
     Private currentEntryType As possibleDataTypes
-    Public currentItemLot As clsPolylineLotsOnePoly
-    Public polylots As clsPolylineLotsCollection
+    Public currentItemLot As clsPolylineLotsOnePoly1
+    Public polylots As clsPolylineLotsCollection2
     Public generalEdit As Boolean
     Public generalEditSetting As Integer
     Private formclass As IFormControls = Nothing
@@ -725,7 +725,7 @@ Public Class clsfrmPolyLineLotSide
 
     End Sub
 
-    Public Sub setInitialStoredRelation(pointLoc As clsPolylineLotsPoint)
+    Public Sub setInitialStoredRelation(pointLoc As clsPolylineLotsPoint0)
         If Not pointLoc Is Nothing Then
 
             If Not pointLoc.Relation Is Nothing Then
@@ -747,7 +747,7 @@ Public Class clsfrmPolyLineLotSide
             setupNewLocation(location.front1, frontPoint, True)
         End If
     End Sub
-    Private Sub setCOmboTextFromPoint(point As clsPolylineLotsPoint)
+    Private Sub setCOmboTextFromPoint(point As clsPolylineLotsPoint0)
         currentEntryType = setCurrentType(point)
         changeCombo(currentEntryType)
     End Sub
@@ -757,7 +757,7 @@ Public Class clsfrmPolyLineLotSide
         selectcomboMethod.writeText(form.cboMethod, CStr(thetype))
         ignoreEvents = False
     End Sub
-    Private Function setCurrentType(point As clsPolylineLotsPoint) As possibleDataTypes
+    Private Function setCurrentType(point As clsPolylineLotsPoint0) As possibleDataTypes
 
         If point.Relation Is Nothing Then
             Return possibleDataTypes.nothing8
@@ -771,7 +771,7 @@ Public Class clsfrmPolyLineLotSide
     ''' currentpoint changes. fillcombos must run before the combo text is set, because the offered
     ''' methods depend on the location.
     ''' </summary>
-    Private Sub setupNewLocation(spot As location, newpoint As clsPolylineLotsPoint, readfirst As Boolean)
+    Private Sub setupNewLocation(spot As location, newpoint As clsPolylineLotsPoint0, readfirst As Boolean)
         If readfirst Then
             readForm()
         End If

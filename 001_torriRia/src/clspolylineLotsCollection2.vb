@@ -439,7 +439,7 @@ Public Class clsPolylineLotsCollection2 'myPolyCollection
         defaults.Clear()
         Dim lines() As String = IO.File.ReadAllLines(file)
         Dim oneLot As clsPolylineLotsOnePoly1 = Nothing
-        Dim onep As clsPolylineLotsOnePolyPoint2 = Nothing
+        Dim onep As clsPolylineLotsPoint0 = Nothing
         Dim Lotnumber As Integer
         For Each mline In lines
             If Trim(mline) <> "" Then

@@ -6,6 +6,7 @@ Option Compare Text
 ''' </summary>
 Public Class clsraw57
     Implements IMultiPlotting
+    Private Const bc As String = "|" ' field separator, as in the other raw plot items
 
     Public basicSettingSection As clsfrmProfBasics
     Public globalSettingsSection As clsXsectGlobals1

@@ -30,7 +30,7 @@ Partial Public Class frmObjectGrid
 
 #End Region
 
-    Private Sub frmObjectGrid_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmObjectGrid_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The order matters: writetoform needs controldict from getcontrollist and allcombos from
         ' fillcombos, and the combos must already hold their items before saved values can be
         ' shown.

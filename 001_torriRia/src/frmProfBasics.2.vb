@@ -11,10 +11,10 @@ Partial Public Class frmProfBasics
     Public WithEvents Label92 As System.Windows.Forms.Label
 
 
-    Private Sub frmProfBasics_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmProfBasics_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Capture every tab page in designer order before anything is removed, because tabdisplay
         ' rebuilds the tab control only from this list.
-        saveTabs()
+        If listoftabs Is Nothing Then saveTabs()
 
         Dim reader As New clsTitleBlockReader
         reader.ReadTitleBlocks()
@@ -124,6 +124,8 @@ Partial Public Class frmProfBasics
 
     Sub tabdisplay()
         'this code is now supposed to work to keep track of which tabs are displayed and how many
+        ' Callers may set the tabs up before Load, so the designer's pages are saved here first.
+        If listoftabs Is Nothing Then saveTabs()
 
 
         For idx As Integer = TabControl1.TabPages.Count - 1 To 0 Step -1
@@ -369,5 +371,286 @@ Partial Public Class frmProfBasics
 
     End Function
 
+
+    ''' <summary>
+    ''' Copies the controls into passedInClass.data after OK. Numbers go through Val, check boxes
+    ''' are stored as "1" or "0", and each clip option as 0 (none), 1 (existing) or 2 (highest).
+    ''' </summary>
+    Public Sub ReadFromForm()
+        With passedInClass.data
+            .cboTitleBlock = cboTitleBlock.Text
+            .txtDBottomMargin = Val(txtDBottomMargin.Text)
+            .txtDColumnSpacing = Val(txtDColumnSpacing.Text)
+            .txtDLeftMargin = Val(txtDLeftMargin.Text)
+            .txtDRightMargin = Val(txtDRightMargin.Text)
+            .txtDRowClearance = Val(txtDRowClearance.Text)
+            .txtDTopMargin = Val(txtDTopMargin.Text)
+            .txtIHorScale = Val(txtIHorScale.Text)
+            .txtIVerticalScale = Val(txtIVerticalScale.Text)
+            .cboDatumDecimalPlaces = cboDatumDecimalPlaces.Text
+            .cboDatumJustify = cboDatumJustify.Text
+            .cboDatumPosition = cboDatumPosition.Text
+            .cboDatumTextLayer = cboTextLayer.Text
+            .cboDatumTextStyle = cboTextStyle.Text
+            .chkDatumRemoveTrailingDecimal = readCheckBox01(chkDatumRemoveTrailingDecimal)
+            .chkDatumRemoveTrailingZero = readCheckBox01(chkDatumRemoveTrailingZero)
+            .chkUseFixedDatum = readCheckBox01(chkUseFixedDatum)
+            .txtDDatumMinimumClearance = Val(txtDDatumMinimumClearance.Text)
+            .txtDDatumRounding = Val(txtDDatumRounding.Text)
+            .txtDDatumTextHeight = Val(txtDDatumTextHeight.Text)
+            .txtDFixedDatumLevel = Val(txtDFixedDatumLevel.Text)
+            .txtSDatumPrefix = txtSDatumPrefix.Text
+            .txtSDatumSuffix = txtSDatumSuffix.Text
+            .txtDDefaultBandHeight = Val(txtDDefaultBandHeight.Text)
+            .cboBasicLineWorkLayer = cboBasicLineWorkLayer.Text
+            .txtDDefaultHeight = Val(txtDDefaultHeight.Text)
+            .txtDDefaultWidth = Val(txtDDefaultWidth.Text)
+            .txtDFinalGap = Val(txtDFinalGap.Text)
+            .cboSingleRows = cboSingleRows.Text
+            .chkSingleLayout = readCheckBox01(chkSingleLayout)
+            .cboTitleBlockLayer = cboTitleBlockLayer.Text
+            .txtDTextAboveBelowOffset = Val(txtDTextAboveBelowOffset.Text)
+            .txtDTextStartEndOffset = Val(txtDTextStartEndOffset.Text)
+            .txtDDatumToGrade = Val(txtDDatumToGrade.Text)
+            .txtDGradeToLength = Val(txtDGradeToLength.Text)
+            .txtdLeftText = Val(txtDLeftText.Text)
+            .txtdrighttext = Val(txtdRightText.Text)
+            .txtdleftlines = Val(txtdLeftLines.Text)
+            .txtdrightlines = Val(txtdRightLines.Text)
+            .cboOffsetTextLocation = cboOffsetTextLocation.Text
+            .cboHorScale = cboHorScale.Text
+            .cboVertScale = cboVertScale.Text
+            .chkSymmetricWidth = readCheckBox01(chkSymmetricWidth)
+            .txtdsymmetricwidth = Val(txtdsymmetricwidth.Text)
+            .txtDCrankingDistance1 = Val(txtdCrankingDistance1.Text)
+            .txtdCrankingDistance2 = Val(txtdCrankingDistance2.Text)
+            .cboHeadingLayer = cboHeadingLayer.Text
+            .cboHeadingTextStyle = cboHeadingTextStyle.Text
+            .txtdHeadingHeight = Val(txtdHeadingHeight.Text)
+            .cboFiguresLayer = cboFiguresLayer.Text
+            .cboFiguresStyle = cboFiguresStyle.Text
+            .txtdFiguresHeight = Val(txtdFiguresHeight.Text)
+            .cboFiguresDecimal = cboFiguresDecimal.Text
+            .cboPlotLineLayerDefault = cboPlotLineLayerDefault.Text
+            .cboTextJustification = cboTextJustification.Text
+            .txtdXOffset = Val(txtdXOffset.Text)
+            .txtdYOffset = Val(txtdYOffset.Text)
+            .chkFixedRowSpacing = readCheckBox01(chkFixedRowSpacing)
+            .chkExplodeTitle = readCheckBox01(chkExplodeTitle)
+            .chkEnableGrid = readCheckBox01(chkEnableGrid)
+            .chkOmitBands = readCheckBox01(chkOmitBands)
+            .chkOffsetsAbsolute = readCheckBox01(chkOffsetsAbsolute)
+            .cboHorizontalGridLocation = cboHorizontalGridLocation.Text
+            With .gridHM
+                .cboTextRotate = cboTextRotateHM.Text
+                .txtdtextyoffset = Val(txtdtextyoffsetHM.Text)
+                .txtdtextxoffset = Val(txtdtextxoffsetHM.Text)
+                .cboDecimals = cboDecimalsHM.Text
+                .txtdTick = Val(txtdTickHM.Text)
+                .cboTickLayer = cboTickLayerHM.Text
+                .txtdInterval = Val(txtdIntervalHM.Text)
+                .cboGridLineLayer = cboGridLineLayerHM.Text
+                .cboTextLayer = cboTextLayerHM.Text
+                .cboTextStyle = cboTextStyleHM.Text
+                .txtdTextSize = Val(txtdTextSizeHM.Text)
+            End With
+            With .gridHS
+                .cboTextRotate = cboTextRotateHS.Text
+                .txtdtextyoffset = Val(txtdtextyoffsetHS.Text)
+                .txtdtextxoffset = Val(txtdtextxoffsetHS.Text)
+                .cboDecimals = cboDecimalsHS.Text
+                .txtdTick = Val(txtdTickHS.Text)
+                .cboTickLayer = cboTickLayerHS.Text
+                .txtdInterval = Val(txtdIntervalHS.Text)
+                .cboGridLineLayer = cboGridLineLayerHS.Text
+                .cboTextLayer = cboTextLayerHS.Text
+                .cboTextStyle = cboTextStyleHS.Text
+                .txtdTextSize = Val(txtdTextSizeHS.Text)
+            End With
+            With .gridVM
+                .cboTextRotate = cboTextRotateVM.Text
+                .txtdtextyoffset = Val(txtdtextyoffsetVM.Text)
+                .txtdtextxoffset = Val(txtdtextxoffsetVM.Text)
+                .cboDecimals = cboDecimalsVM.Text
+                .txtdTick = Val(txtdTickVM.Text)
+                .cboTickLayer = cboTickLayerVM.Text
+                .txtdInterval = Val(txtdIntervalVM.Text)
+                .cboGridLineLayer = cboGridLineLayerVM.Text
+                .cboTextLayer = cboTextLayerVM.Text
+                .cboTextStyle = cboTextStyleVM.Text
+                .txtdTextSize = Val(txtdTextSizeVM.Text)
+            End With
+            With .gridVS
+                .cboTextRotate = cboTextRotateVS.Text
+                .txtdtextyoffset = Val(txtdtextyoffsetVS.Text)
+                .txtdtextxoffset = Val(txtdtextxoffsetVS.Text)
+                .cboDecimals = cboDecimalsVS.Text
+                .txtdTick = Val(txtdTickVS.Text)
+                .cboTickLayer = cboTickLayerVS.Text
+                .txtdInterval = Val(txtdIntervalVS.Text)
+                .cboGridLineLayer = cboGridLineLayerVS.Text
+                .cboTextLayer = cboTextLayerVS.Text
+                .cboTextStyle = cboTextStyleVS.Text
+                .txtdTextSize = Val(txtdTextSizeVS.Text)
+            End With
+            With .gridpad
+                .txtdGridBorderRight = Val(txtdGridBorderRight.Text)
+                .txtdGridBorderLeft = Val(txtdGridBorderLeft.Text)
+                .txtdGridBorderBelowLowest = Val(txtdGridBorderBelowLowest.Text)
+                .txtdGridBorderAboveHighest = Val(txtdGridBorderAboveHighest.Text)
+                .txtdGridPadRight = Val(txtdGridPadRight.Text)
+                .txtdGridPadLeft = Val(txtdGridPadLeft.Text)
+                .txtdGridPadBelowLowest = Val(txtdGridPadBelowLowest.Text)
+                .txtDGridPadAboveHighest = Val(txtDGridPadAboveHighest.Text)
+                .chkVOmitGridInPaddedRegion = readCheckBox01(chkVOmitGridInPaddedRegion)
+                .chkHOmitGridInPaddedRegion = readCheckBox01(chkHOmitGridInPaddedRegion)
+                If optVClipToExisting.Checked Then .optVerticalClip = 1 Else If optVClipToHighest.Checked Then .optVerticalClip = 2 Else .optVerticalClip = 0
+                If optHClipToExisting.Checked Then .optHorizontalClip = 1 Else If optHClipToHighest.Checked Then .optHorizontalClip = 2 Else .optHorizontalClip = 0
+            End With
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Fills the controls from passedInClass.data. Load calls it after the combos are filled, and
+    ''' formLoading keeps the check box handlers quiet meanwhile.
+    ''' </summary>
+    Public Sub writeToForm()
+        formLoading = True
+        With passedInClass.data
+            cboTitleBlock.Text = .cboTitleBlock
+            txtDBottomMargin.Text = Trim(myUtility.fPbFormat((.txtDBottomMargin), 10, 3))
+            txtDColumnSpacing.Text = Trim(myUtility.fPbFormat((.txtDColumnSpacing), 10, 3))
+            txtDLeftMargin.Text = Trim(myUtility.fPbFormat((.txtDLeftMargin), 10, 3))
+            txtDRightMargin.Text = Trim(myUtility.fPbFormat((.txtDRightMargin), 10, 3))
+            txtDRowClearance.Text = Trim(myUtility.fPbFormat((.txtDRowClearance), 10, 3))
+            txtDTopMargin.Text = Trim(myUtility.fPbFormat((.txtDTopMargin), 10, 3))
+            txtIHorScale.Text = CStr(.txtIHorScale)
+            txtIVerticalScale.Text = CStr(.txtIVerticalScale)
+            cboDatumDecimalPlaces.Text = .cboDatumDecimalPlaces
+            cboDatumJustify.Text = .cboDatumJustify
+            cboDatumPosition.Text = .cboDatumPosition
+            cboTextLayer.Text = .cboDatumTextLayer
+            cboTextStyle.Text = .cboDatumTextStyle
+            SetCheckBox01(.chkDatumRemoveTrailingDecimal, chkDatumRemoveTrailingDecimal)
+            SetCheckBox01(.chkDatumRemoveTrailingZero, chkDatumRemoveTrailingZero)
+            SetCheckBox01(.chkUseFixedDatum, chkUseFixedDatum)
+            txtDDatumMinimumClearance.Text = Trim(myUtility.fPbFormat((.txtDDatumMinimumClearance), 10, 3))
+            txtDDatumRounding.Text = Trim(myUtility.fPbFormat((.txtDDatumRounding), 10, 3))
+            txtDDatumTextHeight.Text = Trim(myUtility.fPbFormat((.txtDDatumTextHeight), 10, 3))
+            txtDFixedDatumLevel.Text = Trim(myUtility.fPbFormat((.txtDFixedDatumLevel), 10, 3))
+            txtSDatumPrefix.Text = .txtSDatumPrefix
+            txtSDatumSuffix.Text = .txtSDatumSuffix
+            txtDDefaultBandHeight.Text = Trim(myUtility.fPbFormat((.txtDDefaultBandHeight), 10, 3))
+            cboBasicLineWorkLayer.Text = .cboBasicLineWorkLayer
+            txtDDefaultHeight.Text = Trim(myUtility.fPbFormat((.txtDDefaultHeight), 10, 3))
+            txtDDefaultWidth.Text = Trim(myUtility.fPbFormat((.txtDDefaultWidth), 10, 3))
+            txtDFinalGap.Text = Trim(myUtility.fPbFormat((.txtDFinalGap), 10, 3))
+            cboSingleRows.Text = .cboSingleRows
+            SetCheckBox01(.chkSingleLayout, chkSingleLayout)
+            cboTitleBlockLayer.Text = .cboTitleBlockLayer
+            txtDTextAboveBelowOffset.Text = Trim(myUtility.fPbFormat((.txtDTextAboveBelowOffset), 10, 3))
+            txtDTextStartEndOffset.Text = Trim(myUtility.fPbFormat((.txtDTextStartEndOffset), 10, 3))
+            txtDDatumToGrade.Text = Trim(myUtility.fPbFormat((.txtDDatumToGrade), 10, 3))
+            txtDGradeToLength.Text = Trim(myUtility.fPbFormat((.txtDGradeToLength), 10, 3))
+            txtDLeftText.Text = Trim(myUtility.fPbFormat((.txtdLeftText), 10, 3))
+            txtdRightText.Text = Trim(myUtility.fPbFormat((.txtdrighttext), 10, 3))
+            txtdLeftLines.Text = Trim(myUtility.fPbFormat((.txtdleftlines), 10, 3))
+            txtdRightLines.Text = Trim(myUtility.fPbFormat((.txtdrightlines), 10, 3))
+            cboOffsetTextLocation.Text = .cboOffsetTextLocation
+            cboHorScale.Text = .cboHorScale
+            cboVertScale.Text = .cboVertScale
+            SetCheckBox01(.chkSymmetricWidth, chkSymmetricWidth)
+            txtdsymmetricwidth.Text = Trim(myUtility.fPbFormat((.txtdsymmetricwidth), 10, 3))
+            txtdCrankingDistance1.Text = Trim(myUtility.fPbFormat((.txtDCrankingDistance1), 10, 3))
+            txtdCrankingDistance2.Text = Trim(myUtility.fPbFormat((.txtdCrankingDistance2), 10, 3))
+            cboHeadingLayer.Text = .cboHeadingLayer
+            cboHeadingTextStyle.Text = .cboHeadingTextStyle
+            txtdHeadingHeight.Text = Trim(myUtility.fPbFormat((.txtdHeadingHeight), 10, 3))
+            cboFiguresLayer.Text = .cboFiguresLayer
+            cboFiguresStyle.Text = .cboFiguresStyle
+            txtdFiguresHeight.Text = Trim(myUtility.fPbFormat((.txtdFiguresHeight), 10, 3))
+            cboFiguresDecimal.Text = .cboFiguresDecimal
+            cboPlotLineLayerDefault.Text = .cboPlotLineLayerDefault
+            cboTextJustification.Text = .cboTextJustification
+            txtdXOffset.Text = Trim(myUtility.fPbFormat((.txtdXOffset), 10, 3))
+            txtdYOffset.Text = Trim(myUtility.fPbFormat((.txtdYOffset), 10, 3))
+            SetCheckBox01(.chkFixedRowSpacing, chkFixedRowSpacing)
+            SetCheckBox01(.chkExplodeTitle, chkExplodeTitle)
+            SetCheckBox01(.chkEnableGrid, chkEnableGrid)
+            SetCheckBox01(.chkOmitBands, chkOmitBands)
+            SetCheckBox01(.chkOffsetsAbsolute, chkOffsetsAbsolute)
+            cboHorizontalGridLocation.Text = .cboHorizontalGridLocation
+            With .gridHM
+                cboTextRotateHM.Text = .cboTextRotate
+                txtdtextyoffsetHM.Text = Trim(myUtility.fPbFormat((.txtdtextyoffset), 10, 3))
+                txtdtextxoffsetHM.Text = Trim(myUtility.fPbFormat((.txtdtextxoffset), 10, 3))
+                cboDecimalsHM.Text = .cboDecimals
+                txtdTickHM.Text = Trim(myUtility.fPbFormat((.txtdTick), 10, 3))
+                cboTickLayerHM.Text = .cboTickLayer
+                txtdIntervalHM.Text = Trim(myUtility.fPbFormat((.txtdInterval), 10, 3))
+                cboGridLineLayerHM.Text = .cboGridLineLayer
+                cboTextLayerHM.Text = .cboTextLayer
+                cboTextStyleHM.Text = .cboTextStyle
+                txtdTextSizeHM.Text = Trim(myUtility.fPbFormat((.txtdTextSize), 10, 3))
+            End With
+            With .gridHS
+                cboTextRotateHS.Text = .cboTextRotate
+                txtdtextyoffsetHS.Text = Trim(myUtility.fPbFormat((.txtdtextyoffset), 10, 3))
+                txtdtextxoffsetHS.Text = Trim(myUtility.fPbFormat((.txtdtextxoffset), 10, 3))
+                cboDecimalsHS.Text = .cboDecimals
+                txtdTickHS.Text = Trim(myUtility.fPbFormat((.txtdTick), 10, 3))
+                cboTickLayerHS.Text = .cboTickLayer
+                txtdIntervalHS.Text = Trim(myUtility.fPbFormat((.txtdInterval), 10, 3))
+                cboGridLineLayerHS.Text = .cboGridLineLayer
+                cboTextLayerHS.Text = .cboTextLayer
+                cboTextStyleHS.Text = .cboTextStyle
+                txtdTextSizeHS.Text = Trim(myUtility.fPbFormat((.txtdTextSize), 10, 3))
+            End With
+            With .gridVM
+                cboTextRotateVM.Text = .cboTextRotate
+                txtdtextyoffsetVM.Text = Trim(myUtility.fPbFormat((.txtdtextyoffset), 10, 3))
+                txtdtextxoffsetVM.Text = Trim(myUtility.fPbFormat((.txtdtextxoffset), 10, 3))
+                cboDecimalsVM.Text = .cboDecimals
+                txtdTickVM.Text = Trim(myUtility.fPbFormat((.txtdTick), 10, 3))
+                cboTickLayerVM.Text = .cboTickLayer
+                txtdIntervalVM.Text = Trim(myUtility.fPbFormat((.txtdInterval), 10, 3))
+                cboGridLineLayerVM.Text = .cboGridLineLayer
+                cboTextLayerVM.Text = .cboTextLayer
+                cboTextStyleVM.Text = .cboTextStyle
+                txtdTextSizeVM.Text = Trim(myUtility.fPbFormat((.txtdTextSize), 10, 3))
+            End With
+            With .gridVS
+                cboTextRotateVS.Text = .cboTextRotate
+                txtdtextyoffsetVS.Text = Trim(myUtility.fPbFormat((.txtdtextyoffset), 10, 3))
+                txtdtextxoffsetVS.Text = Trim(myUtility.fPbFormat((.txtdtextxoffset), 10, 3))
+                cboDecimalsVS.Text = .cboDecimals
+                txtdTickVS.Text = Trim(myUtility.fPbFormat((.txtdTick), 10, 3))
+                cboTickLayerVS.Text = .cboTickLayer
+                txtdIntervalVS.Text = Trim(myUtility.fPbFormat((.txtdInterval), 10, 3))
+                cboGridLineLayerVS.Text = .cboGridLineLayer
+                cboTextLayerVS.Text = .cboTextLayer
+                cboTextStyleVS.Text = .cboTextStyle
+                txtdTextSizeVS.Text = Trim(myUtility.fPbFormat((.txtdTextSize), 10, 3))
+            End With
+            With .gridpad
+                txtdGridBorderRight.Text = Trim(myUtility.fPbFormat((.txtdGridBorderRight), 10, 3))
+                txtdGridBorderLeft.Text = Trim(myUtility.fPbFormat((.txtdGridBorderLeft), 10, 3))
+                txtdGridBorderBelowLowest.Text = Trim(myUtility.fPbFormat((.txtdGridBorderBelowLowest), 10, 3))
+                txtdGridBorderAboveHighest.Text = Trim(myUtility.fPbFormat((.txtdGridBorderAboveHighest), 10, 3))
+                txtdGridPadRight.Text = Trim(myUtility.fPbFormat((.txtdGridPadRight), 10, 3))
+                txtdGridPadLeft.Text = Trim(myUtility.fPbFormat((.txtdGridPadLeft), 10, 3))
+                txtdGridPadBelowLowest.Text = Trim(myUtility.fPbFormat((.txtdGridPadBelowLowest), 10, 3))
+                txtDGridPadAboveHighest.Text = Trim(myUtility.fPbFormat((.txtDGridPadAboveHighest), 10, 3))
+                SetCheckBox01(.chkVOmitGridInPaddedRegion, chkVOmitGridInPaddedRegion)
+                SetCheckBox01(.chkHOmitGridInPaddedRegion, chkHOmitGridInPaddedRegion)
+                optVNoClipping.Checked = (.optVerticalClip = 0)
+                optVClipToExisting.Checked = (.optVerticalClip = 1)
+                optVClipToHighest.Checked = (.optVerticalClip = 2)
+                optHNoClipping.Checked = (.optHorizontalClip = 0)
+                optHClipToExisting.Checked = (.optHorizontalClip = 1)
+                optHClipToHighest.Checked = (.optHorizontalClip = 2)
+            End With
+        End With
+    End Sub
 
 End Class

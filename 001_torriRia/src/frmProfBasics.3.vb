@@ -94,4 +94,11 @@ Partial Public Class frmProfBasics
         Call setuptabsforsections()
 
     End Sub
+    ''' <summary>
+    ''' The "To Left" label names the left grid padding box; clicking it moves the cursor there.
+    ''' </summary>
+    Private Sub Label76_Click(sender As Object, e As EventArgs) Handles Label76.Click
+        txtdGridPadLeft.Select()
+    End Sub
+
 End Class

@@ -44,7 +44,7 @@ Partial Public Class frmProfLevels
         belvetecTrans.evaluateForm(Me, True)
     End Sub
 
-    Private Sub frmProfLevels_Load(sender As Object, e As EventArgs)
+    Private Sub frmProfLevels_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         setupcaptions()
         ' A new clsSymbolsSelect replaces zdat.symbolList on every load, before the arrow combos

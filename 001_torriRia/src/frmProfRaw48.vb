@@ -8,7 +8,7 @@ Public Class frmProfRaw48
     Sub setupcaptions()
         Label5.Text = "Height " & zdat.drDefaultMMText
         Label17.Text = "Height " & zdat.drDefaultMMText
-        Frame2.Text = zdat.variableItems.returnString(itemCode:=71, defaultText:="Chainage Text Definition")
+        Frame2.Text = zdat.variableItems.returnString(71, "Chainage Text Definition")
 
         belvetecTrans.evaluateForm(belvetecFrm:=Me, resizeFrm:=True)
     End Sub

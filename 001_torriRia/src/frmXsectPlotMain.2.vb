@@ -1,9 +1,6 @@
 Option Compare Text
 
 Imports System.IO
-Imports bricscadApp = Bricscad.ApplicationServices.Application
-Imports bricscadDb = Teigha.DatabaseServices
-Imports teigha = Teigha.Runtime
 
 Partial Public Class frmXsectPlotMain
     Inherits System.Windows.Forms.Form
@@ -120,7 +117,7 @@ Partial Public Class frmXsectPlotMain
 ' Cancel does not stop the load. The prompt is shown again until the user confirms a chainage
 ' list, because the loaded style needs one of the lists that exist now.
 showit:
-            If bricscadApp.ShowModalDialog(newdia) = System.Windows.Forms.DialogResult.OK Then
+            If Bricscad.ApplicationServices.Application.ShowModalDialog(newdia) = System.Windows.Forms.DialogResult.OK Then
                 plotItems.pagesetting.cboChainageList = newdia.cboChainageList.Text
             Else
                 ss = "Please select a chainage list"
@@ -260,7 +257,7 @@ showit:
             newdia.passedInClass.newData.baseSettings.txtdTextDistFromCrank = bb.data.txtDTextStartEndOffset
         End If
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
@@ -328,7 +325,7 @@ showit:
         End If
 
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
@@ -368,7 +365,7 @@ showit:
         myalign.createAlignmentList()
         newdia.UserForm_Initialize()
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
@@ -398,7 +395,7 @@ showit:
         newdia.UserForm_Initialize()
 
         newdia.writeToForm()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
 
@@ -421,7 +418,7 @@ showit:
         newdia.UserForm_Initialize()
 
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             ' hatchlist receives the object before its drawing ID is set.
@@ -445,7 +442,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             thepair.writeNodeText()
@@ -472,7 +469,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedinclass.dateTimeofEdit = "hello"
             thepair.writeNodeText()
@@ -496,7 +493,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedinclass.dateTimeofEdit = "hello"
             newdia.passedinclass.data.txtIDrawingID = getNextPlotItemID()
@@ -518,7 +515,7 @@ showit:
 
 
         newdia.UserForm_Initialize()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
@@ -545,7 +542,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
 
@@ -608,7 +605,7 @@ showit:
 
         Me.setdefaults(newdia.passedInClass)
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
@@ -639,7 +636,7 @@ showit:
         newdia.codeClass = codeClass
         newdia.roadName = roadname
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedInClass.dateTimeofEdit = "hello"
             thepair.writeNodeText()
@@ -657,7 +654,7 @@ showit:
         newdia.UserForm_Initialize()
 
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
@@ -684,7 +681,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             ' Clearing isDummy on OK turns the placeholder node into a real plot item.
@@ -740,7 +737,7 @@ showit:
         End If
 
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
@@ -758,7 +755,7 @@ showit:
 
         newdia.UserForm_Initialize()
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
 
             newdia.readFromForm()
             newdia.passedinclass.dateTimeofEdit = "hello"
@@ -784,7 +781,7 @@ showit:
         newdia.UserForm_Initialize()
 
         newdia.writeToForm()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
 
             newdia.readFromForm()
             newdia.passedinclass.dateTimeofEdit = "hello"
@@ -807,7 +804,7 @@ showit:
         newdia.UserForm_Initialize()
 
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             ' This item holds its drawing ID directly, not under data as the other item types do.
@@ -829,7 +826,7 @@ showit:
 
         newdia.UserForm_Initialize()
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             thepair.writeNodeText()
@@ -849,7 +846,7 @@ showit:
 
         newdia.UserForm_Initialize()
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
             newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
@@ -872,7 +869,7 @@ showit:
         newdia.UserForm_Initialize()
 
         newdia.writetoform()
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"
 
@@ -897,7 +894,7 @@ showit:
 
         newdia.UserForm_Initialize()
 
-        If bricscadApp.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
 
             newdia.readfromform()
             newdia.passedInClass.dateTimeofEdit = "hello"

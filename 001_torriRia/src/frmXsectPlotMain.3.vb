@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports Bricscad.ApplicationServices
 Imports BrxMgd
-Imports bricscadDB = Teigha.DatabaseServices
 
 Partial Public Class frmXsectPlotMain
     Inherits System.Windows.Forms.Form

@@ -427,15 +427,398 @@ Partial Public Class frmXsectPlotMain
         End If
     End Sub
 
-    Public Delegate Sub doAnUpdateEventHandler()
-    Public Delegate Sub doThePlottingEventHandler()
-    Public Delegate Sub newStyleEventHandler()
-    Public Delegate Sub plotSettingEndChainageChangeEventHandler()
-    Public Delegate Sub plotSettingStartChainageChangeEventHandler()
-    Public Delegate Sub plotToFileEventHandler()
-    Public Delegate Sub plotToLayoutEventHandler()
-    Public Delegate Sub plotallroadsEventHandler()
-    Public Delegate Sub plotsettingModeChangeEventHandler()
-    Public Delegate Sub plotsettingPageChangeEventHandler()
-    Public Delegate Sub setAllRoadsToTheseUpdateSettingsEventHandler(ByVal setting As String)
+#Region "Form and toolbar handlers"
+
+    ''' <summary>
+    ''' Builds the band lists, the combos and the tree from plotItems, then asks the host to draw
+    ''' once. The caller sets plotItems, pageSetting, roadname and plotEngineType before showing the
+    ''' form.
+    ''' </summary>
+    Private Sub frmXsectPlotMain_Load(sender As Object, e As EventArgs) Handles Me.Load
+        ignoreEvents = True
+        setUpOptions()
+        fillCombos()
+        setUpTree()
+        readLayerPrefix()
+        createTitle()
+        cboUpdateMethod.Text = "Update After Edit"
+        cbochainagelist.Text = plotItems.pagesetting.cboChainageList
+        SetCheckBox01(plotItems.pagesetting.chkApplyStartEnd, chkApplyStartEnd)
+        chkploteverything.Checked = (UCase(pageSetting.mode) = "ALL")
+        ignoreEvents = False
+        belvetecTrans.evaluateForm(Me, True)
+        RaiseEvent doThePlotting()
+    End Sub
+
+    ''' <summary>
+    ''' Band codes (the FIDs the tree and formfromcombos use) with the text shown for them. Standard
+    ''' and advanced bands go under Standard Bands, the rest under Annotation; allOpt holds them all
+    ''' and the fixed settings nodes.
+    ''' </summary>
+    Private Sub setUpOptions()
+        stdOpt = New clsComboOptions
+        stdOpt.addTRX2("sectionplotSurface1X", "Existing Surface")
+        stdOpt.addTRX2("sectionplotSurface1D", "Design Surface")
+        stdOpt.addTRX2("sectionPlotOther20", "Other Surface")
+        stdOpt.addTRX2("sectionPlotARDSurface20", "Surface Model")
+        stdOpt.addTRX2("sectionPlotSubgrade21", "Subgrade")
+        stdOpt.addTRX2("sectionPlotHtDiff5", "Height Difference")
+        stdOpt.addTRX2("ProfileCh", "Chainages")
+        stdOpt.addTRX2("profileBlank", "Blank Band")
+        stdOpt.addTRX2("ProfileREM", "Comment")
+        stdOpt.addTRX2("sectionplotProfPipes", "Profile Pipes")
+        stdOpt.addTRX2("sectionplotProfOther", "Other Profiles")
+        stdOpt.addTRX2("sectionPlotTop31", "Top Bands")
+        advOpt = New clsComboOptions
+        advOpt.addTRX2("sectionplotGeneric50", "Generic Band")
+        advOpt.addTRX2("sectionPlotMXLabels23", "Code Labels")
+        advOpt.addTRX2("sectionPlotLayers23", "Layers")
+        annoOpt = New clsComboOptions
+        annoOpt.addTRX2("sectionPlotHatching4", "Hatching")
+        annoOpt.addTRX2("sectionPlotBdyByLay7", "Boundary by Layer")
+        annoOpt.addTRX2("sectionPlotOldBdy35", "Boundary by Offset")
+        annoOpt.addTRX2("sectionPlotMasking10", "Masking")
+        annoOpt.addTRX2("sectionPlotXFallAdjust12", "Crossfall Adjustments")
+        annoOpt.addTRX2("sectionplotSymbols17", "Symbols")
+        annoOpt.addTRX2("sectionPlotAnnotation19", "Annotation")
+        annoOpt.addTRX2("sectionPlotPipes18", "Pipes")
+        annoOpt.addTRX2("sectionPlotOffsets14", "Offsets")
+        annoOpt.addTRX2("sectionPlotCrossfall15", "Crossfalls")
+        annoOpt.addTRX2("ProfileAnnotateStyles61", "Annotation Styles")
+        annoOpt.addTRX2("profileRandomCh62", "Random Chainages")
+        annoOpt.addTRX2("profileViewPort40", "Viewport")
+        allOpt = New clsComboOptions
+        allOpt.additems(stdOpt.comboitems)
+        allOpt.additems(advOpt.comboitems)
+        allOpt.additems(annoOpt.comboitems)
+        allOpt.addTRX2("ProfileBaseSettings", "Base Settings")
+        allOpt.addTRX2("sectionPlotChainage16", "Chainage")
+        allOpt.addTRX2("profileTitleInfo", "Title")
+        allOpt.addTRX2("sectionPlotWidths2", "Section Widths")
+        allOpt.addTRX2("sectionPlotVertical3", "Vertical Lines")
+        allOpt.addTRX2("sectionPlotVolumes11", "Volumes")
+        allOpt.addTRX2("sectionPlotHeadings9", "Headings")
+        allOpt.addTRX2("sectionPlotFormat24", "Format")
+        allOpt.addTRX2("sectionPlotLayoutName29", "Layout Name")
+    End Sub
+
+    ''' <summary>
+    ''' The form stays open beside the drawing, where chainage lists can change, so the list combo
+    ''' is refilled each time the form comes back to the front. The chosen list is kept.
+    ''' </summary>
+    Private Sub frmXsectPlotMain_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        If ignoreEvents Then Exit Sub
+        ignoreEvents = True
+        Dim curValue As String = cbochainagelist.Text
+        fillchainagecombo()
+        cbochainagelist.Text = curValue
+        ignoreEvents = False
+    End Sub
+
+    ''' <summary>
+    ''' Stores the tree in plotItems and saves it, then marks the form closed for the host.
+    ''' </summary>
+    Private Sub frmXsectPlotMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        readClasses(True)
+        plotItems.save()
+        formclosed = True
+    End Sub
+
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        Me.Close()
+    End Sub
+
+    Private Sub cboPage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPage.SelectedIndexChanged
+        If ignoreEvents Then Exit Sub
+        pageSetting.pageNo = cboPage.Text
+        RaiseEvent plotsettingPageChange()
+    End Sub
+
+    ''' <summary>
+    ''' "Zoom to Chainage": the host shows the sheet holding this chainage.
+    ''' </summary>
+    Private Sub cboChainage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboChainage.SelectedIndexChanged
+        If ignoreEvents Then Exit Sub
+        pageSetting.chainage = cboChainage.Text
+        RaiseEvent plotsettingPageChange()
+    End Sub
+
+    ''' <summary>
+    ''' Like cmdUpdate_Click, but asks the host to plot to a file. The button is hidden first, so a
+    ''' refused plot also clears the update marker.
+    ''' </summary>
+    Private Sub cmdFile_Click(sender As Object, e As EventArgs) Handles cmdFile.Click
+        cmdUpdate.Visible = False
+        readClasses(True)
+        plotItems.save()
+        If plotItems.plotProfiles.Count <= 1 Then
+            MsgBox("Please add items to plot", , "Civil Site Design")
+            Exit Sub
+        End If
+        RaiseEvent plotToFile()
+    End Sub
+
+    Private Sub cmdPlotToLayout_Click(sender As Object, e As EventArgs) Handles cmdPlotToLayout.Click
+        cmdUpdate.Visible = False
+        readClasses(True)
+        plotItems.save()
+        If plotItems.plotProfiles.Count <= 1 Then
+            MsgBox("Please add items to plot", , "Civil Site Design")
+            Exit Sub
+        End If
+        RaiseEvent plotToLayout()
+    End Sub
+
+    Private Sub cmdUpdate_Click(sender As Object, e As EventArgs) Handles cmdUpdate.Click
+        cmdUpdate.Visible = False
+        readClasses(True)
+        plotItems.save()
+        If plotItems.plotProfiles.Count <= 1 Then
+            MsgBox("Please add items to plot", , "Civil Site Design")
+            Exit Sub
+        End If
+        RaiseEvent doThePlotting()
+    End Sub
+
+    ''' <summary>
+    ''' The prefix is kept in zdat.PlottingLayerPrefix and in SectionLayerPrefix.txt, which
+    ''' readLayerPrefix reads. Nothing is written on Cancel.
+    ''' </summary>
+    Private Sub cmdLayerPrefix_Click(sender As Object, e As EventArgs) Handles cmdLayerPrefix.Click
+        Dim frm As New frmProfSetLayerPrefix
+        frm.txtSLayerPrefix.Text = zdat.PlottingLayerPrefix
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(frm) = DialogResult.OK Then
+            zdat.PlottingLayerPrefix = frm.txtSLayerPrefix.Text
+            lblLayerPrefix.Text = zdat.PlottingLayerPrefix
+            System.IO.File.WriteAllLines(zdat.filePaths.datafolder & "SectionLayerPrefix.txt", {zdat.PlottingLayerPrefix})
+        End If
+    End Sub
+
+    Public Sub showUpdateButton()
+        cmdUpdate.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Redraws after an edit unless the update method is manual. source names the caller and is
+    ''' not used.
+    ''' </summary>
+    Public Shadows Sub update(Optional ByVal source As String = "")
+        Select Case cboUpdateMethod.Text
+            Case "Dynamic Update", "Update After Edit"
+                readClasses(True)
+                RaiseEvent doThePlotting()
+        End Select
+    End Sub
+
+#End Region
+
+#Region "Adding and editing bands"
+
+    ''' <summary>
+    ''' Opens the selected band's dialog. A settings node that holds no band yet is filled through
+    ''' formfromcombos, as a new band would be.
+    ''' </summary>
+    Sub oldEdit()
+        Dim currentNode As clsTreeNodeZ = treeStuff.nodeDict(TreeView1.SelectedNode.Tag)
+        If currentNode.dataClass Is Nothing Then
+            editCancelled = False
+            formfromcombos(allOpt.translatedText(currentNode.searchID))
+            If Not editCancelled Then currentNode.isDummy = False : currentNode.writeNodeText()
+            Exit Sub
+        End If
+        Select Case currentNode.dataClass.FID
+            Case "sectionPlotWidths2" : editwidths()
+            Case "sectionPlotHatching4" : editHatching()
+            Case "sectionPlotOldBdy35" : editOldBoundary()
+            Case "sectionPlotBdyByLay7" : editBoundaryByLayer()
+            Case "sectionplotGeneric50" : editGeneric()
+            Case "sectionPlotVertical3" : editVertical()
+            Case "sectionPlotMasking10" : editPlotMasking()
+            Case "sectionPlotXFallAdjust12" : editXFallAdjust()
+            Case "sectionPlotVolumes11" : editVolumes()
+            Case "sectionplotProfOther" : EDITprofileOther()
+            Case "sectionplotProfPipes" : EDITprofileAddPipes()
+            Case "profileViewPort40" : editViewport()
+            Case "sectionPlotTop31" : editTopBands()
+            Case "sectionPlotFormat24" : editformat()
+        End Select
+    End Sub
+
+    ' The add routines below follow cmdHatching_Click: a new band in its dialog, and on OK the
+    ' next drawing ID and addedClass for formfromcombos; on Cancel editCancelled.
+
+    Private Sub cmdcrossfalls_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmXsectPlotCrossfalls15
+        newdia.passedInClass = New clsfrmxsectplotXfalls15
+        newdia.userForm_Initialize()
+        newdia.writeToForm()
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdComment_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmProfComment
+        newdia.passedInClass = New clsfrmProfComment
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.ReadFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdTitles_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmProfTitleInformation
+        newdia.passedInClass = New clsFrmProfTitleInformation(zdat.plotFormatSections)
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.ReadFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdSurfaces_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmxsectplotJustSurface22
+        newdia.passedInClass = New clsfrmXsectplotOtherSUrface20
+        newdia.userForm_Initialize()
+        newdia.writeToForm()
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            othersurfaceList.Add(newdia.passedInClass)
+            newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdBlankBand_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmProfBlankBand
+        newdia.passedInClass = New clsfrmProfBlankBand(zdat.plotFormatSections)
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.ReadFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdChainages_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmProfChainages
+        newdia.passedinClass = New clsfrmProfChainages(zdat.plotFormatSections)
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.ReadFromForm()
+            newdia.passedinClass.dateTimeofEdit = "hello"
+            newdia.passedinClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedinClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdAnnotation19_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmxsectplotannotate19
+        newdia.passedinclass = New clsFrmXsectPlotAnnotate19
+        newdia.UserForm_Initialize()
+        newdia.writeToForm()
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readfromform()
+            newdia.passedinclass.dateTimeofEdit = "hello"
+            newdia.passedinclass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedinclass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdOffsets_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmXsectPlotOffsets14
+        newdia.passedinclass = New clsfrmXsectplotOffsets14
+        newdia.userForm_Initialize()
+        newdia.writeToForm()
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedinclass.dateTimeofEdit = "hello"
+            newdia.passedinclass.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedinclass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub layoutNames()
+        Dim newdia As New frmXSectLayoutName
+        newdia.passedinclass = New clsFrmXsectLayouts29
+        newdia.roadName = roadname
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedinclass.dateTimeofEdit = "hello"
+            newdia.passedinclass.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedinclass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    Private Sub cmdPipes_Click(sender As Object, e As EventArgs)
+        Dim newdia As New frmxsectplotpipes18
+        newdia.passedInClass = New clsfrmXsectPlotPipe18
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.data.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A band from the surface model, set up like cmdExisting_Click with its own fixed type.
+    ''' </summary>
+    Private Sub ardsurface()
+        Dim newdia As New frmXsectPlotUniversalBand
+        newdia.passedInClass = New clsfrmXsectGeneric50
+        With newdia.passedInClass.newData
+            .baseSettings.cboTypeIsFixed = plotSectiontype.ardsurface
+            .baseSettings.txtsHeadingLine1 = "Surface"
+            .baseSettings.optDataSource = 1
+            .addToOffsetList.flexAddTo.Add("Global")
+            .useOffsetList.flexUseFrom.Add("Global")
+            .baseSettings.txtdFiguresHeight = 2.5
+            .baseSettings.txtdHeadingHeight = 3
+            .baseSettings.chkDrawLines = "1"
+            .baseSettings.chkPlotBand = "1"
+        End With
+        newdia.namedMergeList = plotItems.returnNamedMerge
+        Me.setdefaults(newdia.passedInClass)
+        newdia.Mode = formMode.add
+        newdia.xsectForm = Me
+        newdia.cmdUpdate.Visible = False
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
+            newdia.readFromForm()
+            newdia.passedInClass.dateTimeofEdit = "hello"
+            newdia.passedInClass.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
+            addedClass = newdia.passedInClass
+        Else
+            editCancelled = True
+        End If
+    End Sub
+
+#End Region
+
 End Class

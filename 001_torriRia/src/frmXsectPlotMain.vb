@@ -54,10 +54,9 @@ Partial Public Class frmXsectPlotMain
     Public Event plotsettingModeChange()
     Public Event doAnUpdate()
     ''' <summary>
-    ''' The sender here is typed as clsUpdate1 rather than Object, so a handler must declare that
-    ''' type to match.
+    ''' The setting is the update settings' makeString text, the same text the form has just saved.
     ''' </summary>
-    Public Event setAllRoadsToTheseUpdateSettings(ByVal sender As clsUpdate1)
+    Public Event setAllRoadsToTheseUpdateSettings(ByVal setting As String)
     Public Event plotallroads()
 
     Public plotItems As clsMultiPlottingInputData

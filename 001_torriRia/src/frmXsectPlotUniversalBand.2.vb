@@ -425,4 +425,178 @@ Partial Public Class frmXsectPlotUniversalBand
         End If
     End Sub
 
+#Region "Load, reading and writing, and the controls' state"
+
+    ''' <summary>
+    ''' The caller sets passedInClass (and xsectForm when editing) before showing the form.
+    ''' cmdUpdate, cmdOK and cmdCancel stay out of myCOntrols, so drawcontrols never shows an update
+    ''' button that the caller hid.
+    ''' </summary>
+    Private Sub frmXsectPlotUniversalBand_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ignoreEvents = True
+        advancedOpt = New clsComboOptions
+        advancedOpt.addTRX2("HTDIFF", "Height Difference")
+        advancedOpt.addTRX2("BYLAY", "Layers")
+        advancedOpt.addTRX2("BYSURF", "Surface")
+        advancedOpt.addTRX2("BYLINE", "Road Index")
+        advancedOpt.fillcombo(cboAdvancedType, True)
+        filterprocess = New clsComboOptions
+        filterprocess.addTRX2("fromCL", "From Centreline")
+        filterprocess.addTRX2("fromOutside", "From Outside")
+        filterprocess.addTRX2("LtoR", "Left to Right")
+        filterprocess.addTRX2("RtoL", "Right to Left")
+        filterprocess.fillcombo(cboProcessing, True)
+        surfaceCodedPlotFlagOptions = New clsComboOptions
+        surfaceCodedPlotFlagOptions.addTRX2("ALL", "All")
+        surfaceCodedPlotFlagOptions.addTRX2("BOTHY", "Both Flags Y")
+        surfaceCodedPlotFlagOptions.addTRX2("ANYY", "Any Flag Y")
+        surfaceCodedPlotFlagOptions.fillcombo(cboFlagSetting, True)
+
+        excludelist = New List(Of String) From {"CMDUPDATE", "CMDOK", "CMDCANCEL"}
+        getcontrolsTop()
+        onoffstuff = New clsFormOff2(pbFixed(zdat.filePaths.commonFolder) & "frmXsectPlotUniversalBand.txt")
+        writeToForm()
+        ignoreEvents = False
+        drawcontrols()
+        belvetecTrans.evaluateForm(Me, True)
+    End Sub
+
+    Public Sub writeToForm()
+        copyFields(True)
+        optDataSourceStandard.Checked = (passedInClass.newData.baseSettings.optDataSource <> 2)
+        optDataSourceAdvanced.Checked = (passedInClass.newData.baseSettings.optDataSource = 2)
+    End Sub
+
+    ''' <summary>
+    ''' Data source 1 is a standard item, 2 an advanced one configured by its own dialog. The
+    ''' profile annotation sources (100 and up) are kept as they are.
+    ''' </summary>
+    Public Sub readFromForm()
+        copyFields(False)
+        With passedInClass.newData.baseSettings
+            If .optDataSource < 100 Then .optDataSource = IIf(optDataSourceAdvanced.Checked, 2, 1)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Each public field of the band's data sections goes to or from the control of the same name
+    ''' (myCOntrols is keyed in upper case). Check boxes and option buttons hold "1" or "0"; coded
+    ''' combos show their text and store their code; a grid holds a list of names in its first
+    ''' column; numbers are read with Val.
+    ''' </summary>
+    Private Sub copyFields(ByVal toForm As Boolean)
+        Dim codedCombos As New Dictionary(Of String, clsComboOptions) From {
+            {"CBOADVANCEDTYPE", advancedOpt}, {"CBOPROCESSING", filterprocess}, {"CBOFLAGSETTING", surfaceCodedPlotFlagOptions}}
+        With passedInClass.newData
+            For Each section As Object In New Object() {.baseSettings, .filter, .bandLines, .labelStyles, .xfall, .masking, .merge, .addToOffsetList, .useOffsetList}
+                For Each field As Reflection.FieldInfo In section.GetType.GetFields()
+                    Dim ctl As Control = Nothing
+                    If Not myCOntrols.TryGetValue(UCase(field.Name), ctl) Then Continue For
+                    Dim value As Object = field.GetValue(section)
+                    If TypeOf ctl Is CheckBox Then
+                        If toForm Then CType(ctl, CheckBox).Checked = (Trim(value) = "1") Else value = readCheckBox01(ctl)
+                    ElseIf TypeOf ctl Is RadioButton Then
+                        If toForm Then CType(ctl, RadioButton).Checked = (Trim(value) = "1") Else value = IIf(CType(ctl, RadioButton).Checked, "1", "0")
+                    ElseIf TypeOf ctl Is DataGridView Then
+                        Dim grid As DataGridView = ctl
+                        Dim names As List(Of String) = value
+                        If toForm Then
+                            grid.Rows.Clear()
+                            For Each name As String In names
+                                grid.Rows.Add(name)
+                            Next
+                        Else
+                            names.Clear()
+                            For Each row As DataGridViewRow In grid.Rows
+                                If Not row.IsNewRow AndAlso Trim(row.Cells(0).Value) <> "" Then names.Add(row.Cells(0).Value)
+                            Next
+                        End If
+                        Continue For
+                    ElseIf codedCombos.ContainsKey(UCase(field.Name)) Then
+                        If toForm Then codedCombos(UCase(field.Name)).writeText(ctl, value) Else value = codedCombos(UCase(field.Name)).readText(CType(ctl, ComboBox))
+                    ElseIf field.FieldType Is GetType(String) Then
+                        If toForm Then ctl.Text = value Else value = ctl.Text
+                    ElseIf field.FieldType Is GetType(Double) Or field.FieldType Is GetType(Integer) Then
+                        If toForm Then ctl.Text = Trim(myUtility.fPbFormat(CDbl(value), 10, 3)) Else value = Convert.ChangeType(Val(ctl.Text), field.FieldType)
+                    Else
+                        Continue For
+                    End If
+                    If Not toForm Then field.SetValue(section, value)
+                Next
+            Next
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Shows every control, hides or disables those that the settings file lists for the band's
+    ''' kind, then greys the parts that the ticked boxes and the data source switch off.
+    ''' </summary>
+    Public Sub drawcontrols()
+        formSTate = bandState()
+        turnOnAllControls()
+        onoffstuff.setOff(myCOntrols, formSTate.ToString)
+        cboStandardSelection.Enabled = optDataSourceStandard.Checked
+        cboAdvancedType.Enabled = optDataSourceAdvanced.Checked
+        cmdEditAdvanced.Enabled = optDataSourceAdvanced.Checked
+        cboLineLayer.Enabled = chkDrawLines.Checked
+        frameHeadings4.Enabled = chkPlotBand.Checked
+        frameFigures6.Enabled = chkPlotBand.Checked
+        frameLineControls15.Enabled = chkLineControl.Checked
+        cboLabelStyle.Enabled = chkApplyLabelStyle.Checked
+        frameLabelStyles7.Enabled = chkApplyLabelStyle.Checked
+        frameXfalls13.Enabled = chkShowXFalls.Checked
+        cboSUrfaceLabelStyle.Enabled = chkSurfaceLabels.Checked
+    End Sub
+
+    ''' <summary>
+    ''' A fixed band type gives its own kind. A generic band takes the kind of its advanced source,
+    ''' 100 higher, and genericNothing while it plots a standard item.
+    ''' </summary>
+    Private Function bandState() As displaySettings
+        Select Case passedInClass.newData.baseSettings.cboTypeIsFixed
+            Case plotSectiontype.offset : Return displaySettings.offsets
+            Case plotSectiontype.existing : Return displaySettings.existing
+            Case plotSectiontype.design : Return displaySettings.design
+            Case plotSectiontype.designcodes : Return displaySettings.codes
+            Case plotSectiontype.fromSurface : Return displaySettings.surface
+            Case plotSectiontype.ardsurface : Return displaySettings.csdsurface
+            Case plotSectiontype.layers : Return displaySettings.bylayer
+            Case plotSectiontype.htDiff : Return displaySettings.htdiff
+            Case plotSectiontype.fromStrings : Return displaySettings.strings
+            Case plotSectiontype.blankBand : Return displaySettings.blank
+        End Select
+        If optDataSourceStandard.Checked Then Return displaySettings.genericNothing
+        Select Case advancedOpt.readText(cboAdvancedType)
+            Case "HTDIFF" : Return displaySettings.generichtdiff
+            Case "BYLAY" : Return displaySettings.genericbylayer
+            Case "BYSURF" : Return displaySettings.genericcsdsurface
+            Case Else : Return displaySettings.genericNothing
+        End Select
+    End Function
+
+    Private Sub cboAdvancedType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAdvancedType.SelectedIndexChanged
+        If ignoreEvents Then Exit Sub
+        drawcontrols()
+    End Sub
+
+    Private Sub optDataSourceAdvanced_CheckedChanged(sender As Object, e As EventArgs) Handles optDataSourceAdvanced.CheckedChanged
+        If ignoreEvents Then Exit Sub
+        drawcontrols()
+    End Sub
+
+    Private Sub optDataSourceStandard_CheckedChanged(sender As Object, e As EventArgs) Handles optDataSourceStandard.CheckedChanged
+        If ignoreEvents Then Exit Sub
+        drawcontrols()
+    End Sub
+
+    ''' <summary>
+    ''' The caller reads the form after OK, so only the checks run here.
+    ''' </summary>
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        If Not checkForm() Then Exit Sub
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+#End Region
+
 End Class

@@ -90,7 +90,7 @@ Public Class frmxsectplotannotate19
     Public Sub setupcaptions()
 
         ' The caption is built at load time so it shows the current default text unit.
-        Me.Label11.Text = "Height " & zdat.drDefaultMMText()
+        Me.Label11.Text = "Height " & zdat.drDefaultMMText
         belvetecTrans.evaluateForm(Me)
 
     End Sub

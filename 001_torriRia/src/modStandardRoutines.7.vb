@@ -13,7 +13,7 @@ Imports ardAssemblyOne.clsMyObjectCollection
 Partial Public Module modStandardRoutines
 
     Public Function makeChString(chainage As Double, prefix As String, suffix As String, symbol As String, numdec As Integer,
-                                 chkremoveTrailingZero As String, chkremoveTrailingDec As String) As String
+                                 Optional chkremoveTrailingZero As String = "", Optional chkremoveTrailingDec As String = "") As String
         '
         ' takes chainage and converts to US+ linear if appropriate
         ' removes trailing zero digit and decimal
@@ -115,7 +115,7 @@ Partial Public Module modStandardRoutines
     ''' below.
     ''' </summary>
     Public Sub arrangeTextCentralAbove(x1 As Double, y1 As Double, textclear As Double, textlist As List(Of clsAutocadText),
-                                plotObjects As clsMyObjectCollection, angle As Double)
+                                plotObjects As clsMyObjectCollection, Optional angle As Double = 0)
         '
         ' Calculate the number of labels which will be at line figure - could be double line height if 
         ' an even number of lines are involved otherwise the mid label will be centred about the insertion y1
@@ -211,7 +211,7 @@ Partial Public Module modStandardRoutines
     End Sub
 
     Public Sub arrangeTextCentralBelow(x1 As Double, y1 As Double, textclear As Double, textlist As List(Of clsAutocadText),
-                            plotObjects As clsMyObjectCollection, angle As Double)
+                            plotObjects As clsMyObjectCollection, Optional angle As Double = 0)
         ' Floor puts the extra line below for an odd count. Five labels give two above y1 and
         ' three below.
         Dim number As Integer = CType(Math.Floor(textlist.Count * 0.5), Integer)

@@ -407,7 +407,7 @@ Partial Public Module modStandardRoutines
         options.addTRX2(2, "Always prompt")
         Return options
     End Function
-    Public Function getUSText(ByVal location As Integer, ByVal OldText As String) As String
+    Public Function getUSText(Optional ByVal location As Integer = 0, Optional ByVal OldText As String = "") As String
         ' Only when legacy translation is on is the text passed through zdat.ustext; otherwise it
         ' is returned unchanged.
         If belvetecTrans.TranslationSettings.LegacyTranslationON Then
@@ -539,7 +539,7 @@ Partial Public Module modStandardRoutines
         End If
         Return False
     End Function
-    Public Sub genericreadfromform(ByVal variables As List(Of clsDataStorage), ByVal controldict As Dictionary(Of String, System.Windows.Forms.Control), ByVal combos As Ardgeometry1.clsComboList)
+    Public Sub genericreadfromform(ByVal variables As List(Of clsDataStorage), ByVal controldict As Dictionary(Of String, System.Windows.Forms.Control), ByVal combos As clsComboList)
         'ABOUT=================================================================================
         'reads text in from form to strings
         '===================
@@ -610,7 +610,7 @@ Partial Public Module modStandardRoutines
             End Select
         Next
     End Sub
-    Public Sub genericWriteToform(ByVal variables As List(Of clsDataStorage), ByVal controldict As Dictionary(Of String, System.Windows.Forms.Control), ByVal combos As Ardgeometry1.clsComboList)
+    Public Sub genericWriteToform(ByVal variables As List(Of clsDataStorage), ByVal controldict As Dictionary(Of String, System.Windows.Forms.Control), ByVal combos As clsComboList)
 
         Dim controltext As String
         Dim actualCombo As clsComboOptions
@@ -658,7 +658,7 @@ Partial Public Module modStandardRoutines
             End Select
         Next
     End Sub
-    Public Sub genericWriteToFlex(ByVal flex As DataGridView, ByVal combolist As Ardgeometry1.clsComboList, ByVal list As List(Of IFlexWriter))
+    Public Sub genericWriteToFlex(ByVal flex As DataGridView, ByVal combolist As clsComboList, ByVal list As List(Of IFlexWriter))
         'remember that combolist is only for variables4 stored at 4dp inside a drop down list
         Try
             ' Rows.Clear throws when the grid is bound to a data source, so clearFlex is used

@@ -6,7 +6,7 @@ Imports Microsoft.VisualBasic.FileIO.FileSystem
 ''' controls or DataGridView grids. Option Compare Text makes every = and &lt;&gt; on strings in
 ''' this file case-insensitive.
 ''' </summary>
-Module modUtilStandard
+Public Module modUtilStandard
     Public drawingDict As torriRia.clsDrawingCollection
     Public myutilities As New clsMyUtility
     ''' <summary>

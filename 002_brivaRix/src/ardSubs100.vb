@@ -465,7 +465,7 @@ Public Module ardSubs100
     End Sub
 
     ''' <summary>
-    ''' Folds Event2 into Event1. Items are compared by ItemNum from index 1. A repeated item keeps
+    ''' Folds Event2 into Event1. Items are compared by ItemNum and Color from index 1. A repeated item keeps
     ''' its first intersection type and ORs in the tangential flag; new items are appended. X, Y and
     ''' Type end up as those of the last event merged.
     ''' </summary>
@@ -487,7 +487,7 @@ Public Module ardSubs100
             For i1 As Integer = 1 To UBound(Event1.Items)
                 xtemp = CType(Event1.Items(i1), IGeometricObject)
                 If Not xtemp Is Nothing Then
-                    If xtemp.ItemNum = Event2.Items(i2).ItemNum Then
+                    If xtemp.ItemNum = Event2.Items(i2).ItemNum And xtemp.Color = Event2.Items(i2).Color Then
                         'if item is already there then merge its tangential flag
                         Event1Contains = True
                         Event1.XSectTangential(i1) = Event2.XSectTangential(i2) Or Event1.XSectTangential(i1)

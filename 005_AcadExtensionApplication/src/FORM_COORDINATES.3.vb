@@ -566,13 +566,13 @@ hh:
         datafilename = cd_saveasrw5Save.FileName
         ' The export format comes from the last three characters, compared case-insensitively. INP
         ' is not offered by the filter, and any other extension only changes the title.
-        If UCase(Right(datafilename, 3)) = "FBK" Then
+        If UCase(Microsoft.VisualBasic.Right(datafilename, 3)) = "FBK" Then
             exporttofieldbook(datafilename, surveyrec)
 
-        ElseIf UCase(Right(datafilename, 3)) = "RW5" Then
+        ElseIf UCase(Microsoft.VisualBasic.Right(datafilename, 3)) = "RW5" Then
             mod_export_rw5(datafilename, surveyrec)
 
-        ElseIf UCase(Right(datafilename, 3)) = "INP" Then
+        ElseIf UCase(Microsoft.VisualBasic.Right(datafilename, 3)) = "INP" Then
             Export_to_Input()
 
         End If

@@ -221,6 +221,7 @@ Partial Class FORM_COORDINATES
         holdEast = surveyrec(4, currentrecnumber)
         holdstring = "200," & surveyrec(1, currentrecnumber) & "," & surveyrec(2, currentrecnumber) & ",VASD,," & surveyrec(4, currentrecnumber) & ",,," & holdHI & ",,,"
         PrintLine(2, holdstring)
+        FileClose(2)
 
 
     End Sub

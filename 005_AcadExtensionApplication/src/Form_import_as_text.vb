@@ -47,7 +47,7 @@ Partial Public Class Form_import_as_text
         Try
             'Tells Visual Basic which file to open.
             'Should be recorded in Stringer Data folder C:\programdata
-            FileOpen(1, "C:\programdata\Import_as_text.txt", OpenMode.Input)
+            FileOpen(1, "C:\programdata\Import_as_text.txt", Microsoft.VisualBasic.OpenMode.Input)
             code_list_file = LineInput(1)
             If Not EOF(1) Then
                 ln = LineInput(1)
@@ -199,7 +199,7 @@ Partial Public Class Form_import_as_text
         Try
             ' File number 1 is shared with Load and read_coord_file. Each of them must close it
             ' before another opens it.
-            FileOpen(1, code_list_file, OpenMode.Input)
+            FileOpen(1, code_list_file, Microsoft.VisualBasic.OpenMode.Input)
         Catch
         End Try
 
@@ -320,7 +320,7 @@ Partial Public Class Form_import_as_text
         If filetoread = "" Then Exit Sub
 
         ' This call sits outside the Try, so an open failure goes to the caller.
-        FileOpen(1, filetoread, OpenMode.Input)
+        FileOpen(1, filetoread, Microsoft.VisualBasic.OpenMode.Input)
         points_array = New List(Of coordinate_data)
         ListView2.Items.Clear()
         Try
@@ -513,7 +513,7 @@ Partial Public Class Form_import_as_text
         'elevation_text  bool, just, angle
 
         'ptnum_text  bool, just, angle
-        FileOpen(2, "C:\programdata\Import_as_text.txt", OpenMode.Output)
+        FileOpen(2, "C:\programdata\Import_as_text.txt", Microsoft.VisualBasic.OpenMode.Output)
         PrintLine(2, code_list_file) 'location of code file
 
         PrintLine(2, Format(NUM_DECIMALS, "0"))

@@ -43,7 +43,7 @@ Module Mod_convert_ENZ
         ' Starting at -1 makes the first ReDim Preserve create index 0. The array then grows by
         ' one per accepted line.
         num_ctl = -1
-        FileOpen(1, sdrfilename, OpenMode.Input)
+        FileOpen(1, sdrfilename, Microsoft.VisualBasic.OpenMode.Input)
         Do While Not EOF(1)
             STR_LINE = LineInput(1)
             If Len(STR_LINE) > 5 Then
@@ -103,7 +103,7 @@ FAIL:
         Dim str_activity As String = ""
         vectors = New List(Of vector)
         num_ctl = -1
-        FileOpen(1, sdrfilename, OpenMode.Input)
+        FileOpen(1, sdrfilename, Microsoft.VisualBasic.OpenMode.Input)
         Do While Not EOF(1)
             STR_LINE = LineInput(1)
             If Len(STR_LINE) > 5 Then
@@ -155,7 +155,7 @@ FAIL:
         Dim str_activity As String = ""
         vectors = New List(Of vector)
         num_ctl = -1
-        FileOpen(1, sdrfilename, OpenMode.Binary)
+        FileOpen(1, sdrfilename, Microsoft.VisualBasic.OpenMode.Binary)
         Dim cnt As Integer
         Dim ldh As Integer
         Dim rdchar As Char
@@ -213,7 +213,7 @@ FAIL:
         Dim rz As Double
         Dim rcd As String
         Dim rnumber As Long
-        FileOpen(1, sdrfilename, OpenMode.Input)
+        FileOpen(1, sdrfilename, Microsoft.VisualBasic.OpenMode.Input)
         ' The file must contain a line starting with GPS. The line after it holds the first point.
         Do Until Left(inputstr, 3) = "GPS"
             inputstr = LineInput(1)

@@ -7,8 +7,6 @@ Imports Teigha.Geometry
 Imports Teigha.DatabaseServices
 Imports Teigha.Colors
 
-Imports BricscadApp = Bricscad.ApplicationServices
-Imports BricscadDb = Teigha.DatabaseServices
 Imports BricscadGe = Teigha.Geometry
 Imports BricscadCm = Teigha.Colors
 
@@ -17,6 +15,7 @@ Module Mod_traverse
     Public polycoords_TRAV() As Double
     Private originalcoords() As Double
     Private adjustedpoly_TRAV() As Double
+    Private currentbasefolder As String
 
     Public Sub fulltraverse()
         Call getpolyline()
@@ -29,7 +28,7 @@ Module Mod_traverse
             EndPoint(2) = polycoords_TRAV(2)
 
             Dim frmTraverse As New FORM_LinzTRAVERSE
-            BricscadApp.Application.ShowModelessDialog(frmTraverse)
+            Bricscad.ApplicationServices.Application.ShowModelessDialog(frmTraverse)
         End If
 
 error_handler:

@@ -6,7 +6,6 @@ Imports BricscadApp
 Imports Teigha.Colors
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
-Imports TEIGHA = Teigha.DatabaseServices
 Imports System.IO
 Imports CSDApi
 

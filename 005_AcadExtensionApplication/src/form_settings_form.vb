@@ -29,7 +29,7 @@ Partial Friend Class form_settings_form
 		integerlength = CInt(TextBox1.Text)
 		
 		' Output mode rewrites the whole file, so every key it holds must be written again below.
-		FileOpen(1, StringerData & "NUMERIC.DAT", OpenMode.Output)
+		FileOpen(1, StringerData & "NUMERIC.DAT", Microsoft.VisualBasic.OpenMode.Output)
 		If Not (CheckBox1.CheckState = 0) Then
 			' A negative count in the file means the count is forced; Load reads the sign back
 			' into the check box. Example: 4 forced is stored as "Int,-4".

@@ -29,8 +29,8 @@ Module mod_convert_cngraw
         End If
 
 
-        FileOpen(1, CNGfilename, OpenMode.Input)
-        FileOpen(2, rwfilename, OpenMode.Output)
+        FileOpen(1, CNGfilename, Microsoft.VisualBasic.OpenMode.Input)
+        FileOpen(2, rwfilename, Microsoft.VisualBasic.OpenMode.Output)
         PrintLine(2, "--Created from file : " & CNGfilename)
         PrintLine(2, "--This Filename : " & rwfilename)
 

@@ -58,8 +58,8 @@ Module mod_convert_trimble_job
         End If
 
         ' The helper subs all print to file number 2, so it must stay open until the end.
-        FileOpen(1, topfilename, OpenMode.Input)
-        FileOpen(2, rwfilename, OpenMode.Output)
+        FileOpen(1, topfilename, Microsoft.VisualBasic.OpenMode.Input)
+        FileOpen(2, rwfilename, Microsoft.VisualBasic.OpenMode.Output)
 
 
         PrintLine(2, "--Created from file : " & topfilename)

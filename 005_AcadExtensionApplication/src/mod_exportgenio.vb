@@ -14,7 +14,6 @@ Module Mod_exportgenio
         Dim newcode As String 'newcode to replace it with
     End Structure
     Dim replacementcodes() As replacementcode
-    Dim form_convert As New form_convert_form
     ''' <summary>
     ''' Loads the code translation table. Only lines with exactly three ";" fields whose third field
     ''' is POINTS are kept, as pairs of the old code and the new code.

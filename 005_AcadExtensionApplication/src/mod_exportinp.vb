@@ -85,4 +85,33 @@ Module mod_exportinp
         FileClose(2)
 
     End Sub
+
+    ''' <summary>
+    ''' Writes the whole record list as the input file: the open raw file with its extension made
+    ''' INP. Each orientation gives a 200 line, each shot a 201 line with the target height of the
+    ''' last HT record before it, and each coordinate a 100 line.
+    ''' </summary>
+    Sub Export_to_Input()
+        If UCase(Right(datafilename, 3)) = "INP" Then
+            RTA_filename = datafilename
+        Else
+            RTA_filename = Left(datafilename, InStrRev(datafilename, ".")) & "INP"
+        End If
+        ' The writers below append, so the file is started empty.
+        FileOpen(2, RTA_filename, OpenMode.Output)
+        FileClose(2)
+        th = ""
+        For i = 0 To UBound(surveyrec, 2)
+            Select Case surveyrec(0, i)
+                Case "HT"
+                    th = surveyrec(2, i)
+                Case "Orient"
+                    FORM_COORDS1.write_orientation_change_to_inp(i)
+                Case "Shot"
+                    printshot(i, th)
+                Case "Coord"
+                    FORM_COORDS1.write_coord_change_to_inp(i)
+            End Select
+        Next
+    End Sub
 End Module

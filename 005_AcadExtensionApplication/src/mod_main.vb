@@ -82,7 +82,7 @@ Module mod_main
     ''' Writes NUMERIC.dat as "key,value" lines in the form getbaseinfo reads.
     ''' </summary>
     Public Sub write_to_file()
-        FileOpen(2, StringerData & "NUMERIC.dat", OpenMode.Output)
+        FileOpen(2, StringerData & "NUMERIC.dat", Microsoft.VisualBasic.OpenMode.Output)
         PrintLine(2, "Int," & Format(integerlength))
         PrintLine(2, "Max," & Format(str_maxstraight))
         PrintLine(2, "Tol," & Format(pttolerance))
@@ -128,7 +128,7 @@ Module mod_main
         ' Handle 2 is closed first in case an earlier run left it open.
         FileClose(2)
         Try
-            FileOpen(2, StringerData & "NUMERIC.dat", OpenMode.Input)
+            FileOpen(2, StringerData & "NUMERIC.dat", Microsoft.VisualBasic.OpenMode.Input)
             While Not (EOF(2))
                 s = LineInput(2)
                 ' Values are split on commas, so a path containing a comma is cut at the comma.
@@ -182,7 +182,7 @@ Module mod_main
         form_convert.Hide()
         If AccessFileName = "" Then Exit Sub
 
-        FileOpen(1, AccessFileName, OpenMode.Output)
+        FileOpen(1, AccessFileName, Microsoft.VisualBasic.OpenMode.Output)
 
         ' DXF group 0 filters on entity type and group 2 on block name, so only inserts of blocks
         ' named SRVP* are exported.
@@ -383,7 +383,7 @@ Module mod_main
 
         ' Errors from here on are no longer suppressed.
         On Error GoTo 0
-        FileOpen(1, stringerdb, OpenMode.Output)
+        FileOpen(1, stringerdb, Microsoft.VisualBasic.OpenMode.Output)
         ' The header has 16 names but each row has 17 fields, the last being the offset layer.
         ' get_kdfrecords reads by position and skips this line. Values are written unquoted, so a
         ' comma inside a value would shift the columns on reload.
@@ -441,7 +441,7 @@ Module mod_main
         If FILEEXISTS(stringerdb) = False Then Exit Sub
         Dim rowCount As Long
 
-        FileOpen(1, stringerdb, OpenMode.Input)
+        FileOpen(1, stringerdb, Microsoft.VisualBasic.OpenMode.Input)
         ReDim KEYRECORDS(-1)
         Try
             ' The first line is the header written by save_file and is discarded.

@@ -1,7 +1,7 @@
 Option Compare Text
 Imports System.Math
 
-Public Module MOD_REDUCE_RW5
+Module MOD_REDUCE_RW5
     Public vectors As List(Of vector)
     Public highlightcodes As Boolean
     Public codetosearchfor As String
@@ -1071,6 +1071,7 @@ exitloop:
     End Sub
     '**********************************************************************************************************************************************************
     Public Function add_to_datagrid(ByVal row_index As Integer, ByVal row_value As String) As Boolean
+        Dim rownumber As Integer
         rownumber = FORM_COORDS1.list_error.Rows.Add() 'New Row Created
         rownumber = FORM_COORDS1.list_error.RowCount - 1
         If row_index = 0 Then

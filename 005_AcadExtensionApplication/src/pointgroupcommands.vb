@@ -512,7 +512,7 @@ ERRHAND:
         Dim lnum As Long
         Dim csdpt As basicpoint
         On Error GoTo ERRHAND
-        Dim acadsurfacename = getsurfacename(0)
+        getsurfacename(0)
         If UBound(groupofpoints) = 0 Then
             MsgBox("Point Group is EMPTY")
             Exit Sub

@@ -492,7 +492,7 @@ Module sub_rep_code
         If Not fun = DialogResult.OK Then Exit Sub
         foldname = Filerereader.cd_selectaccess.FileName
 
-        FileOpen(5, foldname, OpenMode.Input)
+        FileOpen(5, foldname, Microsoft.VisualBasic.OpenMode.Input)
         empnumber = 0
         While Not (EOF(5))
             point_point = LineInput(5)
@@ -635,7 +635,7 @@ DONOTHING:
         If Not fun = DialogResult.OK Then Exit Sub
         foldname = Filerereader.cd_selectaccess.FileName
 
-        FileOpen(5, foldname, OpenMode.Input)
+        FileOpen(5, foldname, Microsoft.VisualBasic.OpenMode.Input)
         empnumber = 0
         While Not (EOF(5))
             incode = LineInput(5)

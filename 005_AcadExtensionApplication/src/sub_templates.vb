@@ -28,6 +28,7 @@ Module sub_templates
 
     Public PROFILEFILE As String
     Public LISTINDEX As Integer
+    Dim ProfileLocation, surfacetouse As String
 
     Public Sub checktemplate(ByRef tempcode As String)
         If KEYRECORDS.GetLength(0) = 0 Then getbasefolder() : getbaseinfo() : get_kdfrecords()

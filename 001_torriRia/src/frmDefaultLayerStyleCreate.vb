@@ -1,0 +1,23 @@
+Public Class frmDefaultLayerStyleCreate
+    ' The settings class writes its values in (writeToForm) and reads them back (readFromForm).
+
+    Private Sub frmDefaultLayerStyleCreate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        belvetecTrans.evaluateForm(Me, True)
+    End Sub
+
+    ''' <summary>The parts a layer name can be built from; fills both order lists.</summary>
+    Public Sub New()
+        InitializeComponent()
+        For Each cbo As ComboBox In New ComboBox() {cboDIsplayOrderOne, cboDisplayOrderTwo}
+            cbo.Items.AddRange(New String() {ts(111).t, ts(112).t, ts(113).t, "ModelName", "Road-Model", "Model-Road"})
+        Next
+    End Sub
+
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+    End Sub
+
+    Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    End Sub
+End Class

@@ -1,0 +1,9 @@
+''' <summary>
+''' The controller clsfrmDrainPitShape fills the lists, writes its data class into the controls by name
+''' (getcontrollist), handles the buttons and reads the controls back.
+''' </summary>
+Public Class frmDrainPitShape
+    Private Sub frmDrainPitShape_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        belvetecTrans.evaluateForm(Me, True)
+    End Sub
+End Class

@@ -1,0 +1,93 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+
+Public Class Part001ClassesTests
+
+    ' A pipe end's section, read late-bound by clsLevelsPIPE through pipe.actualPipe.
+    Public Class PipeSection
+        Public internalDiameter3 As Double = 0.3
+        Public topwallthicknessD As Double = 0.05
+        Public bottomwallthicknessD As Double = 0.04
+    End Class
+    Public Class PipeWithSection
+        Public actualPipe As New PipeSection
+    End Class
+
+    <Fact>
+    Public Sub LevelsPipe_SettingTheTopMovesTheInvertByTheSection()
+        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
+        levels.TopLevel = 10
+        Assert.Equal(9.65, levels.InvertLevel, 9)
+        Assert.Equal(9.95, levels.ObvertLevel, 9)
+        Assert.Equal(9.61, levels.BottomLevel, 9)
+        levels.BottomLevel = 5
+        Assert.Equal(5.04, levels.InvertLevel, 9)
+    End Sub
+
+    <Fact>
+    Public Sub LevelsPipe_WithoutAPipeAllLevelsAreTheInvert()
+        Dim levels As New clsLevelsPIPE
+        levels.ObvertLevel = 3.2
+        Assert.Equal(3.2, levels.InvertLevel, 9)
+        Assert.Equal(3.2, levels.TopLevel, 9)
+    End Sub
+
+    <Fact>
+    Public Sub LevelsPipe_AForcedLevelLocksTheEnd()
+        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
+        levels.forceObvertLevel = 2
+        Assert.Equal(1.7, levels.InvertLevel, 9)
+        Assert.Equal(modEnums.pipelock.HardLock, levels.lock)
+    End Sub
+
+    <Fact>
+    Public Sub TermReplacer_WithoutTermsAFormKeepsItsText()
+        Using frm As New Form With {.Text = "Road design"}
+            Dim lbl As New Label With {.Text = "Road name"}
+            frm.Controls.Add(lbl)
+            Dim tr As New Global.TermReplacer.TermReplacer
+            tr.evaluateForm(frm, True)
+            Assert.Equal("Road design", frm.Text)
+            Assert.Equal("Road name", lbl.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TermReplacer_ReplacesTermsInNestedControlsIgnoringCase()
+        Using frm As New Form With {.Text = "Road design"}
+            Dim box As New GroupBox With {.Text = "ROAD"}
+            Dim lbl As New Label With {.Text = "the road name"}
+            box.Controls.Add(lbl)
+            frm.Controls.Add(box)
+            Dim tr As New Global.TermReplacer.TermReplacer
+            tr.TranslationSettings.Terms.Add("road", "street")
+            tr.evaluateForm(frm)
+            Assert.Equal("street design", frm.Text)
+            Assert.Equal("street", box.Text)
+            Assert.Equal("the street name", lbl.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TemplateTypePoint_ReturnsTheLegAsATemplateLine()
+        Dim leg As New TemplateTypePoint With {.width = 3.5, .slope = -0.03, .vertical = 0, .flag = "P", .label = "EOP"}
+        Assert.Equal("3.5,-0.03,0,P,EOP", leg.returnString)
+    End Sub
+    <Fact>
+    Public Sub RTree_FindsExactlyTheBoxesMeetingTheSearchAfterSplits()
+        Dim tree As New torriRia.myBoundingBox.RTree(Of Integer)(4, 2)
+        Dim boxes As New List(Of Single())
+        Dim rnd As New Random(7)
+        For i As Integer = 0 To 199
+            Dim x As Single = rnd.Next(0, 1000), y As Single = rnd.Next(0, 1000)
+            boxes.Add({x, y, x + rnd.Next(1, 30), y + rnd.Next(1, 30)})
+            tree.Add(New torriRia.myBoundingBox.Rectangle(x, y, boxes(i)(2), boxes(i)(3), 0, 0), i)
+        Next
+        Dim expected = Enumerable.Range(0, 200).Where(Function(i) boxes(i)(2) >= 300 AndAlso boxes(i)(0) <= 450 AndAlso boxes(i)(3) >= 200 AndAlso boxes(i)(1) <= 380).ToList()
+        Dim found = tree.Intersects(New torriRia.myBoundingBox.Rectangle(450, 380, 300, 200))
+        found.Sort()
+        Assert.NotEmpty(expected)
+        Assert.Equal(expected, found)
+    End Sub
+End Class

@@ -1,0 +1,71 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+
+' Each test opens a part 001 dialog modally under Xvfb with what its caller passes, acts on it
+' once it is shown, and checks what the caller reads back.
+Public Class Part001FormsDialogTests
+
+    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Shows frm modally and runs act once it is on screen; returns the dialog result.</summary>
+    Private Shared Function ShowAndDo(frm As Form, act As Action) As DialogResult
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(act)
+        Return frm.ShowDialog()
+    End Function
+
+    <Fact>
+    Public Sub InputBox_OkReturnsTheTypedTextAndCancelKeepsTheDefault()
+        Dim ok As New frmInputBox With {.prompt = "Name", .enteredText = "old"}
+        Dim shown As String = Nothing
+        Assert.Equal(DialogResult.OK, ShowAndDo(ok, Sub()
+                                                        shown = Ctl(Of TextBox)(ok, "txtEntered").Text
+                                                        Ctl(Of TextBox)(ok, "txtEntered").Text = "new"
+                                                        Ctl(Of Button)(ok, "cmdOK").PerformClick()
+                                                    End Sub))
+        Assert.Equal("old", shown)
+        Assert.Equal("new", ok.enteredText)
+
+        Dim cancel As New frmInputBox With {.prompt = "Name", .enteredText = "old"}
+        ShowAndDo(cancel, Sub()
+                              Ctl(Of TextBox)(cancel, "txtEntered").Text = "new"
+                              Ctl(Of Button)(cancel, "cmdCancel").PerformClick()
+                          End Sub)
+        Assert.Equal("old", cancel.enteredText)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteNOD_OkReturnsOnlyTheTickedNames()
+        Dim frm As New frmDeleteNOD With {.fullList = New List(Of String) From {"A", "B", "C"}}
+        Dim listed As Integer
+        ShowAndDo(frm, Sub()
+                           Dim names = Ctl(Of CheckedListBox)(frm, "lstNames")
+                           listed = names.Items.Count
+                           names.SetItemChecked(0, True)
+                           names.SetItemChecked(2, True)
+                           Ctl(Of Button)(frm, "cmdOK").PerformClick()
+                       End Sub)
+        Assert.Equal(3, listed)
+        Assert.Equal({"A", "C"}, frm.deleteList)
+    End Sub
+
+    <Fact>
+    Public Sub SelectChainageList_OkStaysOpenUntilAListIsChosen()
+        Dim frm As New frmSelectChainageList
+        Dim list = Ctl(Of ComboBox)(frm, "cboChainageList")
+        list.Items.AddRange({"Standard", "Sheets"})
+        Dim stillOpen As Boolean
+        Dim result = ShowAndDo(frm, Sub()
+                                        Ctl(Of Button)(frm, "cmdOK").PerformClick()
+                                        stillOpen = frm.Visible
+                                        list.SelectedIndex = 1
+                                        Ctl(Of Button)(frm, "cmdOK").PerformClick()
+                                    End Sub)
+        Assert.True(stillOpen)
+        Assert.Equal(DialogResult.OK, result)
+        Assert.Equal("Sheets", list.Text)
+    End Sub
+
+End Class
