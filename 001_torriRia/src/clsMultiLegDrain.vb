@@ -153,7 +153,7 @@ Public Class clsMultiLegDrain
                 .txtD053EndChainage.Text = ""
                 .txtD053StartChainage.Text = ""
             End If
-            Dim dataHolder As New clsNFlexReader
+            Dim dataHolder As New clsFlexGridReader
             ' The grid is filled whether or not hasData is set.
             Call dataHolder.writeInToGrid(thePanel.flex53Drains, Me.drainGridData, 0)
         End With
@@ -163,7 +163,7 @@ Public Class clsMultiLegDrain
 
     Public Sub readFromPanel(ByVal aPanel As RoadsDrainsCommunicator.IEditor2) Implements RoadsDrainsCommunicator.IDataStore.readFromPanel
         Dim thePanel As clsEd2Tab54
-        Dim dataHolder As clsNFlexReader
+        Dim dataHolder As clsFlexGridReader
 
         thePanel = CType(aPanel, clsEd2Tab54)
 
@@ -176,7 +176,7 @@ Public Class clsMultiLegDrain
             Me.cbo053Side = myCombos.readComboLeftRightBoth((.cbo053Side.Text))
         End With
 
-        dataHolder = New clsNFlexReader
+        dataHolder = New clsFlexGridReader
         Me.drainGridData = dataHolder.readFlexGrid(thePanel.flex53Drains, 0)
         ' drainData is rebuilt at once so findDrain and addDrain use the panel values.
         Call Me.makeList(Me.drainGridData)

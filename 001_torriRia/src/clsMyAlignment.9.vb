@@ -452,7 +452,7 @@ Partial Public Class clsMyAlignment
 							a1.endAngle = RTAngle - .InBearingToCentre
 							a1.startAngle = RTAngle - .OutBearingToCentre
 						End If
-						Dim p As New Arc(New Point3d(.CurveCentrex, .CurveCentreY, 0), .curveRadius, a1.startAngle, a1.endAngle)
+						Dim p As New Teigha.DatabaseServices.Arc(New Point3d(.CurveCentrex, .CurveCentreY, 0), .curveRadius, a1.startAngle, a1.endAngle)
 						' Half the arc length gives a third point on the arc, so the returned
 						' geometry is fixed by start, end and a point between them.
 						Dim midPoint As Point3d = p.GetPointAtDist(p.Length / 2)

@@ -1,4 +1,5 @@
 Option Compare Text
+Imports BricscadDb
 
 ''' <summary>
 ''' Removes the strings the join commands draw. Each string, and each template offset made from

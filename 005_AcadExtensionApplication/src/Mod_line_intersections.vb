@@ -1,4 +1,5 @@
 Option Compare Text
+Imports BricscadDb
 
 ''' <summary>
 ''' Marks every crossing of the selected lines and polylines with a drawing point.

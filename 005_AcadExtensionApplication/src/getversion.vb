@@ -9,7 +9,7 @@ Module getversion
     Sub information_Renamed()
 
 
-        app_select = App.ActiveDocument.Application
+        Dim app_select As Object = App.ActiveDocument.Application
         Dim iX
         Dim Astr As String
         Dim var

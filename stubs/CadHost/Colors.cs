@@ -22,18 +22,16 @@ namespace Teigha.Colors
             return new Color(method, index, (byte)(c >> 16), (byte)(c >> 8), (byte)c);
         }
         public static Color FromRgb(byte red, byte green, byte blue) => new Color(ColorMethod.ByColor, EntityColor.NearestIndex(red, green, blue), red, green, blue);
-        public static Color FromColor(System.Drawing.Color c) => FromRgb(c.R, c.G, c.B);
         public bool IsByLayer => ColorMethod == ColorMethod.ByLayer;
         public bool IsByBlock => ColorMethod == ColorMethod.ByBlock;
         public bool IsByAci => ColorMethod == ColorMethod.ByAci;
         public bool IsByColor => ColorMethod == ColorMethod.ByColor;
         public System.Drawing.Color ColorValue => System.Drawing.Color.FromArgb(Red, Green, Blue);
         public EntityColor EntityColor => ColorMethod == ColorMethod.ByColor ? new EntityColor(Red, Green, Blue) : new EntityColor(ColorMethod, ColorIndex);
-        public string ColorNameForDisplay => IsByLayer ? "BYLAYER" : IsByBlock ? "BYBLOCK" : IsByColor ? Red + "," + Green + "," + Blue : ColorIndex.ToString();
-        public override string ToString() => ColorNameForDisplay;
+        public override string ToString() => IsByLayer ? "BYLAYER" : IsByBlock ? "BYBLOCK" : IsByColor ? Red + "," + Green + "," + Blue : ColorIndex.ToString();
     }
 
-    public struct EntityColor
+    [Serializable] public struct EntityColor
     {
         public ColorMethod ColorMethod { get; }
         public short ColorIndex { get; }
@@ -82,7 +80,7 @@ namespace Teigha.Colors
         }
     }
 
-    public struct Transparency
+    [Serializable] public struct Transparency
     {
         public byte Alpha { get; }
         public Transparency(byte alpha) { Alpha = alpha; }

@@ -7,10 +7,9 @@ namespace Teigha.Geometry
     public static class Tolerance
     {
         public const double Global = 1e-10;
-        internal const double Point = 1e-9;
     }
 
-    public struct Point2d
+    [Serializable] public struct Point2d
     {
         public double X, Y;
         public Point2d(double x, double y) { X = x; Y = y; }
@@ -19,9 +18,7 @@ namespace Teigha.Geometry
         public double this[int i] => i == 0 ? X : Y;
         public Point2d TransformBy(Matrix2d m) => m.Apply(this);
         public Vector2d GetVectorTo(Point2d p) => new Vector2d(p.X - X, p.Y - Y);
-        public double GetDistanceTo(Point2d p) => Math.Sqrt((p.X - X) * (p.X - X) + (p.Y - Y) * (p.Y - Y));
         public Vector2d GetAsVector() => new Vector2d(X, Y);
-        public Point3d Convert3d() => new Point3d(X, Y, 0);
         public double[] ToArray() => new[] { X, Y };
         public static Point2d operator +(Point2d p, Vector2d v) => new Point2d(p.X + v.X, p.Y + v.Y);
         public static Point2d operator -(Point2d p, Vector2d v) => new Point2d(p.X - v.X, p.Y - v.Y);
@@ -33,7 +30,7 @@ namespace Teigha.Geometry
         public override string ToString() => "(" + X + "," + Y + ")";
     }
 
-    public struct Vector2d
+    [Serializable] public struct Vector2d
     {
         public double X, Y;
         public Vector2d(double x, double y) { X = x; Y = y; }
@@ -52,7 +49,7 @@ namespace Teigha.Geometry
         public override string ToString() => "(" + X + "," + Y + ")";
     }
 
-    public struct Point3d
+    [Serializable] public struct Point3d
     {
         public double X, Y, Z;
         public Point3d(double x, double y, double z) { X = x; Y = y; Z = z; }
@@ -65,8 +62,6 @@ namespace Teigha.Geometry
         public Vector3d GetVectorTo(Point3d p) => new Vector3d(p.X - X, p.Y - Y, p.Z - Z);
         public Vector3d GetAsVector() => new Vector3d(X, Y, Z);
         public double DistanceTo(Point3d p) => GetVectorTo(p).Length;
-        public Point2d Convert2d(Plane plane) { var v = plane.ToLocal(this); return new Point2d(v.X, v.Y); }
-        public bool IsEqualTo(Point3d p) => DistanceTo(p) <= Tolerance.Point;
         public Point3d Add(Vector3d v) => this + v;
         public Point3d Subtract(Vector3d v) => this - v;
         public double[] ToArray() => new[] { X, Y, Z };
@@ -80,7 +75,7 @@ namespace Teigha.Geometry
         public override string ToString() => "(" + X + "," + Y + "," + Z + ")";
     }
 
-    public struct Vector3d
+    [Serializable] public struct Vector3d
     {
         public double X, Y, Z;
         public Vector3d(double x, double y, double z) { X = x; Y = y; Z = z; }
@@ -90,11 +85,9 @@ namespace Teigha.Geometry
         public static Vector3d ZAxis => new Vector3d(0, 0, 1);
         public double this[int i] => i == 0 ? X : i == 1 ? Y : Z;
         public double Length => Math.Sqrt(X * X + Y * Y + Z * Z);
-        public bool IsZeroLength() => Length <= Tolerance.Global;
         public Vector3d GetNormal() { double l = Length; return l == 0 ? this : new Vector3d(X / l, Y / l, Z / l); }
         public double DotProduct(Vector3d v) => X * v.X + Y * v.Y + Z * v.Z;
         public Vector3d CrossProduct(Vector3d v) => new Vector3d(Y * v.Z - Z * v.Y, Z * v.X - X * v.Z, X * v.Y - Y * v.X);
-        public double GetAngleTo(Vector3d v) { double d = DotProduct(v) / (Length * v.Length); return Math.Acos(Math.Max(-1, Math.Min(1, d))); }
         /// <summary>A unit vector at right angles to this one (by the arbitrary-axis rule).</summary>
         public Vector3d GetPerpendicularVector()
         {
@@ -102,10 +95,8 @@ namespace Teigha.Geometry
             var w = (Math.Abs(n.X) < 1.0 / 64 && Math.Abs(n.Y) < 1.0 / 64) ? YAxis.CrossProduct(n) : ZAxis.CrossProduct(n);
             return w.GetNormal();
         }
-        public Vector3d Negate() => -this;
         public Vector3d MultiplyBy(double s) => this * s;
         public Vector3d TransformBy(Matrix3d m) => m.ApplyVector(this);
-        public Vector2d Convert2d() => new Vector2d(X, Y);
         public static Vector3d operator *(double s, Vector3d v) => new Vector3d(s * v.X, s * v.Y, s * v.Z);
         public static Vector3d operator *(Vector3d v, double s) => new Vector3d(s * v.X, s * v.Y, s * v.Z);
         public static Vector3d operator /(Vector3d v, double s) => new Vector3d(v.X / s, v.Y / s, v.Z / s);
@@ -115,14 +106,14 @@ namespace Teigha.Geometry
         public override string ToString() => "(" + X + "," + Y + "," + Z + ")";
     }
 
-    public struct Scale3d
+    [Serializable] public struct Scale3d
     {
         public double X, Y, Z;
         public Scale3d(double s) { X = Y = Z = s; }
         public Scale3d(double x, double y, double z) { X = x; Y = y; Z = z; }
     }
 
-    public struct CoordinateSystem3d
+    [Serializable] public struct CoordinateSystem3d
     {
         public Point3d Origin;
         public Vector3d Xaxis, Yaxis, Zaxis;
@@ -133,7 +124,7 @@ namespace Teigha.Geometry
     }
 
     /// <summary>An affine 3-D transform as a 4x4 matrix acting on column vectors.</summary>
-    public struct Matrix3d
+    [Serializable] public struct Matrix3d
     {
         double[] m; // row-major, 16 values; null means identity
         double[] M => m ?? (m = Id());
@@ -173,7 +164,6 @@ namespace Teigha.Geometry
             return new Matrix3d(r);
         }
         public Matrix3d PreMultiplyBy(Matrix3d left) => left * this;
-        public Matrix3d PostMultiplyBy(Matrix3d right) => this * right;
 
         public static Matrix3d Displacement(Vector3d v)
         {
@@ -211,8 +201,6 @@ namespace Teigha.Geometry
             var z = plane.Normal.GetNormal(); var x = plane.XAxis; var y = z.CrossProduct(x);
             return FromAxes(plane.PointOnPlane, x, y, z);
         }
-        public static Matrix3d WorldToPlane(Vector3d normal) => PlaneToWorld(normal).Inverse();
-        public static Matrix3d WorldToPlane(Plane plane) => PlaneToWorld(plane).Inverse();
 
         public CoordinateSystem3d CoordinateSystem3d =>
             new CoordinateSystem3d(Apply(Point3d.Origin), ApplyVector(Vector3d.XAxis), ApplyVector(Vector3d.YAxis))
@@ -246,7 +234,7 @@ namespace Teigha.Geometry
     }
 
     /// <summary>An affine 2-D transform as a 3x3 matrix acting on column vectors.</summary>
-    public struct Matrix2d
+    [Serializable] public struct Matrix2d
     {
         double[] m;
         double[] M => m ?? (m = new double[] { 1, 0, 0, 0, 1, 0, 0, 0, 1 });
@@ -263,7 +251,6 @@ namespace Teigha.Geometry
             return new Matrix2d(r);
         }
         public Matrix2d PreMultiplyBy(Matrix2d left) => left * this;
-        public Matrix2d PostMultiplyBy(Matrix2d right) => this * right;
         public static Matrix2d Displacement(Vector2d v) => new Matrix2d(new double[] { 1, 0, v.X, 0, 1, v.Y, 0, 0, 1 });
         public static Matrix2d Rotation(double angle, Point2d center)
         {
@@ -298,24 +285,12 @@ namespace Teigha.Geometry
                 return x.GetNormal();
             }
         }
-        internal Vector3d ToLocal(Point3d p)
-        {
-            var d = p - PointOnPlane; var x = XAxis; var y = Normal.CrossProduct(x);
-            return new Vector3d(d.DotProduct(x), d.DotProduct(y), d.DotProduct(Normal));
-        }
-        public double DistanceTo(Point3d p) => Math.Abs(ToLocal(p).Z);
     }
 
     public class Point3dCollection : Collection<Point3d>
     {
         public Point3dCollection() { }
         public Point3dCollection(Point3d[] points) { foreach (var p in points) Add(p); }
-    }
-
-    public class Point2dCollection : Collection<Point2d>
-    {
-        public Point2dCollection() { }
-        public Point2dCollection(Point2d[] points) { foreach (var p in points) Add(p); }
     }
 
     public class IntegerCollection : Collection<int>

@@ -61,8 +61,6 @@ namespace Teigha.GraphicsInterface
         public bool WorldLine(Point3d startPoint, Point3d endPoint) => Keep("line", new[] { startPoint, endPoint });
         public bool Polyline(Point3dCollection points, Vector3d normal, IntPtr subEntityMarker) => Keep("polyline", Arr(points));
         public bool Polygon(Point3dCollection points) => Keep("polygon", Arr(points));
-        public bool Circle(Point3d center, double radius, Vector3d normal) => Keep("circle r=" + radius, new[] { center });
-        public bool Text(Point3d position, Vector3d normal, Vector3d direction, double height, double width, double oblique, string message) => Keep("text h=" + height, new[] { position }, message);
     }
 
     /// <summary>The context a drawable draws into; keeps every primitive drawn through it in Drawn.</summary>
@@ -72,8 +70,6 @@ namespace Teigha.GraphicsInterface
         public WorldGeometry Geometry { get; }
         public SubEntityTraits SubEntityTraits { get; } = new SubEntityTraits();
         internal DrawableTraits Traits => SubEntityTraits;
-        public bool RegenAbort => false;
-        public bool IsDragging => false;
         public WorldDraw() { Geometry = new WorldGeometry(this); }
     }
 
@@ -85,10 +81,9 @@ namespace Teigha.GraphicsInterface
         public virtual bool WorldDraw(Drawable drawable, WorldDraw wd) => drawable.SubWorldDraw(wd);
         public virtual int SetAttributes(Drawable drawable, DrawableTraits traits) => drawable.SubSetAttributes(traits);
         public virtual int ViewportDrawLogicalFlags(Drawable drawable, ViewportDraw vd) => 0;
-        public virtual bool IsApplicable(Teigha.Runtime.RXObject overruledSubject) => true;
     }
 
-    public struct FontDescriptor
+    [Serializable] public struct FontDescriptor
     {
         public string TypeFace { get; }
         public bool Bold { get; }

@@ -5,19 +5,12 @@ using System.Collections.Generic;
 
 namespace Teigha.Runtime
 {
-    [Flags]
-    public enum CommandFlags { Modal = 0, Transparent = 1, UsePickSet = 2, Redraw = 4, NoPaperSpace = 64, Session = 0x200000 }
-
     /// <summary>Marks a method as a command; the host runs it when its name is typed.</summary>
     [AttributeUsage(AttributeTargets.Method, AllowMultiple = true)]
     public sealed class CommandMethodAttribute : Attribute
     {
         public string GlobalName { get; }
-        public string GroupName { get; }
-        public CommandFlags Flags { get; }
         public CommandMethodAttribute(string globalName) { GlobalName = globalName; }
-        public CommandMethodAttribute(string globalName, CommandFlags flags) { GlobalName = globalName; Flags = flags; }
-        public CommandMethodAttribute(string groupName, string globalName, CommandFlags flags) { GroupName = groupName; GlobalName = globalName; Flags = flags; }
     }
 
     /// <summary>The start class of a plug-in: the host calls Initialize on load and Terminate on unload.</summary>
@@ -55,7 +48,6 @@ namespace Teigha.Runtime
     {
         /// <summary>The run-time class of a managed wrapper type.</summary>
         public static RXClass GetClass(Type type) => RXClass.Of(type);
-        public RXClass GetRXClass() => RXClass.Of(GetType());
     }
 
     /// <summary>Run-time class information: the managed type and its drawing-file (DXF) name.</summary>
@@ -80,7 +72,6 @@ namespace Teigha.Runtime
                 return c;
             }
         }
-        public bool IsDerivedFrom(RXClass other) => other.ManagedType.IsAssignableFrom(ManagedType);
     }
 
     /// <summary>Base of the overrules: registered per run-time class, consulted while Overruling is on.</summary>

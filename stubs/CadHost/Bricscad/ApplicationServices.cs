@@ -36,7 +36,6 @@ namespace Bricscad.ApplicationServices
         }
 
         public static MainWindow MainWindow { get; } = new MainWindow();
-        public static string Version => "stand-in";
 
         /// <summary>Set by a host runner: drives a modal dialog (e.g. from typed input) once it is shown.</summary>
         public static Action<Form> DialogDriver { get; set; }
@@ -60,18 +59,13 @@ namespace Bricscad.ApplicationServices
 
         public static object GetSystemVariable(string name) => DocumentManager.MdiActiveDocument.GetVariable(name);
         public static void SetSystemVariable(string name, object value) => DocumentManager.MdiActiveDocument.SetVariable(name, value);
-        public static void UpdateScreen() { }
     }
 
     /// <summary>The host's main window (the stand-in has none: its handle is zero).</summary>
     public class MainWindow
     {
         public IntPtr Handle => IntPtr.Zero;
-        public string Text { get; set; } = "";
-        public void Focus() { }
     }
-
-    public enum DocumentLockMode { NotLocked = 0, AutoWrite = 1, NotLockedAutoWrite = 2, ProtectedAutoWrite = 4, Read = 8, Write = 16, ExclusiveWrite = 32 }
 
     /// <summary>A lock on a document, released by Dispose.</summary>
     public class DocumentLock : Teigha.Runtime.DisposableWrapper
@@ -106,6 +100,7 @@ namespace Bricscad.ApplicationServices
     public class Document
     {
         internal int locks;
+        readonly DateTime opened = DateTime.Now;
         readonly Dictionary<string, object> vars = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
         public Database Database { get; }
         public Bricscad.EditorInput.Editor Editor { get; }
@@ -114,12 +109,9 @@ namespace Bricscad.ApplicationServices
         public bool IsActive => Application.DocumentManager.MdiActiveDocument == this;
         public bool IsReadOnly => false;
         public TransactionManager TransactionManager => Database.TransactionManager;
-        public int LockCount => locks;
 
         public event CommandEventHandler CommandWillStart;
         public event CommandEventHandler CommandEnded;
-        public event CommandEventHandler CommandCancelled;
-        public event CommandEventHandler CommandFailed;
         public event EventHandler ImpliedSelectionChanged;
 
         internal Document(Database db, string name)
@@ -127,14 +119,11 @@ namespace Bricscad.ApplicationServices
             Database = db; Name = name;
             Editor = new Bricscad.EditorInput.Editor(this);
             foreach (var kv in new Dictionary<string, object> {
-                { "SCREENSIZE", new Point2d(1024, 768) }, { "VIEWCTR", new Point3d(0, 0, 0) }, { "VIEWSIZE", 100.0 },
-                { "OSMODE", (short)0 }, { "CMDECHO", (short)1 }, { "FILEDIA", (short)1 }, { "CMDDIA", (short)1 }, { "PICKFIRST", (short)1 },
-                { "LUNITS", (short)2 }, { "LUPREC", (short)4 }, { "AUNITS", (short)0 }, { "AUPREC", (short)0 }, { "ANGBASE", 0.0 }, { "ANGDIR", (short)0 },
-                { "ATTREQ", (short)1 }, { "ATTDIA", (short)0 }, { "PDMODE", (short)0 }, { "PDSIZE", 0.0 }, { "DIMSCALE", 1.0 }, { "ORTHOMODE", (short)0 },
-                { "USERI1", (short)0 }, { "USERI2", (short)0 }, { "USERI3", (short)0 }, { "USERI4", (short)0 }, { "USERI5", (short)0 },
-                { "USERR1", 0.0 }, { "USERR2", 0.0 }, { "USERR3", 0.0 }, { "USERR4", 0.0 }, { "USERR5", 0.0 },
-                { "USERS1", "" }, { "USERS2", "" }, { "USERS3", "" }, { "USERS4", "" }, { "USERS5", "" },
-                { "UCSORG", new Point3d(0, 0, 0) }, { "CECOLOR", "BYLAYER" }, { "ACADVER", "stand-in" }, { "HPNAME", "ANSI31" }, { "HPSCALE", 1.0 }, { "HPANG", 0.0 } })
+                { "SCREENSIZE", new Point2d(1024, 768) }, { "VIEWCTR", new Point3d(0, 0, 0) }, { "VIEWSIZE", 100.0 }, { "VIEWTWIST", 0.0 },
+                { "UCSXDIR", new Point3d(1, 0, 0) }, { "CMDECHO", (short)1 }, { "FILEDIA", (short)1 }, { "CMDDIA", (short)1 }, { "EXPERT", (short)0 },
+                { "AUNITS", (short)0 }, { "ANGBASE", 0.0 }, { "ANGDIR", (short)0 }, { "DIMSCALE", 1.0 }, { "PLINEGEN", (short)0 }, { "DELOBJ", (short)1 },
+                { "LWDISPLAY", (short)0 }, { "CELWEIGHT", (short)-1 }, { "CELTYPE", "ByLayer" }, { "CECOLOR", "BYLAYER" }, { "ACADPREFIX", "" },
+                { "USERI1", (short)0 }, { "USERS2", "" }, { "USERS4", "" }, { "USERS5", "" } })
                 vars[kv.Key] = kv.Value;
         }
 
@@ -147,18 +136,14 @@ namespace Bricscad.ApplicationServices
                 case "CLAYER": return ((SymbolTableRecord)Database.Clayer.GetObject(OpenMode.ForRead)).Name;
                 case "TEXTSTYLE": return ((SymbolTableRecord)Database.Textstyle.GetObject(OpenMode.ForRead)).Name;
                 case "TEXTSIZE": return Database.Textsize;
-                case "LTSCALE": return Database.Ltscale;
-                case "INSUNITS": return (short)Database.Insunits;
                 case "MEASUREMENT": return (short)Database.Measurement;
                 case "CANNOSCALE": return Database.Cannoscale?.Name;
                 case "CANNOSCALEVALUE": return Database.Cannoscale?.Scale ?? 1.0;
-                case "DWGNAME": return System.IO.Path.GetFileName(Name);
-                case "DWGPREFIX": { var d = System.IO.Path.GetDirectoryName(Name); return string.IsNullOrEmpty(d) ? "" : d + System.IO.Path.DirectorySeparatorChar; }
-                case "CTAB": return LayoutManager.Current.CurrentLayout;
+                case "TDUSRTIMER": return (DateTime.Now - opened).TotalDays;
                 case "EXTMIN": case "EXTMAX":
                     {
                         var e = new Extents3d();
-                        foreach (var id in (BlockTableRecord)Database.BlockTableId.GetObject(OpenMode.ForRead).Database.CurrentSpaceId.GetObject(OpenMode.ForRead))
+                        foreach (var id in (BlockTableRecord)Database.CurrentSpaceId.GetObject(OpenMode.ForRead))
                             if (id.GetObject(OpenMode.ForRead) is Entity en && en.Bounds.HasValue) e.AddExtents(en.Bounds.Value);
                         return name.ToUpperInvariant() == "EXTMIN" ? e.MinPoint : e.MaxPoint;
                     }
@@ -174,46 +159,33 @@ namespace Bricscad.ApplicationServices
                 case "CLAYER": Database.Clayer = ((LayerTable)Database.LayerTableId.GetObject(OpenMode.ForRead))[(string)value]; return;
                 case "TEXTSTYLE": Database.Textstyle = ((TextStyleTable)Database.TextStyleTableId.GetObject(OpenMode.ForRead))[(string)value]; return;
                 case "TEXTSIZE": Database.Textsize = Convert.ToDouble(value); return;
-                case "LTSCALE": Database.Ltscale = Convert.ToDouble(value); return;
-                case "INSUNITS": Database.Insunits = (UnitsValue)Convert.ToInt32(value); return;
                 case "MEASUREMENT": Database.Measurement = (MeasurementValue)Convert.ToInt32(value); return;
                 case "CANNOSCALE":
                     var sc = Database.ObjectContextManager.GetContextCollection("ACDB_ANNOTATIONSCALES").GetContext((string)value) as AnnotationScale;
                     Database.Cannoscale = sc ?? throw new Exception(ErrorStatus.InvalidInput, "no annotation scale " + value);
                     return;
-                case "CANNOSCALEVALUE": case "DWGNAME": case "DWGPREFIX": case "EXTMIN": case "EXTMAX": case "ACADVER": case "SCREENSIZE":
+                case "CANNOSCALEVALUE": case "EXTMIN": case "EXTMAX": case "SCREENSIZE": case "TDUSRTIMER":
                     throw new Exception(ErrorStatus.InvalidInput, name + " is read-only");
-                case "CTAB": LayoutManager.Current.CurrentLayout = (string)value; return;
             }
             if (!vars.ContainsKey(name)) throw new Exception(ErrorStatus.InvalidInput, "unknown system variable " + name);
             vars[name] = value;
         }
 
         public DocumentLock LockDocument() => new DocumentLock(this);
-        public DocumentLock LockDocument(DocumentLockMode lockMode, string globalCommandName, string localCommandName, bool promptIfFails) => new DocumentLock(this);
 
         /// <summary>Queues the text as typed input: it runs once the current command is over.</summary>
         public void SendStringToExecute(string command, bool activate, bool wrapUpInactiveDoc, bool echoCommand)
             => Bricscad.EditorInput.Editor.Queue(command);
 
-        /// <summary>Runs a command as the host does: CommandWillStart, the command, then CommandEnded (or CommandCancelled / CommandFailed).</summary>
+        /// <summary>Runs a command as the host does: CommandWillStart, the command, then CommandEnded.</summary>
         public void RunCommand(string globalName, Action command)
         {
             CommandWillStart?.Invoke(this, new CommandEventArgs(globalName));
-            try { command(); }
-            catch (System.Exception ex)
-            {
-                var inner = ex is System.Reflection.TargetInvocationException && ex.InnerException != null ? ex.InnerException : ex;
-                if (inner is Exception te && te.ErrorStatus == ErrorStatus.UserBreak) CommandCancelled?.Invoke(this, new CommandEventArgs(globalName));
-                else CommandFailed?.Invoke(this, new CommandEventArgs(globalName));
-                throw;
-            }
+            command();
             CommandEnded?.Invoke(this, new CommandEventArgs(globalName));
         }
         internal void RaiseImpliedSelectionChanged() => ImpliedSelectionChanged?.Invoke(this, EventArgs.Empty);
 
-        public void CloseAndDiscard() => Application.DocumentManager.Close(this);
-        public void CloseAndSave(string fileName) { Database.SaveAs(fileName, DwgVersion.Current); Application.DocumentManager.Close(this); }
     }
 
     /// <summary>The open documents; one of them is active.</summary>
@@ -226,7 +198,6 @@ namespace Bricscad.ApplicationServices
         public event DocumentCollectionEventHandler DocumentToBeDestroyed;
         public event DocumentDestroyedEventHandler DocumentDestroyed;
         public event DocumentCollectionEventHandler DocumentBecameCurrent;
-        public event DocumentCollectionEventHandler DocumentActivated;
 
         internal DocumentCollection()
         {
@@ -243,42 +214,10 @@ namespace Bricscad.ApplicationServices
                 if (value == active) return;
                 active = value; HostApplicationServices.WorkingDatabase = value?.Database;
                 DocumentBecameCurrent?.Invoke(this, new DocumentCollectionEventArgs(value));
-                DocumentActivated?.Invoke(this, new DocumentCollectionEventArgs(value));
             }
         }
-        public Document CurrentDocument => active;
         public IEnumerator GetEnumerator() => docs.ToArray().GetEnumerator();
         public Document GetDocument(Database db) => docs.Find(d => d.Database == db);
 
-        /// <summary>A new, empty drawing; it becomes the active document.</summary>
-        public Document Add(string templateFileName)
-        {
-            var db = new Database(true, false);
-            var d = new Document(db, "Drawing" + (++untitled) + ".dwg");
-            docs.Add(d);
-            DocumentCreated?.Invoke(this, new DocumentCollectionEventArgs(d));
-            MdiActiveDocument = d;
-            return d;
-        }
-        /// <summary>Opens a drawing saved by the stand-in; it becomes the active document.</summary>
-        public Document Open(string fileName) => Open(fileName, false, null);
-        public Document Open(string fileName, bool forReadOnly) => Open(fileName, forReadOnly, null);
-        public Document Open(string fileName, bool forReadOnly, string password)
-        {
-            var db = new Database(false, true);
-            db.ReadDwgFile(fileName, FileOpenMode.OpenForReadAndAllShare, false, password);
-            var d = new Document(db, System.IO.Path.GetFullPath(fileName));
-            docs.Add(d);
-            DocumentCreated?.Invoke(this, new DocumentCollectionEventArgs(d));
-            MdiActiveDocument = d;
-            return d;
-        }
-        internal void Close(Document d)
-        {
-            DocumentToBeDestroyed?.Invoke(this, new DocumentCollectionEventArgs(d));
-            docs.Remove(d);
-            if (active == d) MdiActiveDocument = docs.Count > 0 ? docs[docs.Count - 1] : null;
-            DocumentDestroyed?.Invoke(this, new DocumentDestroyedEventArgs(d.Name));
-        }
     }
 }

@@ -22,24 +22,16 @@ namespace Bricscad.EditorInput
     {
         public string GlobalName { get; }
         public string LocalName { get; }
-        public string DisplayName { get; }
-        public bool Visible { get; set; } = true;
-        public bool Enabled { get; set; } = true;
-        internal Keyword(string global, string local, string display) { GlobalName = global; LocalName = local; DisplayName = display; }
+        internal Keyword(string global, string local) { GlobalName = global; LocalName = local; }
     }
 
     public class KeywordCollection : IEnumerable
     {
         readonly List<Keyword> items = new List<Keyword>();
-        public void Add(string globalName) => Add(globalName, globalName, globalName);
-        public void Add(string globalName, string localName) => Add(globalName, localName, localName);
-        public void Add(string globalName, string localName, string displayName) => items.Add(new Keyword(globalName, localName, displayName));
-        public void Add(string globalName, string localName, string displayName, bool visible, bool enabled) { Add(globalName, localName, displayName); items[items.Count - 1].Visible = visible; items[items.Count - 1].Enabled = enabled; }
+        public void Add(string globalName) => items.Add(new Keyword(globalName, globalName));
         public string Default { get; set; }
-        public int Count => items.Count;
-        public Keyword this[int index] => items[index];
         public IEnumerator GetEnumerator() => items.GetEnumerator();
-        public string GetDisplayString(bool showNoDefault) => items.Count == 0 ? "" : " [" + string.Join("/", items.ConvertAll(k => k.DisplayName)) + "]";
+        internal string Display => items.Count == 0 ? "" : " [" + string.Join("/", items.ConvertAll(k => k.LocalName)) + "]";
         /// <summary>The keyword an answer names: the whole name or its leading letters, without regard to case.</summary>
         internal Keyword Match(string answer)
         {
@@ -55,60 +47,35 @@ namespace Bricscad.EditorInput
         protected PromptOptions(string message) { Message = message; }
         public string Message { get; set; }
         public KeywordCollection Keywords { get; } = new KeywordCollection();
-        public bool AppendKeywordsToMessage { get; set; } = true;
-        public bool IsReadOnly => false;
-        public void SetMessageAndKeywords(string messageAndKeywords, string globalKeywords)
-        {
-            Message = messageAndKeywords;
-            foreach (var k in (globalKeywords ?? "").Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries)) Keywords.Add(k);
-        }
-        internal string FullMessage => Message + (AppendKeywordsToMessage ? Keywords.GetDisplayString(false) : "");
+        internal string FullMessage => Message + Keywords.Display;
     }
-    public class PromptEditorOptions : PromptOptions { protected PromptEditorOptions(string m) : base(m) { } }
-    public class PromptCornerOptions : PromptOptions { public PromptCornerOptions(string message, Point3d basePoint) : base(message) { BasePoint = basePoint; } public Point3d BasePoint { get; set; } public bool UseDashedLine { get; set; } }
     public class PromptPointOptions : PromptOptions
     {
         public PromptPointOptions(string message) : base(message) { }
-        public PromptPointOptions(string messageAndKeywords, string globalKeywords) : base(messageAndKeywords) { SetMessageAndKeywords(messageAndKeywords, globalKeywords); }
         public bool AllowNone { get; set; }
         public bool UseBasePoint { get; set; }
         public Point3d BasePoint { get; set; }
-        public bool UseDashedLine { get; set; }
-        public bool LimitsChecked { get; set; }
-        public bool AllowArbitraryInput { get; set; }
     }
     public class PromptEntityOptions : PromptOptions
     {
         readonly List<KeyValuePair<Type, bool>> allowed = new List<KeyValuePair<Type, bool>>();
         internal string reject = "";
         public PromptEntityOptions(string message) : base(message) { }
-        public PromptEntityOptions(string messageAndKeywords, string globalKeywords) : base(messageAndKeywords) { SetMessageAndKeywords(messageAndKeywords, globalKeywords); }
         public bool AllowNone { get; set; }
         public bool AllowObjectOnLockedLayer { get; set; }
         public void SetRejectMessage(string message) { reject = message; }
         public void AddAllowedClass(Type type, bool exactMatch) { allowed.Add(new KeyValuePair<Type, bool>(type, exactMatch)); }
-        public void RemoveAllowedClass(Type type) { allowed.RemoveAll(a => a.Key == type); }
         internal bool Allows(Type t) => allowed.Count == 0 || allowed.Exists(a => a.Value ? a.Key == t : a.Key.IsAssignableFrom(t));
     }
-    public class PromptNestedEntityOptions : PromptEntityOptions { public PromptNestedEntityOptions(string message) : base(message) { } }
     public class PromptSelectionOptions
     {
         public string MessageForAdding { get; set; } = "Select entities";
-        public string MessageForRemoval { get; set; } = "Remove entities";
         public bool SingleOnly { get; set; }
-        public bool SinglePickInSpace { get; set; }
-        public bool AllowDuplicates { get; set; }
-        public bool RejectObjectsOnLockedLayers { get; set; }
-        public bool SelectEverythingInAperture { get; set; }
-        public bool AllowSubSelections { get; set; }
-        public KeywordCollection Keywords { get; } = new KeywordCollection();
     }
     public class PromptKeywordOptions : PromptOptions
     {
         public PromptKeywordOptions(string message) : base(message) { }
-        public PromptKeywordOptions(string messageAndKeywords, string globalKeywords) : base(messageAndKeywords) { SetMessageAndKeywords(messageAndKeywords, globalKeywords); }
         public bool AllowNone { get; set; }
-        public bool AllowArbitraryInput { get; set; }
     }
     public class PromptStringOptions : PromptOptions
     {
@@ -121,38 +88,23 @@ namespace Bricscad.EditorInput
     {
         protected PromptNumericalOptions(string message) : base(message) { }
         public bool AllowNone { get; set; }
-        public bool AllowZero { get; set; } = true;
-        public bool AllowNegative { get; set; } = true;
-        public bool AllowArbitraryInput { get; set; }
         public bool UseDefaultValue { get; set; }
     }
     public class PromptDoubleOptions : PromptNumericalOptions { public PromptDoubleOptions(string message) : base(message) { } public double DefaultValue { get; set; } }
-    public class PromptIntegerOptions : PromptNumericalOptions
-    {
-        public PromptIntegerOptions(string message) : base(message) { }
-        public PromptIntegerOptions(string message, int defaultValue, int lowerLimit, int upperLimit) : base(message) { DefaultValue = defaultValue; LowerLimit = lowerLimit; UpperLimit = upperLimit; UseDefaultValue = true; }
-        public int DefaultValue { get; set; }
-        public int LowerLimit { get; set; } = int.MinValue;
-        public int UpperLimit { get; set; } = int.MaxValue;
-    }
+    public class PromptIntegerOptions : PromptNumericalOptions { public PromptIntegerOptions(string message) : base(message) { } public int DefaultValue { get; set; } }
     public class PromptDistanceOptions : PromptNumericalOptions
     {
         public PromptDistanceOptions(string message) : base(message) { }
         public double DefaultValue { get; set; }
         public bool UseBasePoint { get; set; }
         public Point3d BasePoint { get; set; }
-        public bool UseDashedLine { get; set; }
-        public bool Only2d { get; set; }
     }
     public class PromptAngleOptions : PromptOptions
     {
         public PromptAngleOptions(string message) : base(message) { }
-        public PromptAngleOptions(string messageAndKeywords, string globalKeywords) : base(messageAndKeywords) { SetMessageAndKeywords(messageAndKeywords, globalKeywords); }
         public bool AllowNone { get; set; }
-        public bool AllowZero { get; set; } = true;
         public bool UseBasePoint { get; set; }
         public Point3d BasePoint { get; set; }
-        public bool UseDashedLine { get; set; }
         public double DefaultValue { get; set; }
         public bool UseDefaultValue { get; set; }
     }
@@ -167,7 +119,6 @@ namespace Bricscad.EditorInput
     }
     public class PromptPointResult : PromptResult { public Point3d Value { get; internal set; } }
     public class PromptEntityResult : PromptResult { public ObjectId ObjectId { get; internal set; } public Point3d PickedPoint { get; internal set; } }
-    public class PromptNestedEntityResult : PromptEntityResult { }
     public class PromptDoubleResult : PromptResult { public double Value { get; internal set; } }
     public class PromptIntegerResult : PromptResult { public int Value { get; internal set; } }
     public class PromptSelectionResult : PromptResult { public SelectionSet Value { get; internal set; } }
@@ -198,7 +149,6 @@ namespace Bricscad.EditorInput
     {
         readonly TypedValue[] values;
         public SelectionFilter(TypedValue[] value) { values = value ?? new TypedValue[0]; }
-        public TypedValue[] GetFilter() => (TypedValue[])values.Clone();
 
         internal bool Matches(Entity e)
         {
@@ -296,8 +246,6 @@ namespace Bricscad.EditorInput
         internal Editor(Document d) { Document = d; }
         ObjectId[] implied = new ObjectId[0];
         public Matrix3d CurrentUserCoordinateSystem { get; set; } = Matrix3d.Identity;
-        public bool IsQuiescent => true;
-        public bool IsDragging => false;
         public ObjectId CurrentViewportObjectId
         {
             get
@@ -315,8 +263,6 @@ namespace Bricscad.EditorInput
         public EditorUserInteraction StartUserInteraction(System.Windows.Forms.Control modalForm) => new EditorUserInteraction();
         public EditorUserInteraction StartUserInteraction(System.Windows.Forms.IWin32Window window) => new EditorUserInteraction();
         public void Regen() { }
-        public void UpdateScreen() { }
-        public void SwitchToModelSpace() { }
         public void SwitchToPaperSpace() { }
         /// <summary>World point under a pixel of the drawing window (VIEWCTR, VIEWSIZE, SCREENSIZE; pixel Y grows downward).</summary>
         public Point3d PointToWorld(System.Drawing.Point pt)
@@ -353,12 +299,9 @@ namespace Bricscad.EditorInput
                 var k = options.Keywords.Match(a);
                 if (k != null) return Done(new PromptPointResult(), PromptStatus.Keyword, k.GlobalName);
                 if (TryPoint(a, options.UseBasePoint ? options.BasePoint : (Point3d?)null, out var p)) return Done(new PromptPointResult { Value = p }, PromptStatus.OK);
-                if (options.AllowArbitraryInput) return Done(new PromptPointResult(), PromptStatus.Keyword, a);
                 WriteMessage("\nPoint or option keyword required.\n");
             }
         }
-        public PromptPointResult GetCorner(PromptCornerOptions options) => GetPoint(new PromptPointOptions(options.Message) { UseBasePoint = true, BasePoint = options.BasePoint });
-        public PromptPointResult GetCorner(string message, Point3d basePoint) => GetCorner(new PromptCornerOptions(message, basePoint));
 
         /// <summary>The resident, unerased entity with this handle (hexadecimal) in the drawing, or null.</summary>
         Entity ByHandle(string h)
@@ -388,11 +331,6 @@ namespace Bricscad.EditorInput
             }
         }
         static IEnumerable<Point3d> PointsOf(Entity e) { var pc = new Point3dCollection(); e.GetGripPoints(pc, new IntegerCollection(), new IntegerCollection()); return pc; }
-        public PromptNestedEntityResult GetNestedEntity(PromptNestedEntityOptions options)
-        {
-            var r = GetEntity(options);
-            return Done(new PromptNestedEntityResult { ObjectId = r.ObjectId, PickedPoint = r.PickedPoint }, r.Status, r.StringResult);
-        }
 
         /// <summary>The unerased entities of the current space that pass the filter.</summary>
         List<ObjectId> Candidates(SelectionFilter filter)
@@ -412,15 +350,13 @@ namespace Bricscad.EditorInput
         {
             var a = ReadAnswer(options.MessageForAdding);
             if (IsCancel(a)) return Done(new PromptSelectionResult(), PromptStatus.Cancel);
-            var k = options.Keywords.Match(a);
-            if (k != null) return Done(new PromptSelectionResult(), PromptStatus.Keyword, k.GlobalName);
             var ok = Candidates(filter);
             if (string.Equals(a, "all", StringComparison.OrdinalIgnoreCase)) return Selection(options.SingleOnly && ok.Count > 1 ? ok.GetRange(0, 1) : ok);
             var r = new List<ObjectId>();
             foreach (var h in a.Split(new[] { ' ', ',', ';' }, StringSplitOptions.RemoveEmptyEntries))
             {
                 var e = ByHandle(h);
-                if (e != null && ok.Contains(e.ObjectId) && (options.AllowDuplicates || !r.Contains(e.ObjectId))) r.Add(e.ObjectId);
+                if (e != null && ok.Contains(e.ObjectId) && !r.Contains(e.ObjectId)) r.Add(e.ObjectId);
                 if (options.SingleOnly && r.Count == 1) break;
             }
             return Selection(r);
@@ -450,7 +386,6 @@ namespace Bricscad.EditorInput
                 }
                 var k = options.Keywords.Match(a);
                 if (k != null) return new PromptResult(PromptStatus.OK, k.GlobalName);
-                if (options.AllowArbitraryInput) return new PromptResult(PromptStatus.OK, a);
                 WriteMessage("\nInvalid option keyword.\n");
             }
         }
@@ -490,24 +425,23 @@ namespace Bricscad.EditorInput
             }
         }
         static double? Parse(string a) => TryNumber(a, out var v) ? v : (double?)null;
-        static string Check(PromptNumericalOptions o, double v) => !o.AllowZero && v == 0 ? "Value must be nonzero." : !o.AllowNegative && v < 0 ? "Value must be positive." : null;
 
         public PromptDoubleResult GetDouble(string message) => GetDouble(new PromptDoubleOptions(message));
         public PromptDoubleResult GetDouble(PromptDoubleOptions options) =>
-            Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptDoubleResult { Value = double.IsNaN(v) ? options.DefaultValue : v }, v => Check(options, v), Parse);
+            Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptDoubleResult { Value = double.IsNaN(v) ? options.DefaultValue : v }, v => null, Parse);
         public PromptIntegerResult GetInteger(string message) => GetInteger(new PromptIntegerOptions(message));
         public PromptIntegerResult GetInteger(PromptIntegerOptions options) =>
             Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptIntegerResult { Value = double.IsNaN(v) ? options.DefaultValue : (int)v },
-                v => v != Math.Floor(v) ? "Requires an integer value." : v < options.LowerLimit || v > options.UpperLimit ? "Value out of range." : Check(options, v), Parse);
+                v => v != Math.Floor(v) ? "Requires an integer value." : null, Parse);
         public PromptDoubleResult GetDistance(string message) => GetDistance(new PromptDistanceOptions(message));
         public PromptDoubleResult GetDistance(PromptDistanceOptions options) =>
-            Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptDoubleResult { Value = double.IsNaN(v) ? options.DefaultValue : v }, v => Check(options, v),
-                a => TryPoint(a, null, out var p) && options.UseBasePoint ? (options.Only2d ? Math.Sqrt(Math.Pow(p.X - options.BasePoint.X, 2) + Math.Pow(p.Y - options.BasePoint.Y, 2)) : p.DistanceTo(options.BasePoint)) : Parse(a));
+            Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptDoubleResult { Value = double.IsNaN(v) ? options.DefaultValue : v }, v => null,
+                a => TryPoint(a, null, out var p) && options.UseBasePoint ? p.DistanceTo(options.BasePoint) : Parse(a));
         /// <summary>An angle typed in degrees (or as a point seen from the base point); the result is in radians.</summary>
         public PromptDoubleResult GetAngle(string message) => GetAngle(new PromptAngleOptions(message));
         public PromptDoubleResult GetAngle(PromptAngleOptions options) =>
             Number(options, options.AllowNone, options.UseDefaultValue, v => new PromptDoubleResult { Value = double.IsNaN(v) ? options.DefaultValue : v },
-                v => !options.AllowZero && v == 0 ? "Value must be nonzero." : null,
+                v => null,
                 a => TryPoint(a, null, out var p) && options.UseBasePoint ? Math.Atan2(p.Y - options.BasePoint.Y, p.X - options.BasePoint.X) : Parse(a) * Math.PI / 180);
     }
 }

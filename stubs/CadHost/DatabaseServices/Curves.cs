@@ -114,7 +114,6 @@ namespace Teigha.DatabaseServices
         public virtual Point3d EndPoint { get { var s = Segs(); return s.Count == 0 ? Point3d.Origin : s[s.Count - 1].End; } set { throw new Exception(ErrorStatus.NotApplicable); } }
         public double StartParam => ParamOf(0, 0);
         public double EndParam { get { int n = Segs().Count; return n == 0 ? 0 : ParamOf(n - 1, 1); } }
-        public bool IsPeriodic => false;
         public virtual Vector3d Normal { get; set; } = Vector3d.ZAxis;
 
         double TotalLength() { double l = 0; foreach (var s in Segs()) l += s.Length; return l; }
@@ -137,14 +136,6 @@ namespace Teigha.DatabaseServices
             if (q.DistanceTo(point) > 1e-6 * Math.Max(1, point.GetAsVector().Length) + 1e-8) throw new Exception(ErrorStatus.InvalidInput, "point not on curve");
             return ParamOf(i, t);
         }
-        public double GetDistanceAtParameter(double value)
-        {
-            CheckParam(value);
-            SegOf(value, out int i, out double t);
-            var s = Segs(); double d = 0;
-            for (int k = 0; k < i; k++) d += s[k].Length;
-            return d + s[i].Length * t;
-        }
         public double GetParameterAtDistance(double dist)
         {
             var s = Segs(); double d = dist;
@@ -157,7 +148,6 @@ namespace Teigha.DatabaseServices
             }
             return StartParam;
         }
-        public double GetDistAtPoint(Point3d point) => GetDistanceAtParameter(GetParameterAtPoint(point));
         public Point3d GetPointAtDist(double value) => GetPointAtParameter(GetParameterAtDistance(value));
 
         internal void Nearest(Point3d p, bool extend, out int seg, out double t, out Point3d q)
@@ -175,16 +165,7 @@ namespace Teigha.DatabaseServices
         /// <summary>Whether piece k may be extended (a single line or arc, or the open ends of a path).</summary>
         internal virtual bool ExtendsAt(int k, int n) => !Closed && (n == 1 || k == 0 || k == n - 1);
         public Point3d GetClosestPointTo(Point3d givenPoint, bool extend) { Nearest(givenPoint, extend, out _, out _, out var q); return q; }
-        public Point3d GetClosestPointTo(Point3d givenPoint, Vector3d direction, bool extend) => GetClosestPointTo(givenPoint, extend);
 
-        public Vector3d GetFirstDerivative(double value)
-        {
-            SegOf(value, out int i, out double t);
-            var s = Segs()[i];
-            double h = 1e-6; var a = s.At(Math.Max(0, t - h)); var b = s.At(Math.Min(1, t + h));
-            var v = (b - a).GetNormal(); return v * s.Length;
-        }
-        public Vector3d GetFirstDerivative(Point3d point) => GetFirstDerivative(GetParameterAtPoint(point));
 
         /// <summary>The enclosed area (an open curve is taken as closed by its chord).</summary>
         public virtual double Area
@@ -231,7 +212,6 @@ namespace Teigha.DatabaseServices
         public Point3d Center { get; set; }
         public double Radius { get; set; }
         public double Diameter { get => 2 * Radius; set => Radius = value / 2; }
-        public double Circumference => 2 * Math.PI * Radius;
         public double Thickness { get; set; }
         public override bool Closed { get => true; set { } }
         internal override List<Seg> Segs() => new List<Seg> { new ArcSeg(Center, Radius, 0, 2 * Math.PI, Center.Z, Center.Z) };
@@ -287,8 +267,6 @@ namespace Teigha.DatabaseServices
         public Ellipse() { }
         public Ellipse(Point3d center, Vector3d unitNormal, Vector3d majorAxis, double radiusRatio, double startAngle, double endAngle)
         { Center = center; Normal = unitNormal; MajorAxis = majorAxis; RadiusRatio = radiusRatio; StartAngle = startAngle; EndAngle = endAngle; }
-        public void Set(Point3d center, Vector3d unitNormal, Vector3d majorAxis, double radiusRatio, double startAngle, double endAngle)
-        { Center = center; Normal = unitNormal; MajorAxis = majorAxis; RadiusRatio = radiusRatio; StartAngle = startAngle; EndAngle = endAngle; }
         public Point3d Center { get; set; }
         public Vector3d MajorAxis { get; set; } = Vector3d.XAxis;
         public Vector3d MinorAxis => Normal.CrossProduct(MajorAxis).GetNormal() * (MajorAxis.Length * RadiusRatio);
@@ -317,7 +295,7 @@ namespace Teigha.DatabaseServices
     public class Polyline : Curve
     {
         internal const string DxfTypeName = "LWPOLYLINE";
-        internal struct V { public Point2d P; public double Bulge, Sw, Ew; }
+        [Serializable] internal struct V { public Point2d P; public double Bulge, Sw, Ew; }
         internal List<V> vs = new List<V>();
         bool closed;
         public Polyline() { }
@@ -332,35 +310,21 @@ namespace Teigha.DatabaseServices
             set { for (int i = 0; i < vs.Count; i++) { var v = vs[i]; v.Sw = v.Ew = value; vs[i] = v; } }
         }
         public int NumberOfVertices => vs.Count;
-        public bool HasBulges => vs.Exists(v => v.Bulge != 0);
-        public bool IsOnlyLines => !HasBulges;
-        public bool HasWidth => vs.Exists(v => v.Sw != 0 || v.Ew != 0);
         void Check(int index) { if (index < 0 || index >= vs.Count) throw new Exception(ErrorStatus.InvalidIndex, "vertex " + index); }
         public void AddVertexAt(int index, Point2d pt, double bulge, double startWidth, double endWidth)
         {
             if (index < 0 || index > vs.Count) throw new Exception(ErrorStatus.InvalidIndex, "vertex " + index);
             vs.Insert(index, new V { P = pt, Bulge = bulge, Sw = startWidth, Ew = endWidth });
         }
-        public void RemoveVertexAt(int index) { Check(index); vs.RemoveAt(index); }
         public Point2d GetPoint2dAt(int index) { Check(index); return vs[index].P; }
         public Point3d GetPoint3dAt(int index) { Check(index); return new Point3d(vs[index].P.X, vs[index].P.Y, Elevation); }
         public void SetPointAt(int index, Point2d pt) { Check(index); var v = vs[index]; v.P = pt; vs[index] = v; }
         public double GetBulgeAt(int index) { Check(index); return vs[index].Bulge; }
         public void SetBulgeAt(int index, double bulge) { Check(index); var v = vs[index]; v.Bulge = bulge; vs[index] = v; }
-        public double GetStartWidthAt(int index) { Check(index); return vs[index].Sw; }
-        public double GetEndWidthAt(int index) { Check(index); return vs[index].Ew; }
         public void SetStartWidthAt(int index, double startWidth) { Check(index); var v = vs[index]; v.Sw = startWidth; vs[index] = v; }
         public void SetEndWidthAt(int index, double endWidth) { Check(index); var v = vs[index]; v.Ew = endWidth; vs[index] = v; }
         /// <summary>Keeps the first numVerts vertices (all of them when reuse is false: none).</summary>
         public void Reset(bool reuse, int vertices) { if (!reuse) vs.Clear(); else if (vertices < vs.Count) vs.RemoveRange(vertices, vs.Count - vertices); }
-        public SegmentType GetSegmentType(int index)
-        {
-            Check(index);
-            if (index == vs.Count - 1 && !closed) return SegmentType.Empty;
-            var n = vs[(index + 1) % vs.Count].P;
-            if (vs[index].P == n) return SegmentType.Coincident;
-            return vs[index].Bulge == 0 ? SegmentType.Line : SegmentType.Arc;
-        }
         internal override List<Seg> Segs()
         {
             var r = new List<Seg>(); int n = vs.Count;
@@ -426,7 +390,6 @@ namespace Teigha.DatabaseServices
             return sb.Append(" length " + F(Length)).ToString();
         }
     }
-    public enum SegmentType { Line = 0, Arc = 1, Coincident = 2, Point = 3, Empty = 4 }
 
     public class Vertex2d : Entity
     {

@@ -45,10 +45,7 @@ namespace Teigha.DatabaseServices
         public ObjectId ObjectId => Database == null ? ObjectId.Null : new ObjectId(this);
         public ObjectId Id => ObjectId;
         public bool IsErased => erased;
-        public bool IsNewObject => openedIn == null;
         public bool IsWriteEnabled { get; private set; }
-        public bool IsReadEnabled => true;
-        public ObjectId ExtensionDictionary { get; private set; }
 
         public event EventHandler Modified;
         internal void RaiseModified() => Modified?.Invoke(this, EventArgs.Empty);
@@ -56,7 +53,6 @@ namespace Teigha.DatabaseServices
         public void UpgradeOpen() { IsWriteEnabled = true; openedIn?.NoteWritten(this); }
         public void DowngradeOpen() { IsWriteEnabled = false; }
         public void Close() { if (IsWriteEnabled && Database != null && openedIn == null) Database.RaiseModified(this); IsWriteEnabled = false; }
-        public void Cancel() { IsWriteEnabled = false; }
 
         public void Erase() => Erase(true);
         /// <summary>Erases (or with false un-erases) the object; raises the drawing's ObjectErased.</summary>
@@ -121,14 +117,6 @@ namespace Teigha.DatabaseServices
             return null;
         }
 
-        public void CreateExtensionDictionary()
-        {
-            if (!ExtensionDictionary.IsNull) return;
-            if (Database == null) throw new Exception(ErrorStatus.NotInDatabase);
-            var d = new DBDictionary();
-            ExtensionDictionary = Database.AddObject(d, this);
-        }
-
         /// <summary>The COM-style object over this one (filled in by the COM stand-in).</summary>
         public object AcadObject
         {
@@ -151,7 +139,7 @@ namespace Teigha.DatabaseServices
         internal void CopyFresh()
         {
             lock (byOldId) { oldId = ++lastOldId; byOldId[oldId] = new WeakReference(this); }
-            Database = null; Handle = default(Handle); OwnerId = ObjectId.Null; erased = false; openedIn = null; ExtensionDictionary = ObjectId.Null;
+            Database = null; Handle = default(Handle); OwnerId = ObjectId.Null; erased = false; openedIn = null;
             Modified = null;
             if (xdata != null) xdata = new List<TypedValue>(xdata);
             DeepCopyParts();
@@ -160,13 +148,6 @@ namespace Teigha.DatabaseServices
         protected virtual void DeepCopyParts() { }
         /// <summary>A copy for another drawing (its layer and style names are kept).</summary>
         internal DBObject CloneInto(Database target) => (DBObject)Clone();
-        public DBObject DeepClone(DBObject owner, IdMapping idMap, bool isPrimary)
-        {
-            var c = (DBObject)Clone();
-            if (owner is BlockTableRecord btr && c is Entity e) btr.AppendEntity(e);
-            idMap?.Add(new IdPair(ObjectId, c.ObjectId, true, isPrimary, true));
-            return c;
-        }
 
         /// <summary>Called once the object has its handle: owned sub-objects join the drawing too.</summary>
         internal virtual void OnAddedToDatabase() { }
@@ -231,7 +212,6 @@ namespace Teigha.DatabaseServices
 
         /// <summary>Moves, turns or scales the entity's geometry.</summary>
         public virtual void TransformBy(Matrix3d transform) { throw new Exception(ErrorStatus.NotApplicable, GetType().Name + " cannot be transformed"); }
-        public Entity GetTransformedCopy(Matrix3d transform) { var c = (Entity)Clone(); c.TransformBy(transform); return c; }
 
         /// <summary>The box around the entity; throws where the entity has no extent.</summary>
         public Extents3d GeometricExtents

@@ -7,7 +7,7 @@ using System.Collections.Generic;
 namespace Teigha.DatabaseServices
 {
     /// <summary>A group code with its value.</summary>
-    public struct TypedValue
+    [Serializable] public struct TypedValue
     {
         public short TypeCode { get; }
         public object Value { get; }

@@ -9,7 +9,7 @@ namespace Teigha.DatabaseServices
 {
     public enum OpenMode { ForRead = 0, ForWrite = 1, ForNotify = 2 }
 
-    public struct Handle
+    [Serializable] public struct Handle
     {
         public long Value { get; }
         public Handle(long value) { Value = value; }
@@ -22,7 +22,7 @@ namespace Teigha.DatabaseServices
     }
 
     /// <summary>Identifies one object of an open drawing for the session.</summary>
-    public struct ObjectId : IComparable<ObjectId>
+    [Serializable] public struct ObjectId : IComparable<ObjectId>
     {
         internal readonly DBObject obj;
         internal ObjectId(DBObject o) { obj = o; }
@@ -32,7 +32,6 @@ namespace Teigha.DatabaseServices
         public bool IsNull => obj == null;
         public bool IsValid => obj != null && obj.Database != null;
         public bool IsErased => obj != null && obj.IsErased;
-        public bool IsEffectivelyErased => IsErased;
         public Handle Handle => obj == null ? default(Handle) : obj.Handle;
         public Database Database => obj?.Database;
         public IntPtr OldIdPtr => new IntPtr(obj == null ? 0 : obj.oldId);
@@ -118,19 +117,15 @@ namespace Teigha.DatabaseServices
         public ObjectId TextStyleTableId { get; private set; }
         public ObjectId LinetypeTableId { get; private set; }
         public ObjectId RegAppTableId { get; private set; }
-        public ObjectId DimStyleTableId { get; private set; }
         public ObjectId ViewportTableId { get; private set; }
         public ObjectId NamedObjectsDictionaryId { get; private set; }
         public ObjectId LayoutDictionaryId { get; private set; }
         public ObjectId GroupDictionaryId { get; private set; }
-        public ObjectId MLStyleDictionaryId { get; private set; }
-        public ObjectId PlotSettingsDictionaryId { get; private set; }
         public ObjectId TableStyleDictionaryId { get; private set; }
         public ObjectId Tablestyle { get; set; }
         public ObjectId Clayer { get; set; }
         public ObjectId Textstyle { get; set; }
         public ObjectId CmlstyleID { get; set; }
-        public ObjectId Celtype { get; set; }
         public ObjectId CurrentSpaceId => TileMode ? ModelSpaceId : PaperSpaceId;
         public ObjectId PaperSpaceVportId { get; internal set; }
         internal ObjectId ModelSpaceId, PaperSpaceId;
@@ -138,13 +133,9 @@ namespace Teigha.DatabaseServices
         public UnitsValue Insunits { get; set; } = UnitsValue.Meters;
         public MeasurementValue Measurement { get; set; } = MeasurementValue.Metric;
         public double Textsize { get; set; } = 2.5;
-        public double Ltscale { get; set; } = 1;
-        public Teigha.Geometry.Point3d Extmin { get; set; }
-        public Teigha.Geometry.Point3d Extmax { get; set; }
         public ObjectContextManager ObjectContextManager { get; }
         public AnnotationScale Cannoscale { get; set; }
 
-        public event ObjectEventHandler ObjectAppended;
         public event ObjectEventHandler ObjectModified;
         public event ObjectErasedEventHandler ObjectErased;
 
@@ -163,23 +154,21 @@ namespace Teigha.DatabaseServices
             var st = new TextStyleTable(); TextStyleTableId = AddObject(st, null);
             var ltt = new LinetypeTable(); LinetypeTableId = AddObject(ltt, null);
             var rt = new RegAppTable(); RegAppTableId = AddObject(rt, null);
-            var dt = new DimStyleTable(); DimStyleTableId = AddObject(dt, null);
             var vt = new ViewportTable(); ViewportTableId = AddObject(vt, null);
             var nod = new DBDictionary(); NamedObjectsDictionaryId = AddObject(nod, null);
 
             ltt.Add(new LinetypeTableRecord { Name = "ByBlock" });
             ltt.Add(new LinetypeTableRecord { Name = "ByLayer" });
-            Celtype = ltt.Add(new LinetypeTableRecord { Name = "Continuous" });
+            ltt.Add(new LinetypeTableRecord { Name = "Continuous" });
             Clayer = lt.Add(new LayerTableRecord { Name = "0" });
             Textstyle = st.Add(new TextStyleTableRecord { Name = "Standard", FileName = "txt" });
             rt.Add(new RegAppTableRecord { Name = "ACAD" });
-            dt.Add(new DimStyleTableRecord { Name = "Standard" });
             vt.Add(new ViewportTableRecord { Name = "*Active" });
 
             GroupDictionaryId = nod.SetAt("ACAD_GROUP", new DBDictionary());
-            var mls = new DBDictionary(); MLStyleDictionaryId = nod.SetAt("ACAD_MLINESTYLE", mls);
+            var mls = new DBDictionary(); nod.SetAt("ACAD_MLINESTYLE", mls);
             CmlstyleID = mls.SetAt("Standard", new MlineStyle { Name = "Standard" });
-            PlotSettingsDictionaryId = nod.SetAt("ACAD_PLOTSETTINGS", new DBDictionary());
+            nod.SetAt("ACAD_PLOTSETTINGS", new DBDictionary());
             var tst = new DBDictionary(); TableStyleDictionaryId = nod.SetAt("ACAD_TABLESTYLE", tst);
             Tablestyle = tst.SetAt("Standard", new TableStyle { Name = "Standard" });
             var lay = new DBDictionary(); LayoutDictionaryId = nod.SetAt("ACAD_LAYOUT", lay);
@@ -202,7 +191,6 @@ namespace Teigha.DatabaseServices
             byHandle[obj.Handle.Value] = obj;
             TransactionManager.TopTransaction?.NoteCreated(obj);
             obj.OnAddedToDatabase();
-            ObjectAppended?.Invoke(this, new ObjectEventArgs(obj));
             return obj.ObjectId;
         }
         internal void RaiseModified(DBObject o) { ObjectModified?.Invoke(this, new ObjectEventArgs(o)); o.RaiseModified(); }
@@ -269,13 +257,15 @@ namespace Teigha.DatabaseServices
         public Database Wblock(ObjectIdCollection ids, Teigha.Geometry.Point3d basePoint)
         {
             var d = new Database(true, true);
-            WblockCloneObjects(ids, d.ModelSpaceId, new IdMapping(), DuplicateRecordCloning.Ignore, false);
+            Wblock(d, ids, basePoint, DuplicateRecordCloning.Ignore);
             return d;
         }
-        public Database Wblock()
+        /// <summary>Copies the entities into the model space of outputDb (moved so basePoint becomes its origin).</summary>
+        public void Wblock(Database outputDb, ObjectIdCollection ids, Teigha.Geometry.Point3d basePoint, DuplicateRecordCloning drc)
         {
-            var ids = new ObjectIdCollection(); foreach (var id in ModelSpaceRecord) ids.Add(id);
-            return Wblock(ids, Teigha.Geometry.Point3d.Origin);
+            var move = Teigha.Geometry.Matrix3d.Displacement(-basePoint.GetAsVector());
+            foreach (var id in ids)
+                if (id.obj is Entity e) { var c = (Entity)e.CloneInto(outputDb); c.TransformBy(move); outputDb.ModelSpaceRecord.AppendEntity(c); }
         }
         /// <summary>Inserts the model space of another drawing as a block definition named blockName.</summary>
         public ObjectId Insert(string blockName, Database dataBase, bool preserveSourceDatabase)
@@ -344,20 +334,13 @@ namespace Teigha.DatabaseServices
         protected override void Dispose(bool disposing) { Abort(); base.Dispose(disposing); }
     }
 
-    public class OpenCloseTransaction : Transaction
-    {
-        internal OpenCloseTransaction(TransactionManager tm) : base(tm) { }
-    }
-
     public class TransactionManager : DisposableWrapper
     {
         readonly List<Transaction> stack = new List<Transaction>();
         public Database Database { get; }
         internal TransactionManager(Database db) { Database = db; }
         public Transaction TopTransaction => stack.Count == 0 ? null : stack[stack.Count - 1];
-        public int NumberOfActiveTransactions => stack.Count;
         public Transaction StartTransaction() { var t = new Transaction(this); stack.Add(t); return t; }
-        public Transaction StartOpenCloseTransaction() { var t = new OpenCloseTransaction(this); stack.Add(t); return t; }
         internal void End(Transaction t) { stack.Remove(t); }
         public DBObject GetObject(ObjectId id, OpenMode mode) => GetObject(id, mode, false);
         public DBObject GetObject(ObjectId id, OpenMode mode, bool openErased)
@@ -369,8 +352,5 @@ namespace Teigha.DatabaseServices
         {
             (TopTransaction ?? throw new Exception(ErrorStatus.NoActiveTransactions)).AddNewlyCreatedDBObject(obj, add);
         }
-        public void QueueForGraphicsFlush() { }
-        public void FlushGraphics() { }
-        public void EnableGraphicsFlush(bool doEnable) { }
     }
 }

@@ -22,8 +22,6 @@ namespace Teigha.DatabaseServices
         public double Oblique { get; set; }
         public double Thickness { get; set; }
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
-        public bool IsMirroredInX { get; set; }
-        public bool IsMirroredInY { get; set; }
         public TextHorizontalMode HorizontalMode { get; set; }
         public TextVerticalMode VerticalMode { get; set; }
         public ObjectId TextStyleId { get; set; }
@@ -69,7 +67,6 @@ namespace Teigha.DatabaseServices
             set { position = value; }
         }
         public Point3d AlignmentPoint { get => IsDefaultAlignment ? position : alignment; set => alignment = value; }
-        public void AdjustAlignment(Database alternateDatabaseToUse) { }
         internal override void AddExtents(ref Extents3d e)
         {
             var p = Position; double c = Math.Cos(Rotation), s = Math.Sin(Rotation), w = TextWidth, h = Height;
@@ -102,8 +99,6 @@ namespace Teigha.DatabaseServices
         public bool Invisible { get; set; }
         public bool Preset { get; set; }
         public bool Verifiable { get; set; }
-        public bool LockPositionInBlock { get; set; }
-        public bool IsMTextAttributeDefinition => false;
         public override string Describe() => "tag " + Tag + " " + base.Describe();
     }
 
@@ -113,7 +108,6 @@ namespace Teigha.DatabaseServices
         public string Tag { get; set; } = "";
         public bool Invisible { get; set; }
         public bool IsConstant { get; set; }
-        public bool IsMTextAttribute => false;
         /// <summary>Takes the definition's tag, text and look, placed by the block reference's transform.</summary>
         public void SetAttributeFromBlock(AttributeDefinition attDef, Matrix3d blockTransform)
         {
@@ -124,7 +118,6 @@ namespace Teigha.DatabaseServices
             CopyPropertiesFrom(attDef);
             TransformBy(blockTransform);
         }
-        public void SetAttributeFromBlock(Matrix3d blockTransform) => TransformBy(blockTransform);
         public override string Describe() => "tag " + Tag + " " + base.Describe();
     }
 
@@ -156,12 +149,8 @@ namespace Teigha.DatabaseServices
         public Scale3d ScaleFactors { get; set; } = new Scale3d(1);
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
         public ObjectId BlockTableRecord { get; set; }
-        public ObjectId DynamicBlockTableRecord => BlockTableRecord;
-        public ObjectId AnonymousBlockTableRecord => BlockTableRecord;
-        public bool IsDynamicBlock => false;
         public string Name => BlockTableRecord.obj is BlockTableRecord b ? b.Name : "";
         public AttributeCollection AttributeCollection => atts;
-        public BlockScaling BlockUnit => BlockScaling.Any;
         /// <summary>Block coordinates to world: scale, then turn, then move to the position (less the block's origin).</summary>
         public Matrix3d BlockTransform
         {
@@ -198,12 +187,6 @@ namespace Teigha.DatabaseServices
                 if (c.Layer == "0") c.CopyPropertiesFrom(this);
                 entitySet.Add(c);
             }
-        }
-        public void ExplodeToOwnerSpace()
-        {
-            var set = new DBObjectCollection(); Explode(set);
-            var owner = (BlockTableRecord)OwnerId.obj;
-            foreach (Entity e in set) owner.AppendEntity(e);
         }
         internal override void AddExtents(ref Extents3d e)
         {
@@ -249,9 +232,7 @@ namespace Teigha.DatabaseServices
         public ObjectId TextStyleId { get; set; }
         public double LineSpacingFactor { get; set; } = 1;
         public bool BackgroundFill { get; set; }
-        public bool UseBackgroundColor { get; set; }
         public double BackgroundScaleFactor { get; set; } = 1.5;
-        public Teigha.Colors.Color BackgroundFillColor { get; set; }
         public void SetContentsRtf(string rtfString) { Contents = rtfString; }
         /// <summary>Contents without format codes (\P is a new line; braces and \X...; codes are dropped).</summary>
         public string Text
@@ -292,7 +273,6 @@ namespace Teigha.DatabaseServices
         public Point3d Position { get; set; }
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
         public double Thickness { get; set; }
-        public double EcsRotation { get; set; }
         internal override void AddExtents(ref Extents3d e) => e.AddPoint(Position);
         public override void TransformBy(Matrix3d m) { Position = Position.TransformBy(m); }
         internal override IEnumerable<Point3d> GripPoints() { yield return Position; }
@@ -310,9 +290,6 @@ namespace Teigha.DatabaseServices
         { v = new[] { pt0, pt1, pt2, pt3 }; visible = new[] { edge1visibility, edge2visibility, edge3visibility, edge4visibility }; }
         public Point3d GetVertexAt(short vertexIndex) { if (vertexIndex < 0 || vertexIndex > 3) throw new Exception(ErrorStatus.InvalidIndex); return v[vertexIndex]; }
         public void SetVertexAt(short vertexIndex, Point3d point) { if (vertexIndex < 0 || vertexIndex > 3) throw new Exception(ErrorStatus.InvalidIndex); v[vertexIndex] = point; }
-        public bool IsEdgeVisibleAt(short index) => visible[index];
-        public void MakeEdgeVisibleAt(short index) => visible[index] = true;
-        public void MakeEdgeInvisibleAt(short index) => visible[index] = false;
         internal override void AddExtents(ref Extents3d e) { foreach (var p in v) e.AddPoint(p); }
         internal override List<Seg> IntersectSegs() { var r = new List<Seg>(); for (int i = 0; i < 4; i++) if (v[i] != v[(i + 1) % 4]) r.Add(new LineSeg(v[i], v[(i + 1) % 4])); return r; }
         public override void TransformBy(Matrix3d m) { for (int i = 0; i < 4; i++) v[i] = v[i].TransformBy(m); }
@@ -329,7 +306,6 @@ namespace Teigha.DatabaseServices
         public Solid() { }
         public Solid(Point3d pointer1, Point3d pointer2, Point3d pointer3) { v = new[] { pointer1, pointer2, pointer3, pointer3 }; }
         public Solid(Point3d pointer1, Point3d pointer2, Point3d pointer3, Point3d pointer4) { v = new[] { pointer1, pointer2, pointer3, pointer4 }; }
-        public Point3d GetPointAt(short index) => v[index];
         public void SetPointAt(short index, Point3d value) => v[index] = value;
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
         public double Thickness { get; set; }
@@ -353,13 +329,9 @@ namespace Teigha.DatabaseServices
         public string PatternName { get; private set; } = "";
         public double PatternScale { get; set; } = 1;
         public double PatternAngle { get; set; }
-        public double PatternSpace { get; set; } = 1;
-        public bool PatternDouble { get; set; }
         public bool Associative { get; set; }
         public double Elevation { get; set; }
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
-        public bool IsSolidFill => PatternName.Equals("SOLID", StringComparison.OrdinalIgnoreCase);
-        public int NumberOfLoops => loops.Count;
         public void SetHatchPattern(HatchPatternType patType, string patName) { PatternType = patType; PatternName = patName; }
         /// <summary>Adds a loop made of the given boundary curves (read now; the hatch keeps their shape).</summary>
         public void AppendLoop(HatchLoopTypes loopType, ObjectIdCollection dbObjIds)
@@ -368,8 +340,6 @@ namespace Teigha.DatabaseServices
             foreach (var id in dbObjIds) if (id.obj is Entity e) segs.AddRange(e.IntersectSegs());
             loops.Add(segs); loopTypes.Add(loopType);
         }
-        public HatchLoopTypes LoopTypeAt(int loopIndex) => loopTypes[loopIndex];
-        public void RemoveLoopAt(int loopIndex) { loops.RemoveAt(loopIndex); loopTypes.RemoveAt(loopIndex); }
         public void EvaluateHatch(bool underEstimateNumLines) { }
         /// <summary>Outer loops less inner ones (by the even-odd rule: loops after the first subtract).</summary>
         public double Area
@@ -403,12 +373,8 @@ namespace Teigha.DatabaseServices
         public double Scale { get; set; } = 1;
         public Vector3d Normal { get; set; } = Vector3d.ZAxis;
         public bool IsClosed { get; set; }
-        public bool SuppressStartCaps { get; set; }
-        public bool SuppressEndCaps { get; set; }
         public int NumberOfVertices => vs.Count;
         public void AppendSegment(Point3d newVertex) => vs.Add(newVertex);
-        public void RemoveLastSegment(Point3d lastVertex) { if (vs.Count > 0) vs.RemoveAt(vs.Count - 1); }
-        public Point3d VertexAt(int index) => vs[index];
         public void MoveVertexAt(int index, Point3d newPosition) => vs[index] = newPosition;
         internal override void AddExtents(ref Extents3d e) { foreach (var p in vs) e.AddPoint(p); }
         internal override List<Seg> IntersectSegs() { var r = new List<Seg>(); for (int i = 0; i + 1 < vs.Count; i++) r.Add(new LineSeg(vs[i], vs[i + 1])); return r; }
@@ -434,14 +400,10 @@ namespace Teigha.DatabaseServices
         public Vector3d ViewDirection { get; set; } = Vector3d.ZAxis;
         public double TwistAngle { get; set; }
         public double CustomScale { get => ViewHeight == 0 ? 1 : Height / ViewHeight; set => ViewHeight = Height / value; }
-        public StdScaleType StandardScale { get; set; } = StdScaleType.ScaleToFit;
         public bool Locked { get; set; }
         public bool On { get; set; } = true;
         public int Number { get; internal set; }
         public AnnotationScale AnnotationScale { get; set; }
-        public bool NonRectClipOn { get; set; }
-        public ObjectId NonRectClipEntityId { get; set; }
-        public void UpdateDisplay() { }
         internal override void AddExtents(ref Extents3d e)
         {
             e.AddPoint(new Point3d(CenterPoint.X - Width / 2, CenterPoint.Y - Height / 2, CenterPoint.Z));
@@ -556,7 +518,6 @@ namespace Teigha.DatabaseServices
         readonly Dictionary<RowType, double> heights = new Dictionary<RowType, double> { { RowType.DataRow, 0.18 }, { RowType.TitleRow, 0.25 }, { RowType.HeaderRow, 0.18 } };
         public string Name { get; set; } = "";
         public double TextHeight(RowType rowType) => heights.TryGetValue(rowType, out var h) ? h : 0.18;
-        public void SetTextHeight(double height, int rowTypes) { foreach (RowType t in new[] { RowType.DataRow, RowType.TitleRow, RowType.HeaderRow }) if ((rowTypes & (int)t) != 0) heights[t] = height; }
     }
 
     public class Solid3d : Entity

@@ -58,8 +58,6 @@ namespace Teigha.DatabaseServices
                 name = value;
             }
         }
-        public bool IsDependent => name.Contains("|");
-        public bool IsResolved => true;
     }
 
     public class BlockTable : SymbolTable { }
@@ -67,15 +65,12 @@ namespace Teigha.DatabaseServices
     public class TextStyleTable : SymbolTable { }
     public class LinetypeTable : SymbolTable { }
     public class RegAppTable : SymbolTable { }
-    public class DimStyleTable : SymbolTable { }
     public class ViewportTable : SymbolTable { }
     public class RegAppTableRecord : SymbolTableRecord { }
-    public class DimStyleTableRecord : SymbolTableRecord { }
     public class ViewportTableRecord : SymbolTableRecord { }
     public class LinetypeTableRecord : SymbolTableRecord
     {
         public string AsciiDescription { get; set; } = "";
-        public double PatternLength { get; set; }
     }
 
     public class LayerTableRecord : SymbolTableRecord
@@ -87,29 +82,22 @@ namespace Teigha.DatabaseServices
         public bool IsFrozen { get; set; }
         public bool IsLocked { get; set; }
         public bool IsPlottable { get; set; } = true;
-        public bool IsHidden { get; set; }
         public string Description { get; set; } = "";
         public Teigha.Colors.Transparency Transparency { get; set; }
         public string PlotStyleName { get; set; } = "Color_7";
         public ObjectId PlotStyleNameId { get; set; }
         public ObjectId MaterialId { get; set; }
         public AnnotativeStates Annotative { get; set; } = AnnotativeStates.NotApplicable;
-        public bool IsUsed => true;
     }
 
     public class TextStyleTableRecord : SymbolTableRecord
     {
         public string FileName { get; set; } = "";
-        public string BigFontFileName { get; set; } = "";
         public double TextSize { get; set; }
         public double XScale { get; set; } = 1;
         public double ObliquingAngle { get; set; }
         public double PriorSize { get; set; } = 2.5;
-        public bool IsVertical { get; set; }
-        public bool IsShapeFile { get; set; }
         public Teigha.GraphicsInterface.FontDescriptor Font { get; set; }
-        public ObjectId AnnotativeScaleId { get; set; }
-        public AnnotativeStates Annotative { get; set; }
     }
     public enum AnnotativeStates { NotApplicable = 0, False = 1, True = 2 }
 
@@ -122,11 +110,8 @@ namespace Teigha.DatabaseServices
         public Teigha.Geometry.Point3d Origin { get; set; }
         public ObjectId LayoutId { get; set; }
         public bool IsLayout => !LayoutId.IsNull;
-        public bool IsAnonymous => Name.StartsWith("*") && !IsLayout;
         public bool IsFromExternalReference => false;
-        public bool IsDynamicBlock => false;
         public string Comments { get; set; } = "";
-        public bool Explodable { get; set; } = true;
         public BlockScaling BlockScaling { get; set; } = BlockScaling.Any;
         public UnitsValue Units { get; set; } = UnitsValue.Undefined;
         public bool HasAttributeDefinitions { get { foreach (var id in entities) if (!id.IsErased && id.obj is AttributeDefinition) return true; return false; } }
@@ -140,12 +125,6 @@ namespace Teigha.DatabaseServices
             var id = Database.AddObject(entity, this);
             entities.Add(id);
             return id;
-        }
-        public ObjectIdCollection GetBlockReferenceIds(bool directOnly, bool forceValidity)
-        {
-            var r = new ObjectIdCollection();
-            foreach (var o in Database.AllObjects) if (!o.IsErased && o is BlockReference br && br.BlockTableRecord == ObjectId) r.Add(o.ObjectId);
-            return r;
         }
         public BlockTableRecordEnumerator GetEnumerator() => new BlockTableRecordEnumerator(entities.FindAll(i => !i.IsErased));
         IEnumerator<ObjectId> IEnumerable<ObjectId>.GetEnumerator() => GetEnumerator();
@@ -165,7 +144,7 @@ namespace Teigha.DatabaseServices
         public void Dispose() { }
     }
 
-    public struct DBDictionaryEntry
+    [Serializable] public struct DBDictionaryEntry
     {
         public string Key { get; }
         public ObjectId Value { get; }
@@ -235,7 +214,6 @@ namespace Teigha.DatabaseServices
             get => data == null ? null : new ResultBuffer(data.ToArray());
             set => data = value == null ? null : new List<TypedValue>(value.AsArray());
         }
-        public bool XlateReferences { get; set; } = true;
         protected override void DeepCopyParts() { if (data != null) data = new List<TypedValue>(data); }
     }
 
@@ -245,12 +223,9 @@ namespace Teigha.DatabaseServices
         public string Name { get; set; } = "";
         public string Description { get; set; } = "";
         public bool Selectable { get; set; } = true;
-        public Group() { }
-        public Group(string grpDesc, bool selectable) { Description = grpDesc; Selectable = selectable; }
         public void Append(ObjectId id) => items.Add(id);
         public void Append(ObjectIdCollection ids) { foreach (var i in ids) items.Add(i); }
         public ObjectId[] GetAllEntityIds() => items.FindAll(i => !i.IsErased).ToArray();
-        public int NumEntities => GetAllEntityIds().Length;
     }
 
     public class MlineStyle : DBObject
@@ -263,7 +238,6 @@ namespace Teigha.DatabaseServices
     {
         public PlotSettings(bool modelType) { ModelType = modelType; }
         public bool ModelType { get; }
-        public string PlotSettingsName { get; set; } = "";
         public string PlotConfigurationName { get; internal set; } = "None";
         public string CanonicalMediaName { get; internal set; } = "";
         public string CurrentStyleSheet { get; internal set; } = "";
@@ -294,15 +268,7 @@ namespace Teigha.DatabaseServices
             plotSet.PlotConfigurationName = plotDeviceName;
             if (mediaName != null) plotSet.CanonicalMediaName = mediaName;
         }
-        public void SetCanonicalMediaName(PlotSettings plotSet, string mediaName) => plotSet.CanonicalMediaName = mediaName;
-        public void SetCurrentStyleSheet(PlotSettings plotSet, string styleSheetName) => plotSet.CurrentStyleSheet = styleSheetName;
-        public void SetPlotRotation(PlotSettings plotSet, PlotRotation rotation) => plotSet.PlotRotation = rotation;
-        public void SetPlotPaperUnits(PlotSettings plotSet, PlotPaperUnit units) => plotSet.PlotPaperUnits = units;
-        public void SetPlotType(PlotSettings plotSet, PlotType type) => plotSet.PlotType = type;
-        public void SetPlotCentered(PlotSettings plotSet, bool isCentered) => plotSet.PlotCentered = isCentered;
         public void SetStdScaleType(PlotSettings plotSet, StdScaleType scaleType) { plotSet.StdScaleType = scaleType; plotSet.UseStandardScale = true; }
-        public void SetUseStandardScale(PlotSettings plotSet, bool useStandard) => plotSet.UseStandardScale = useStandard;
-        public void RefreshLists(PlotSettings plotSet) { }
     }
 
     /// <summary>A paper (or the model) layout: a tab with its own block of entities.</summary>
@@ -311,7 +277,6 @@ namespace Teigha.DatabaseServices
         public Layout() : base(false) { }
         public string LayoutName { get; set; } = "";
         public int TabOrder { get; set; }
-        public bool TabSelected { get; set; }
         public ObjectId BlockTableRecordId { get; set; }
         public ObjectIdCollection GetViewports()
         {
@@ -332,10 +297,8 @@ namespace Teigha.DatabaseServices
             get => Db.TileMode ? "Model" : ((Layout)((BlockTableRecord)Db.PaperSpaceId.obj).LayoutId.obj).LayoutName;
             set => SetCurrentLayoutId(GetLayoutId(value));
         }
-        public int LayoutCount => Dict.Count;
         public bool LayoutExists(string name) => Dict.Contains(name);
         public ObjectId GetLayoutId(string name) => Dict.Contains(name) ? Dict.GetAt(name) : ObjectId.Null;
-        public ObjectId GetNonRectangularViewportIdFromClipId(ObjectId clipId) => ObjectId.Null;
         public void SetCurrentLayoutId(ObjectId layoutId)
         {
             var l = (Layout)layoutId.obj;
@@ -354,11 +317,6 @@ namespace Teigha.DatabaseServices
             btr.LayoutId = Dict.SetAt(newName, l);
             btr.AppendEntity(new Viewport { Number = 1 });
             return l.ObjectId;
-        }
-        public void DeleteLayout(string name)
-        {
-            var id = GetLayoutId(name); if (id.IsNull) throw new Exception(ErrorStatus.KeyNotFound, name);
-            var l = (Layout)id.obj; Dict.Remove(name); l.Erase(); l.BlockTableRecordId.obj.Erase();
         }
         public void RenameLayout(string oldName, string newName)
         {
@@ -385,25 +343,21 @@ namespace Teigha.DatabaseServices
         readonly List<ObjectContext> items = new List<ObjectContext>();
         public string Name { get; }
         internal ObjectContextCollection(string name) { Name = name; }
-        public ObjectContext CurrentContext { get; set; }
         public void AddContext(ObjectContext context) { if (HasContext(context.Name)) throw new Exception(ErrorStatus.DuplicateKey, context.Name); items.Add(context); }
         public bool HasContext(string contextName) => items.Exists(i => string.Equals(i.Name, contextName, StringComparison.OrdinalIgnoreCase));
         public ObjectContext GetContext(string contextName) => items.Find(i => string.Equals(i.Name, contextName, StringComparison.OrdinalIgnoreCase));
-        public void RemoveContext(string contextName) => items.RemoveAll(i => string.Equals(i.Name, contextName, StringComparison.OrdinalIgnoreCase));
         public IEnumerator<ObjectContext> GetEnumerator() => items.GetEnumerator();
         IEnumerator IEnumerable.GetEnumerator() => GetEnumerator();
     }
     public class ObjectContext : RXObject
     {
         public string Name { get; set; } = "";
-        public string CollectionName => "ACDB_ANNOTATIONSCALES";
     }
     public class AnnotationScale : ObjectContext
     {
         public double PaperUnits { get; set; } = 1;
         public double DrawingUnits { get; set; } = 1;
         public double Scale => PaperUnits / DrawingUnits;
-        public bool IsTemporaryScale => false;
         public AnnotationScale() { }
     }
 }
