@@ -29,7 +29,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
 
 
     Public currentDrawing As clsALLData
-    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete
+    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
         'cboStyle is the CONSOLE style
         Dim constyle As clsPlotDrawAllItems = currentDrawing.zdatNEW.localPlotItems.getstyle(cboStyle.text) 'used as the backup
         Dim cstyle As clsPlotDrawAllItems
@@ -216,7 +216,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     ''' <summary>
     ''' This permanently drops every soft-deleted row. The data argument is not used.
     ''' </summary>
-    Public Function deleteUserItems(data As clsObjectPlanDataCollection) As Boolean
+    Public Function deleteUserItems(data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.deleteUserItems
         Dim collectVar As List(Of DATfrmRandomLabelsOBJECTCSDFLEX) = New List(Of DATfrmRandomLabelsOBJECTCSDFLEX)
         For Each aline In gridVar
             If Not aline.ideleted.text = "1" Then
@@ -265,7 +265,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     ''' The zoom box is a square of side 2 × offset centred on the point. Point (100, 200) with
     ''' offset 10 gives (90, 190) to (110, 210). Nothing is returned when the entry is not found.
     ''' </summary>
-    Public Function findzoomRange(entryNo As Integer, offset As Double) As clsMaxMinXY Implements ITreeViewData.findzoomRange
+    Public Function findzoomRange(entryNo As Integer, offset As Double) As clsMaxMinXY
         Dim item As DATfrmRandomLabelsOBJECTCSDFLEX = findEntryByNumber(entryNo)
         If item Is Nothing Then
             Return Nothing
@@ -281,7 +281,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     ''' This returns the index into gridVar, not the entry number. It returns -1 when every row is
     ''' deleted or the grid is empty. The strict less-than keeps the first row on a tie.
     ''' </summary>
-    Public Function findNearestEntry(pickx As Double, picky As Double) As Integer Implements ITreeViewData.findNearestEntry
+    Public Function findNearestEntry(pickx As Double, picky As Double) As Integer
         Dim distance As Double
         Dim besti = -1
         Dim bestdistance = 1.0E+30
@@ -587,7 +587,7 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
         ideleted = New clsDataStorage("IDeleted", "", controltype.nonformItem)
         formVar.Add(ideleted)
     End Sub
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
         ' Each row gets its own GUID the first time it is written.
         If Trim(GUID.text) = "" Then
             GUID.text = New System.Guid().NewGuid.ToString
@@ -652,7 +652,7 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
     ''' The row starts hidden and is kept in flexrow. setvisibility, undelete, getxy, hasRow and
     ''' rownum all read flexrow, so this must run first.
     ''' </summary>
-    Public Sub writetoflex(row As DataGridViewRow) Implements IFlexWriter.writetoflex
+    Public Sub writetoflex(row As DataGridViewRow) Implements IlabelsUndelete.writetoflex
         Dim temp As String
         temp = GETTEXT(-9999, "Point")
         row.Cells(0).Value = ""
@@ -661,12 +661,12 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
         row.Visible = False
         flexrow = row 'attach the row so we can update it
     End Sub
-    Public Sub zoomto()
+    Public Sub zoomto() Implements IlabelsUndelete.zoomto
     End Sub
-    Public Sub setvisibility(flag As Boolean)
+    Public Sub setvisibility(flag As Boolean) Implements IlabelsUndelete.setvisibility
         flexrow.Visible = flag
     End Sub
-    Public Function undelete(rownum As Integer) As Boolean
+    Public Function undelete(rownum As Integer) As Boolean Implements IlabelsUndelete.undelete
         If flexrow.Index = rownum Then
             Return True
         End If
@@ -676,7 +676,7 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
     ''' <summary>
     ''' The arguments are not used. The parent redraws a single item from the form.
     ''' </summary>
-    Public Sub tempRedraw(thecache As clsAutocadEntities, vp As clsARDViewport, update As Boolean)
+    Public Sub tempRedraw(thecache As clsAutocadEntities, vp As clsARDViewport, update As Boolean) Implements IlabelsUndelete.tempRedraw
         Dim data As clsObjectPlanDataCollection = New clsObjectPlanDataCollection
         data.singleItemDraw = True
         data.drawToModelSpace = True

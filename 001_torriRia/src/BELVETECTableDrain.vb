@@ -82,7 +82,7 @@ Public Class BELVETECTableDrain
 
     Private _editNumber As Integer
 
-    Public Sub create(ByVal param As String)
+    Public Sub create(ByVal param As String) Implements IAJEBDesignData.create
         ' Slot 0 holds the record ID that prepare writes, so the values start at slot 1. A
         ' string with fewer than 25 parts throws IndexOutOfRangeException.
         Dim pr() As String = Split(param, zdat.cSep)
@@ -120,7 +120,7 @@ Public Class BELVETECTableDrain
     ''' Rebuilds dataString from the fields. Every part, including the last, is followed by
     ''' cSep, so splitting gives an extra empty slot 25 that create ignores.
     ''' </summary>
-    Public Sub prepare()
+    Public Sub prepare() Implements IAJEBDesignData.prepare
         'assume that all participating variables are declared holding the relevant information
         Dim paramString As String = Me.fID & zdat.cSep
             ' The & operator turns Doubles into text in the current culture's format, so the

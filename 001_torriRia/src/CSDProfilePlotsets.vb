@@ -492,7 +492,7 @@ Public Class clsPlotBand0
             Return False
         End If
     End Function
-    Public Function bandLocation() As String Implements IPlotBandLocation.bandLocation
+    Public Function bandLocation() As String Implements IPlotBand.bandLocation
         Dim Band As IPlotBandLocation
         Band = actualPlotClass
         Return Band.bandLocation

@@ -43,7 +43,7 @@ Public Class clsRaw
     Dim _bandLocation As Integer
     Dim _drawDownTopLeaders As Boolean
 #Region "Get and Set values for string"
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' The field order here must match the indexes read in breakString. The trailing "|" leaves
         ' an empty last element after Split.
         Dim sb As String = FID & "|"
@@ -64,7 +64,7 @@ Public Class clsRaw
         Return sb
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' Fields are found by position, so index 0 holds the FID and is not read back. No stored
         ' value may contain "|", or every later field shifts.
         Dim ss() As String = Split(param, "|")

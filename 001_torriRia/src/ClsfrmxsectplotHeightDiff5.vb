@@ -7,7 +7,7 @@ Imports Teigha.DatabaseServices
 Public Class clsfrmxsectplotHeightDiff5
     Implements IMultiPlotting
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim height As Double
         ' Heights under 0.001 fall back to 1, so label text never gets a zero or negative size.
         If Me.data.txtDHeight < 0.001 Then
@@ -40,7 +40,7 @@ Public Class clsfrmxsectplotHeightDiff5
         ' setting.
         Me.lastSetting = UCase$(Me.lastSetting)
     End Sub
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim outval As String
         ' The FID is the first field, and breakString skips it.
         outval = Me.FID & "|"
@@ -81,7 +81,7 @@ Public Class clsfrmxsectplotHeightDiff5
 
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' Any field missing from a shorter string raises an index error that is skipped, so that
         ' field keeps its current value rather than being cleared.
         On Error Resume Next
@@ -141,14 +141,14 @@ Public Class clsfrmxsectplotHeightDiff5
         End If
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
         ' return list of surfaces used
         Dim testval As String
         ' Keys are trimmed and uppercased, so names that differ only in case or padding are listed
@@ -166,11 +166,11 @@ Public Class clsfrmxsectplotHeightDiff5
     End Function
 
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
 
 
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
         End Get
         Set(ByVal value As Double)
@@ -305,7 +305,7 @@ Public Class clsfrmxsectplotHeightDiff5
 
     End Sub
 
-    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
         Dim DriveXDATA As clsDriveXDATA
 
@@ -339,36 +339,36 @@ Public Class clsfrmxsectplotHeightDiff5
         plotting.Add(plotobjects)
     End Sub
 
-    Public ReadOnly Property FID() As String
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "sectionPlotHtDiff5"
         End Get
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
 
     End Sub
 
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Return "Height Differences "
     End Function
 
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
 
     End Sub
 
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
         ' plot the horizontal frame etc
         If Me.plottedInBands = False Then
             Exit Sub
@@ -408,32 +408,32 @@ Public Class clsfrmxsectplotHeightDiff5
     End Sub
 
 
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
 
-    Public Sub plotProfileLine()
-
-
-    End Sub
-
-
-    Public Sub plotSectionLine()
-
-    End Sub
-
-
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 
     End Sub
 
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
+
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
+
+
+    End Sub
+
+
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
+    End Sub
+
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         ' plot the vertical frame before each surface level, chainage is plottedroutinely
 
         ' actual data is inserted into the appropriate
@@ -648,23 +648,23 @@ Public Class clsfrmxsectplotHeightDiff5
 
     End Sub
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
 
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
     Private localOffsetList As List(Of clsfrmprofilePlotChainagePosition)
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
         Dim position As clsfrmprofilePlotChainagePosition
         Dim priority As Integer = 0
@@ -749,26 +749,26 @@ Public Class clsfrmxsectplotHeightDiff5
 
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
         Return 0.0
 
     End Function
 
 
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
@@ -782,7 +782,7 @@ Public Class clsfrmxsectplotHeightDiff5
     Private _datumLevel As Double
     Private bottomLineY, topLineY, datum As Double
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -791,7 +791,7 @@ Public Class clsfrmxsectplotHeightDiff5
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -814,7 +814,7 @@ Public Class clsfrmxsectplotHeightDiff5
     Private labelsPlotting As List(Of clsMyObjectCollection)
 
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
 
@@ -825,7 +825,7 @@ Public Class clsfrmxsectplotHeightDiff5
     End Property
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' Band heights under 0.002 collapse the band to a line, with top equal to bottom.
         If _bandHeight < 0.002 Then
@@ -837,12 +837,12 @@ Public Class clsfrmxsectplotHeightDiff5
     End Sub
 
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         Me.basicSettingsProfile = commonSettings
 
     End Sub
 
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
 
             Return Me.data.txtIDrawingID
@@ -853,7 +853,7 @@ Public Class clsfrmxsectplotHeightDiff5
     End Property
 
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         ' Omitted bands get zero height. Otherwise, a band height under 0.0001 on this band means
         ' the default passed in is used.
@@ -868,7 +868,7 @@ Public Class clsfrmxsectplotHeightDiff5
         End If
 
     End Sub
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
         Dim lenH1, lenH2 As Double, nothing3 As Double
         Dim nothing4 As Double
@@ -895,7 +895,7 @@ Public Class clsfrmxsectplotHeightDiff5
     End Sub
 
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return Me.headingWidth
         End Get
@@ -904,7 +904,7 @@ Public Class clsfrmxsectplotHeightDiff5
         End Set
     End Property
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -912,7 +912,7 @@ Public Class clsfrmxsectplotHeightDiff5
             _firstPlotted = value
         End Set
     End Property
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return _lastPlotted
         End Get
@@ -920,7 +920,7 @@ Public Class clsfrmxsectplotHeightDiff5
             _lastPlotted = value
         End Set
     End Property
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             ' "1" in chkOmitBands means bands are omitted. Any other value plots them.
             If Me.basicSetting.data.chkOmitBands = "1" Then
@@ -945,7 +945,7 @@ Public Class clsfrmxsectplotHeightDiff5
     End Sub
 
     Private _CurrentUsage As String
-    Public Property CurrentUsage() As String
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
         ' for models
         Get
             Return _CurrentUsage
@@ -956,7 +956,7 @@ Public Class clsfrmxsectplotHeightDiff5
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
     End Function
 
     Private _editDateTime As String
@@ -969,12 +969,12 @@ Public Class clsfrmxsectplotHeightDiff5
         End Set
     End Property
 
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 
     Private _bandLocation As Integer
-    Public Property bandLocation() As Integer
+    Public Property bandLocation() As Integer Implements IMultiPlotting.bandLocation
         Get
 
             Return _bandLocation
@@ -985,40 +985,40 @@ Public Class clsfrmxsectplotHeightDiff5
     End Property
 
 
-    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer
+    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
 
     End Function
 
-    Public Function imultiFunction11() As Integer
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
     End Function
 
-    Public Function imultiFunction12() As Integer
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
     End Function
 
-    Public Function imultiFunction13() As Integer
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
     End Function
 
-    Public Function imultiFunction14() As Integer
-
-    End Function
-
-    Public Function imultiFunction15() As Integer
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
 
     End Function
 
-    Public Function imultiFunction16() As Integer
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
 
     End Function
 
-    Public Function imultiFunction17() As Integer
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
 
     End Function
 
-    Public Function imultiFunction18() As Integer
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
 
     End Function
 
-    Public Function imultiFunction19() As Integer
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
+
+    End Function
+
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
 
     End Function
 
@@ -1034,34 +1034,34 @@ Public Class clsfrmxsectplotHeightDiff5
     End Property
 
 
-    Public Function isActive() As Integer
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
     End Function
 
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
     End Function
 
-    Public Function imultiFunction4() As Integer
-
-    End Function
-
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
+
+    End Function
+
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 

@@ -25,11 +25,11 @@ Public Class DATfrmObjectSlopes
     Public txtDWindowSize As clsDataStorage
     Public txtICounter As clsDataStorage
 
-    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete
+    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
         Return Nothing
     End Function
 
-    Public Function returnDefaultLabelStyle() As String
+    Public Function returnDefaultLabelStyle() As String Implements ITreeViewData.returnDefaultLabelStyle
 
         Return cboStyle.text
 
@@ -172,7 +172,7 @@ Public Class DATfrmObjectSlopes
 
     End Sub
 
-    Public Function zCalculatedFromXY() As Boolean
+    Public Function zCalculatedFromXY() As Boolean Implements ITreeViewData.zCalculatedFromXY
         Return True
     End Function
 
@@ -646,7 +646,7 @@ Public Class DATfrmObjectSlopesFLEX
     ''' <summary>
     ''' Gives the row a GUID on first save, as the settings record does.
     ''' </summary>
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
         If Trim(GUID.text) = "" Then
             GUID.text = System.Guid.NewGuid.ToString
         End If

@@ -123,7 +123,7 @@ Public Class DATfrmAlignAnnoChainagesFLEXRange
 
     End Sub
 
-    Public Function fid() As Integer Implements IFlexWriter.fid
+    Public Function fid() As Integer
         Return 3033
     End Function
 

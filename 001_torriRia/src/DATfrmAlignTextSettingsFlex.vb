@@ -27,7 +27,7 @@ Public Class DATfrmAlignTextSettingsFlex
         cboPointDisplay = New clsDataStorage("cboPointDisplay", "", controltype.nonformItem)
 
     End Sub
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
         If Trim(GUID.text) = "" Then GUID.text = System.Guid.NewGuid.ToString
         Dim tempstring As New Text.StringBuilder
         'the import combo has its value put in as text during the import process ie the text that comes in becomes the combo value
@@ -96,7 +96,7 @@ Public Class DATfrmAlignTextSettingsFlex
         Next
     End Sub
 
-    Public Function fid() As Integer Implements IFlexWriter.fid
+    Public Function fid() As Integer
         Return 3029
     End Function
     Public Function returnGUID() As String Implements IGetGUID.returnGUID

@@ -98,13 +98,13 @@ Public Class DATfrmObjectGrid
 	''' GUID stays blank until makestring first runs, so this can return an empty string for a band
 	''' that has never been saved.
 	''' </summary>
-	Public Function returnGUID() As String
+	Public Function returnGUID() As String Implements IPlotBandLocation.returnGUID
 		Return GUID.text
 	End Function
 	''' <summary>
 	''' Always returns Nothing, so callers get no heading spec from this band.
 	''' </summary>
-	Public Function returnBandSpec() As clsPlottingDrawHeading
+	Public Function returnBandSpec() As clsPlottingDrawHeading Implements IPlotBandLocation.returnBandSpec
 		Return Nothing
 	End Function
 	Public Sub New()
@@ -449,7 +449,7 @@ Public Class DATfrmObjectGrid
 	''' <summary>
 	''' A fixed location code for this band type.
 	''' </summary>
-	Public Function bandLocation() As String
+	Public Function bandLocation() As String Implements IPlotBandLocation.bandLocation
 		Return "B"
 	End Function
 #Region "IPlotBandLocation"
@@ -479,21 +479,21 @@ Public Class DATfrmObjectGrid
 		Return "Object Grid Plot 3027"
 	End Function
 
-	Public Function plotLines() As Boolean
+	Public Function plotLines() As Boolean Implements IPlotBandLocation.plotLines
 		Return False
 	End Function
 
-	Public Function plotBand() As Boolean
+	Public Function plotBand() As Boolean Implements IPlotBandLocation.plotBand
 		Return False
 	End Function
 
-	Public Function multiLine() As Boolean
+	Public Function multiLine() As Boolean Implements IPlotBandLocation.multiLine
 		Return False
 	End Function
-	Public Function profileName() As String
+	Public Function profileName() As String Implements IPlotBandLocation.profileName
 		Return ""
 	End Function
-	Public Sub drawBandData(data As clsBandPlotHolder)
+	Public Sub drawBandData(data As clsBandPlotHolder) Implements IPlotBandLocation.drawBandData
 
 	End Sub
 End Class

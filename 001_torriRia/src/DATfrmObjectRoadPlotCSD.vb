@@ -28,7 +28,7 @@ Public Class DATfrmObjectRoadPlotCSD
     Public chkAppend As clsDataStorage 'checkbox
     Public cboScaleOption As clsDataStorage
 
-    Public Function returnDeleted(ByVal vp As List(Of clsARDViewport)) As clsLabelUndelete
+    Public Function returnDeleted(ByVal vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
         Return Nothing
     End Function
     Public Function findnearestEntry(ByVal x As Double, ByVal y As Double) As Integer
@@ -49,10 +49,10 @@ Public Class DATfrmObjectRoadPlotCSD
         End Try
         Return Nothing
     End Function
-    Public Function returnDefaultLabelStyle() As String
+    Public Function returnDefaultLabelStyle() As String Implements ITreeViewData.returnDefaultLabelStyle
         Return cboStyle.text
     End Function
-    Property objectPlanItemID() As String
+    Property objectPlanItemID() As String Implements ITreeViewData.objectPlanItemID
         Get
             Return _objectPlanItemID.text
         End Get
@@ -146,7 +146,7 @@ Public Class DATfrmObjectRoadPlotCSD
         Return sb.ToString
     End Function
 
-    Public Sub breakstring(ByVal data As String)
+    Public Sub breakstring(ByVal data As String) Implements ITreeViewData.breakString
 
         Dim avar() As String = Split(data, "|", , CompareMethod.Text)
 
@@ -254,7 +254,7 @@ Public Class DATfrmObjectRoadPlotCSD
     ''' The data argument is not read. The scale comes only from this entry's own scale and scale
     ''' option.
     ''' </summary>
-    Public Function findscale(ByVal data As clsObjectPlanDataCollection) As clsLabelsCanoScale
+    Public Function findscale(ByVal data As clsObjectPlanDataCollection) As clsLabelsCanoScale Implements ITreeViewData.findscale
         Dim r As New clsLabelsCanoScale
         r.cboScale = Me.cboScale.text
         r.cboScaleOption = Me.cboScaleOption.text
@@ -262,16 +262,16 @@ Public Class DATfrmObjectRoadPlotCSD
 
         Return r
     End Function
-    Public Function draw(ByVal data As clsObjectPlanDataCollection) As Boolean
+    Public Function draw(ByVal data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.draw
         'Nothing to draw
         Return True
     End Function
-    Public Function gripEdit(ByVal x As Double, ByVal y As Double, ByVal data As clsDictionaryDraw, ByVal myobj As List(Of clsMyObjectCollection), ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport, ByVal entity As clsAutocadEntityReturn) As Boolean
+    Public Function gripEdit(ByVal x As Double, ByVal y As Double, ByVal data As clsDictionaryDraw, ByVal myobj As List(Of clsMyObjectCollection), ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport, ByVal entity As clsAutocadEntityReturn) As Boolean Implements ITreeViewData.gripEdit
         Return False
 
     End Function
 
-    Public Function deleteUserItems(ByVal data As clsObjectPlanDataCollection) As Boolean
+    Public Function deleteUserItems(ByVal data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.deleteUserItems
         Return True
     End Function
 
@@ -279,7 +279,7 @@ Public Class DATfrmObjectRoadPlotCSD
         Throw New NotImplementedException
     End Function
 
-    Function zCalculatedFromXY() As Boolean
+    Function zCalculatedFromXY() As Boolean Implements ITreeViewData.zCalculatedFromXY
         'nothing to do
         Return False
     End Function
@@ -339,6 +339,6 @@ Public Class DATfrmObjectRoadPlotCSD
         Return -1
     End Function
 
-    Public Sub deleteOneItemByNumber(ByVal itemNum As Integer)
+    Public Sub deleteOneItemByNumber(ByVal itemNum As Integer) Implements ITreeViewData.deleteOneItemByNumber
     End Sub
 End Class

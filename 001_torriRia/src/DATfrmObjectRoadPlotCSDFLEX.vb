@@ -89,7 +89,7 @@ Public Class DATfrmObjectRoadPlotCSDFLEX
         formVar.Add(txtLogicalSetting)
     End Sub
 
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
 
         'makestring gets called only when something Is going to be saved
         'therefore it is a good test to see if that entity has a GUID

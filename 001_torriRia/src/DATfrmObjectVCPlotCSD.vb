@@ -30,7 +30,7 @@ Public Class DATfrmObjectVCPlotCSD
     Public chkAppend As clsDataStorage
     Public cboScaleOption As clsDataStorage
 
-    Public Function returnDeleted(ByVal vp As List(Of clsARDViewport)) As clsLabelUndelete
+    Public Function returnDeleted(ByVal vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
 
         Return Nothing
     End Function
@@ -51,15 +51,15 @@ Public Class DATfrmObjectVCPlotCSD
         Return Nothing
     End Function
 
-    Public Function returnDefaultLabelStyle() As String
+    Public Function returnDefaultLabelStyle() As String Implements ITreeViewData.returnDefaultLabelStyle
         Return cboStartStyle.text
     End Function
 
-    Public Function zCalculatedFromXY() As Boolean
+    Public Function zCalculatedFromXY() As Boolean Implements ITreeViewData.zCalculatedFromXY
         Return False
     End Function
 
-    Public Function findscale(data As clsObjectPlanDataCollection) As clsLabelsCanoScale
+    Public Function findscale(data As clsObjectPlanDataCollection) As clsLabelsCanoScale Implements ITreeViewData.findscale
         Dim thescale As New clsLabelsCanoScale
 
         thescale.cboScale = cboScale.text
@@ -318,7 +318,7 @@ Public Class DATfrmObjectVCPlotCSD
 
         Return -1
     End Function
-    Public Sub deleteOneItemByNumber(ByVal itemNum As Integer)
+    Public Sub deleteOneItemByNumber(ByVal itemNum As Integer) Implements ITreeViewData.deleteOneItemByNumber
     End Sub
 
 End Class

@@ -83,7 +83,7 @@ Public Class DATfrmObjectVCPlotCSDFLEX
     ''' <summary>
     ''' The row's GUID is created once, when blank, and kept on later writes.
     ''' </summary>
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
         If Trim(GUID.text) = "" Then
             GUID.text = System.Guid.NewGuid.ToString
         End If

@@ -146,10 +146,10 @@ Public Class DATfrmRandomOffsetsOBJECTCSD
         gridVar.Add(retype)
         Return retype
     End Function
-    Function returnDefaultLabelStyle() As String
+    Function returnDefaultLabelStyle() As String Implements ITreeViewData.returnDefaultLabelStyle
         Return cboStyle.text
     End Function
-    Function zCalculatedFromXY() As Boolean
+    Function zCalculatedFromXY() As Boolean Implements ITreeViewData.zCalculatedFromXY
         Return True
     End Function
 

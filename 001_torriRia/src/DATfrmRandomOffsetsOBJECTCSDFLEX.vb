@@ -91,7 +91,7 @@ Public Class DATfrmRandomOffsetsOBJECTCSDFLEX
     ''' <summary>
     ''' A GUID is assigned on first save and kept after that.
     ''' </summary>
-    Function makestring() As String
+    Function makestring() As String Implements IFlexWriter.makeString
         If Trim(GUID.text) = "" Then
             GUID.text = System.Guid.NewGuid.ToString
         End If

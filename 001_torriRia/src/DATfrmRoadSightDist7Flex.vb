@@ -131,7 +131,7 @@ Public Class DATfrmRoadSightDist7Flex
         Return 2011
     End Function
 
-    Public Overloads Function makestring() As String
+    Public Overloads Function makestring() As String Implements IFlexWriter.makeString
         createGUID()
 
         Dim lstring As New System.Text.StringBuilder()
@@ -176,7 +176,7 @@ Public Class DATfrmRoadSightDist7Flex
         Return 1
     End Function
 
-    Public Sub guidMatches(testGUID As String, gather As List(Of String)) Implements IFlexWriter.guidMatches
+    Public Sub guidMatches(testGUID As String, gather As List(Of String)) Implements IGetGUID.guidMatches
     End Sub
 
 End Class

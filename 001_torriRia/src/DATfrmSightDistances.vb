@@ -119,7 +119,7 @@ Public Class DATfrmSightDistances
     Public Sub guidMatches(testGUID As String, gather As List(Of String)) Implements IGetGUID.guidMatches
     End Sub
 
-    Public Function fid() As Integer Implements IGetGUID.fid
+    Public Function fid() As Integer
         Return 2008
     End Function
 

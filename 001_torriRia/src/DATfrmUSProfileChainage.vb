@@ -49,7 +49,7 @@ Public Class DATfrmUSProfileChainage
             Return fid()
         End Get
     End Property
-    Public Property dateTimeofEdit As String
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return dateTime.text
         End Get
@@ -77,7 +77,7 @@ Public Class DATfrmUSProfileChainage
             _bottomYValue = value
         End Set
     End Property
-    Public Property drawingID As Integer
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
             Return myUVal(dwgID.text)
         End Get
@@ -111,7 +111,7 @@ Public Class DATfrmUSProfileChainage
 
     Public dataEntryObject As DATfrmUSProfileChainage
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
 
         Get
             Dim aval As Double
@@ -122,7 +122,7 @@ Public Class DATfrmUSProfileChainage
         End Set
     End Property
 
-    Public ReadOnly Property plottedInBands As Boolean
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
 
         Get
             ' Only the text "1" counts as plotted.
@@ -153,7 +153,7 @@ Public Class DATfrmUSProfileChainage
         End Set
     End Property
 
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -162,7 +162,7 @@ Public Class DATfrmUSProfileChainage
         End Set
     End Property
 
-    Public Property CurrentUsage As String
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
         Get
 
         End Get
@@ -171,7 +171,7 @@ Public Class DATfrmUSProfileChainage
         End Set
     End Property
 
-    Public Property bandLocation As Integer
+    Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Get
 
         End Get
@@ -180,7 +180,7 @@ Public Class DATfrmUSProfileChainage
         End Set
     End Property
 
-    Public Property drawTopDownLeaders As Boolean
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
 
         End Get
@@ -337,7 +337,7 @@ Public Class DATfrmUSProfileChainage
     Private Function imultiPlotting_makeString() As String Implements IMultiPlotting.makeString
         Return makestring()
     End Function
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         Dim x As String
         ' The text is looked up through GETTEXT with "Stations Band" as its fallback. The chosen
@@ -348,33 +348,33 @@ Public Class DATfrmUSProfileChainage
         Return x
 
     End Function
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         '  November 20, 2016 - function no longer used - fixed band heights now enabled
 
 
     End Sub
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
 
     End Sub
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         'plot the actual data in the band, do any precomputing/caching here
         If Me.dataEntryObject.chkActive.text <> "1" Then Exit Sub
 
@@ -659,75 +659,75 @@ Public Class DATfrmUSProfileChainage
         Return dict
     End Function
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
     End Sub
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
     End Sub
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
     End Sub
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
-    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
     End Function
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
-    Public Function bandVerticalTextHeight() As Double
-
-    End Function
-
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
-
-    End Sub
-    Public Function returnLayers() As List(Of String)
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
     End Function
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
+
+    End Sub
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
+
+    End Function
+
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
@@ -802,12 +802,12 @@ Public Class DATfrmUSProfileChainage
 
     End Function
 
-    Public Function isActive() As Integer
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
         Return chkActive.text
 
     End Function
-    Public Sub setUpClone(dataEntryObjectPassedIn As IMultiPlotting, parentEntry As clsObjPlotItems1)
+    Public Sub setUpClone(dataEntryObjectPassedIn As IMultiPlotting, parentEntry As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
         parent = parentEntry
         Dim roadname As String
         Dim startChainage As Double
@@ -839,7 +839,7 @@ Public Class DATfrmUSProfileChainage
         dataEntryObject = dataEntryObjectPassedIn
 
     End Sub
-    Public Sub createPlotLists(globals As clsObjGlobals)
+    Public Sub createPlotLists(globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
         ' A blank station list name falls back to the list named in the global settings.
         ' returnPlotListName reports this case as "Standard".
@@ -851,7 +851,7 @@ Public Class DATfrmUSProfileChainage
         chlist = chainagelist.returnChainages(True)
 
     End Sub
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
         If Trim(cboChainageList.text) = "" Then
             Return "Standard"

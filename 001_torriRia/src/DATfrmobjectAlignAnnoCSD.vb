@@ -36,7 +36,7 @@ Public Class DATfrmobjectAlignAnnoCSD
     ''' <summary>
     ''' Wraps the third stored field, "ObjID".
     ''' </summary>
-    Public Property objectPlanItemID As String
+    Public Property objectPlanItemID As String Implements ITreeViewData.objectPlanItemID
         Get
             Return _objectPlanItemID.text
         End Get
@@ -46,7 +46,7 @@ Public Class DATfrmobjectAlignAnnoCSD
     End Property
 
 
-    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete
+    Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
 
     End Function
 
@@ -220,7 +220,7 @@ Public Class DATfrmobjectAlignAnnoCSD
         breakstring(data)
     End Sub
 
-    Public Function writeToForm() As String
+    Public Function writeToForm() As String Implements ITreeViewData.writeToForm
         Return GETTEXT(-9999, "Alignment Annotation") & " " & txtsDescription.text
     End Function
 
@@ -229,14 +229,14 @@ Public Class DATfrmobjectAlignAnnoCSD
     End Sub
 
 
-    Public Function description() As String
+    Public Function description() As String Implements ITreeViewData.description
         Return txtsDescription.text
     End Function
 
     ''' <summary>
     ''' The scale comes only from this item's own fields. The data argument is not used.
     ''' </summary>
-    Public Function findscale(data As clsObjectPlanDataCollection) As clsLabelsCanoScale
+    Public Function findscale(data As clsObjectPlanDataCollection) As clsLabelsCanoScale Implements ITreeViewData.findscale
 
         Dim scale_ As New clsLabelsCanoScale
         scale_.cboScale = cboScale.text
@@ -249,7 +249,7 @@ Public Class DATfrmobjectAlignAnnoCSD
 
     End Function
 
-    Public Function gripEdit(x As Double, y As Double, data As clsDictionaryDraw, myobj As List(Of clsMyObjectCollection), thecache As clsAutocadEntities, vp As clsARDViewport, entity As RoadsDrainsCommunicator.clsAutocadEntityReturn) As Boolean
+    Public Function gripEdit(x As Double, y As Double, data As clsDictionaryDraw, myobj As List(Of clsMyObjectCollection), thecache As clsAutocadEntities, vp As clsARDViewport, entity As RoadsDrainsCommunicator.clsAutocadEntityReturn) As Boolean Implements ITreeViewData.gripEdit
 
     End Function
 
@@ -279,7 +279,7 @@ Public Class DATfrmobjectAlignAnnoCSD
     Public Sub makeString2(output As List(Of String)) Implements ITreeViewData.makeString
         makestring(output)
     End Sub
-    Public Sub deleteOneItemByNumber(itemNum As Integer)
+    Public Sub deleteOneItemByNumber(itemNum As Integer) Implements ITreeViewData.deleteOneItemByNumber
 
     End Sub
 End Class
@@ -367,7 +367,7 @@ Public Class DATfrmobjectAlignAnnoCSDFLEX
         formVar.Add(chkApplyRanges)
     End Sub
 
-    Public Function makestring() As String
+    Public Function makestring() As String Implements IFlexWriter.makeString
         ' A row gets its own GUID on its first save, just like the main record.
         If Trim(GUIDitem.text) = "" Then
             GUIDitem.text = System.Guid.NewGuid.ToString

@@ -197,12 +197,12 @@ Public Class clsPlotSpecAndData
     Public dataLookUpKey As String
     Public formPlotInformation As IPlotBandLocation
 
-    Public Function drawlines() As Boolean
+    Public Function drawlines() As Boolean Implements IPlotBand.drawlines
         If Me.formPlotInformation.plotLines = True Then Return True
         Return False
     End Function
 
-    Public Function drawBand() As Boolean
+    Public Function drawBand() As Boolean Implements IPlotBand.drawBand
         If Me.formPlotInformation.plotBand = "1" Then Return True
         Return False
     End Function
@@ -236,7 +236,7 @@ Public Class clsFRMBandData0
         Return sb.ToString
     End Function
 
-    Public Sub breakString(data As String)
+    Public Sub breakString(data As String) Implements IPlotBandLocation.breakString
         Dim parts() As String
         parts = Split(data, "|", , vbTextCompare)
         Me.label = parts(1)

@@ -28,7 +28,7 @@ Public Class AJEBvarDeleteOutsideCode
     ''' Only the chainages and codes are copied. Flags, edit number, index and dataString keep this
     ''' instance's values.
     ''' </summary>
-    Public Sub copy(ByVal objCopy As Object)
+    Public Sub copy(ByVal objCopy As Object) Implements IAJEBDesignData.copy
         Dim ocopy As AJEBvarDeleteOutsideCode = CType(objCopy, AJEBvarDeleteOutsideCode)
 
         Me.startChainage = ocopy.startChainage

@@ -33,7 +33,7 @@ Public Class AJEBvarSetCodeToSurface
     ''' Only the grid parameters are copied. The two flag fields, edit number, index and dataString
     ''' keep this instance's values. Throws if objCopy is another type or Nothing.
     ''' </summary>
-    Public Sub copy(ByVal objCopy As Object)
+    Public Sub copy(ByVal objCopy As Object) Implements IAJEBDesignData.copy
         Dim ocopy As AJEBvarSetCodeToSurface = CType(objCopy, AJEBvarSetCodeToSurface)
 
         Me.startChainage = ocopy.startChainage

@@ -115,7 +115,7 @@ Public Class cls3DPointCollectData1
             End If
         Next
     End Sub
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IFlexWriter.makeString
         Dim output As New Text.StringBuilder
         output.Append(3)
         output.Append("/*\")

@@ -14,7 +14,7 @@ Public Class clsAddDrawingLength
     ''' Fields are separated by zdat.cSep. The tag is field 0, and both lengths are written with
     ''' three decimals, e.g. 1250.5 gives "1250.500".
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim s1 As String
         s1 = "addDrawingLength" + zdat.cSep
 
@@ -22,7 +22,7 @@ Public Class clsAddDrawingLength
         s1 = s1 + Trim(Support.Format(Val(CStr(txtDOverLapDistance)), "########.000")) + zdat.cSep
         makeARDString = s1
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IFormReader.breakString
         Dim splitv() As String
         splitv = Split(param, zdat.cSep)
 

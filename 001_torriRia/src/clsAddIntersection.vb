@@ -47,7 +47,7 @@ Public Class clsAddIntersection
 
     End Sub
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         ' intersection
 
         Dim s As String
@@ -95,7 +95,7 @@ Public Class clsAddIntersection
     ''' With On Error Resume Next, a line with too few fields fails on the first missing index.
     ''' Every field from there on keeps its previous value.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         On Error Resume Next
         Dim s() As String
 

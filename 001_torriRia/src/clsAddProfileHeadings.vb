@@ -17,7 +17,7 @@ Public Class clsAddProfileHeadings
 
     Public useNumber As Boolean
     Public txtdGap As Double
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
 
         Dim s As String
         If useNumber Then
@@ -39,7 +39,7 @@ Public Class clsAddProfileHeadings
         Return s
 
     End Function
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         On Error Resume Next
         Dim s() As String
 

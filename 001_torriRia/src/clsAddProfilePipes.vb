@@ -22,7 +22,7 @@ Public Class clsAddProfilePipes
     Public cboLineLayer As String
     '
     '--------------------------------------------------------------------------------
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         '--------------------------------------------------------------------------------
         '    ProfileAddPipes,txtDMaximumOffsetLeft,txtDMaximumOffsetRight,cboPipeLayer,cboCrossingOptions,chkDiameter,chkPlotInvert,chkDescription,txtTextSize,cboTextStyle,cboTextLayer,cboLineLayer,
         Dim rString As String
@@ -46,7 +46,7 @@ Public Class clsAddProfilePipes
     End Function
     '
     '--------------------------------------------------------------------------------
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         '--------------------------------------------------------------------------------
         Dim bits() As String
         bits = Split(param, zdat.cSep)

@@ -28,7 +28,7 @@ Public Class clsAlignmentAnnotationPlot
     ''' clearData runs first so values from a previous label do not stay on the style. Does nothing
     ''' when no style is set.
     ''' </summary>
-    Public Sub fillStyleWithItems()
+    Public Sub fillStyleWithItems() Implements IlabelsPlot.fillStyleWithItems
         If plotStyle Is Nothing Then Exit Sub
         With plotStyle
             .clearData()
@@ -60,7 +60,7 @@ Public Class clsAlignmentAnnotationPlot
     ''' The row is hidden until setvisibility shows it. It is remembered so the row-index lookups
     ''' below work, and those lookups need this to have run first.
     ''' </summary>
-    Public Sub writetoflex(ByVal row As DataGridViewRow)
+    Public Sub writetoflex(ByVal row As DataGridViewRow) Implements IlabelsUndelete.writetoflex
         Dim flexString As String
         flexString = GETTEXT(-9999, "Alignment")
         row.Cells(0).Value = ""
@@ -122,25 +122,25 @@ Public Class clsAlignmentAnnotationPlot
             zdat.labelsdelete.removeKey(searchkey)
         End If
     End Sub
-    Public Function hasRow(ByVal rownum As Integer) As Boolean
+    Public Function hasRow(ByVal rownum As Integer) As Boolean Implements IlabelsUndelete.hasRow
         If flexrow.Index = rownum Then
             Return True
         Else
             Return False
         End If
     End Function
-    Public ReadOnly Property rownum As Integer
+    Public ReadOnly Property rownum As Integer Implements IlabelsUndelete.rownum
         Get
             Return flexrow.Index
         End Get
     End Property
-    Public ReadOnly Property labelKey As String
+    Public ReadOnly Property labelKey As String Implements IlabelsUndelete.labelKey
         Get
             Return undeleteKey.makeLookUpKeyNoitemUniqueID
         End Get
     End Property
 
-    Public Property rowColour As Color
+    Public Property rowColour As Color Implements IlabelsUndelete.rowColour
         Get
             ' White is returned when no grid row is attached, and setting the colour without a row
             ' does nothing.

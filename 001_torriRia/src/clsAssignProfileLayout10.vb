@@ -6,8 +6,8 @@ Option Compare Text
 ''' string. Its plot type ID is 10.
 ''' </summary>
 Public Class clsAssignProfileLayout10
-    Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan
-    Implements BricardAPI.WrappedObjects.Interfaces.IMultiPlotting
+    Implements IObjectPlan
+    Implements IMultiPlotting
 
     '10 and 11 are pointers to older FID plot items as this is a new group
     Public cboItem1 As clsDataStorage
@@ -198,7 +198,7 @@ Public Class clsAssignProfileLayout10
                                                     optCompute, optPrompt, txtAddleft, txtAddRight, cboExistingLayouts, optTwoLayouts, optOneLayout, cboItem2Location, cboItem1Location,
                                                     cboDecimals, optAlways, optOnlyCreate, bandID}
     End Sub
-    Public Property itemIDIOBJ As Integer Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.itemIDIOBJ
+    Public Property itemIDIOBJ As Integer Implements IObjectPlan.itemIDIOBJ
         Get
 
         End Get
@@ -207,7 +207,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property dateTimeofEdit As String Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.dateTimeofEdit
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
 
         End Get
@@ -220,7 +220,7 @@ Public Class clsAssignProfileLayout10
     ''' The getter always returns 0 and the setter ignores its value. So topYValue equals
     ''' bottomYValue, and the copy in setUpClone changes nothing.
     ''' </summary>
-    Public Property bandHeight As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.bandHeight
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return 0
         End Get
@@ -229,7 +229,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property bottomYValue As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.bottomYValue
+    Public Property bottomYValue As Double
         Get
             Return _bottomYValue
         End Get
@@ -238,14 +238,14 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public ReadOnly Property topYValue As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.topYValue
+    Public ReadOnly Property topYValue As Double
         Get
             Return _bottomYValue + bandHeight
         End Get
     End Property
 
     Dim _noBand As Boolean = True
-    Public ReadOnly Property noband As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.noband
+    Public ReadOnly Property noband As Boolean
         Get
             Return _noBand
         End Get
@@ -258,7 +258,7 @@ Public Class clsAssignProfileLayout10
     ''' RowPositionTop, RowPositionBottom and bottomYValue all share _bottomYValue, so setting any
     ''' one of them moves all three.
     ''' </summary>
-    Public Property RowPositionTop As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.RowPositionTop
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return _bottomYValue
         End Get
@@ -266,7 +266,7 @@ Public Class clsAssignProfileLayout10
             _bottomYValue = value
         End Set
     End Property
-    Public Property RowPositionBottom As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.RowPositionBottom
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return _bottomYValue
         End Get
@@ -275,7 +275,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
     Private _bottomYValue As Double
-    Public Property HeadingTextWidthValue As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.HeadingTextWidthValue
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
 
         End Get
@@ -283,13 +283,13 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public ReadOnly Property plottedInBands As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.PlottedInBands
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
         Get
 
         End Get
     End Property
 
-    Public Property firstPlotted As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.firstPlotted
+    Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted
         Get
 
         End Get
@@ -298,7 +298,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property lastPlotted As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.lastPlotted
+    Public Property lastPlotted As Boolean Implements IMultiPlotting.lastPlotted
         Get
 
         End Get
@@ -307,7 +307,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property distanceAboveDatum As Double Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.distanceAboveDatum
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -316,7 +316,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property CurrentUsage As String Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.CurrentUsage
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
         Get
 
         End Get
@@ -325,7 +325,7 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Property bandLocation As Integer Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.bandLocation
+    Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Get
 
         End Get
@@ -335,7 +335,7 @@ Public Class clsAssignProfileLayout10
     End Property
 
 
-    Public Property drawTopDownLeaders As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.drawTopDownLeaders
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
             Return Nothing
         End Get
@@ -343,22 +343,22 @@ Public Class clsAssignProfileLayout10
         End Set
     End Property
 
-    Public Sub readIOBJ(specifiedfile As String) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.readIOBJ
+    Public Sub readIOBJ(specifiedfile As String) Implements IObjectPlan.readIOBJ
 
 
     End Sub
 
-    Public Sub readIOBJ(data() As String) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.readIOBJ
+    Public Sub readIOBJ(data() As String) Implements IObjectPlan.readIOBJ
 
 
     End Sub
 
-    Public Sub writeIOBJ(specifiedfile As String) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.writeIOBJ
+    Public Sub writeIOBJ(specifiedfile As String) Implements IObjectPlan.writeIOBJ
 
 
     End Sub
 
-    Public Sub breakstringIOBJ(data As String) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.breakstringIOBJ
+    Public Sub breakstringIOBJ(data As String) Implements IObjectPlan.breakstringIOBJ
         If InStr(data, "/*\", CompareMethod.Text) > 0 Then
             Dim pdata() As String = Split(data, "/*\", -1, CompareMethod.Text)
             data = pdata(1)
@@ -398,19 +398,19 @@ Public Class clsAssignProfileLayout10
         End Try
     End Sub
 
-    Public Sub redrawIOBJ(vp As List(Of clsARDViewport), scaleOUT As Double, updateflag As Boolean, removeEdits As Boolean, specifiedList As List(Of BricardAPI.WrappedObjects.Interfaces.IlabelsPlot), singleDraw As Boolean) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.redrawIOBJ
+    Public Sub redrawIOBJ(vp As List(Of clsARDViewport), scaleOUT As Double, updateflag As Boolean, removeEdits As Boolean, specifiedList As List(Of IlabelsPlot), singleDraw As Boolean) Implements IObjectPlan.redrawIOBJ
     End Sub
     'for deleting an item
-    Public Sub deleteitemIOBJ(itemnum As Integer) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.deleteitemIOBJ
+    Public Sub deleteitemIOBJ(itemnum As Integer) Implements IObjectPlan.deleteitemIOBJ
         'not used
 
     End Sub
     'for updating an item
-    Public Sub redrawOneIOBJ(itemnum As Integer) Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.redrawOneIOBJ
+    Public Sub redrawOneIOBJ(itemnum As Integer) Implements IObjectPlan.redrawOneIOBJ
 
     End Sub
     'for adding an item to the description
-    Public Sub addCopyToDescriptionIOBJ() Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.addCopyToDescriptionIOBJ
+    Public Sub addCopyToDescriptionIOBJ() Implements IObjectPlan.addCopyToDescriptionIOBJ
         'not used
 
     End Sub
@@ -420,7 +420,7 @@ Public Class clsAssignProfileLayout10
     ''' fields split there, in formvar order. The selection entries follow "\G#@" in list order,
     ''' which is also their order in the layout name.
     ''' </summary>
-    Public Function makestringIOBJ() As String Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.makestringIOBJ
+    Public Function makestringIOBJ() As String Implements IObjectPlan.makestringIOBJ
         Dim sb As New Text.StringBuilder
         sb.Append(FID)
         sb.Append("/*\")
@@ -435,7 +435,7 @@ Public Class clsAssignProfileLayout10
         Next
         Return sb.ToString
     End Function
-    Public Function makeformstringIOBJ() As String Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.makeformstringIOBJ
+    Public Function makeformstringIOBJ() As String Implements IObjectPlan.makeformstringIOBJ
         Dim sb As New Text.StringBuilder
 
         Dim mine As String
@@ -447,12 +447,12 @@ Public Class clsAssignProfileLayout10
         Return sb.ToString
     End Function
 
-    Public Function fidIOBJ() As Integer Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.fidIOBJ
+    Public Function fidIOBJ() As Integer Implements IObjectPlan.fidIOBJ
         Return _PlotTypeID
     End Function
 
 
-    Public Function isdeletedIOBJ() As Boolean Implements BricardAPI.WrappedObjects.Interfaces.IObjectPlan.isdeletedIOBJ
+    Public Function isdeletedIOBJ() As Boolean Implements IObjectPlan.isdeletedIOBJ
         'not used
         Return Nothing
 
@@ -698,7 +698,7 @@ Public Class clsAssignProfileLayout10
     ''' </summary>
     Public selection As New List(Of clsProfileLayoutSelect10)
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return CStr(_PlotTypeID)
         End Get

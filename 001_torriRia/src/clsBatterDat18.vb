@@ -348,7 +348,7 @@ Public Class clsBatterDat18
     ''' Both ends are moved onto the new alignment. If that leaves the start beyond the end, as
     ''' reversing can, they are swapped so start is not greater than end.
     ''' </summary>
-    Public Sub adjustChainages(oldAlign As clsMyAlignment, newAlign As clsMyAlignment, reversing As Boolean)
+    Public Sub adjustChainages(oldAlign As clsMyAlignment, newAlign As clsMyAlignment, reversing As Boolean) Implements IDataStore.adjustChainages
         newAlign.fixUpDesignChainage(oldAlign, txtD018StartChainage_x1, reversing)
         newAlign.fixUpDesignChainage(oldAlign, txtD018EndChainage_x2, reversing)
         If txtD018StartChainage_x1 > txtD018EndChainage_x2 Then

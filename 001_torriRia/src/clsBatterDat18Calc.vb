@@ -31,7 +31,7 @@ Public Class clsBatterDat18Calc
     ''' Reads a record made by makeARDString. Index 0 holds the record tag and is skipped. Fields 1
     ''' to 3 are the fill slope, the cut slope and the edit number.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim values() As String
         values = Split(param, zdat.cSep)
         ' A short record raises an index error, which is skipped, so any missing field keeps its
@@ -48,7 +48,7 @@ Public Class clsBatterDat18Calc
     ''' <summary>
     ''' Display text only. It is never parsed back, so its layout may change freely.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim myStr As String
         myStr = "Slope Batter"
         myStr = myStr & " (1)=" & Format(txtDFillSlope, "#########0.###") & " "
@@ -61,7 +61,7 @@ Public Class clsBatterDat18Calc
     ''' Field order must match the indices read in breakString. The trailing separator leaves an
     ''' empty last element on Split, which breakString ignores.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
         Dim myStr As String
         myStr = fID & zdat.cSep
         ' Slopes are rounded to three decimals when saved, e.g. 1.23456 is stored as "1.235", so a

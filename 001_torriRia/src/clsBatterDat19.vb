@@ -29,7 +29,7 @@ Public Class clsBatterDat19 : Implements IDataStore, IComparable
         End Set
     End Property
 
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IDataStore.breakString
         ' Field 0 holds the fID written by makeARDString. The values sit in fields 1 to 7 and the
         ' edit number in field 8.
         Dim dd As String() = Split(param, cSep, , vbTextCompare)
@@ -76,7 +76,7 @@ Public Class clsBatterDat19 : Implements IDataStore, IComparable
         End Select
     End Sub
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim s As String = "BattersFixed"
         s = s & " (S)=" & Trim(myUtility.fPbFormat(txtD019StartChainage_x1, 10, 3)) & " "
         s = s & " (E)=" & Trim(myUtility.fPbFormat(txtD019EndChainage_x2, 10, 3)) & " "
@@ -87,7 +87,7 @@ Public Class clsBatterDat19 : Implements IDataStore, IComparable
         Return s
     End Function
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
         ' The field order must match the indices read in breakString, and the string ends with a
         ' separator.
         Dim s As String = fID & cSep

@@ -13,7 +13,7 @@ Public Class clsBatterDat19Calc
 	Public hasData As Boolean
 	Private _editNumber As Integer
 	Private _justAdded As Boolean
-	Public Property editIDNumber() As Integer
+	Public Property editIDNumber() As Integer Implements IDataStore.editIDNumber
 		Get
 			Return _editNumber
 		End Get
@@ -26,7 +26,7 @@ Public Class clsBatterDat19Calc
 	''' Field 0 is the record ID written by makeRALLAVIOString, so the width is at index 1 and the
 	''' edit number at index 2. Val gives 0 for text that is not numeric.
 	''' </summary>
-	Public Sub breakString(ByVal param As String)
+	Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
 		Dim MySplit() As String = Split(param, zdat.cSep)
 		' If the record is too short, the failing assignment is skipped and that field keeps its
 		' previous value. hasData is still set.
@@ -36,7 +36,7 @@ Public Class clsBatterDat19Calc
 		_editNumber = CInt(Val(MySplit(2)))
 		hasData = True
 	End Sub
-	Public Function makeFormString() As String
+	Public Function makeFormString() As String Implements IDataStore.makeFormString
 		Dim j As String
 		j = "Fixed Batter"
 		' The format rounds to at most three decimals, so a width of 2.5004 shows as "2.5".
@@ -55,9 +55,9 @@ Public Class clsBatterDat19Calc
 		makeRALLAVIOString = returnString
 	End Function
 
-	Public Sub writeToForm(ByVal aForm As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double)
+	Public Sub writeToForm(ByVal aForm As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements IDataStore.writeToForm
 	End Sub
-	Public Sub readFromForm(ByVal aForm As System.Windows.Forms.Form)
+	Public Sub readFromForm(ByVal aForm As System.Windows.Forms.Form) Implements IDataStore.readFromForm
 	End Sub
 	Private Function readCheckBox(ByVal chkBox As System.Windows.Forms.CheckBox) As String
 		If chkBox.Checked Then
@@ -249,9 +249,9 @@ Public Class clsBatterDat19Calc
 	End Sub
 	Public Sub adjustChainages(ByVal oldAlign As clsMyAlignment, ByVal newAlign As clsMyAlignment, ByVal reversing As Boolean) Implements IDataStore.adjustChainages
 	End Sub
-	Public Overloads Function alignmentInUse(ByVal alignmentName As String) As Boolean
+	Public Overloads Function alignmentInUse(ByVal alignmentName As String) As Boolean Implements IDataStore.alignmentInUse
 	End Function
-	Public Overloads Function surfaceNameInUse(ByVal surfaceName As String) As Boolean
+	Public Overloads Function surfaceNameInUse(ByVal surfaceName As String) As Boolean Implements IDataStore.surfaceNameInUse
 	End Function
 	Public Function chainagesInRange(ByVal startCh As Double, ByVal endCh As Double) As Boolean Implements IDataStore.chainagesInRange
 	End Function
@@ -266,5 +266,7 @@ Public Class clsBatterDat19Calc
 	Public Function roadsUsed() As System.Collections.Generic.List(Of String) Implements IDataStore.roadsUsed
 	End Function
 	Public Function surfacesUsed() As System.Collections.Generic.List(Of String) Implements IDataStore.surfacesUsed
+	End Function
+	Public Function makeARDString() As String Implements IDataStore.makeARDString
 	End Function
 End Class

@@ -17,7 +17,7 @@ Public Class clsBatterDat20Calc
 	Public txtS020CutSlope1_x7 As Double
 	Public txtS020FillSlope1_x8 As Double
 	Private _editNumber As Integer
-	Property editIDNumber() As Integer
+	Property editIDNumber() As Integer Implements IDataStore.editIDNumber
 		Get
 			Return _editNumber
 		End Get
@@ -56,7 +56,7 @@ Public Class clsBatterDat20Calc
 		End If
 	End Sub
 
-	Public Sub breakString(ByVal param As String)
+	Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
 	End Sub
 
 	Public ReadOnly Property endChainage() As Double Implements IDataStore.endChainage
@@ -84,11 +84,11 @@ Public Class clsBatterDat20Calc
 		Return Nothing
 	End Function
 
-	Public Function makeFormString() As String
+	Public Function makeFormString() As String Implements IDataStore.makeFormString
 		Return Nothing
 	End Function
 
-	Public Sub readFromForm(ByVal form As System.Windows.Forms.Form)
+	Public Sub readFromForm(ByVal form As System.Windows.Forms.Form) Implements IDataStore.readFromForm
 
 	End Sub
 
@@ -102,7 +102,7 @@ Public Class clsBatterDat20Calc
 		End Get
 	End Property
 
-	Public Sub writeToForm(ByVal form As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double)
+	Public Sub writeToForm(ByVal form As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements IDataStore.writeToForm
 
 	End Sub
 	Public Sub adjustChainages(ByVal oldAlign As clsMyAlignment, ByVal newAlign As clsMyAlignment, ByVal reversing As Boolean) Implements IDataStore.adjustChainages
@@ -112,9 +112,9 @@ Public Class clsBatterDat20Calc
 		' greater than end.
 		If txtD020StartChainage_x1 > txtD020EndChainage_x2 Then swapDouble(txtD020StartChainage_x1, txtD020EndChainage_x2)
 	End Sub
-	Public Overloads Function alignmentInUse(ByVal alignmentName As String) As Boolean
+	Public Overloads Function alignmentInUse(ByVal alignmentName As String) As Boolean Implements IDataStore.alignmentInUse
 	End Function
-	Public Overloads Function surfaceNameInUse(ByVal surfaceName As String) As Boolean
+	Public Overloads Function surfaceNameInUse(ByVal surfaceName As String) As Boolean Implements IDataStore.surfaceNameInUse
 	End Function
 	Public Function chainagesInRange(ByVal startCh As Double, ByVal endCh As Double) As Boolean Implements IDataStore.chainagesInRange
 	End Function
@@ -129,5 +129,7 @@ Public Class clsBatterDat20Calc
 	Public Function roadsUsed() As System.Collections.Generic.List(Of String) Implements IDataStore.roadsUsed
 	End Function
 	Public Function surfacesUsed() As System.Collections.Generic.List(Of String) Implements IDataStore.surfacesUsed
+	End Function
+	Public Function makeARDString() As String Implements IDataStore.makeARDString
 	End Function
 End Class

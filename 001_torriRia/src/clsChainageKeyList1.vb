@@ -1815,6 +1815,6 @@ Public Class clsChainageKeyList1
         Next
         Return False
     End Function
-    Public Sub DummyHolder()
+    Public Sub DummyHolder() Implements IRoadSUrface.DummyHolder
     End Sub
 End Class

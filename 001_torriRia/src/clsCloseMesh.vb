@@ -14,7 +14,7 @@ Public Class clsCloseMesh
     ''' Layout is "refineMesh", the spacing to three decimals and the option, each followed by
     ''' zdat.cSep. breakString reads fields 1 and 2, since field 0 is the tag.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim outstring As String
 
         outstring = "refineMesh" & zdat.cSep
@@ -28,7 +28,7 @@ Public Class clsCloseMesh
     ''' <summary>
     ''' Fewer than three fields makes the index throw.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
 
         Dim aa() As String
 

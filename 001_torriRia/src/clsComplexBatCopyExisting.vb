@@ -22,7 +22,7 @@ Public Class clsComplexBatCopyExisting
     ''' breakString reads them. Unlike the other fields, continuation is last and gets no trailing
     ''' separator.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
 
         Dim result As String
         If useNumber Then
@@ -50,7 +50,7 @@ Public Class clsComplexBatCopyExisting
     ''' Part 0, the item name, is not read. Fewer than 12 parts raises an index error, because
     ''' nothing here catches it.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim mlist() As String = Split(param, zdat.cSep)
         txtDistance = Val(mlist(1))
         cboAlignment = Trim(mlist(2))

@@ -17,7 +17,7 @@ Public Class clsComplexBatDrainChecking
     ''' Field 0 is the tag, then eight distances to three decimals, the leg count and the match
     ''' point, plus a trailing separator. breakString reads the same order.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         makeARDString = "DrainChecking" & zdat.cSep
         makeARDString = makeARDString & Trim(VB6.Format(Val(txtDWidth), "########.000")) & zdat.cSep
         makeARDString = makeARDString & Trim(VB6.Format(Val(txtDMaximumExtraWidth), "########.000")) & zdat.cSep
@@ -35,7 +35,7 @@ Public Class clsComplexBatDrainChecking
     ''' Field 0 is skipped. With Resume Next, a short line leaves the missing settings unchanged;
     ''' non-numeric text reads as 0.
     ''' </summary>
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim s() As String = Split(param, zdat.cSep)
         On Error Resume Next
         txtDWidth = Val(s(1))

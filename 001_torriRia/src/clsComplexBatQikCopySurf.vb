@@ -14,7 +14,7 @@ Public Class clsComplexBatQikCopySurf
     ''' alignment 2, sign convention; breakString reads the same order. Alignment names must not
     ''' contain zdat.cSep or later fields shift.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         makeARDString = "QuickSurfaceCopy" & zdat.cSep
         makeARDString = makeARDString & Trim(Str(optCopyMethod)) & zdat.cSep
         makeARDString = makeARDString & Trim(Str(optPoint1)) & zdat.cSep
@@ -29,7 +29,7 @@ Public Class clsComplexBatQikCopySurf
     ''' <summary>
     ''' Short lines leave the missing settings unchanged; alignment names come back trimmed.
     ''' </summary>
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim s() As String = Split(param, zdat.cSep)
         On Error Resume Next
         optCopyMethod = Val(s(1))

@@ -22,7 +22,7 @@ Public Class clsComplexBatterAddLabel
     ''' useNumber picks the .a form of ts(4) over .t. breakString skips field 0, so either form
     ''' reads back.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         If useNumber = True Then
             makeARDString = ts(4).a & zdat.cSep & label
         Else

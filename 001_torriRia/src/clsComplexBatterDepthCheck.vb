@@ -26,7 +26,7 @@ Public Class clsComplexBatterDepthCheck
     ''' Field 0 is the tag, fields 1 to 5 the From depths, 6 to 10 the To depths, 11 to 15 the goto
     ''' labels and 16 the sign convention, matching breakString.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         If useNumber = True Then
             makeARDString = ts(2).a & zdat.cSep
         Else

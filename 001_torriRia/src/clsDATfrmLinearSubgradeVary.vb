@@ -3,7 +3,7 @@ Option Compare Text
 ''' Form data for one subgrade variation. The order of formVar sets each field's position in the "|"
 ''' separated record that breakString reads back.
 ''' </summary>
-Public Class clsDATfrmLinearSubgradeVary : Implements ISomeData
+Public Class clsDATfrmLinearSubgradeVary : Implements ISomeData, IDataOut
 
     Private itemDataID As clsDataStorage
     Public guid As clsDataStorage

@@ -18,7 +18,7 @@ Public Class clsDTMVolsOneSurface
     Public depthList As New List(Of clsDTMVolsDoubleItem)
     Public bdyList As New List(Of clsDTMVolsBdy)
 
-    Function FID() As String
+    Function FID() As String Implements IDTMVolumes.FID
         FID = "DTMVOLONESURFACE"
 
     End Function
@@ -26,7 +26,7 @@ Public Class clsDTMVolsOneSurface
     ''' Rebuilds bdyList from the grid; rows whose first cell is blank, including an empty new-row
     ''' line, are skipped.
     ''' </summary>
-    Public Sub readFromBdyFlex(ByVal bdyFlex As DataGridView)
+    Public Sub readFromBdyFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.readFromBdyFlex
         bdyList = New List(Of clsDTMVolsBdy)
         Dim bdyRecord As clsDTMVolsBdy
         For Each row As DataGridViewRow In bdyFlex.Rows
@@ -43,7 +43,7 @@ Public Class clsDTMVolsOneSurface
             End If
         Next
     End Sub
-    Public Sub writeToBdyFlex(ByVal bdyFlex As DataGridView)
+    Public Sub writeToBdyFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.writeToBdyFlex
         Dim rowCount As Integer = 0
         clearFlex(bdyFlex, False)
         For Each item In bdyList
@@ -58,7 +58,7 @@ Public Class clsDTMVolsOneSurface
         Next
     End Sub
 
-    Public Sub writeToHeightFlex(ByVal bdyFlex As DataGridView)
+    Public Sub writeToHeightFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.writeToHeightFlex
         Dim rowCount As Integer = 0
         clearFlex(bdyFlex, False)
         For Each item In heightList
@@ -70,7 +70,7 @@ Public Class clsDTMVolsOneSurface
             rowCount += 1
         Next
     End Sub
-    Public Sub readFromDepthFlex(ByVal bdyFlex As DataGridView)
+    Public Sub readFromDepthFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.readFromDepthFlex
         depthList = New List(Of clsDTMVolsDoubleItem)
         Dim bdyRecord As clsDTMVolsDoubleItem
         For Each row As DataGridViewRow In bdyFlex.Rows
@@ -86,7 +86,7 @@ Public Class clsDTMVolsOneSurface
         Next
     End Sub
 
-    Public Sub readFromHeightFlex(ByVal bdyFlex As DataGridView)
+    Public Sub readFromHeightFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.readFromHeightFlex
         heightList = New List(Of clsDTMVolsDoubleItem)
         Dim bdyRecord As clsDTMVolsDoubleItem
         For Each row As DataGridViewRow In bdyFlex.Rows
@@ -101,7 +101,7 @@ Public Class clsDTMVolsOneSurface
         Next
     End Sub
 
-    Public Sub writeToDepthFlex(ByVal bdyFlex As DataGridView)
+    Public Sub writeToDepthFlex(ByVal bdyFlex As DataGridView) Implements IDTMVolumes.writeToDepthFlex
         Dim rowCount As Integer = 0
         clearFlex(bdyFlex, False)
         For Each item In depthList
@@ -120,7 +120,7 @@ Public Class clsDTMVolsOneSurface
     ''' Layout: header fields joined by "|", then "\G#@", boundaries, "\G#@", heights, "\G#@",
     ''' depths; each list item ends with "\#@". breakString relies on this order.
     ''' </summary>
-    Function makeString() As String
+    Function makeString() As String Implements IDTMVolumes.makeString
         makeString = FID() & "|"
         makeString &= cboSurface1Name & "|" & txtdheightAdjustment1.ToString & "|"
         makeString &= optBoundary.ToString & "|" & cboSurface1TopOrBottom & "|"
@@ -139,7 +139,7 @@ Public Class clsDTMVolsOneSurface
         Next
     End Function
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDTMVolumes.makeFormString
         makeFormString = "One Surface "
         makeFormString &= cboSurface1Name
 
@@ -148,7 +148,7 @@ Public Class clsDTMVolsOneSurface
     ''' <summary>
     ''' Field positions must match makeString; items(0) holds the FID and is not read back.
     ''' </summary>
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements IDTMVolumes.breakString
         On Error Resume Next
         Dim dataitems() As String = Split(data, "\G#@")
         Dim items() As String = Split(dataitems(0), "|")

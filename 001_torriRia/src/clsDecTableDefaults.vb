@@ -21,7 +21,7 @@ Public Class clsDecTableDefaults
     ''' </summary>
     ''' <param name="param"></param>
     ''' <remarks></remarks>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDecisionCalcs.breakString
         Dim arr() As String
         ' "\G#@" separates the header and the three groups. VB Split treats the whole string as
         ' one separator, not as single characters.

@@ -44,7 +44,7 @@ Public Class clsDecTableUnDoTo
     ''' </summary>
     ''' <param name="param"></param>
     ''' <remarks></remarks>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDecisionCalcs.breakString
         Dim arr() As String
 
         ' Fields are read in the order makeString writes them. Nothing here catches errors, so a

@@ -79,7 +79,7 @@ Public Class clsDecTablebatter
     ''' </summary>
     ''' <param name="param"></param>
     ''' <remarks></remarks>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDecisionCalcs.breakString
         Dim arr() As String
         arr = Split(param, "|")
         ' From here a missing or bad field is skipped and keeps its earlier value. A line without

@@ -44,7 +44,7 @@ Public Class clsDecTablebench
    Public tableList As List(Of clsBenchLegs)
    Public gridstring As String
 
-   Public Sub breakString(param As String)
+   Public Sub breakString(param As String) Implements IDecisionCalcs.breakString
 
       Dim sa() As String
 

@@ -57,7 +57,7 @@ Public Class clsDecTablecheckSurface
     ''' </summary>
     ''' <param name="param"></param>
     ''' <remarks></remarks>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDecisionCalcs.breakString
         Dim arr() As String
 
         ' Fields are read in the order makeString writes them. Nothing here catches errors, so a

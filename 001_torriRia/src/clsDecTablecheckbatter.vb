@@ -73,7 +73,7 @@ Public Class clsDecTablecheckbatter
     ''' </summary>
     ''' <param name="param"></param>
     ''' <remarks></remarks>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDecisionCalcs.breakString
 
         ' From here a missing or bad field is skipped and keeps its earlier value.
         On Error Resume Next

@@ -2808,7 +2808,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         Return False
     End Function
     Sub draw(ByVal eyeShWR As clsEyeShotWrapper, ByVal fromChainage As Double,
-             ByVal toChainage As Double, ByVal selectedPipeNo As Integer)
+             ByVal toChainage As Double, ByVal selectedPipeNo As Integer) Implements IGenericDraw.draw
 
         ' Only pipes overlapping the chainage range are drawn.
         For Each pipe In profilePipes
@@ -2822,7 +2822,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
     ' presumes pipes have been created and are configured for 
     ' running chainage. 
 
-    Sub maxminProfile(ByVal fromchainage As Double, ByVal tochainage As Double, ByVal maxMin As clsMaxMinXY)
+    Sub maxminProfile(ByVal fromchainage As Double, ByVal tochainage As Double, ByVal maxMin As clsMaxMinXY) Implements IGenericDraw.maxminProfile
 
         Dim x As Double
         Dim y As Double

@@ -109,7 +109,7 @@ Public Class clsDrainStructuresTable0
         tablevar.Add(totalFlow)
         tablevar.Add(flowIn)
     End Sub
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IFlexWriter.makeString
         Dim stb As New Text.StringBuilder
         For Each thing As clsDataStorage In tablevar
             appendItem(stb, thing.text)

@@ -45,7 +45,7 @@ Public Class clsEd2Class58
         End Set
     End Property
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         ' Option Compare Text and vbTextCompare make the markers match case-insensitively, so
         ' "\g#@" splits the same as "\G#@".
         Dim paramlist() As String = Split(param, "\G#@", , vbTextCompare)
@@ -94,7 +94,7 @@ Public Class clsEd2Class58
         hasData = True
     End Sub
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim datastring152 As String
 
         datastring152 = "Multi Object Widen "
@@ -104,7 +104,7 @@ Public Class clsEd2Class58
         makeFormString = datastring152
     End Function
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
         Dim datastring153 As New Text.StringBuilder
 
         ' Field order must match the indexes in breakString. The comma before "\G#@" adds one more
@@ -152,7 +152,7 @@ Public Class clsEd2Class58
         makeARDString = datastring153.ToString
     End Function
 
-    Public Sub writeToForm(ByVal aForm As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double)
+    Public Sub writeToForm(ByVal aForm As System.Windows.Forms.Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements IDataStore.writeToForm
     End Sub
     Public Sub writePanel(ByVal aPanel As IEditor2, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements IDataStore.writePanel
         Dim f As clsEd2Tab58
@@ -203,7 +203,7 @@ Public Class clsEd2Class58
             Next i
         End With
     End Sub
-    Public Sub readFromForm(ByVal aForm As System.Windows.Forms.Form)
+    Public Sub readFromForm(ByVal aForm As System.Windows.Forms.Form) Implements IDataStore.readFromForm
     End Sub
     Private Function readCheckBox(ByVal chkBox As System.Windows.Forms.CheckBox) As String
         If chkBox.Checked Then

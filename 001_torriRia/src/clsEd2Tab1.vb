@@ -16,26 +16,26 @@ Public Class clsEd2Tab1
     ''' Raised on every keystroke, selection, tick and finished grid cell edit. It carries no data,
     ''' so handlers must read the current values from the public controls.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
 
     ''' <summary>
     ''' Carries the chainage text box that a screen pick should fill: the start box from the start
     ''' button, the end box from the end button.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
 
     ''' <summary>
     ''' Has no sender or e arguments. VB relaxed delegate conversion still lets it handle Click, and
     ''' the arguments are dropped.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD051StartChainage)
     End Sub
 
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD051EndChainage)
     End Sub
 
@@ -43,7 +43,7 @@ Public Class clsEd2Tab1
     ''' Shared by handlers with different signatures (EventHandler, DataGridViewCellEventHandler).
     ''' It must stay parameterless for all the AddHandler calls to bind.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

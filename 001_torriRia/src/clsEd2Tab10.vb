@@ -34,24 +34,24 @@ Public Class clsEd2Tab10
     Public WithEvents chk008CreateChainageatStart_x7 As System.Windows.Forms.CheckBox
     Public WithEvents chk008CreateChainageatEnd_x8 As System.Windows.Forms.CheckBox
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the text box that a point pick should fill, either start or end chainage. When the
     ''' host writes a different value into it, TextChanged fires and dataEditE follows without a
     ''' separate call.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Bound to the Click of the start pick button. It raises no dataEditE itself.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
         RaiseEvent buttonclick(txtD008StartChainage_x2)
 
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
 
         RaiseEvent buttonclick(txtD008EndChainage_x3)
 
@@ -66,7 +66,7 @@ Public Class clsEd2Tab10
     ''' CheckedChanged when values are set from code. A host that loads values into these controls
     ''' therefore gets dataEditE once per change.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 #End Region

@@ -12,12 +12,12 @@ Public Class clsEd2Tab11
     Private _Fid As String
 
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The TextBox argument tells the host which field a picked chainage belongs in. The host is
     ''' expected to write the value into that box itself.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
 
     Public WithEvents Panel1 As Panel
@@ -40,17 +40,17 @@ Public Class clsEd2Tab11
     Public WithEvents chk009CreateChainageatStart_x8 As CheckBox
     Public WithEvents chk009CreateChainageatEnd_x9 As CheckBox
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' The start button always reports the start box, and the end button the end box. If these
         ' are swapped, picked values land in the wrong field.
         RaiseEvent buttonclick(txtD009StartChainage_x1)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD009EndChainage_x2)
     End Sub
 
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

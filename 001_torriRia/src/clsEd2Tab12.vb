@@ -6,16 +6,16 @@ Public Class clsEd2Tab12
     ''' The argument is always one of the two chainage boxes, the start box or the end box, matching
     ''' the button that was clicked.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Event dataEditE()
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The event passes the TextBox itself rather than its text, so the host can write a picked
     ''' value straight into it. That write raises TextChanged, and therefore dataEditE as well.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD010StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD010EndChainage_x2)
     End Sub
 
@@ -23,7 +23,7 @@ Public Class clsEd2Tab12
     ''' Every edit to any of the six input controls comes through here. The event carries no detail
     ''' of which control changed.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

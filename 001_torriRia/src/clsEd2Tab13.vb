@@ -9,24 +9,24 @@ Public Class clsEd2Tab13
     ''' Raised on every text, selection or check change, including changes made in code. Filling the
     ''' controls from saved data therefore raises it once per change.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the chainage box that a picked value should go into, so one handler can serve both
     ''' pick buttons.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' This is the only pick member on IEditor2, so a caller holding the interface can trigger only
     ''' the surface chainage pick.
     ''' </summary>
-    Public Sub buttonStartclicked() Implements IEditor2.buttonclicked
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD011ChainageatSurface_x1)
     End Sub
     ''' <summary>
     ''' This is not part of IEditor2 and is reached through the crossfall pick button or a typed
     ''' reference to this class.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD011ChainageatCrossfall_x5)
     End Sub
     Public Sub dataEdit() Implements IEditor2.dataEdit

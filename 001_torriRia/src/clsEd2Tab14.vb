@@ -16,23 +16,23 @@ Public Class clsEd2Tab14
     ''' both ends. The start button passes the start chainage box, and the end button passes the end
     ''' chainage box.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
-    Public Sub buttonStartclicked
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD012StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD012EndChainage_x5)
     End Sub
 
     ''' <summary>
     ''' Carries no data. The host has to re-read the controls to see what changed.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Fires on every change, including text or selection the host sets from code, because
     ''' TextChanged and SelectedIndexChanged do not tell user input apart from programmatic changes.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -9,16 +9,16 @@ Public Class clsEd2Tab15
     ''' Carries no detail of which control changed. Every input except the road list and the two
     ''' pick buttons ends up here.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the text box beside the pressed pick button, so one host handler can serve both the
     ''' start and end chainage buttons.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
-    Public Sub buttonStartclicked()
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD013StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD013EndChainage_x2)
     End Sub
     ''' <summary>
@@ -26,7 +26,7 @@ Public Class clsEd2Tab15
     ''' CheckedChanged alike. Visual Basic's relaxed delegate conversion drops the sender and event
     ''' arguments.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     Public Sub comboEdit()

@@ -9,16 +9,16 @@ Public Class clsEd2Tab16
     ''' The handler gets the text box that belongs to the pressed pick button, so one handler can
     ''' serve both buttons and write to whichever field was meant.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Raised with no arguments for every edit, so a handler cannot tell which field changed and
     ''' must reread all of them.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD014StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD014EndChainage_x2)
     End Sub
     ''' <summary>
@@ -26,7 +26,7 @@ Public Class clsEd2Tab16
     ''' CheckedChanged through relaxed delegate conversion. Any parameters added later must match
     ''' (sender, e).
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>

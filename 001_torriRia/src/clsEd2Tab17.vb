@@ -46,12 +46,12 @@ Public Class clsEd2Tab17
     ''' </summary>
     Private _Fid As String
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the text box beside the pressed pick button so a listener can write the picked
     ''' chainage into the right field without knowing which button was pressed.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Shared by the start button's Click handler and the IEditor2 contract, so an outside caller

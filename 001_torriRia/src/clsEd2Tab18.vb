@@ -9,21 +9,21 @@ Public Class clsEd2Tab18
 
     Private _Fid As String
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the text box that should receive a picked chainage. If a handler writes into that
     ''' box, its TextChanged also fires, so dataEditE follows.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' Each pick button passes its own text box, so one host handler serves both start and end.
         RaiseEvent buttonclick(txtD016StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD016EndChainage_x2)
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -252,7 +252,7 @@ Public Class clsEd2Tab18
     Public WithEvents Label016_x5 As Label
     Public WithEvents cbo016SuperSelection_x5 As ComboBox
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
     ''' <summary>
     ''' Starts as the classID given to the constructor. Setting it replaces that value with no check

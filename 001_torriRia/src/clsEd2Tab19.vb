@@ -15,29 +15,29 @@ Public Class clsEd2Tab19
     ''' Carries no arguments, and every handler drops its sender. A subscriber cannot tell which of
     ''' the 23 inputs changed and has to reread all of them.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the exact TextBox the pick belongs to, so the host can write the picked chainage
     ''' straight into it. That write raises TextChanged, and so dataEditE, like typing would.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Target is always the start chainage box; wired to cmd017StartChainage_x1.Click.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD017StartChainage_x1)
     End Sub
     ''' <summary>
     ''' Target is always the end chainage box; wired to cmd017EndChainage_x2.Click.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD017EndChainage_x2)
     End Sub
     ''' <summary>
     ''' Single funnel for all 23 change handlers. Any filtering of edit notifications, such as
     ''' during a load, would go here.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

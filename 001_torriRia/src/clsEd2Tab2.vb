@@ -1,8 +1,8 @@
 Option Explicit On
 Public Class clsEd2Tab2 : Implements IEditor2
     Private _Fid As String
-    Public Event dataEditE()
-    Public Event buttonclick(textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
     End Sub
@@ -24,7 +24,7 @@ Public Class clsEd2Tab2 : Implements IEditor2
         e.ThrowException = False
     End Sub
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
 
     Public Sub fillcombos(data() As String)

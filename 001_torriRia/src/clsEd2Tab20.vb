@@ -16,25 +16,25 @@ Public Class clsEd2Tab20
 	''' The event carries no arguments, so a handler cannot tell which control changed and must
 	''' reread the public fields it cares about.
 	''' </summary>
-	Public Event dataEditE()
+	Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' VB names are not case-sensitive, so the RaiseEvent ButtonClick calls raise this event. The
     ''' host receives the text box the pick belongs to. If the host writes a picked chainage into
     ''' that box's Text, the box's TextChanged handler raises dataEditE as well.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' The start button always hands over the start chainage box, whichever box has focus.
     ''' </summary>
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent ButtonClick(txtD018StartChainage_x1)
     End Sub
 
     ''' <summary>
     ''' The end button always hands over the end chainage box.
     ''' </summary>
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent ButtonClick(txtD018EndChainage_x2)
     End Sub
 
@@ -43,7 +43,7 @@ Public Class clsEd2Tab20
     ''' typing "12.5" raises dataEditE four times. It also fires whenever code sets Text, not only
     ''' when the user types.
     ''' </summary>
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -9,19 +9,19 @@ Public Class clsEd2Tab21
     ''' Carries the chainage text box the pick is meant for, so one handler can serve both pick
     ''' buttons.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
-    Public Sub buttonStartclicked()
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD019StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD019EndChainage_x2)
     End Sub
     ''' <summary>
     ''' Takes no arguments, so a listener learns that some field changed but not which one. It must
     ''' re-read every field it needs.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub dataEdit()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 #End Region
@@ -349,7 +349,7 @@ Public Class clsEd2Tab21
     ''' <summary>
     ''' Has no body, so it always returns 0.
     ''' </summary>
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
     Dim _Fid As String
     ''' <summary>

@@ -13,7 +13,7 @@ Public Class clsEd2Tab22
     ''' box and the end pick button passes the end chainage box, so a handler writes its result
     ''' straight into the given box. Writing to it raises dataEditE through TextChanged.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Public so the host can start the same pick as the on-screen button. It always targets the
@@ -34,7 +34,7 @@ Public Class clsEd2Tab22
     ''' Has no arguments. It signals only that some field changed, not which one or what it now
     ''' holds.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()

@@ -13,15 +13,15 @@ Public Class clsEd2Tab23
     ''' Raised with no arguments for any text change in either chainage box and any selection change
     ''' in the twelve lists. A subscriber learns that something changed but not which field.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     'class instance of the button clicked event, here we are passing the instance of the textbox that needs to be populated with the 2d line data
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Public so a host can start a pick for the start box without a click. It raises buttonclick
     ''' with the start chainage box as the target.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' If a handler writes the picked value into the box it receives, TextChanged on that box
         ' raises dataEditE too. A single pick can therefore produce buttonclick followed by
         ' dataEditE, both before this call returns.
@@ -30,14 +30,14 @@ Public Class clsEd2Tab23
     ''' <summary>
     ''' Same as buttonStartclicked, but passes the end chainage box.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD021EndChainage_x2)
     End Sub
     ''' <summary>
     ''' Every edit handler goes through here. Calling it directly raises dataEditE even though no
     ''' field has changed.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

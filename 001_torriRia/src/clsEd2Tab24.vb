@@ -940,11 +940,11 @@ Public Class clsEd2Tab24
     ''' and has to read the controls itself. With no listener attached, RaiseEvent does nothing and
     ''' edits go unreported.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Public, so code outside the panel can also raise dataEditE without any field changing.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -953,18 +953,18 @@ Public Class clsEd2Tab24
     ''' listener sets Text on that box, its TextChanged handler fires and dataEditE follows, so a
     ''' pick counts as an edit.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Sends the starting chainage box. The button-to-box pairing lives only here and in the two
     ''' Click handlers, so keep them in step.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD022StartingChainage_x2)
     End Sub
     ''' <summary>
     ''' Sends the ending chainage box, the counterpart of buttonStartclicked.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD022EndingChainage_x3)
     End Sub
 End Class

@@ -14,29 +14,29 @@ Public Class clsEd2Tab25
     ''' The event carries no arguments, so handlers learn only that something changed, not which
     ''' field changed or its new value.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Handlers get the chainage TextBox itself, not its text, so they can write a picked value
     ''' straight into it. That write fires TextChanged, so dataEditE is raised as well.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Hooked to the start button's Click; it always passes the starting chainage box.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD023StartingChainage_x2)
     End Sub
     ''' <summary>
     ''' Hooked to the end button's Click; it always passes the ending chainage box.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD023EndingChainage_x3)
     End Sub
     ''' <summary>
     ''' This is the shared target for every TextChanged and SelectedIndexChanged handler added in
     ''' New. It raises dataEditE once per change event.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>
@@ -940,7 +940,7 @@ Public Class clsEd2Tab25
     Public WithEvents Label023_x26 As System.Windows.Forms.Label
     Public WithEvents cbo023Material3Type_x26 As System.Windows.Forms.ComboBox
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         Return 0
     End Function
 

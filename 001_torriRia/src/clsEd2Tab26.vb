@@ -13,25 +13,25 @@ Public Class clsEd2Tab26
     ''' picked chainage, not the button. Setting that box's Text fires its TextChanged, which runs
     ''' dataEdit, so a pick is also reported as an edit.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Fires buttonclick with the start chainage box, so whoever handles the pick writes the chosen
     ''' value into that box.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD024StartChainage_x2)
     End Sub
     ''' <summary>
     ''' Same as buttonStartclicked, but the target is the end chainage box.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD024EndChainage_x3)
     End Sub
     ''' <summary>
     ''' Every field change comes through here, so one dataEditE is raised per change. The event has
     ''' no arguments: a listener learns that something changed, not which field or its new value.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>
@@ -823,7 +823,7 @@ Public Class clsEd2Tab26
     ''' Exposed to callers as IEditor2.dataEdit. It is raised from dataEdit for every TextChanged
     ''' and SelectedIndexChanged wired in the constructor.
     ''' </summary>
-    Public Event dataEditE() Implements IEditor2.dataEdit
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     ''' <summary>
     ''' The body has no Return, so VB gives back the Double default of 0 on every call.

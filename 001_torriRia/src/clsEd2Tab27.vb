@@ -8,14 +8,14 @@ Implements IEditor2
 
     Private _Fid As String
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
     End Sub
 
     ''' <summary>
@@ -23,7 +23,7 @@ Implements IEditor2
     ''' relaxed delegate conversion. It also fires when the host sets values in code, not only when
     ''' the user edits.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
 
     End Sub

@@ -41,12 +41,12 @@ Implements IEditor2
     ''' <summary>
     ''' Raised for every change to a watched field. It carries no arguments.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Sends the text box paired with the clicked pick button, so a single handler can tell a start
     ''' chainage request from an end chainage request.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Sends the clicked colour button itself, so a single handler can tell lower from upper.
     ''' </summary>
@@ -56,10 +56,10 @@ Implements IEditor2
     ''' Wired to the start pick button's Click. It can also be called directly to raise the same
     ''' request.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD026StartChainage_x2)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD026EndChainage_x3)
     End Sub
     ''' <summary>

@@ -40,7 +40,7 @@ Public Class clsEd2Tab29
     End Function
 
     Dim _Fid As String
-    Public Property fid() As String Implements IEditor.fid
+    Public Property fid() As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get
@@ -50,8 +50,8 @@ Public Class clsEd2Tab29
     End Property
 
 
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     Public Event buttonColour(ByVal button As Button)
     Public Event comboEditE(ByVal cbo As ComboBox)
 
@@ -60,14 +60,14 @@ Public Class clsEd2Tab29
 
     End Sub
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD027StartChainage_x2)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD027EndChainage_x3)
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -19,8 +19,8 @@ Public WithEvents Panel1 As System.Windows.Forms.Panel
     Public WithEvents chk001CreateChainageatStart_x5 As System.Windows.Forms.CheckBox
     Public WithEvents chk001CreateChainageatEnd_x6 As System.Windows.Forms.CheckBox
     Dim _Fid As String
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Panel1 here is the parameter, which hides the field of the same name, so all setup below
@@ -259,10 +259,10 @@ Public WithEvents Panel1 As System.Windows.Forms.Panel
         AddHandler cmd001StartChainage_x1.Click, Sub() buttonStartclicked()
 
     End Sub
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD001StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD001EndChainage_x2)
     End Sub
 #Disable Warning IDE1006 ' Naming Styles

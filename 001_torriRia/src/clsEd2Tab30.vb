@@ -8,7 +8,7 @@ Public Class clsEd2Tab30 : Implements IEditor2
 ''' <summary>
 ''' This event is raised when the textbo is changed.
 ''' </summary>
-Public Event dataEditE()
+Public Event dataEditE() Implements IEditor2.dataEditE
 
     Private _Fid As String
 
@@ -16,10 +16,10 @@ Public Event dataEditE()
     ''' Passes the start chainage textbox so the buttonclick handler knows which box should receive
     ''' the picked value. buttonEndclicked passes the end chainage textbox the same way.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD028StartChainage_x2)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD028EndChainage_x3)
     End Sub
 
@@ -27,7 +27,7 @@ Public Event dataEditE()
     ''' Every edit handler lands here with its sender and event data dropped. A dataEditE listener
     ''' cannot tell which field changed and has to reread the controls.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -42,7 +42,7 @@ Public Event dataEditE()
     ''' <summary>
     ''' This event is raised when a chainage button on the editor is clicked. The sender is a reference to the textbox used to gather the result
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' This event is raised when the lower connection colour button is clicked. The sender is the button which raised the event

@@ -56,13 +56,13 @@ Public Class clsEd2Tab31
     ''' code (setting Text, SelectedIndex or Checked), so loading a record raises this event once
     ''' for each field that actually changes.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the chainage text box the pick is for, so one host handler serves both start and
     ''' end. When the host writes the picked value into that box, its TextChanged handler then
     ''' raises dataEditE as well.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Carries the colour button that was pressed, so the handler can tell lower from upper. Both
     ''' colour buttons have UseVisualStyleBackColor set to False, so any BackColor assigned to them
@@ -74,11 +74,11 @@ Public Class clsEd2Tab31
     ''' Sends the start chainage box, never the end one. The two pick buttons must stay wired to
     ''' these two separate methods.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD029StartChainage_x4)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD029EndChainage_x5)
     End Sub
 
@@ -87,7 +87,7 @@ Public Class clsEd2Tab31
     ''' CheckedChanged. Visual Basic's relaxed delegate conversion drops the sender and event
     ''' arguments when it is attached with AddressOf.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -632,7 +632,7 @@ Public Class clsEd2Tab31
     ''' With no Return statement, this function gives the default Double value, 0. It exists only to
     ''' satisfy IEditor2.Dummy.
     ''' </summary>
-    Public Function Editor2Dummy() As Double Implements IEditor2.Dummy
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         'This is just a dummy sub
     End Function
 

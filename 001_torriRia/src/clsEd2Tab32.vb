@@ -229,23 +229,23 @@ Public Class clsEd2Tab32
     ''' <summary>
     ''' Carries no data. Handlers read the current values straight from the public field controls.
     ''' </summary>
-    Public Event dataEditE()
-    Public Event buttonclick(textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Passes the colour button itself, so the handler can read or set its BackColor.
     ''' </summary>
     Public Event buttonColour(button As Button)
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
 
     End Sub
     ''' <summary>
     ''' Shared by every field's change handler, so the host cannot tell from the event which field
     ''' changed.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     Public Sub buttonLowerColour()

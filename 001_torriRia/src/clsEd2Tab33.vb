@@ -8,8 +8,8 @@ Public Class clsEd2Tab33
 
     Private _Fid As String
 
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
@@ -27,12 +27,12 @@ Public Class clsEd2Tab33
 
     End Sub
 
-    Public Sub buttonLowerColour() Implements IEditor2.buttonLowerColour
+    Public Sub buttonLowerColour()
 
 
     End Sub
 
-    Public Sub buttonUpperColour() Implements IEditor2.buttonUpperColour
+    Public Sub buttonUpperColour()
 
 
     End Sub

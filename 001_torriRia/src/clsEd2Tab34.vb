@@ -9,20 +9,20 @@ Public Class clsEd2Tab34
     ''' Raised for every change from any input control, including changes the host makes in code.
     ''' Setting Text or SelectedIndex fires TextChanged or SelectedIndexChanged in Windows Forms.
     ''' </summary>
-    Event dataEditE()
+    Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the chainage text box whose pick button was pressed, so the host knows which field
     ''' should get the picked value.
     ''' </summary>
-    Event buttonclick(textbox As System.Windows.Forms.TextBox)
+    Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     Event buttonColour(button As System.Windows.Forms.Button)
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD032StartChainage_x4)
     End Sub
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD032EndChainage_x5)
     End Sub
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>
@@ -395,7 +395,7 @@ Public Class clsEd2Tab34
     ''' <summary>
     ''' Starts as the classID given to New and can be replaced later. Nothing here checks it.
     ''' </summary>
-    Property fid() As String
+    Property fid() As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get

@@ -11,12 +11,12 @@ Public Class clsEd2Tab35
     ''' Raised for ordinary field edits. Text boxes raise it on every keystroke, so a handler sees
     ''' many partial values while the user is typing.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' A single event serves both pick buttons. The handler tells start from end by the text box it
     ''' receives, and that box is where the picked chainage belongs.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Passes the colour button itself, so the handler has the control it needs to show or apply
     ''' the chosen colour.
@@ -32,13 +32,13 @@ Public Class clsEd2Tab35
     Public Sub comboEdit()
         RaiseEvent comboEditE(cbo033RoadName_x3)
     End Sub
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD033StartChainage_x5)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD033EndChainage_x6)
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     Public Sub buttonLowerColour()

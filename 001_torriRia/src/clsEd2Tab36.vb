@@ -10,23 +10,23 @@ Public Class clsEd2Tab36
     ''' Carries the text box that belongs to the pressed button, so one handler can write a picked
     ''' chainage into the right field.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Event dataEditE()
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     ''' <summary>
     ''' Start and end buttons share one event and differ only in the text box they pass.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD034StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD034EndChainage_x2)
     End Sub
     ''' <summary>
     ''' Takes no arguments so it can handle TextChanged through relaxed delegate conversion. It
     ''' raises once per change in any of the four boxes, keystrokes included.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>

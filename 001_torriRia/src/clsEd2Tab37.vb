@@ -35,21 +35,21 @@ Public Class clsEd2Tab37
     ''' Raised with no arguments for a change in any of the six text boxes, so a subscriber can't
     ''' tell which field changed. It must re-read all of them.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the chainage box that sits beside the clicked pick button, so one handler can serve
     ''' both rows.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD035StartChainage_x1)
     End Sub
 
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD035EndChainage_x1)
     End Sub
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>

@@ -214,22 +214,22 @@ Public Class clsEd2Tab38
 
     End Sub
     ' An EventHandler delegate to capture any data edits.
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The argument is the chainage box the pressed pick button belongs to. The listener decides
     ''' what to write into it.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Routes the start pick button to the start chainage box.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD036StartChainage_x1)
     End Sub
     ''' <summary>
     ''' Routes the end pick button to the end chainage box.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD036EndChainage_x2)
     End Sub
     ''' <summary>
@@ -237,7 +237,7 @@ Public Class clsEd2Tab38
     ''' which VB's relaxed delegate conversion allows. Every value control funnels here, so
     ''' listeners learn that something changed but not which control or what value.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -213,7 +213,7 @@ Public Class clsEd2Tab39
 
     End Sub
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         ' Nothing converts to 0 for Double, so this always returns 0.
         Return Nothing
     End Function
@@ -229,20 +229,20 @@ Public Class clsEd2Tab39
         End Set
     End Property
 
-    Public Event dataEditE()
-    Public Event buttonclick(textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' The text box itself is passed, so the handler can write the picked value straight into
         ' the start field.
         RaiseEvent buttonclick(txtD037StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         ' Same as the start button, but it targets the end chainage box.
         RaiseEvent buttonclick(txtD037EndChainage_x2)
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -550,13 +550,13 @@ Public Class clsEd2Tab4
     End Sub
 
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' The listener receives the text box to fill, not the button, so one handler can serve
         ' both the start and end picks and tell them apart by the box.
         RaiseEvent buttonclick(txtD002StartChainage_x5)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD002EndChainage_x6)
     End Sub
 
@@ -565,7 +565,7 @@ Public Class clsEd2Tab4
     ''' This is public, so a caller can signal an edit by hand. dataEditE carries no arguments, so
     ''' listeners learn only that something changed, never which control changed.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         ' this event is triggered by all objects
         ' which affect the data
         RaiseEvent dataEditE()
@@ -607,18 +607,18 @@ Public Class clsEd2Tab4
     ''' Raised by both pick buttons. The argument is the chainage box that belongs to the pressed
     ''' button.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Raised on change by every combo, text box and check box on the tab, including changes made
     ''' from code after construction.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 #End Region
 
     ''' <summary>
     ''' No value is assigned, so the function returns 0, the default for Double.
     ''' </summary>
-    Function Editor2Dummy() As Double
+    Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         ' this is simply so that the compiler will not objectfindall functions for this Class
     End Function
 

@@ -5,29 +5,29 @@ Public Class clsEd2Tab40
     Implements IEditor2
 
     Private _Fid As String
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the box a pick should fill. The start button always passes the start box and the end
     ''' button always passes the end box, so a handler can write the picked chainage straight into
     ''' the TextBox it receives.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Takes no arguments but is still bound to Button.Click further down. VB's relaxed delegate
     ''' conversion lets AddressOf a parameterless Sub stand for an EventHandler.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD038StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD038EndChainage_x2)
     End Sub
     ''' <summary>
     ''' One funnel for the combo's SelectedIndexChanged and both boxes' TextChanged. Listeners learn
     ''' only that something changed, not which control or what value.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -6,18 +6,18 @@ Public Class clsEd2Tab41
 
     Private _Fid As String
 
-    Public Event dataEditE() 'Signal raised when data edited 
+    Public Event dataEditE() Implements IEditor2.dataEditE 'Signal raised when data edited 
 
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD039StartChainage_x2)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD039EndChainage_x3)
     End Sub
 
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
 
     End Sub

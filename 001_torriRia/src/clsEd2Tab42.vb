@@ -28,21 +28,21 @@ Public Class clsEd2Tab42
     ''' <summary>
     ''' Carries no arguments, so a listener cannot tell which of the four inputs changed.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the TextBox itself so the listener can write the picked value into it; nothing comes
     ''' back to this class.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD040StartChainage_x1)
     End Sub
 
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD040ReverseChainage_x2)
     End Sub
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -224,7 +224,7 @@ Public Class clsEd2Tab42
     ''' <summary>
     ''' Nothing is assigned, so this always returns 0, the default for Double.
     ''' </summary>
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         ' Do nothing dummy procedure jump start to run ide
     End Function
     Public Property fid() As String Implements IEditor2.fid

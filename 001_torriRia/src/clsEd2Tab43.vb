@@ -24,20 +24,20 @@ Public Class clsEd2Tab43
     ''' Holds the classID given to the constructor until fid replaces it.
     ''' </summary>
     Private _Fid As String
-    Event dataEditE()
+    Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The argument is the text box that the pressed pick button belongs to, so a handler can write
     ''' the picked chainage straight into the matching field.
     ''' </summary>
-    Event buttonclick(ByVal textbox As TextBox)
+    Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD041StartChainage_x1)
     End Sub
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD041ReverseChainage_x2)
     End Sub
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -242,7 +242,7 @@ Public Class clsEd2Tab43
 
     End Sub
 
-    Public Property fid() As String
+    Public Property fid() As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get

@@ -15,7 +15,7 @@ Public Class clsEd2Tab44
     ''' Both pick buttons raise this same event. The argument is the text box the picked chainage
     ''' belongs to, so one listener can serve both and write the result straight into that box.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     Dim _Fid As String
     Public Delegate Sub dataEditEEventHandler()
     ''' <summary>
@@ -23,13 +23,13 @@ Public Class clsEd2Tab44
     ''' re-read every control it needs. It fires once per keystroke, selection change or checkbox
     ''' toggle.
     ''' </summary>
-    Public Event dataEditE As dataEditEEventHandler
+    Public Event dataEditE As IEditor2.dataEditEEventHandler Implements IEditor2.dataEditE
 
     ''' <summary>
     ''' Click handler for the start-chainage pick button. It passes the start text box so the
     ''' listener fills that field.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD042StartChainage_x1)
     End Sub
 
@@ -37,14 +37,14 @@ Public Class clsEd2Tab44
     ''' Click handler for the end-chainage pick button. It passes the end text box so the listener
     ''' fills that field.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD042EndChainage_x2)
     End Sub
 
     ''' <summary>
     ''' Shared change handler for every input on the panel. It forwards the change as dataEditE.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

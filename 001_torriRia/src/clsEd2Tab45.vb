@@ -5,13 +5,13 @@ Public Class clsEd2Tab45
     ''' <summary>
     ''' Raised once for each selection or text change in any of the four inputs.
     ''' </summary>
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

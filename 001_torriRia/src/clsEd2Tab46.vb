@@ -19,13 +19,13 @@ Public Class clsEd2Tab46
     ''' The event carries no arguments, so a listener learns that something changed but not which
     ''' field or what the new value is.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
     End Sub
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Sub dataEdit()
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -172,7 +172,7 @@ Public Class clsEd2Tab46
         AddHandler txtS044Spare3_x4.TextChanged, AddressOf dataEdit
     End Sub
 
-    Public Function Editor2Dummy() As Double Implements IEditor2.Dummy
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
 
 
     End Function

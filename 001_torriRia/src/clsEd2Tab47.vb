@@ -26,7 +26,7 @@ Public Class clsEd2Tab47
     ''' Takes no parameters, yet relaxed delegate conversion lets AddHandler attach it to
     ''' SelectedIndexChanged and TextChanged.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -185,7 +185,7 @@ Public Class clsEd2Tab47
     Public WithEvents Label045_x4 As Label
     Public WithEvents txtS045Spare3_x4 As TextBox
 
-    Function Editor2Dummy() As Double
+    Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         'just a placeholder
     End Function
 

@@ -9,26 +9,26 @@ Public Class clsEd2Tab48
     Implements IEditor2
 
     Dim _Fid As String
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
 
     End Sub
     ''' <summary>
     ''' Carries no arguments, so listeners cannot tell which field changed and must re-read all
     ''' four.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Has no parameters so it can be attached to both SelectedIndexChanged and TextChanged by
     ''' relaxed delegate conversion. Changes made from code fire it too, such as the host filling or
     ''' selecting values.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -170,7 +170,7 @@ Public Class clsEd2Tab48
     Public WithEvents cbo046CopyfromChainage_x3 As System.Windows.Forms.ComboBox
     Public WithEvents Label046_x4 As System.Windows.Forms.Label
     Public WithEvents txtS046Spare3_x4 As System.Windows.Forms.TextBox
-    Function Editor2Dummy() As Double
+    Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
 
     End Function
     ''' <summary>

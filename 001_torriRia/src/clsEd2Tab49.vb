@@ -20,10 +20,10 @@ Public Class clsEd2Tab49
     End Sub
 
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
 
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Builds the four labelled inputs on the host panel passed in, and resizes and moves that

@@ -8,19 +8,19 @@ Public Class clsEd2Tab50
 
 #Region "Events"
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the chainage text box that belongs to the pressed button, so one handler can serve
     ''' both picks and write the picked value straight into the right box.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD048StartChainage_x2)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD048EndChainage_x3)
     End Sub
 
@@ -28,7 +28,7 @@ Public Class clsEd2Tab50
     ''' Takes no arguments, so it can be hooked to both SelectedIndexChanged and TextChanged through
     ''' VB's relaxed delegate conversion, with the sender and event args dropped.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

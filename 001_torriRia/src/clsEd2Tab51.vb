@@ -7,11 +7,11 @@ Public Class clsEd2Tab51
     Implements IEditor2
 
     Dim _Fid As String  'the table which is handled by this class
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The host gets the target box so it can write the picked chainage straight into it.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     Public Property fid() As String Implements IEditor2.fid
         Get
             fid = _Fid
@@ -24,10 +24,10 @@ Public Class clsEd2Tab51
     ''' Both start and end picks hand over the final chainage box, so a picked value always lands in
     ''' that one field.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD049FinalChainage_x3)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD049FinalChainage_x3)
     End Sub
     ''' <summary>

@@ -13,12 +13,12 @@ Public Class clsEd2Tab53
     ''' Carries no arguments, so a handler cannot tell which field changed and must read the
     ''' controls itself. Setting a box's Text or a combo's selection from code raises it as well.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the chainage box the pick belongs to, so the host can write the picked value there.
     ''' That write fires TextChanged and so also raises dataEditE.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     Public WithEvents Panel1 As System.Windows.Forms.Panel
     Public WithEvents Label051_x1 As System.Windows.Forms.Label
@@ -49,11 +49,11 @@ Public Class clsEd2Tab53
     ''' Takes no sender or event args. VB relaxed delegate conversion lets it be attached to a
     ''' Button.Click handler, and it always targets the Start Chainage box.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD051StartChainage_x1)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD051EndChainage_x2)
     End Sub
 
@@ -62,7 +62,7 @@ Public Class clsEd2Tab53
     ''' <summary>
     ''' Shared by every text box and combo, so edits from all ten fields collapse into one event.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -425,7 +425,7 @@ Public Class clsEd2Tab53
     ''' <summary>
     ''' Gets/Sets the id of the class
     ''' </summary>
-    Public Property fid() As String
+    Public Property fid() As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get

@@ -20,7 +20,7 @@ Public Class clsEd2Tab55
     ''' <summary>
     ''' Nothing in this class calls this, so dataEditE is raised only when the host calls it.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

@@ -51,7 +51,7 @@ Public Class clsEd2Tab56
     ''' <summary>
     ''' Takes no parameters; Visual Basic's relaxed delegates still let it handle TextChanged.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

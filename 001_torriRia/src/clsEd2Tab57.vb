@@ -11,7 +11,7 @@ Public Class clsEd2Tab57
     ''' tell which field changed. TextChanged, SelectedIndexChanged and CheckedChanged also fire for
     ''' changes made from code, so loading values into the fields raises this too.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     Public WithEvents Panel1 As Panel
     Public WithEvents txtd057EndGradeAdjust As TextBox
@@ -39,14 +39,14 @@ Public Class clsEd2Tab57
     ''' belongs in. The start button always passes txtD057StartChainage_x1 and the end button
     ''' txtD057EndChainage_x2. The button Tag strings are not read in this class.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
-    Public Sub buttonStartclicked()
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD057StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD057EndChainage_x2)
     End Sub
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>

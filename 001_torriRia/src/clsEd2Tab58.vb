@@ -25,22 +25,22 @@ Public Class clsEd2Tab58
     ''' The target textbox is passed so one handler can serve both pick buttons and know which
     ''' chainage field the pick is for.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' This event carries no arguments. Handlers have to read the panel's controls themselves to
     ''' learn what changed.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD058StartChainage_x2)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD058EndChainage_x3)
     End Sub
 
     Private _Fid As String
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     Public Sub disablestart()
@@ -621,7 +621,7 @@ Public Class clsEd2Tab58
 
 
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
 
     Public Sub fillcombos(data As String())

@@ -15,19 +15,19 @@ Public Class clsEd2Tab59
     ''' <summary>
     ''' Carries no details of what changed, so handlers must re-read the controls they care about.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The argument is the target textbox: the start pick button passes txtD008StartChainage_x2 and
     ''' the end pick button passes txtD008EndChainage_x3. When the host writes the picked value into
     ''' that box, TextChanged then raises dataEditE.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD008StartChainage_x2)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD008EndChainage_x3)
     End Sub
 
@@ -35,7 +35,7 @@ Public Class clsEd2Tab59
     ''' Single funnel for all edit notifications. Every text, check, selection and Delete-button
     ''' handler below calls this.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -440,7 +440,7 @@ Public Class clsEd2Tab59
         Return result
     End Function
 
-    Public Sub fillcombos(data As String()) Implements IEditor2.fillcombos
+    Public Sub fillcombos(data As String())
         Dim items As New List(Of String)
         items.AddRange(data)
     End Sub

@@ -210,19 +210,19 @@ Public Class clsEd2Tab6
     ''' The text box passed is the one beside the clicked button, so a handler can write the picked
     ''' chainage straight into it.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
-    Public Sub buttonStartclicked()
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD004StartChainage_x1)
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD004EndChainage_x2)
     End Sub
 
     ''' <summary>
     ''' Carries no arguments, so listeners cannot tell which control changed.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub dataEdit()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

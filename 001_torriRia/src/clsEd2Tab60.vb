@@ -9,20 +9,20 @@ Public Class clsEd2Tab60
     Implements IEditor2
 
     Dim _Fid As String
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The argument is the textbox that should receive the picked value. The listener writes into
     ''' it, and that write fires TextChanged, which raises dataEditE like a typed edit.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Each pick button passes its own textbox, so one buttonclick event serves both ends and the
     ''' listener needs no way to tell them apart.
     ''' </summary>
-    Sub buttonStartclicked()
+    Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD060StartChainage_x1)
     End Sub
-    Sub buttonEndclicked()
+    Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD060EndChainage_x2)
     End Sub
 
@@ -31,7 +31,7 @@ Public Class clsEd2Tab60
     ''' TextChanged, CheckedChanged and SelectedIndexChanged alike. Listeners learn that something
     ''' changed, not which control or what value.
     ''' </summary>
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -419,7 +419,7 @@ Public Class clsEd2Tab60
     ''' data must not be Nothing, because List.AddRange throws ArgumentNullException on a null
     ''' collection. An empty array gives an empty list.
     ''' </summary>
-    Public Sub fillcombos(data As String()) Implements IEditor2.fillcombos
+    Public Sub fillcombos(data As String())
         Dim items As New List(Of String)
         items.AddRange(data)
     End Sub

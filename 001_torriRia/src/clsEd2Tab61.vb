@@ -352,7 +352,7 @@ Public Class clsEd2Tab61
     Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
 
     End Function
-    Public Sub fillcombos(ByVal data() As String) Implements IEditor2.fillcombos
+    Public Sub fillcombos(ByVal data() As String)
         Dim identifiers As New List(Of String)
         identifiers.AddRange(data)
 
@@ -364,12 +364,12 @@ Public Class clsEd2Tab61
     ''' The argument is the chainage textbox paired with the pressed pointer button: the start box
     ''' for the start button and the end box for the end button.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Carries no data. A listener has to read the current values from the public control fields
     ''' itself.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     ''' <summary>
     ''' Exposes the class ID through IEditor2. Setting it replaces the value given at construction.

@@ -11,18 +11,18 @@ Public Class clsEd2Tab62
     ''' straight into it. That write raises TextChanged, and through dataEdit that raises dataEditE
     ''' as well.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Carries no arguments. A handler must read the public controls to find out what changed.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         ' This passes the start text box, so a handler knows which field the picked chainage
         ' belongs in.
         RaiseEvent buttonclick(txtD018StartChainage_x1)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         ' This passes the end text box, so a handler knows which field the picked chainage belongs
         ' in.
         RaiseEvent buttonclick(txtD018EndChainage_x2)
@@ -33,7 +33,7 @@ Public Class clsEd2Tab62
     ''' programmatic changes too. Filling all the fields from code raises dataEditE once per changed
     ''' field.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -560,7 +560,7 @@ Public Class clsEd2Tab62
     Public WithEvents Column4 As System.Windows.Forms.DataGridViewComboBoxColumn
     Public WithEvents Column6 As System.Windows.Forms.DataGridViewButtonColumn
     Public WithEvents Column5 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
     Public Sub fillcombos(ByVal data() As String)
         Dim cbData As New List(Of String)

@@ -6,12 +6,12 @@ Public Class clsEd2Tab63 : Implements IEditor2
 
     'simple class to return the internal variables to the master interface
     Dim _Fid As String
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' The argument is the TextBox that should receive the picked value, so the host knows which
     ''' chainage to fill.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' The controls are public so the host can read and set their values directly. Only changes
@@ -55,21 +55,21 @@ Public Class clsEd2Tab63 : Implements IEditor2
     ''' This is called by the start pick button. The host receives txtD057StartChainage_x1 as the
     ''' target.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD057StartChainage_x1)
     End Sub
     ''' <summary>
     ''' This is called by the end pick button. The host receives txtD057EndChainage_x2 as the
     ''' target.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD057EndChainage_x2)
     End Sub
     ''' <summary>
     ''' This is the single point that raises dataEditE. Every text, selection and check change wired
     ''' in the constructor comes through here.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -524,7 +524,7 @@ Public Class clsEd2Tab63 : Implements IEditor2
     ''' data is copied into a local list. An empty array leaves the list empty. A Nothing array
     ''' makes AddRange throw ArgumentNullException.
     ''' </summary>
-    Sub fillcombos(data() As String) Implements IEditor2.fillCombos
+    Sub fillcombos(data() As String)
         Dim dataList As New List(Of String)
         dataList.AddRange(data)
 

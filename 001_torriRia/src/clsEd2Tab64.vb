@@ -2,9 +2,9 @@ Public Class clsEd2Tab64
     Implements IEditor2
     Dim _Fid As String
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
@@ -13,7 +13,7 @@ Public Class clsEd2Tab64
 
     End Sub
 
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -190,7 +190,7 @@ Public Class clsEd2Tab64
 
     End Function
 
-    Public Sub fillcombos(data() As String) Implements IEditor2.fillcombos
+    Public Sub fillcombos(data() As String)
         Dim x As New List(Of String)
         x.AddRange(data)
 

@@ -10,17 +10,17 @@ Public Class clsEd2Tab65
     ''' This event carries no arguments, so the host must read the new state from the public
     ''' controls.
     ''' </summary>
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
     End Sub
     ''' <summary>
     ''' Both check boxes report their changes through this method.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -167,7 +167,7 @@ Public Class clsEd2Tab65
     ''' <summary>
     ''' If data is Nothing, AddRange throws ArgumentNullException.
     ''' </summary>
-    Public Overloads Sub fillcombos(ByVal data As String()) Implements IEditor2.fillcombos
+    Public Overloads Sub fillcombos(ByVal data As String())
 
         Dim surfaceList As New List(Of String)
 

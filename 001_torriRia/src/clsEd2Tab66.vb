@@ -8,19 +8,19 @@ Public Class clsEd2Tab66
     Implements IEditor2
     Private _Fid As String
 
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
-    Public Sub buttonStartclicked()
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
     End Sub
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
 
     End Sub
     ''' <summary>
     ''' Has no parameters but is still attached to CheckedChanged below, because VB relaxed delegate
     ''' conversion lets it drop the sender and e arguments.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>
@@ -191,7 +191,7 @@ Public Class clsEd2Tab66
 
     End Function
 
-    Public Sub fillcombos(ByVal data() As String) Implements IEditor2.fillcombos
+    Public Sub fillcombos(ByVal data() As String)
         Dim lsttypes As New List(Of String)
         lsttypes.AddRange(data)
 

@@ -8,7 +8,7 @@ Partial Public Class clsEd2Tab67
 
     End Function
 
-    Public Sub fillcombos(data() As String) Implements IEditor2.fillcombos
+    Public Sub fillcombos(data() As String)
 
         Dim str As New List(Of String)
 

@@ -11,12 +11,12 @@ Public Class clsEd2Tab68
     ''' Carries no arguments, so a listener cannot tell which control changed. It has to re-read
     ''' whatever values it needs.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the chainage text box the pick is for, so the host can write the picked value into
     ''' the right box.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
     ''' <summary>
     ''' Everything is placed into the Panel1 argument, not into the Panel1 field of the same name.
     ''' The panel's location, size, font, padding, name and tab index are overwritten here, so any
@@ -865,7 +865,7 @@ Public Class clsEd2Tab68
     ''' <summary>
     ''' Nothing is assigned to the function name, so it returns 0, the default for Double.
     ''' </summary>
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         'this is to get over the error of the interface not being just a function.
     End Function
 
@@ -873,14 +873,14 @@ Public Class clsEd2Tab68
     ''' Public so the host can raise dataEditE itself. It also serves as the shared handler for
     ''' every input above.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
 
         RaiseEvent dataEditE()
     End Sub
     ''' <summary>
     ''' The array is copied into a local list. No combo's items are changed by this method.
     ''' </summary>
-    Public Sub fillcombos(data() As String) Implements IEditor2.fillcombos
+    Public Sub fillcombos(data() As String)
         Dim astrings As New List(Of String)
         astrings.AddRange(data)
 

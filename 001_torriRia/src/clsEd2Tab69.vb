@@ -6,8 +6,8 @@ Public Class clsEd2Tab69
     Implements IEditor2
 
 #Region "Constructors, destructor, XML-routines and Properties"
-    Public Event dataEditE()
-    Public Event buttonclick(textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
     Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 
@@ -37,7 +37,7 @@ Public Class clsEd2Tab69
     End Sub
 
 #End Region
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
 
     End Function
     ''' <summary>

@@ -11,21 +11,21 @@ Public Class clsEd2Tab7
     ''' values set from code, because TextChanged, SelectedIndexChanged and CheckedChanged fire for
     ''' both.
     ''' </summary>
-    Public Event dataEditE()
-    Public Sub buttonStartclicked()  'Occurs when the button is clicked
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked  'Occurs when the button is clicked
         ' Passes the start chainage text box, so a handler of buttonclick can tell which of the
         ' two pick buttons was pressed and which field the picked point belongs to.
         RaiseEvent buttonclick(Me.txtD005StartChainage_x2)
     End Sub
-    Public Sub buttonEndclicked()  'Occurs when the button is clicked
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked  'Occurs when the button is clicked
         RaiseEvent buttonclick(Me.txtD005EndChainage_x3)
     End Sub
     ''' <summary>
     ''' Declared after the subs that raise it; Visual Basic allows an event to be raised above its
     ''' declaration.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)  'Occurs when the button is clicked
-    Sub dataEdit()  'Occurs when the data is editted
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick  'Occurs when the button is clicked
+    Sub dataEdit() Implements IEditor2.dataEdit  'Occurs when the data is editted
         RaiseEvent dataEditE()
     End Sub
 #End Region
@@ -285,7 +285,7 @@ Public Class clsEd2Tab7
 #End Region
 #End Region
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
     End Function
     ''' <summary>
     ''' Starts as the classID passed to the constructor and can be replaced through IEditor2.

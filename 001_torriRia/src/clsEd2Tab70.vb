@@ -4,8 +4,8 @@ Public Class clsEd2Tab70
     Implements IEditor2
 
     Dim _Fid As String
-    Public Event dataEditE()
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event dataEditE() Implements IEditor2.dataEditE
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
     Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
 

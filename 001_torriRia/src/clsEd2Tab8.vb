@@ -13,32 +13,32 @@ Public Class clsEd2Tab8
     ''' <summary>
     ''' Carries no data, so a listener must read the controls to learn what changed.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the text box that a picked point should fill. The start button sends the start box
     ''' and the end button sends the end box, so a handler can write the result straight into the
     ''' right field without knowing which button was pressed.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Wired to the start pick button's Click.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD006StartChainage_x2)
     End Sub
 
     ''' <summary>
     ''' Wired to the end pick button's Click.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD006EndChainage_x3)
     End Sub
 
     ''' <summary>
     ''' Single point through which every field change reaches dataEditE.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 

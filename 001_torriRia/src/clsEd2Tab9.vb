@@ -7,25 +7,25 @@ Public Class clsEd2Tab9
     ''' Raised once for every change event of any input control, including several times in a row
     ''' when one action changes more than one control.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
 
     ''' <summary>
     ''' The host gets the chainage textbox itself so that it can write the picked point straight
     ''' into it. Setting its Text raises TextChanged, so a picked value is reported through
     ''' dataEditE like a typed one.
     ''' </summary>
-    Public Event buttonclick(textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     ''' <summary>
     ''' Wired to the start button's Click event, it hands the start textbox to the host.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(Me.txtD007StartChainage_x2)
     End Sub
     ''' <summary>
     ''' Wired to the end button's Click event, it hands the end textbox to the host.
     ''' </summary>
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(Me.txtD007EndChainage_x3)
     End Sub
     ''' <summary>
@@ -34,7 +34,7 @@ Public Class clsEd2Tab9
     ''' events. The event does not say which control changed, so the host has to re-read all of
     ''' them.
     ''' </summary>
-    Sub dataEdit()
+    Sub dataEdit() Implements IEditor2.dataEdit
 
         RaiseEvent dataEditE()
 
@@ -326,7 +326,7 @@ Public Class clsEd2Tab9
     ''' <summary>
     ''' It never assigns a result, so it always returns 0.
     ''' </summary>
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         'used for controlling changes in the main program
     End Function
 #Region "IEditor2 Implementation"

@@ -19,7 +19,7 @@ Public Class clsExtraRoad
     ''' Layout: tag, combo, checkbox, then each road name. Every field is followed by a separator,
     ''' including the last.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim temp As String = "ExtraRoadSections" & zdat.cSep
         temp = temp & cboExtraRoad & zdat.cSep
         temp = temp & chkOnlyUseTheseChainages & zdat.cSep

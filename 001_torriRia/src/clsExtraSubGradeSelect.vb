@@ -26,7 +26,7 @@ Public Class clsExtraSubGradeSelect
     ''' <summary>
     ''' Tag and two values, each followed by a separator.
     ''' </summary>
-    Function makeARDString() As String
+    Function makeARDString() As String Implements IFormReader.makeARDString
         Dim temp As String = "extraSubGradeSelect" & zdat.cSep
         temp = temp & textBox1 & zdat.cSep
         temp = temp & textBox2 & zdat.cSep

@@ -1,5 +1,5 @@
 Option Compare Text
-Imports rendaRo.clsACW
+Imports torriRia.clsACW
 Imports rendaRo.modFileWriting
 ''' <summary>
 ''' Keeps the text-style font names, reads and writes them in fonts.txt, and creates a text style in

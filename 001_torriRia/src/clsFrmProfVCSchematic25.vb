@@ -14,7 +14,7 @@ Private headingWidth As Double
     Private _bandHeight As Double
     Private _datumLevel As Double
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
 
     End Sub
@@ -40,7 +40,7 @@ Private headingWidth As Double
     ''' and the last one is empty. A value that contains "|" or "\G#@" would shift every later field
     ''' on reload.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim tstring As String
         tstring = FID & "|"
         tstring = tstring & data.txtsHeading1 & "|"
@@ -83,7 +83,7 @@ Private headingWidth As Double
     ''' <summary>
     ''' Restores the settings from a makeString result. Index 0 holds FID and is not read back.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         ' When a string has fewer fields, the out-of-range reads are skipped and those members
         ' keep their current values. A shorter string therefore loads only partly instead of
         ' failing.
@@ -273,7 +273,7 @@ Private headingWidth As Double
         Next
     End Sub
 
-    Public Property RowPositionTop As Double  'The end of one frame band and the start of the postion used to plot it
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop  'The end of one frame band and the start of the postion used to plot it
         Get
             'this should only be used when plotting offsets  
             RowPositionTop = topLineY
@@ -283,7 +283,7 @@ Private headingWidth As Double
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             RowPositionBottom = bottomLineY
         End Get
@@ -451,7 +451,7 @@ Private headingWidth As Double
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 

@@ -100,7 +100,7 @@ Public Class clsFrmVCElementTangent
         Next
     End Sub
 
-    Public Sub plot(ByVal plotSetting As clsFrmProfilePlotCommonData)
+    Public Sub plot(ByVal plotSetting As clsFrmProfilePlotCommonData) Implements IprofilePlotElements.plot
         Dim x1s As Double, y1s As Double, x2s As Double, y2s As Double
         Dim chainage As Double, z As Double
         Dim levelIndex As Integer, levelSegment As Integer, levelFound As Boolean
@@ -275,7 +275,7 @@ Public Class clsFrmVCElementTangent
 
     End Sub
 
-    Public Sub maxmin(ByVal maxmin As clsMaxMinXY) Implements IprofilePlotElements.maxmin
+    Public Sub maxmin(ByVal maxmin As clsMaxMinXY)
         'does not affect chainage values. Record min max levels only
         maxmin.checkPt(x1, y1)
         maxmin.checkPt(x2, y2)

@@ -26,7 +26,7 @@ Public Class clsFrmVCElementVC
     ''' Sketches the curve as a half sine wave between lowery and uppery, covering only the part
     ''' from cx1 to cx2. Then it stacks the radius and length text at the middle of that part.
     ''' </summary>
-    Public Sub plotToSchematic(xscale As Double, xoffset As Double, cx1 As Double, cx2 As Double, lowery As Double, uppery As Double, textoffset As Double, plotobjects As clsMyObjectCollection, data As clsFrmProfVCSchematic25Data)
+    Public Sub plotToSchematic(xscale As Double, xoffset As Double, cx1 As Double, cx2 As Double, lowery As Double, uppery As Double, textoffset As Double, plotobjects As clsMyObjectCollection, data As clsFrmProfVCSchematic25Data) Implements IprofilePlotElements.plotToSchematic
         Dim p1x As Double = modstandardroutines.plotmm(startCh, 0, xoffset, xscale)
         Dim p2x As Double = modstandardroutines.plotmm(endCh, 0, xoffset, xscale)
         Dim increment As Double = 0.05
@@ -616,7 +616,7 @@ Public Class clsFrmVCElementVC
     ''' Only a sag or crest point, where ipType is above 0, widens the extents. The rest of the
     ''' curve is not checked here.
     ''' </summary>
-    Public Sub maxmin(maxmin As clsMaxMinXY, plotsettings As clsFrmProfilePlotCommonData) Implements IprofilePlotElements.maxmin
+    Public Sub maxmin(maxmin As clsMaxMinXY, plotsettings As clsFrmProfilePlotCommonData)
         Dim r1 As Double
         Dim r2 As Double
         Dim r3 As Integer

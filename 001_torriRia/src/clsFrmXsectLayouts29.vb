@@ -19,31 +19,31 @@ Public Class clsFrmXsectLayouts29
     Public txtsoutputfolder As String
     Public chkUseLayoutNameForFIleName As String
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
     End Function
 
     ''' <summary>
     ''' Reads fields in the order makeString writes them. Index 0 holds FID and is skipped.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim s() As String = Split(param, "|")
         ' A short string stops at the first missing index. Fields before it are set, and later
         ' ones keep their current values because the exception is swallowed.
@@ -69,7 +69,7 @@ Public Class clsFrmXsectLayouts29
     ''' Writes FID first, then the fields in the order breakString reads them. A new field must be
     ''' appended here and read at the next index there.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim sb As New Text.StringBuilder
 
         appendItem(sb, FID)
@@ -86,42 +86,42 @@ Public Class clsFrmXsectLayouts29
         Return sb.ToString
 
     End Function
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
     End Function
 
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
-    Public Property CurrentUsage As String
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
         Get
         End Get
         Set(value As String)
         End Set
     End Property
-    Public Property dateTimeofEdit As String
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
         End Get
         Set(value As String)
         End Set
     End Property
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
         End Get
         Set(value As Double)
         End Set
     End Property
-    Public Property drawingID As Integer
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
         End Get
         Set(value As Integer)
         End Set
     End Property
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
     End Sub
     ''' <summary>
@@ -133,11 +133,11 @@ Public Class clsFrmXsectLayouts29
         End Get
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
 
     Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted
         Get
@@ -156,80 +156,80 @@ Public Class clsFrmXsectLayouts29
         End Set
     End Property
 
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Return "Layout Naming"
     End Function
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
 
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Sub plotSectionLine()
-
-    End Sub
-
-    Public ReadOnly Property plottedInBands As Boolean
-
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
-
-    End Sub
-    Public Sub plotVerticalFrameAndText()
-
-    End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
 
-    Public Function returnLayers() As List(Of String)
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
+
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
+
+    End Sub
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
+
+    End Sub
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
+
+    End Sub
+
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
-
-    End Function
-
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
 
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
+
+    End Function
+
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
     End Sub
 
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
 
     End Function

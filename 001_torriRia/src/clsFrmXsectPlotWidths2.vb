@@ -70,7 +70,7 @@ Public Class clsFrmXsectPlotWidths2
     ''' Field order must match the indices read in breakString: 0 FID, 1-3 left line, 4-6 right
     ''' line, 7-9 left text, 10-12 right text, 13 drawing ID, 14-17 minimum widths.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim outString As String
         'string must be clear and seperated with line breaks |
@@ -109,7 +109,7 @@ Public Class clsFrmXsectPlotWidths2
     ''' <summary>
     ''' Field 0, the FID, is not read back here.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim params() As String
         params = Split(param, "|")
 
@@ -210,21 +210,21 @@ Public Class clsFrmXsectPlotWidths2
         End Select
     End Sub
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
-
-    End Function
-
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Property distanceAboveDatum() As Double
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
+
+    End Function
+
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
 
         Get
 
@@ -233,7 +233,7 @@ Public Class clsFrmXsectPlotWidths2
 
         End Set
     End Property
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
     End Sub
     ''' <summary>
@@ -247,12 +247,12 @@ Public Class clsFrmXsectPlotWidths2
     End Property
 
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
 
     End Sub
 
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
@@ -261,66 +261,66 @@ Public Class clsFrmXsectPlotWidths2
 
     End Function
 
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
-
-    End Sub
-
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
 
     End Sub
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
+
+    End Sub
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
-
-    End Sub
-
-    Public Sub setUpData()
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
+
+    End Sub
+
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
     End Function
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
@@ -329,7 +329,7 @@ Public Class clsFrmXsectPlotWidths2
     ''' These references stay Nothing until this is called, and setdefaultbandheight reads
     ''' basicSetting.
     ''' </summary>
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
 
         Me.section = section
 
@@ -371,7 +371,7 @@ Public Class clsFrmXsectPlotWidths2
     ''' bottomLineY and _bandHeight must be set before this is called. A height below 0.002 counts
     ''' as no band, so 0.001 gives top = bottom, while 5 gives top = bottom + 5.
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         'if bandHeight <0.002
         'topLine = bottomLine
         If _bandHeight < 0.002 Then
@@ -382,7 +382,7 @@ Public Class clsFrmXsectPlotWidths2
 
     End Sub
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettingsProfile = commonSettings
 
     End Sub
@@ -403,7 +403,7 @@ Public Class clsFrmXsectPlotWidths2
     ''' Only the omit-bands case changes the height, setting it to 0. Otherwise _bandHeight keeps
     ''' whatever value it already had.
     ''' </summary>
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' basicSetting is assigned in passInSectionClasses. Calling this earlier fails on Nothing.
         If basicSetting.data.chkOmitBands = "1" Then
             _bandHeight = 0

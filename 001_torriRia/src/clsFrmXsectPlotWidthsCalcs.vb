@@ -54,7 +54,7 @@ Public Class clsSectionWidth
     Public Sub setplotLim(position As Integer, value As Double) Implements IComputeRoadCoords.setplotLim
         plotLim(position) = value
     End Sub
-    Public Function getPlotLim(position As Integer) As Double
+    Public Function getPlotLim(position As Integer) As Double Implements IComputeRoadCoords.getPlotLim
 
         getPlotLim = plotLim(position)
 

@@ -13,7 +13,7 @@ Public Class clsLabellingLotBearAndDist0
     ''' Fields are joined with "|" in the order number, polyid, distance, offset, with a trailing
     ''' "|"; breakstring reads them back by that same position.
     ''' </summary>
-    Public Function makeARDstring() As String
+    Public Function makeARDstring() As String Implements ILabelling.makeARDstring
         Dim sb As New System.Text.StringBuilder
         sb.Append(number)
         sb.Append("|")
@@ -56,7 +56,7 @@ Public Class clsLabellingLotBearAndDist0
             offset = Val(.Cells(3).Value)
         End With
     End Sub
-    Public Function computeExisting(ByRef linedata As clsLotChainage, ByRef xlot As Double, ByRef ylot As Double) As Integer Implements ILabelling.computeExisting
+    Public Function computeExisting(ByRef linedata As clsLotChainage, ByRef xlot As Double, ByRef ylot As Double) As Integer
         Dim acpoly As AcadLWPolyline
         Dim retcode As Integer
         ' 91 means the polyline handle was not found, and 92 means the point landed on a segment
@@ -105,7 +105,7 @@ Public Class clsLabellingLotBearAndDist0
         linedata = lineDataList(0)
         Return 0
     End Function
-    Public Function computeInsert(ByRef linedata As clsLotChainage, ByVal xpt As Double, ByVal ypt As Double, ByRef xlot As Double, ByRef ylot As Double) As Integer Implements ILabelling.computeInsert
+    Public Function computeInsert(ByRef linedata As clsLotChainage, ByVal xpt As Double, ByVal ypt As Double, ByRef xlot As Double, ByRef ylot As Double) As Integer
         Dim acpoly As AcadLWPolyline
         Dim retcode As Integer
         If Not clsACW.returnLWPoly(polyid, acpoly) Then

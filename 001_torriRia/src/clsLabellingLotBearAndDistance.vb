@@ -922,7 +922,7 @@ drawing:
         Return directory()
 
     End Function
-    Public Property LabelslistNumber As Integer Implements IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return listNumber
         End Get
@@ -931,13 +931,13 @@ drawing:
         End Set
     End Property
 
-    Public Sub Labelsreadfile() Implements IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
         readfile()
 
     End Sub
 
 
-    Public Sub redrawLabels() Implements IRedrawLabels.redraw
+    Public Sub redrawLabels() Implements IRedrawLabels.redrawLabels
         redrawData(False)
 
     End Sub

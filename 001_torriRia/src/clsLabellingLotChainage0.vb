@@ -13,7 +13,7 @@ Public Class clsLabellingLotChainage0
     ''' Fields are joined with "|" and a trailing "|" is added. breakstring reads fields 0-4 in this
     ''' same order.
     ''' </summary>
-    Public Function makeARDstring() As String
+    Public Function makeARDstring() As String Implements ILabelling.makeARDstring
         Dim sb As New Text.StringBuilder
         sb.Append(number)
         sb.Append("|")

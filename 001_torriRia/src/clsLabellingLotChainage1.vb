@@ -62,7 +62,7 @@ Public Class clsLabellingLotChainage1
         End Try
 
     End Sub
-    Public Sub deleteXDATA()
+    Public Sub deleteXDATA() Implements IRedrawLabels.deleteXDATA
         Dim keysToDelete As New Dictionary(Of String, clsAutocadARDApplication)
         ' This removes cached XDATA for every label in this list number, not for a single item.
         Dim keystring As String = garsaTor.randomEntriesPartial("XR-LOTCHAIN", listNumber)
@@ -806,11 +806,11 @@ nextq:
     End Function
 
 
-    Public Function labelsDirectory() As String Implements IRedrawLabels.directory
+    Public Function labelsDirectory() As String Implements IRedrawLabels.labelsDirectory
         Return directory()
     End Function
 
-    Public Property LabelslistNumber As Integer Implements IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return listNumber
         End Get
@@ -819,7 +819,7 @@ nextq:
         End Set
     End Property
 
-    Public Sub Labelsreadfile() Implements IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
         readfile()
     End Sub
 

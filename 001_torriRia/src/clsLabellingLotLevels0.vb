@@ -74,7 +74,7 @@ Public Class clsLabellingLotLevels0
     ''' Returns 91 if polyid does not resolve to a polyline and 92 if the labelled segment is not a
     ''' "T" segment. Returns 0 on success, with the segment's first end in linedata.
     ''' </summary>
-    Public Function computeExisting(ByRef linedata As clsLotChainage, ByRef xlot As Double, ByRef ylot As Double) As Integer Implements ILabelling.computeExisting
+    Public Function computeExisting(ByRef linedata As clsLotChainage, ByRef xlot As Double, ByRef ylot As Double) As Integer
         Dim acadPline As AcadLWPolyline
         Dim c As Integer
         If Not clsACW.returnLWPoly(polyid, acadPline) Then Return 91
@@ -131,7 +131,7 @@ Public Class clsLabellingLotLevels0
         Return 0
     End Function
 
-    Public Function computeInsert(ByRef linedata As clsLotChainage, xpt As Double, ypt As Double, ByRef xlot As Double, ByRef ylot As Double) As Integer Implements ILabelling.computeInsert
+    Public Function computeInsert(ByRef linedata As clsLotChainage, xpt As Double, ypt As Double, ByRef xlot As Double, ByRef ylot As Double) As Integer
         Dim acadPline As AcadLWPolyline
         Dim c As Integer
         If Not clsACW.returnLWPoly(polyid, acadPline) Then Return 91

@@ -26,7 +26,7 @@ Public Class clsLabellingLotLevels1
     ''' <summary>
     ''' Removes the xdata of every label in this set, which is matched by prefix and list number.
     ''' </summary>
-    Public Sub deleteXDATA()
+    Public Sub deleteXDATA() Implements IRedrawLabels.deleteXDATA
         Dim matchingList As New Dictionary(Of String, clsAutocadARDApplication)
         Dim id As String = garsaTor.randomEntriesPartial(savePrefix, CStr(Me.listNumber))
         matchingList = zdat.myCache.matchKeyListAlignAnnotate(id)
@@ -926,11 +926,11 @@ Public Class clsLabellingLotLevels1
         Return directory()
     End Function
 
-    Public Sub Labelsreadfile() Implements IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
         Call readfile()
     End Sub
 
-    Public Property LabelslistNumber As Integer Implements IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return listNumber
         End Get
@@ -943,7 +943,7 @@ Public Class clsLabellingLotLevels1
     ''' These are fixed answers for callers of the redraw interface. Values assigned to them are
     ''' discarded.
     ''' </summary>
-    Public Property NOxData As Boolean
+    Public Property NOxData As Boolean Implements IRedrawLabels.NOxData
         Get
             Return False
         End Get
@@ -952,7 +952,7 @@ Public Class clsLabellingLotLevels1
         End Set
     End Property
 
-    Public Property hasAlignment As Boolean
+    Public Property hasAlignment As Boolean Implements IRedrawLabels.hasAlignment
         Get
             Return True
         End Get
@@ -961,7 +961,7 @@ Public Class clsLabellingLotLevels1
         End Set
     End Property
 
-    Public Property alignmentName As String
+    Public Property alignmentName As String Implements IRedrawLabels.alignmentName
         Get
             Return ""
         End Get
@@ -971,7 +971,7 @@ Public Class clsLabellingLotLevels1
     End Property
 
 
-    Public Property descriptionINT As String
+    Public Property descriptionINT As String Implements IRedrawLabels.descriptionINT
         Get
             Return description
         End Get

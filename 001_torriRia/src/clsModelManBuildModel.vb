@@ -24,13 +24,13 @@ Public Class clsModelManBuildModel
         fidTrim = "modelManBM"
     End Function
 
-    Function makeStr1() As String
+    Function makeStr1() As String Implements ITrimming.makeStr1
         ' No separator follows the name, so breakString finds it at index 1.
         makeStr1 = fidTrim() & zdat.cSep &
                    modelName
 
     End Function
-    Function makeStr1Form() As String
+    Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         makeStr1Form = fidTrim() & zdat.cSep &
                       modelName
     End Function

@@ -115,11 +115,11 @@ Public Class clsModelManOneNewVCCollectionc3d
 
     End Sub
 
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = makeARDString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         Dim RetStr As String = "VC List " & zdat.cSep
         For Each section As clsModelManOneNewVCc3d In newVC
             RetStr = RetStr & section.makeStr1Form() & "   "

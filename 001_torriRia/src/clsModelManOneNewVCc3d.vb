@@ -56,11 +56,11 @@ Public Class clsModelManOneNewVCc3d
     Function roadName() As String Implements ITrimming.roadName
         roadName = cboRoadName
     End Function
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = makeARDString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         Dim RetStr As String = " VC " & zdat.cSep
         RetStr = RetStr & myalign.guidstuffCH(cboRoadName, GUIDSTuff.output) & zdat.cSep
         RetStr = RetStr & Me.startCh.ToString & zdat.cSep

@@ -72,11 +72,11 @@ Public Class clsModelManOneRoadPartialModel
         roadName = cboRoadName
     End Function
 
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = makeArdString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         Dim RetStr As String = " Sect " & zdat.cSep
         RetStr = RetStr & myalign.guidstuffCH(cboRoadName, GUIDSTuff.output) & zdat.cSep
         RetStr = RetStr & Me.startCh.ToString & zdat.cSep

@@ -107,11 +107,11 @@ Public Class clsModelManOneRoadPartialModelCollection
         Next
 
     End Sub
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = makeARDString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         Dim RetStr As String = "New Sections " & zdat.cSep
         For Each section As clsModelManOneRoadPartialModel In Me.newPartialModel
             RetStr = RetStr & section.makeStr1Form() & "   "

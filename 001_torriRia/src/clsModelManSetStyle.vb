@@ -35,11 +35,11 @@ Public Class clsModelManSetStyle
         roadName = ""
     End Function
 
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = makeARDString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         Dim RetStr As String
 
         ' This display form ends with the name and has no trailing separator.

@@ -55,11 +55,11 @@ Public Class clsModelManUseDefaultIncludes
         roadName = ""
     End Function
 
-    Public Function makeStr1() As String
+    Public Function makeStr1() As String Implements ITrimming.makeStr1
         makeStr1 = fidTrim() & makeARDString()
     End Function
 
-    Public Function makeStr1Form() As String
+    Public Function makeStr1Form() As String Implements ITrimming.makeStr1Form
         makeStr1Form = makeARDString()
     End Function
 

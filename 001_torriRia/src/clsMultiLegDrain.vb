@@ -36,7 +36,7 @@ Public Class clsMultiLegDrain
     ''' check, start check, side, then edit number. The grid text follows "\G#@". Field order must
     ''' match makeARDString. Any missing field leaves its earlier value.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim brokenString() As String
         Dim brokenString2() As String
 
@@ -130,7 +130,7 @@ Public Class clsMultiLegDrain
     End Sub
 
 
-    Public Sub writePanel(ByVal aPanel As RoadsDrainsCommunicator.IEditor2, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements RoadsDrainsCommunicator.IDataStore.writePanel
+    Public Sub writePanel(ByVal aPanel As IEditor2, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements RoadsDrainsCommunicator.IDataStore.writePanel
         Dim thePanel As clsEd2Tab54
 
         thePanel = CType(aPanel, clsEd2Tab54)
@@ -161,7 +161,7 @@ Public Class clsMultiLegDrain
     End Sub
 
 
-    Public Sub readFromPanel(ByVal aPanel As RoadsDrainsCommunicator.IEditor2) Implements RoadsDrainsCommunicator.IDataStore.readFromPanel
+    Public Sub readFromPanel(ByVal aPanel As IEditor2) Implements RoadsDrainsCommunicator.IDataStore.readFromPanel
         Dim thePanel As clsEd2Tab54
         Dim dataHolder As clsFlexGridReader
 

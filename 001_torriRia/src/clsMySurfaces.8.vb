@@ -262,7 +262,7 @@ Partial Public Class clsMySurfaces
         end1 = line.coords.Count - 1
         ' Ends within 0.001 in plan count as closed, and closed contours get no start or end
         ' label.
-        closed = samePt(line.coords(0).x, line.coords(0).y, line.coords(end1).x, line.coords(end1).y, 0.001)
+        closed = brivaRix.ardSubs100.samePt(line.coords(0).x, line.coords(0).y, line.coords(end1).x, line.coords(end1).y, 0.001)
         textStr = Trim(myUtility.fPbFormat(line.elevation, 10, 3))
         textStr = removeTrailingZero(textStr)
         textStr = removeTrailingDecimal(textStr)

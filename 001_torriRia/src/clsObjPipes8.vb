@@ -7,7 +7,7 @@ Public Class clsObjPipes8
     Private _bandHeight As Double
     Private _bottomYValue As Double
     Private _noBand As Boolean
-    Public Property bandLocation() As Integer
+    Public Property bandLocation() As Integer Implements IMultiPlotting.bandLocation
     Public ReadOnly Property topYValue() As Double
         Get
             Return bottomYValue + bandHeight
@@ -92,7 +92,7 @@ Public Class clsObjPipes8
 
         Next
     End Sub
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Set(ByVal Value As Double)
             _bandHeight = Value
         End Set
@@ -110,7 +110,7 @@ Public Class clsObjPipes8
 
         End Get
     End Property
-    Public ReadOnly Property noband() As Boolean Implements IMultiPlotting.noband
+    Public ReadOnly Property noband() As Boolean
         Get
             Return _noBand
         End Get
@@ -586,7 +586,7 @@ Public Class clsObjPipes8
     ''' Splits a saved string on "|" and loads each field into the formvar item at the same index.
     ''' Blank fields keep the current value, and fields past the end of formvar are ignored.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
 
         Dim str() As String = Split(param, "|")

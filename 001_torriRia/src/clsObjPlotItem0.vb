@@ -18,7 +18,7 @@ Public Class clsObjPlotItem0
     End Property
 
     Private _bottomYValue As Double
-    Public Property bottomYValue As Double Implements IMultiPlotting.bottomYValue
+    Public Property bottomYValue As Double
         Get
             Return _bottomYValue
         End Get
@@ -62,7 +62,7 @@ Public Class clsObjPlotItem0
     ''' Copies points 1 to ptCount from xsectCLS, so element 0 is never taken. The list is cleared
     ''' first, so each call replaces the earlier data.
     ''' </summary>
-    Public Sub passInData(ByVal data As clsSection1) Implements IMultiPlotting.passInData
+    Public Sub passInData(ByVal data As clsSection1)
         Dim i As Integer
 
         plotList.Clear()
@@ -102,7 +102,7 @@ Public Class clsObjPlotItem0
     ''' Draws the points as one polyline placed relative to the insert point. The polyline is added
     ''' to the collection before it has points, so an empty plotList still adds an empty polyline.
     ''' </summary>
-    Public Sub plotSections(ByVal plotting As clsMyObjectCollection) Implements IMultiPlotting.plotSections
+    Public Sub plotSections(ByVal plotting As clsMyObjectCollection)
 
         Dim i As Integer, xcorner1 As Double, ycorner1 As Double
         Dim sectionline As clsAutocadPolyLine

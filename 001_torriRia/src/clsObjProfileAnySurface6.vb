@@ -37,7 +37,7 @@ Public Class clsObjProfileAnySurface6
         chlist = chainagelist.returnChainages(True)
     End Sub
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -165,20 +165,20 @@ Public Class clsObjProfileAnySurface6
         Return thedic
     End Function
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
 
 
-    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Integer
+    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
     End Function
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
 
     Private _bandLocation As Integer
@@ -191,7 +191,7 @@ Public Class clsObjProfileAnySurface6
         End Set
     End Property
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
     End Function
 
     ''' <summary>
@@ -199,7 +199,7 @@ Public Class clsObjProfileAnySurface6
     ''' formvar is the saved layout. Blank fields keep their current value, and fields beyond
     ''' formvar.Count are ignored.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim arr() As String
         arr = Split(param, "|")
         Dim i As Integer
@@ -210,18 +210,18 @@ Public Class clsObjProfileAnySurface6
         Next
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
     End Sub
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
     End Function
 
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
     End Sub
 
     Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
@@ -442,7 +442,7 @@ Public Class clsObjProfileAnySurface6
     ''' <summary>
     ''' Returns 0 when the inactive box is ticked and 1 otherwise.
     ''' </summary>
-    Public Function isActive() As Integer
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
         If chkInActive.text = "1" Then Return 0
         Return 1
     End Function
@@ -535,7 +535,7 @@ Public Class clsObjProfileAnySurface6
     ''' Only widens the bounds passed in, so callers must seed them. An empty plotList leaves them
     ''' unchanged.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         For Each pt In plotList
             minx = Math.Min(minx, pt.x)
             miny = Math.Min(miny, pt.y)
@@ -590,7 +590,7 @@ Public Class clsObjProfileAnySurface6
     ''' Copies the data-entry object's settings by round-tripping its makeString output, then loads
     ''' this surface's profile over the plot's chainage range.
     ''' </summary>
-    Public Sub setUpClone(dataEntryObjectAA As IMultiPlotting, parentAA As clsObjPlotItems1)
+    Public Sub setUpClone(dataEntryObjectAA As IMultiPlotting, parentAA As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
         ' Setting the height to 0 is ignored for a no-band object, whose height is already 0.
         bandHeight = 0
         bottomYValue = dataEntryObjectAA.RowPositionBottom

@@ -182,10 +182,10 @@ Public Class clsObjProfileDesign1
     Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
     End Sub
-    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
     End Function
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
     Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage

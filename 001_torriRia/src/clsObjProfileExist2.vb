@@ -14,7 +14,7 @@ Public Class clsObjProfileExist2
     Dim _bottomYValue As Double
     Private _noBand As Boolean
     Dim _PlotTypeID As Integer
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -152,27 +152,27 @@ Public Class clsObjProfileExist2
         adddictionary.labelStyleID12 = plotstyle.internalID
     End Function
 
-    Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
-    Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
-
-    End Function
-
-    Public Function addXsectData(ByVal thelist As System.Collections.Generic.List(Of IXsectCollect)) As Integer
-
-    End Function
-    Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Property bandLocation() As Integer
+    Public Function addXsectData(ByVal thelist As System.Collections.Generic.List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
 
-    Public Function bandVerticalTextHeight() As Double
+    End Function
+    Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
+
+    End Function
+
+    Public Property bandLocation() As Integer Implements IMultiPlotting.bandLocation
+
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
     End Function
 
@@ -180,7 +180,7 @@ Public Class clsObjProfileExist2
     ''' Field positions map one to one onto formvar order. Blank parts are skipped, so that field
     ''' keeps its current value. Parts beyond formvar.Count are ignored.
     ''' </summary>
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim parts() As String
         parts = Split(param, "|")
         For I As Integer = 0 To UBound(parts)
@@ -191,25 +191,25 @@ Public Class clsObjProfileExist2
             End If
         Next
     End Sub
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
     End Sub
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
     End Sub
-    Function computeVCGradeAndLengPositions(ByVal lastDistanceFromDatum As Double) As Double
+    Function computeVCGradeAndLengPositions(ByVal lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
     End Function
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
-    Public Property CurrentUsage() As String
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
 
-    Public Property dateTimeofEdit() As String
+    Public Property dateTimeofEdit() As String Implements IMultiPlotting.dateTimeofEdit
 
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
 
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             ' Val gives 0 for text that does not start with a number, including an empty bandID.
             drawingID = Val(bandID.text)
@@ -221,7 +221,7 @@ Public Class clsObjProfileExist2
 
     Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, _
                               ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection), _
-                              ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments)
+                              ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         ' A stored "1" means the box is ticked. An inactive band draws nothing at all.
         If dataEntryObject.chkInActive.text = "1" Then
             Exit Sub
@@ -350,108 +350,108 @@ Public Class clsObjProfileExist2
             .setRoadValues()
         End With
     End Sub
-    Public Property drawTopDownLeaders() As Boolean
+    Public Property drawTopDownLeaders() As Boolean Implements IMultiPlotting.drawTopDownLeaders
 
     ''' <summary>
     ''' Always "2", set in the constructor.
     ''' </summary>
-    ReadOnly Property FID() As String
+    ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return _PlotTypeID
         End Get
     End Property
 
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
 
-    Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
 
-    Public Function imultiFunction11() As Integer
-
-    End Function
-
-    Public Function imultiFunction12() As Integer
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
 
     End Function
 
-    Public Function imultiFunction13() As Integer
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
 
     End Function
 
-    Public Function imultiFunction14() As Integer
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
 
     End Function
 
-    Public Function imultiFunction15() As Integer
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
 
     End Function
 
-    Public Function imultiFunction16() As Integer
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
 
     End Function
 
-    Public Function imultiFunction17() As Integer
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
 
     End Function
 
-    Public Function imultiFunction18() As Integer
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
 
     End Function
 
-    Public Function imultiFunction19() As Integer
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
+
+    End Function
+
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
 
     End Function
 
     ''' <summary>
     ''' Returns 1 when active and 0 when the inactive box holds "1".
     ''' </summary>
-    Public Function isActive() As Integer
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
         If chkInActive.text = "1" Then Return 0
         Return 1
     End Function
 
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         makeFormString = GETTEXT(-9999, "Existing")
     End Function
     Public savedString As String
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim b As New System.Text.StringBuilder
         b.Append(FID)
         b.Append("/*\")
@@ -460,47 +460,47 @@ Public Class clsObjProfileExist2
         Next
         Return b.ToString()
     End Function
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
     Public parent As clsObjPlotItems1
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
-
-    End Sub
-
-    Public Sub plotProfileLine()
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public ReadOnly Property plottedInBands() As Boolean
+
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
+
+    End Sub
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
 
         End Get
     End Property
 
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
 
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
 
@@ -509,11 +509,11 @@ Public Class clsObjProfileExist2
     Public actualPlottedData As List(Of sectionTYPEQZ)
 
     Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, _
-                                ByVal setting As String) As Boolean
+                                ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 
-    Public Function returnLayers() As System.Collections.Generic.List(Of String)
+    Public Function returnLayers() As System.Collections.Generic.List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
 
@@ -521,7 +521,7 @@ Public Class clsObjProfileExist2
     ''' Only widens the values passed in, so the caller must seed them. An empty plotList leaves
     ''' them unchanged.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         For Each point1 As clsXYPoint In plotList
             minx = Math.Min(minx, point1.x)
             miny = Math.Min(miny, point1.y)
@@ -530,18 +530,18 @@ Public Class clsObjProfileExist2
         Next
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
 
     End Sub
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomYValue
         End Get
@@ -549,7 +549,7 @@ Public Class clsObjProfileExist2
             _bottomYValue = value
         End Set
     End Property
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topYValue
         End Get
@@ -560,19 +560,19 @@ Public Class clsObjProfileExist2
         End Set
     End Property
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
     End Sub
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
     End Sub
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
-    Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
-    Sub setUpClone(ByVal dataEntryObjectPassedIn As IMultiPlotting, ByVal parentEntry As clsObjPlotItems1)
+    Sub setUpClone(ByVal dataEntryObjectPassedIn As IMultiPlotting, ByVal parentEntry As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
         parent = parentEntry
         Dim roadname As String = parentEntry.globals2.roadName
         Dim profile As clsProfile

@@ -57,7 +57,7 @@ Public Class clsObjProfileOffset7
             _bandHeight = value
         End Set
     End Property
-    Public Property bottomYValue As Double Implements IMultiPlotting.bottomYValue
+    Public Property bottomYValue As Double
         Get
             Return _bottomYValue
         End Get
@@ -68,12 +68,12 @@ Public Class clsObjProfileOffset7
     ''' <summary>
     ''' Bottom 20 and height 30 gives a top of 50.
     ''' </summary>
-    Public ReadOnly Property topYValue As Double Implements IMultiPlotting.topYValue
+    Public ReadOnly Property topYValue As Double
         Get
             Return bottomYValue + bandHeight
         End Get
     End Property
-    Public ReadOnly Property noband As Boolean Implements IMultiPlotting.noband
+    Public ReadOnly Property noband As Boolean
         Get
             Return _noBand
         End Get
@@ -254,7 +254,7 @@ Public Class clsObjProfileOffset7
     Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
     Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
     Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
-    Public Property drawingID As Integer
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
             ' Val gives 0 for blank or non-numeric text, so an unset band id reads as 0.
             Return Val(bandID.text)
@@ -650,7 +650,7 @@ Public Class clsObjProfileOffset7
     ''' <param name="dataEntryObjectAA"></param>
     ''' <param name="parentAA"></param>
     ''' <remarks></remarks>
-    Public Sub setUpClone(ByVal dataEntryObjectAA As IMultiPlotting, ByVal parentAA As clsObjPlotItems1)
+    Public Sub setUpClone(ByVal dataEntryObjectAA As IMultiPlotting, ByVal parentAA As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
         ' Copies the data-entry settings into this object so it can be drawn. Needs a profile for
         ' the road and code, or the range lookup has nothing to read.
         Dim roadName As String = (parentAA.globals2.roadName)

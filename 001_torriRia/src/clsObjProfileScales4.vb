@@ -21,7 +21,7 @@ Public Class clsObjProfileScales4
     'so bottomYValue is the RowPositionBottomX value
     'and top is at RowPositionBottomX+bandheights
     Private _bottomYValue As Double ' the datumvalue of the bottom of the Y block
-    Public Property bottomYValue As Double Implements IMultiPlotting.bottomYValue
+    Public Property bottomYValue As Double
         Get
             Return _bottomYValue
         End Get
@@ -30,14 +30,14 @@ Public Class clsObjProfileScales4
         End Set
     End Property
     'the top of the band above the bottomYVal
-    Public ReadOnly Property topYValue As Double Implements IMultiPlotting.topYValue
+    Public ReadOnly Property topYValue As Double
         Get
             ' bandHeight() is always 0, so topYValue always equals bottomYValue.
             Return _bottomYValue + bandHeight()
         End Get
     End Property
 
-    Public ReadOnly Property noband As Boolean Implements IMultiPlotting.noband
+    Public ReadOnly Property noband As Boolean
         Get
             Return _noBand
         End Get
@@ -128,7 +128,7 @@ Public Class clsObjProfileScales4
     ''' Replaces any previous points. Reads data.xsectCLS from index 1 through ptCount, so ptCount
     ''' of 0 leaves plotList empty.
     ''' </summary>
-    Sub passInData(data As clsSection1) Implements IMultiPlotting.passInData
+    Sub passInData(data As clsSection1)
         plotList.Clear()
 
         For myI As Integer = 1 To data.ptCount
@@ -159,7 +159,7 @@ Public Class clsObjProfileScales4
         Next
     End Sub
 
-    Sub plotSections(ByVal plotting As clsMyObjectCollection) Implements IMultiPlotting.plotSections
+    Sub plotSections(ByVal plotting As clsMyObjectCollection)
         Dim ub, ua As Double
         Dim upline As clsAutocadPolyLine
         'juste plot section data original
@@ -294,7 +294,7 @@ Public Class clsObjProfileScales4
     ''' The result is returned by assigning to the function name. The band item comes from drawingID
     ''' and the class ID from FID ("4").
     ''' </summary>
-    Public Function adddictionary(atype As DictionaryDraw, ByVal element As objectELement) As clsDictionaryDraw Implements IMultiPlotting.adddictionary
+    Public Function adddictionary(atype As DictionaryDraw, ByVal element As objectELement) As clsDictionaryDraw
 
         addDictionary = New clsDictionaryDraw(atype)
         addDictionary._drawingElement9.text = CInt(element)
@@ -440,7 +440,7 @@ Public Class clsObjProfileScales4
 
     End Sub
 
-    Sub plotHeadingsAndHorFrameSection()
+    Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
     End Sub
     Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
@@ -470,7 +470,7 @@ Public Class clsObjProfileScales4
 
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
 

@@ -1155,19 +1155,19 @@ Public Class clsObjProfileStyles201
         ploty = parent.locals3.insertPoint.y + plotmm(dataY, parent.topbandInMM5, parent.locals3.datumElevation, parent.globals2.yScale)
     End Sub
 
-    Public Property drawTopDownLeaders As Boolean
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
 
     Private _PlotTypeID As Integer = 201
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return _PlotTypeID
         End Get
     End Property
 
-    Public Property firstPlotted As Boolean
+    Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
@@ -1247,7 +1247,7 @@ Public Class clsObjProfileStyles201
 
     End Function
 
-    Public Property lastPlotted As Boolean
+    Public Property lastPlotted As Boolean Implements IMultiPlotting.lastPlotted
 
     Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
@@ -1271,7 +1271,7 @@ Public Class clsObjProfileStyles201
         Return sbin.ToString
     End Function
 
-    Public Function maketablestring() As String Implements IMultiPlotting.maketablestring
+    Public Function maketablestring() As String
         Dim sbin As New StringBuilder
 
         For Each Item As clsObjProfileAStyleTable201 In table
@@ -1370,7 +1370,7 @@ Public Class clsObjProfileStyles201
         Next
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
     End Function
     Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 

@@ -59,7 +59,7 @@ Public Class clsObjProfileViewport10
 
 
     Private _noBand As Boolean = True
-    Public ReadOnly Property noband() As Boolean Implements IMultiPlotting.noband
+    Public ReadOnly Property noband() As Boolean
         Get
             Return _noBand
         End Get
@@ -225,7 +225,7 @@ Public Class clsObjProfileViewport10
     ''' position must be 0 or 1. vpsetting always holds at least two entries after construction or
     ''' breakString.
     ''' </summary>
-    Public Sub returnSelections(ByVal position As Integer, ByRef selectedItem As viewportSetUp, ByRef location As viewportSetUp) Implements IMultiPlotting.returnSelections
+    Public Sub returnSelections(ByVal position As Integer, ByRef selectedItem As viewportSetUp, ByRef location As viewportSetUp)
 
         selectedItem = vpsetting(position).selection
         location = vpsetting(position).location
@@ -233,7 +233,7 @@ Public Class clsObjProfileViewport10
     End Sub
 
 
-    Public Sub setCorners(ByVal position As Integer, ByRef xoffset As Double, ByRef yOffset As Double, ByRef selection As viewportSetUp) Implements IMultiPlotting.setCorners
+    Public Sub setCorners(ByVal position As Integer, ByRef xoffset As Double, ByRef yOffset As Double, ByRef selection As viewportSetUp)
 
         xoffset = vpsetting(position).xv
         yOffset = vpsetting(position).yv
@@ -242,7 +242,7 @@ Public Class clsObjProfileViewport10
 
     End Sub
 
-    Function createLayoutName1(ByVal startch As Double, ByVal endch As Double, ByVal roadID As Integer, ByVal profileID As Integer, ByVal roadname As String, ByRef usesChainages As Boolean) As String Implements IMultiPlotting.createLayoutName1
+    Function createLayoutName1(ByVal startch As Double, ByVal endch As Double, ByVal roadID As Integer, ByVal profileID As Integer, ByVal roadname As String, ByRef usesChainages As Boolean) As String
 
         Dim ln As New StringBuilder
 
@@ -309,7 +309,7 @@ Public Class clsObjProfileViewport10
         Return ln.ToString
     End Function
 
-    Function createLayoutName2(ByVal startch As Double, ByVal endch As Double, ByVal roadID As Integer, ByVal profileID As Integer, ByVal roadname As String, ByRef usesChainages As Boolean) As String Implements IMultiPlotting.createLayoutName2
+    Function createLayoutName2(ByVal startch As Double, ByVal endch As Double, ByVal roadID As Integer, ByVal profileID As Integer, ByVal roadname As String, ByRef usesChainages As Boolean) As String
         Dim ln As New StringBuilder
 
 
@@ -360,7 +360,7 @@ Public Class clsObjProfileViewport10
         Return ln.ToString
     End Function
 
-    Sub plotSections(ByVal plotting As clsMyObjectCollection) Implements IMultiPlotting.plotSections
+    Sub plotSections(ByVal plotting As clsMyObjectCollection)
 
     End Sub
 
@@ -528,7 +528,7 @@ Public Class clsObjProfileViewport10
     End Property
 
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
 
         Get
             Return _PlotTypeID
@@ -794,7 +794,7 @@ Public Class clsObjProfileViewport10
 
     End Function
 
-    Public Sub setUpClone(dataEntryObjectPassedIn As IMultiPlotting, parent As clsObjPlotItems1)
+    Public Sub setUpClone(dataEntryObjectPassedIn As IMultiPlotting, parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
 
     End Sub
 
@@ -869,11 +869,11 @@ Public Class clsObjProfileViewport10
 
     Public vpsetting As List(Of clsObjProfileVP0)
 
-    Public Sub createPlotLists(globals As clsObjGlobals)
+    Public Sub createPlotLists(globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
     End Sub
 
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 End Class

@@ -12,7 +12,7 @@ Public Class clsObjProfilesChainages200
     Private _bandHeight As Double
     Private _bottomYValue As Double
 
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -150,7 +150,7 @@ Public Class clsObjProfilesChainages200
     ''' row per "\#@"-separated piece. Split here is the Visual Basic one, which treats the whole
     ''' delimiter string as one separator.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim strarray() As String = Split(param, "\G#@")
         rowData.Clear()
 
@@ -347,25 +347,25 @@ Public Class clsObjProfilesChainages200
     Public Function isActive() As Integer Implements IMultiPlotting.isActive
     End Function
 
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
     End Function
 
-    Public Function imultiFunction4() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
     End Function
 
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
     End Function
     Public Property lastPlotted As Boolean Implements IMultiPlotting.lastPlotted
     Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
@@ -492,7 +492,7 @@ Public Class clsObjProfilesChainages200
 
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 

@@ -265,7 +265,7 @@ Public Class clsObjectALignments6
         Return -1
     End Function
 
-    Public Sub breakstringIOBJ(data As String)
+    Public Sub breakstringIOBJ(data As String) Implements IObjectPlan.breakstringIOBJ
         Dim brk() As String
         brk = Split(data, "|")
         For i As Integer = 0 To formVar.Count - 1
@@ -503,7 +503,7 @@ Public Class clsObjectALignments6
         clsACW.updateDrawing()
 
     End Sub
-    Public Overloads Sub redraw(newpt As clsRandomVCPlotAll0, plotting As List(Of clsMyObjectCollection), update As Boolean) Implements IObjectPlan.redraw
+    Public Overloads Sub redraw(newpt As clsRandomVCPlotAll0, plotting As List(Of clsMyObjectCollection), update As Boolean)
 
 
     End Sub
@@ -521,13 +521,13 @@ Public Class clsObjectALignments6
         End If
     End Function
 
-    Public Overloads Sub redraw(newpt As clsPlotItemRandomSurface5) Implements IObjectPlan.redraw
+    Public Overloads Sub redraw(newpt As clsPlotItemRandomSurface5)
 
         Dim holdplot As New List(Of clsMyObjectCollection)
 
 
     End Sub
-    Public Sub addnewpt(x As Double, y As Double) Implements IObjectPlan.addnewpt
+    Public Sub addnewpt(x As Double, y As Double)
 
 
     End Sub
@@ -638,7 +638,7 @@ Public Class clsObjectALignments6
 
     End Sub
 
-    Function objectfilename() As String Implements IObjectPlan.objectfilename
+    Function objectfilename() As String
         Dim text As String = pbFixed(zdat.filePaths.datafolder) & "ObjectPlans\"
         ' The first save without an ID takes the next plot item ID. For example, ID 12 gives
         ' "ObjectPlans\12.objplan" under the data folder.
@@ -690,7 +690,7 @@ Public Class clsObjectALignments6
         Return G
     End Function
 
-    Public Sub addCopyToDescriptionIOBJ()
+    Public Sub addCopyToDescriptionIOBJ() Implements IObjectPlan.addCopyToDescriptionIOBJ
         Me.txtsDescription.text = Me.txtsDescription.text & " Copy"
     End Sub
     ''' <summary>
@@ -736,7 +736,7 @@ Public Class clsObjectALignments6
             Me.randomAlignlist.Remove(remove)
         Next
     End Sub
-    Public Function isdeletedIOBJ() As Boolean
+    Public Function isdeletedIOBJ() As Boolean Implements IObjectPlan.isdeletedIOBJ
         If Me.deleted.text = "1" Then
             Return True
         Else

@@ -484,7 +484,7 @@ Public Class clsObjectOffsets4
         IO.File.WriteAllLines(datalocation, alldata.ToArray)
     End Sub
 
-    Public Function objectfilename() As String Implements IObjectPlan.objectfilename
+    Public Function objectfilename() As String
         Dim offSetFileName As String = pbFixed(zdat.filePaths.datafolder) & "ObjectPlans\"
         ' ID 0 means none is assigned yet. The first call allocates one and keeps it, so later
         ' calls return the same path.

@@ -56,7 +56,7 @@ Public Class clsobjectPipes7
         Return objectPlanLabels.objPipes7
     End Function
 
-    Public Function objectfilename() As String Implements IObjectPlan.objectfilename
+    Public Function objectfilename() As String
 
     End Function
 

@@ -1,5 +1,5 @@
 Option Compare Text
-Imports ardAssemblyOne.clsACW
+Imports torriRia.clsACW
 Imports torriRia.modEnums
 Imports torriRia.modPublics
 Imports torriRia.modStandardRoutines
@@ -178,7 +178,7 @@ Public Class clsObjectPoints1
         readIOBJ(data)
     End Sub
 
-    Public Sub readIOBJ(data() As String)
+    Public Sub readIOBJ(data() As String) Implements IObjectPlan.readIOBJ
         listofitems.Clear()
         For I = 1 To UBound(data)
 
@@ -231,7 +231,7 @@ Public Class clsObjectPoints1
         Return listLabels
     End Function
 
-    Public Sub redraw(vp As List(Of clsARDViewport), notScale As Double, updateflag As Boolean, removeEdits As Boolean) Implements IObjectPlan.redraw
+    Public Sub redraw(vp As List(Of clsARDViewport), notScale As Double, updateflag As Boolean, removeEdits As Boolean)
         Dim ll As List(Of IlabelsPlot)
 
         If deleted.text = "1" Then
@@ -242,7 +242,7 @@ Public Class clsObjectPoints1
         If logIsOn Then logmessage("PointRedraw", "ALL")
         redrawIOBJ(vp, notScale, updateflag, removeEdits, ll, False)
     End Sub
-    Public Sub redrawIOBJ(vp As List(Of clsARDViewport), notScale As Double, updateflag As Boolean, removeEdits As Boolean, specifiedList As List(Of IlabelsPlot), singlepoint As Boolean)
+    Public Sub redrawIOBJ(vp As List(Of clsARDViewport), notScale As Double, updateflag As Boolean, removeEdits As Boolean, specifiedList As List(Of IlabelsPlot), singlepoint As Boolean) Implements IObjectPlan.redrawIOBJ
         If logIsOn Then logmessage("PointRedraw", "Standard draw routine for everything " + specifiedList.Count.ToString + " " + singlepoint.ToString)
         Dim sf As New clsScaffoldforObjects
         sf.initialise(vp)
@@ -525,7 +525,7 @@ Public Class clsObjectPoints1
         txtsdescription.text = txtsdescription.text + " Copy"
     End Sub
 
-    Public Function isdeletedIOBJ() As Boolean
+    Public Function isdeletedIOBJ() As Boolean Implements IObjectPlan.isdeletedIOBJ
         ' Only the exact text "1" counts as deleted.
         If deleted.text = "1" Then Return True
         Return False

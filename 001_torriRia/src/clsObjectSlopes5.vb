@@ -447,7 +447,7 @@ Public Class clsObjectSlopes5
     ''' An ID of 0 is replaced by the next free ID before the name is built. ID 7 gives
     ''' ObjectPlans\7.objplan.
     ''' </summary>
-    Public Function objectfilename() As String Implements IObjectPlan.objectfilename
+    Public Function objectfilename() As String
         Dim sf As String
 
         sf = pbFixed(zdat.filePaths.datafolder) & "ObjectPlans\"

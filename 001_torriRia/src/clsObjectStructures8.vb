@@ -56,7 +56,7 @@ Public Class clsObjectStructures8
         Return 8
     End Function
 
-    Public Function objectfilename() As String Implements IObjectPlan.objectfilename
+    Public Function objectfilename() As String
 
     End Function
 

@@ -18,7 +18,7 @@ Public Class clsOptimiseTemplate
 
     Private _editNumber As Integer
 
-    Public Property editIDNumber() As Integer
+    Public Property editIDNumber() As Integer Implements IDataStore.editIDNumber
         Get
             Return _editNumber
         End Get
@@ -31,7 +31,7 @@ Public Class clsOptimiseTemplate
 
     End Sub
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim outerParts() As String = Split(param, "\G#@")
 
         Dim innerParts() As String = Split(outerParts(0), "|")
@@ -53,7 +53,7 @@ Public Class clsOptimiseTemplate
 
     End Sub
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim temp As String
         temp = "Optimise Template"
         temp = temp & " (S)=" & cboInsideCheckCode & " "
@@ -66,7 +66,7 @@ Public Class clsOptimiseTemplate
     ''' The grid strings separate their entries with "\#@", which differs from the "\G#@" section
     ''' marker, so breakString can split the sections apart again.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
         Dim temp As String
         temp = fID & "|"
         temp = temp & cboInsideCheckCode & "|"

@@ -181,7 +181,7 @@ Public Class clsOverRulesDTM
     Public Sub New()
 
     End Sub
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements ORIOverRuleXData.breakString
         Dim bits As String() = Split(data, "|", , vbText)
         ' A short record leaves later fields untouched; on a fresh instance "ID|GROUND" gives x =
         ' y = 0.
@@ -245,7 +245,7 @@ Public Class clsOverRulesRoads
     Public y As Double
     Public Sub New()
     End Sub
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements ORIOverRuleXData.breakString
         Dim bits As String() = Split(data, "|", , vbText)
         On Error Resume Next
         roadItemID = bits(0)
@@ -312,7 +312,7 @@ Public Class clsOverRulesDrawStrings
     Public Sub New()
 
     End Sub
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements ORIOverRuleXData.breakString
         Dim bits As String() = Split(data, "|", , vbText)
         On Error Resume Next
         stringID = bits(0)
@@ -386,7 +386,7 @@ Public Class clsOverRulesRoadModel
     Public Sub New()
 
     End Sub
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements ORIOverRuleXData.breakString
         Dim bits As String() = Split(data, "|", , vbText)
         On Error Resume Next
         stringID = bits(0)
@@ -454,7 +454,7 @@ Public Class clsOverRulesRoadTramTracks
     Public Sub New()
 
     End Sub
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements ORIOverRuleXData.breakString
         Dim bits As String() = Split(data, "|", , vbText)
         On Error Resume Next
         stringID = bits(0)

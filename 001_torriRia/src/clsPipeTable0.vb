@@ -16,7 +16,7 @@ Public Class clsPipeTable0
     ''' are left without text. storeValues then reads up to index 14, so readorder needs at least 15
     ''' entries.
     ''' </summary>
-    Public Sub breakString(data As String) Implements IPipeType.breakString
+    Public Sub breakString(data As String)
         Dim items() As String = Split(data, "|")
         variableData.Clear()
         For a = 0 To parentClass.readorder.Count - 1
@@ -29,7 +29,7 @@ Public Class clsPipeTable0
         Next
         storeValues()
     End Sub
-    Public Function makeString() As String Implements IPipeType.makeString
+    Public Function makeString() As String
         Dim data As New Text.StringBuilder
         data.Append(6001)
         data.Append("/*\")
@@ -41,34 +41,34 @@ Public Class clsPipeTable0
         Return data.ToString
     End Function
 
-    Public Sub setnominalDiameter2(pipeID As String) Implements IPipeType.setnominalDiameter2
+    Public Sub setnominalDiameter2(pipeID As String)
         variableData(0).Value = pipeID
     End Sub
 
-    Public Sub setpiperoughness9(value As Double) Implements IPipeType.setpiperoughness9
+    Public Sub setpiperoughness9(value As Double)
         variableData(8).Value = value
     End Sub
 
-    Public Sub setinternalDiameter3(tValuetxtDinternalDiameter As Double) Implements IPipeType.setinternalDiameter3
+    Public Sub setinternalDiameter3(tValuetxtDinternalDiameter As Double)
         variableData(2).Value = tValuetxtDinternalDiameter
     End Sub
 
-    Public Sub setOuterDiameter3(outerDiam As Double) Implements IPipeType.setOuterDiameter3
+    Public Sub setOuterDiameter3(outerDiam As Double)
         variableData(3).Value = outerDiam
     End Sub
 
-    Public Sub setbottomclearance7(tValuetxtDclearanceBottom As Double) Implements IPipeType.setbottomclearance7
+    Public Sub setbottomclearance7(tValuetxtDclearanceBottom As Double)
         variableData(6).Value = tValuetxtDclearanceBottom
     End Sub
 
-    Public Sub settopclearance6(tValuetxtDclearanceTop As Double) Implements IPipeType.settopclearance6
+    Public Sub settopclearance6(tValuetxtDclearanceTop As Double)
         variableData(5).Value = tValuetxtDclearanceTop
     End Sub
 
-    Public Sub settopwallthicknessD(tValuetxtDwallthickness As Double) Implements IPipeType.settopwallthicknessD
+    Public Sub settopwallthicknessD(tValuetxtDwallthickness As Double)
     End Sub
 
-    Public Sub setbottomwallthicknessD(tValuetxtDwallthickness As Double) Implements IPipeType.setbottomwallthicknessD
+    Public Sub setbottomwallthicknessD(tValuetxtDwallthickness As Double)
     End Sub
 
     Public ReadOnly Property area As Double Implements IPipeType.area
@@ -209,7 +209,7 @@ Public Class clsPipeTable0
         End Get
     End Property
 
-    Public Sub storeValues() Implements IPipeType.storeValues
+    Public Sub storeValues()
         ' Fields 0 and 1 stay as text only. The defaults passed here come from the parent class,
         ' so parentClass must be set before breakString runs.
         Dim converter As New clsUnitsConvert
@@ -237,7 +237,7 @@ Public Class clsPipeTable0
     ''' When the unit is shown as alpha, the text is read as a plain number. Otherwise it goes
     ''' through the unit's display conversion.
     ''' </summary>
-    Public Sub storevalue(cacheforunits As clsCacheUnits, ByRef variable As Double, name As String, storedValue As String) Implements IPipeType.storeValue
+    Public Sub storevalue(cacheforunits As clsCacheUnits, ByRef variable As Double, name As String, storedValue As String)
         Dim classunit = cacheforunits.useLookUp(name)
         If classunit.unitdisplay = unitDisplay.alpha Then
             variable = myUVal(storedValue)
@@ -250,7 +250,7 @@ Public Class clsPipeTable0
     ''' <summary>
     ''' Text values are stored as given, with no unit handling.
     ''' </summary>
-    Public Sub storevalue(cacheforunits As clsCacheUnits, ByRef variable As String, name As String, storedvalue As String) Implements IPipeType.storeValue
+    Public Sub storevalue(cacheforunits As clsCacheUnits, ByRef variable As String, name As String, storedvalue As String)
         variable = storedvalue
 
     End Sub

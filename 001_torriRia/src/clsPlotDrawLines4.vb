@@ -45,7 +45,7 @@ Public Class clsPlotDrawLines4 : Implements IPlotItems
         End Set
     End Property
 
-    Public Sub addEdit(editDetails As clsPlotItemEdited)
+    Public Sub addEdit(editDetails As clsPlotItemEdited) Implements IPlotItems.addEdit
         edited = editDetails
     End Sub
     Public Sub setSlopeLine(p1 As Point3d, p2 As Point3d)
@@ -53,7 +53,7 @@ Public Class clsPlotDrawLines4 : Implements IPlotItems
         slopep1 = p1
         slopep2 = p2
     End Sub
-    Public Function returnEditClass() As clsPlotItemEdited
+    Public Function returnEditClass() As clsPlotItemEdited Implements IPlotItems.returnEditClass
         If edited Is Nothing Then edited = New clsPlotItemEdited
         Return edited
     End Function
@@ -319,7 +319,7 @@ Public Class clsPlotDrawLines4 : Implements IPlotItems
     ''' <summary>
     ''' Grows the box to include the given point; this item's own coordinates are not used.
     ''' </summary>
-    Public Sub setmaxmin(x1 As Double, y1 As Double, maxmin As clsMaxMinXY) Implements IPlotItems.setmaxmin
+    Public Sub setmaxmin(x1 As Double, y1 As Double, maxmin As clsMaxMinXY)
         With maxmin
             If x1 > .xMax Then .xMax = x1
             If x1 < .xMin Then .xMin = x1
@@ -341,7 +341,7 @@ Public Class clsPlotDrawLines4 : Implements IPlotItems
     ''' Columns are 0 x flag, 1 x value, 2 y flag, 3 y value. A row is kept only when its x cell is
     ''' not blank; a blank y reads as 0 through Val.
     ''' </summary>
-    Public Sub readfromflex(flex As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions) Implements IPlotItems.readfromflex
+    Public Sub readfromflex(flex As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions)
         lineItems = New List(Of clsPlotTextLine0)
         Dim txtline As clsPlotTextLine0
         For Each row As DataGridViewRow In flex.Rows
@@ -358,7 +358,7 @@ Public Class clsPlotDrawLines4 : Implements IPlotItems
     ''' <summary>
     ''' Uses the same column layout as readfromflex, one row per stored point in list order.
     ''' </summary>
-    Public Sub writetoflex(flexSomeData As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions) Implements IPlotItems.writetoflex
+    Public Sub writetoflex(flexSomeData As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions)
         Dim rowno As Integer = -1
         clearFlex(flexSomeData, False)
         For Each txtline As clsPlotTextLine0 In lineItems

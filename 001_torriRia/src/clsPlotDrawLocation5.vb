@@ -78,12 +78,12 @@ Public Class clsPlotDrawLocation5 : Implements IPlotItems
     End Sub
     Public Sub extents(currentext As clsMaxMinXY) Implements IPlotItems.extents
     End Sub
-    Public Sub setmaxmin(x1 As Double, y1 As Double, maxmin As clsMaxMinXY) Implements IPlotItems.setmaxmin
+    Public Sub setmaxmin(x1 As Double, y1 As Double, maxmin As clsMaxMinXY)
     End Sub
-    Public Sub readfromflex(flex As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions) Implements IPlotItems.readfromflex
+    Public Sub readfromflex(flex As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions)
 
     End Sub
-    Public Sub writetoflex(flexSomeData As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions) Implements IPlotItems.writetoflex
+    Public Sub writetoflex(flexSomeData As DataGridView, combolookupx As clsComboOptions, combolookupy As clsComboOptions)
 
     End Sub
     Public Property uniqueID As Integer Implements IPlotItems.uniqueID
@@ -108,10 +108,10 @@ Public Class clsPlotDrawLocation5 : Implements IPlotItems
     Public Sub storeTotalExtents(ext As clsMaxMinXY)
         totalExt = ext
     End Sub
-    Public Sub addEdit(editDetails As clsPlotItemEdited)
+    Public Sub addEdit(editDetails As clsPlotItemEdited) Implements IPlotItems.addEdit
         edited = editDetails
     End Sub
-    Public Function returnEditClass() As clsPlotItemEdited
+    Public Function returnEditClass() As clsPlotItemEdited Implements IPlotItems.returnEditClass
         If edited Is Nothing Then edited = New clsPlotItemEdited
         Return edited
     End Function

@@ -270,7 +270,7 @@ Public Class clsPlotDrawTextItem1
         lineItems(pos2) = rowA
     End Sub
 
-    Public Sub addEdit(ByVal editDetails As clsPlotItemEdited)
+    Public Sub addEdit(ByVal editDetails As clsPlotItemEdited) Implements IPlotItems.addEdit
         edited = editDetails
 
     End Sub
@@ -296,7 +296,7 @@ Public Class clsPlotDrawTextItem1
         End Set
     End Property
 
-    Public Function returnEditClass() As clsPlotItemEdited
+    Public Function returnEditClass() As clsPlotItemEdited Implements IPlotItems.returnEditClass
         If edited Is Nothing Then
             edited = New clsPlotItemEdited
         End If
@@ -330,7 +330,7 @@ Public Class clsPlotDrawTextItem1
     ''' settings go on the end, so a shorter string still loads and leaves the newer fields
     ''' unchanged.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IPlotItems.makeARDString
         ' *b:\create\screens\plot\progProfileEx\clsARDDatastring.bas
         ' create datastream string for this class
         Dim workString As New StringBuilder
@@ -475,7 +475,7 @@ Public Class clsPlotDrawTextItem1
     ''' Builds the list entry, for example "Text :- A / B [Marker]", followed by the object sequence
     ''' in brackets. Each item name is translated, and the last one has no trailing " / ".
     ''' </summary>
-    Public Function makeFormString(ByVal combolist As clsComboOptions) As String
+    Public Function makeFormString(ByVal combolist As clsComboOptions) As String Implements IPlotItems.makeFormString
         ' The string we return will be used to make the item for this class.
 
         Dim work As New StringBuilder
@@ -1825,7 +1825,7 @@ Public Class clsPlotDrawTextItem1
     ''' Does nothing until a draw has produced text, then adds the two opposite corners of the last
     ''' box.
     ''' </summary>
-    Public Sub extents(ByVal currentext As clsMaxMinXY)
+    Public Sub extents(ByVal currentext As clsMaxMinXY) Implements IPlotItems.extents
         If localext Is Nothing Then Exit Sub
         currentext.checkPt(localext.xMin, localext.yMin)
         currentext.checkPt(localext.xMax, localext.yMax)

@@ -156,7 +156,7 @@ Public Class clsPlotItemRandomSlope0
     End Function
 
 
-    Public Function hasRow(rownum As Integer) As Boolean
+    Public Function hasRow(rownum As Integer) As Boolean Implements IlabelsUndelete.hasRow
         If flexrow.Index = rownum Then Return True
     End Function
 

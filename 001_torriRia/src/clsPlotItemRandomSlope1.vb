@@ -232,7 +232,7 @@ Public Class clsPlotItemRandomSlope1
         zdat.myCache.deleteKey(keys)
 
     End Sub
-    Public Sub deleteXDATA()
+    Public Sub deleteXDATA() Implements IRedrawLabels.deleteXDATA
         Dim keys As New Dictionary(Of String, clsAutocadARDApplication)
         Dim prefix As String = garsaTor.randomEntriesPartial("XR-SL", listNumber)
         keys = zdat.myCache.matchKeyListAlignAnnotate(prefix)
@@ -739,13 +739,13 @@ Public Class clsPlotItemRandomSlope1
     ''' The folder is created if needed, and the same path is returned whether it already existed or
     ''' not.
     ''' </summary>
-    Public Function labelsDirectory() As String
+    Public Function labelsDirectory() As String Implements IRedrawLabels.labelsDirectory
         Dim dir As String = pbFixed(zdat.filePaths.baseFolder) & "Labelling\RandomSlopes\"
         My.Computer.FileSystem.CreateDirectory(dir)
         Return dir
     End Function
 
-    Public Property LabelslistNumber As Integer Implements RoadsDrainsCommunicator.IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return listNumber
         End Get
@@ -754,7 +754,7 @@ Public Class clsPlotItemRandomSlope1
         End Set
     End Property
 
-    Public Sub Labelsreadfile() Implements RoadsDrainsCommunicator.IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
         readfile()
     End Sub
 
@@ -801,7 +801,7 @@ Public Class clsPlotItemRandomSlope1
         End Get
     End Property
 
-    Public Property descriptionINT As String Implements RoadsDrainsCommunicator.IRedrawLabels.description
+    Public Property descriptionINT As String Implements IRedrawLabels.descriptionINT
         Get
             Return description
         End Get

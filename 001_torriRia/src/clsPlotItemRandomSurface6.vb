@@ -63,7 +63,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
     ''' "1" selects the dictionary-based labels. Any other value, including empty, selects the
     ''' xdata-based labels.
     ''' </summary>
-    Public Sub redrawData(resetflag As Boolean) Implements IRedrawLabels.redrawData
+    Public Sub redrawData(resetflag As Boolean)
         If Me.chkNoXData = "1" Then
             redrawDataNOXDATA(resetflag, True, Nothing)
         Else
@@ -1034,7 +1034,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
     ''' Removes only the first point with this number. With no match, Remove(Nothing) removes
     ''' nothing. The file is not rewritten here.
     ''' </summary>
-    Sub deleteEntry(ByVal itemNo As Integer) Implements IRedrawLabels.deleteEntry
+    Sub deleteEntry(ByVal itemNo As Integer)
         Dim thisLabel As clsPlotItemRandomSurface5 = Nothing
         For Each z As clsPlotItemRandomSurface5 In listofitems
             If z.number = itemNo Then
@@ -1056,12 +1056,12 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
     ''' <summary>
     ''' Creates the folder if needed. CreateDirectory does nothing if it already exists.
     ''' </summary>
-    Function labelsDirectory() As String
+    Function labelsDirectory() As String Implements IRedrawLabels.labelsDirectory
         labelsDirectory = pbFixed(zdat.filePaths.baseFolder) & "Labelling\RandomPoints\"
         My.Computer.FileSystem.CreateDirectory(labelsDirectory)
 
     End Function
-    Public Property LabelslistNumber As Integer Implements IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return Me.listNumber
         End Get
@@ -1070,7 +1070,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
         End Set
 
     End Property
-    Public Sub Labelsreadfile() Implements IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
 
         readfile()
     End Sub
@@ -1120,7 +1120,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
 
     End Property
 
-    Public Property descriptionINT As String Implements IRedrawLabels.description
+    Public Property descriptionINT As String Implements IRedrawLabels.descriptionINT
         Get
             Return Me.description
         End Get

@@ -16,7 +16,7 @@ Public Class clsPlotLayers21ItemKey
     ''' Every field, the last one too, is followed by "^". Split in breakstring therefore gives nine
     ''' parts, and the ninth is empty and never read.
     ''' </summary>
-    Public Function makestring() As String Implements torriRia.ILabelsEditing.makestring
+    Public Function makestring() As String
         Dim sb As New System.Text.StringBuilder
         sb.Append(rowID)
         sb.Append("^")
@@ -40,7 +40,7 @@ Public Class clsPlotLayers21ItemKey
 
     End Function
 
-    Public Sub breakstring(ByVal data As String) Implements torriRia.ILabelsEditing.breakstring
+    Public Sub breakstring(ByVal data As String)
         Dim s() As String
         ' Fewer than eight parts raises an index error. A "^" inside entityHandle shifts every
         ' later field.
@@ -58,6 +58,6 @@ Public Class clsPlotLayers21ItemKey
 
     End Sub
 
-    Public Sub dummyForClassFactory()
+    Public Sub dummyForClassFactory() Implements ILabelsEditing.dummyForClassFactory
     End Sub
 End Class

@@ -39,7 +39,7 @@ Public Class clsProfSections42
     ''' Needs data and basicSettingSection.data to be set. It reads bandHeight, so call
     ''' setdefaultbandheight first or the styles get the old height.
     ''' </summary>
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         textStyle = New clsPlotDrawAllItems
         textStyle.addPlotSettings(data.txtDTextHeight, basicSettingSection.data.txtDTextAboveBelowOffset, 1, 1,
       bandHeight, data.cboTextLayer, data.cboTextStyle, data.cboTextLayer)
@@ -54,7 +54,7 @@ Public Class clsProfSections42
     ''' The trailing "|" before "\G#@" leaves an empty element 19 after splitting. The text
     ''' specification follows as a second block after "\G#@".
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim param0 As String
 
         param0 = Me.FID & "|"
@@ -85,7 +85,7 @@ Public Class clsProfSections42
     ''' Anything added to makeString must take the next index here, and the order must not change,
     ''' or stored strings load into the wrong fields.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim param0() As String
         Dim param3() As String
         param3 = Strings.Split(param, "\G#@")
@@ -125,12 +125,12 @@ Public Class clsProfSections42
     ''' <summary>
     ''' Written as field 0 by makeString. breakString does not check it.
     ''' </summary>
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "profileSectionListUS42"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim param As String
         param = "Section Lines "
         param = param & Me.data.txtsHeading1 & "  "
@@ -142,7 +142,7 @@ Public Class clsProfSections42
     ''' section settings. Keys are strings, so positions are visited in string sort order, not by
     ''' numeric chainage.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim plotline As clsAutocadLine
         Dim plotText As clsAutocadText
         Dim Spos As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -264,7 +264,7 @@ Public Class clsProfSections42
     ''' Draws nothing when bands are omitted. Everything the heading drawer needs is copied into
     ''' headingValues, so this band's fields must be current before the call.
     ''' </summary>
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' all depend on the text style chosen
         ' and the count of sampless used.
         If Not Me.plottedInBands Then Exit Sub
@@ -343,7 +343,7 @@ Public Class clsProfSections42
     ''' line, the first on its left and the second on its right. A third label is not drawn.
     ''' Distance labels are placed after all positions are visited.
     ''' </summary>
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         Dim PlotText As clsAutocadText
         Me.plotobjects.updateText = True
         Dim Spos As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -599,7 +599,7 @@ Public Class clsProfSections42
     ''' <summary>
     ''' Must be called before any plotting method, because they all read basicSettings.
     ''' </summary>
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         Me.basicSettings = commonSettings
     End Sub
     Public Property drawingID As Integer Implements IMultiPlotting.drawingID
@@ -615,7 +615,7 @@ Public Class clsProfSections42
     ''' Omitted bands give height 0. A row height under 0.0001 falls back to the supplied default.
     ''' Otherwise the band's own row height wins.
     ''' </summary>
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If Me.basicSettingSection.data.chkOmitBands = "1" Then
             Me._bandHeight = 0
         ElseIf Me.data.txtDRowHeight < 0.0001 Then
@@ -628,7 +628,7 @@ Public Class clsProfSections42
     ''' The heading width is the wider of the two heading lines. A blank line, or a heading height
     ''' of 0.001 or less, counts as 0.
     ''' </summary>
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim vertTextHeight1 As Double
         Dim vertTextHeight2 As Double
         Dim parHeight As Double
@@ -652,7 +652,7 @@ Public Class clsProfSections42
             Me.headingWidth = value
         End Set
     End Property
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
@@ -804,7 +804,7 @@ Public Class clsProfSections42
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
 

@@ -45,7 +45,7 @@ Public Class clsProfileElevations41
     Public designVC As clsVCCopy
     Public existingprofile As clsProfilePlotOnePt1
     Private _editDateTime As String
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim param As String
         param = FID & "|"
@@ -80,7 +80,7 @@ Public Class clsProfileElevations41
 
     End Function
 
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
         Dim listPrimary() As String
         Dim listSecond() As String
@@ -566,7 +566,7 @@ Public Class clsProfileElevations41
     ''' <summary>
     ''' Always reads 0. Assigned values are discarded.
     ''' </summary>
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
             Return 0
         End Get

@@ -282,7 +282,7 @@ Public Class clsProfilePlotOnePt1
     ''' Adds the x of every segment that crosses the horizontal line at level between leftxval and
     ''' rightxval.
     ''' </summary>
-    Public Sub intersect(leftxval As Double, rightxval As Double, level As Double, intersects As List(Of Double))
+    Public Sub intersect(leftxval As Double, rightxval As Double, level As Double, intersects As List(Of Double)) Implements IUSClipData.intersect
         Dim xval, level1 As Double
 
         For i = 0 To plotPts.Count - 2

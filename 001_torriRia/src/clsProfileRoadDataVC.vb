@@ -15,7 +15,7 @@ Public Class clsProfileRoadDataVC
     ''' The key is 0002_ROADDATA_ plus the trimmed, upper-case road name, so spacing and case do not
     ''' split one road into two keys.
     ''' </summary>
-    Public Function returnKey() As String Implements IBucket.returnKey
+    Public Function returnKey() As String
         Return "0002_ROADDATA_" + Trim(UCase(roadname))
 
     End Function

@@ -19,7 +19,7 @@ Public Class clsObjProfileAStyleTable201
     End Sub
 
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IFlexWriter.makeString
         Dim accum As StringBuilder = New StringBuilder
         For Each val As clsDataStorage In tablevar
             appendItem(accum, val.text)

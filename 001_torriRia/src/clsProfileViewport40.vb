@@ -11,7 +11,7 @@ Public Class clsProfileViewport40
   ''' setting. The order is the storage format: breakString reads fields by position, so new fields
   ''' go at the end.
   ''' </summary>
-  Public Function makeString() As String
+  Public Function makeString() As String Implements IMultiPlotting.makeString
     Dim txt As String
     ' The trailing "|" after the last field means Split returns one more, empty element after
     ' cboLocation.
@@ -41,7 +41,7 @@ Public Class clsProfileViewport40
   ''' <summary>
   ''' Restores settings from a makeString string. Field 0 holds FID and is not read.
   ''' </summary>
-  Public Sub breakString(param As String)
+  Public Sub breakString(param As String) Implements IMultiPlotting.breakString
     Dim Bits() = Split(param, "|")
 
     'be carefull of backwards comapatibility when adding new text fields
@@ -83,7 +83,7 @@ Public Class clsProfileViewport40
   ''' Summary text for the form. It shows only the heading layer, under the "Plan Viewport Layer"
   ''' label.
   ''' </summary>
-  Public Function makeFormString() As String
+  Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
     Dim txt As String
     txt = "Plan Viewport Layer ="
     txt = txt & data.cboHeadingLayer & "  "
@@ -354,7 +354,7 @@ Public Class clsProfileViewport40
     Return False
   End Function
 
-  Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+  Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
     basicSettings = commonSettings
   End Sub

@@ -24,7 +24,7 @@ Public Class clsRandomSlopesPlot
     ''' Both ends are read from surf1; the right end's tslope replaces the left end's, and its slope
     ''' and bearing are then overwritten below.
     ''' </summary>
-    Public Sub computeDerivedValues()
+    Public Sub computeDerivedValues() Implements IlabelsPlot.computeDerivedValues
 
         'left end of slope
         If surf1 <> 0 Then
@@ -62,7 +62,7 @@ Public Class clsRandomSlopesPlot
     ''' Needs computeDerivedValues first, since tslope is read here. clearData stops values from an
     ''' earlier fill from lingering.
     ''' </summary>
-    Public Sub fillStyleWithItems()
+    Public Sub fillStyleWithItems() Implements IlabelsPlot.fillStyleWithItems
         With Me.plotstyle
             .clearData()
 
@@ -125,7 +125,7 @@ Public Class clsRandomPtPlot
     Public pointNO As Integer
     Public plotStyle As clsPlotDrawAllItems
     Public tslope As clsSurfaceSlope
-    Public Sub computeDerivedValues()
+    Public Sub computeDerivedValues() Implements IlabelsPlot.computeDerivedValues
 
         If surf1 <> 0 Then
             level1 = zdat.mysurface.getHeight(surf1, x, y)
@@ -143,7 +143,7 @@ Public Class clsRandomPtPlot
 
     End Sub
 
-    Public Sub fillStyleWithItems()
+    Public Sub fillStyleWithItems() Implements IlabelsPlot.fillStyleWithItems
         ' With no style there is nothing to fill, and computed values are left unused.
         If plotStyle Is Nothing Then Exit Sub
         With Me.plotStyle
@@ -239,7 +239,7 @@ Public Class clsOffsetLabelPlot
     Public bearing As Double
     Public plotStyle As clsPlotDrawAllItems
     Public tslope As clsSurfaceSlope
-    Public Sub fillStyleWithItems()
+    Public Sub fillStyleWithItems() Implements IlabelsPlot.fillStyleWithItems
         If plotStyle Is Nothing Then Exit Sub
         With Me.plotStyle
 
@@ -305,7 +305,7 @@ Public Class clsOffsetLabelPlot
         dPlotStyle = plotStyle
         chainagev = chainage
     End Sub
-    Public Sub computeDerivedValues()
+    Public Sub computeDerivedValues() Implements IlabelsPlot.computeDerivedValues
         ' Like clsRandomPtPlot, level2 stays 0 when there is no second surface.
         If surf1 <> 0 Then
             level1 = zdat.mysurface.getHeight(surf1, x, y)

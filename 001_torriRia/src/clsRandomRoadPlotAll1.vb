@@ -256,7 +256,7 @@ Public Class clsRandomRoadPlotAll1
         Return -1
     End Function
 
-    Sub deleteXDATA()
+    Sub deleteXDATA() Implements IRedrawLabels.deleteXDATA
         'Deletes the x data for all roads in the diagram.
         Dim items As New Dictionary(Of String, clsAutocadARDApplication)
         Dim tmask As String = garsaTor.randomEntriesPartial("XR-R3", listNumber)
@@ -328,7 +328,7 @@ Public Class clsRandomRoadPlotAll1
     ''' <summary>
     ''' Returns the MultiVC folder with a trailing backslash, creating it if needed.
     ''' </summary>
-    Function labelsDirectory() As String
+    Function labelsDirectory() As String Implements IRedrawLabels.labelsDirectory
         Dim returnValue As String = pbFixed(zdat.filePaths.baseFolder) & "Labelling\MultiVC\"
         My.Computer.FileSystem.CreateDirectory(returnValue)
         Return returnValue
@@ -352,7 +352,7 @@ Public Class clsRandomRoadPlotAll1
 
     End Sub
 
-    Public Property NOxData As Boolean
+    Public Property NOxData As Boolean Implements IRedrawLabels.NOxData
         Get
             ' Only "1" counts as true. The setter writes "1" or "0".
             If chkNoXData = "1" Then Return True
@@ -370,7 +370,7 @@ Public Class clsRandomRoadPlotAll1
     ''' <summary>
     ''' Always true, and the setter ignores its value.
     ''' </summary>
-    Public Property hasAlignment As Boolean
+    Public Property hasAlignment As Boolean Implements IRedrawLabels.hasAlignment
         Set(value As Boolean)
             'do nothing
         End Set
@@ -379,7 +379,7 @@ Public Class clsRandomRoadPlotAll1
         End Get
     End Property
 
-    Public Property alignmentName As String
+    Public Property alignmentName As String Implements IRedrawLabels.alignmentName
         Get
             Return ""
         End Get
@@ -388,7 +388,7 @@ Public Class clsRandomRoadPlotAll1
         End Set
     End Property
 
-    Public Property descriptionINT As String
+    Public Property descriptionINT As String Implements IRedrawLabels.descriptionINT
         Get
             Return txtsdescription
         End Get

@@ -214,7 +214,7 @@ Public Class clsRandomVCPlotAll1
         Next
         Return -1
     End Function
-    Public Sub deleteXDATA()
+    Public Sub deleteXDATA() Implements IRedrawLabels.deleteXDATA
         Dim dic As New Dictionary(Of String, clsAutocadARDApplication)
         ' The id is built from the list number, so only entries made by this list are matched.
         Dim xdataid As String = garsaTor.randomEntriesPartial("XR-VC8", CStr(listNumber))
@@ -302,13 +302,13 @@ Public Class clsRandomVCPlotAll1
             End If
         Next
     End Sub
-    Public Function labelsDirectory() As String
+    Public Function labelsDirectory() As String Implements IRedrawLabels.labelsDirectory
         Dim folder As String = pbFixed(zdat.filePaths.baseFolder) & "Labelling\MultiVC\"
         ' Unlike fileName, an error creating the folder is not caught here.
         My.Computer.FileSystem.CreateDirectory(folder)
         labelsDirectory = folder
     End Function
-    Public Property LabelslistNumber As Integer Implements IRedrawLabels.listNumber
+    Public Property LabelslistNumber As Integer
         Get
             Return listNumber
         End Get
@@ -316,7 +316,7 @@ Public Class clsRandomVCPlotAll1
             Me.listNumber = value
         End Set
     End Property
-    Public Sub Labelsreadfile() Implements IRedrawLabels.readfile
+    Public Sub Labelsreadfile()
         Call read()
     End Sub
     Public Sub redrawLabels() Implements IRedrawLabels.redrawLabels
@@ -361,7 +361,7 @@ Public Class clsRandomVCPlotAll1
 
         End Set
     End Property
-    Public Property descriptionINT As String Implements IRedrawLabels.description
+    Public Property descriptionINT As String Implements IRedrawLabels.descriptionINT
         Get
             Return txtsDescription
         End Get

@@ -16,7 +16,7 @@ Public Class clsraw54
     ''' Writes the FID followed by every data field, each ending in |. The trailing separator leaves
     ''' an empty last element after Split. The field order must stay in step with breakString.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         makeString = FID & "|"
         With data
@@ -41,7 +41,7 @@ Public Class clsraw54
     ''' so any string with fields 1 to 13 in this order is accepted. A value containing | would
     ''' shift every later field.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim result() As String
         result = Split(param, "|")
 
@@ -71,7 +71,7 @@ Public Class clsraw54
 
     End Sub
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "profileBasicIDString54"
         End Get
@@ -90,7 +90,7 @@ Public Class clsraw54
     ''' <summary>
     ''' Display label only; breakString never parses it.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         makeFormString = "Option 54"
         makeFormString = makeFormString & data.txtsHeading1 & "  "
@@ -386,7 +386,7 @@ Public Class clsraw54
     End Property
 
     Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy,
-                                  profLines As clsProfilePlotOnePt1)
+                                  profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
 
     End Sub
@@ -462,7 +462,7 @@ Public Class clsraw54
     ''' </summary>
     Public Sub drawTheDataNow(drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double,
                              ByVal plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean,
-                             cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheData
+                             cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
         ' Under Option Compare Text the match ignores case, so "x" and "p" also take the
         ' sheet-corner branch. Nothing or any other value uses the corner and page offsets only.

@@ -51,7 +51,7 @@ Public Class clsraw76
 
 
     ' print strings to save formatting to drawing
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim answer As String
 
@@ -76,7 +76,7 @@ Public Class clsraw76
         Return answer
 
     End Function
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         ' set up convert string to array
         Dim test() As String = Split(param, "|")
@@ -107,12 +107,12 @@ Public Class clsraw76
     ''' <summary>
     ''' This fixed identifier is written as field 0 of the saved string.
     ''' </summary>
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
     Get
             Return "profileBasicIDString76"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim ans As String
         ans = "Option 76"
         ans = ans & data.txtsHeading1 & "  "
@@ -264,7 +264,7 @@ Public Class clsraw76
         End Set
     End Property
     'Td Settings as required
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
     ''' <summary>
@@ -357,7 +357,7 @@ Public Class clsraw76
     End Property
     'this is a specialized version for those options that requires and input -- specialized version of the next version
     ' type of sub set default settings should be done in the sub
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         ' leave no band for the raw 
         If basicSettingSection.data.chkOmitBands = "1" Then

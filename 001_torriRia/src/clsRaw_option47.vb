@@ -50,7 +50,7 @@ Public Class clsraw47
     ''' indexes 1 to 13. The order must match the indexes in breakString. The trailing "|" adds one
     ''' empty element when the record is split.
     ''' </summary>
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         Dim txt As String
         txt = FID & "|"
         txt = txt & data.txtsHeading1 & "|"
@@ -75,7 +75,7 @@ Public Class clsraw47
     ''' record only leaves the missing or unconvertible fields at their current values, so a stored
     ''' record with fewer fields still loads.
     ''' </summary>
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim temp() As String
         temp = Split(param, "|")
 
@@ -118,7 +118,7 @@ Public Class clsraw47
     ''' Text that identifies this option in a list, built from the option number and both heading
     ''' lines.
     ''' </summary>
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         Dim txt As String
 
@@ -400,7 +400,7 @@ Public Class clsraw47
 
 
     End Sub
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             bandHeight = _bandHeight
         End Get

@@ -58,7 +58,7 @@ Public Class clsSawTooth
         linear.Vertices = vert
     End Sub
     'NU NU store the last translation and scaling here
-    Public Sub computeTranslationAndScaling(ByVal scaling As clsVGEScaling, ByRef transx As Double, ByRef transy As Double, ByRef sx As Double, ByRef sy As Double)
+    Public Sub computeTranslationAndScaling(ByVal scaling As clsVGEScaling, ByRef transx As Double, ByRef transy As Double, ByRef sx As Double, ByRef sy As Double) Implements IDrawVGE.computeTranslationAndScaling
         ' Translation is where the first data point now lands minus where it was last drawn. Scale
         ' is the new factor over the previous one, e.g. previous xscaling 2 and current 3 give sx
         ' 1.5. The current factors are then stored, so a second call with the same scaling gives
@@ -79,7 +79,7 @@ Public Class clsSawTooth
     ''' x and y are a displacement applied as given. It is skipped when both are within 0.0001 of
     ''' zero. Scaling is about insertPoint.
     ''' </summary>
-    Public Sub translate(ByVal x As Double, ByVal y As Double, ByVal sx As Double, ByVal sy As Double)
+    Public Sub translate(ByVal x As Double, ByVal y As Double, ByVal sx As Double, ByVal sy As Double) Implements IDrawVGE.translate
         'note that the translation vector is not relative to the current origin
         'so, if it currently has an origin of 5,5 then a translation to 5, 5 leaves it unchanged
         If Math.Abs(x) > 0.0001 Or Math.Abs(y) > 0.0001 Then

@@ -128,7 +128,7 @@ Public Class clsSection1
     ''' Collects the offset of every crossing between the level line and the section, left to right.
     ''' The list is appended to, not cleared.
     ''' </summary>
-    Public Sub intersect(leftxval As Double, rightxval As Double, level As Double, intersects As List(Of Double))
+    Public Sub intersect(leftxval As Double, rightxval As Double, level As Double, intersects As List(Of Double)) Implements IUSClipData.intersect
         Dim x5 As Double
         Dim y5 As Double
 
@@ -540,7 +540,7 @@ Public Class clsSection1
     ''' A single-point section still reports 0.0 here; leftMostLevel and rightMostLevel use -1.0E+30
     ''' for the same case.
     ''' </summary>
-    Public Function leftMostOffset() As Double
+    Public Function leftMostOffset() As Double Implements IUSClipData.leftMostOffset
         If Not ptCounter > 1 Then
             Return 0.0
         End If
@@ -554,7 +554,7 @@ Public Class clsSection1
         Return xsectCLS(1).levelQZ
 
     End Function
-    Public Function rightMostOffset() As Double
+    Public Function rightMostOffset() As Double Implements IUSClipData.rightMostOffset
         If Not ptCounter > 1 Then
             Return 0.0
         End If
@@ -1451,7 +1451,7 @@ Public Class clsSection1
         Return False
 
     End Function
-    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef offsetHere As Integer) As Boolean
+    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef offsetHere As Integer) As Boolean Implements IUSClipData.FindLevelOnSection
 
         'This returns the level of the section at the offset and the offset position if on the section
         'if not will return the level of the interpolated point at that offset. The function returns 
@@ -1586,7 +1586,7 @@ Public Class clsSection1
     ''' code1 and code2 are the labels of the points around the offset, or both hold the label of
     ''' the point hit. They are unchanged when False is returned.
     ''' </summary>
-    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef code1 As String, ByRef code2 As String) As Boolean
+    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef code1 As String, ByRef code2 As String) As Boolean Implements IUSClipData.FindLevelOnSection
 
         'This returns the level of the section at the offset and the offset position if on the section
         'if not will return the level of the interpolated point at that offset. The function returns 
@@ -1927,17 +1927,17 @@ Public Class clsSection1
         maxmin.maxMin(xsectCLS(ptCount).xQZ, xsectCLS(ptCount).yQZ)
 
     End Sub
-    Public Function returnMaxMin() As clsMaxMinVals Implements IRoadSUrface.returnMaxMin
+    Public Function returnMaxMin() As clsMaxMinVals
         maxmin.clear(xsectCLS(1).xQZ, xsectCLS(1).yQZ, 0.0)
         maxmin.maxMin(xsectCLS(ptCount).xQZ, xsectCLS(ptCount).yQZ)
         Return maxmin
 
     End Function
-    Public Sub BucketRoutine() Implements IRoadSUrface.BucketRoutine
+    Public Sub BucketRoutine() Implements IBucket.BucketRoutine
 
     End Sub
 
-    Public Sub DummyHolder() Implements IRoadSUrface.generateTriangle
+    Public Sub DummyHolder() Implements IRoadSUrface.DummyHolder
 
 
     End Sub

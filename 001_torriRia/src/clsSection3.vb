@@ -180,7 +180,7 @@ Public Class clsSection2
         existing.copyData(section.xsect, False)
     End Sub
 
-    Public Sub computeXY(ByVal offset As Double, ByRef xpt As Double, ByRef ypt As Double) Implements IRoadSUrface.computeXY
+    Public Sub computeXY(ByVal offset As Double, ByRef xpt As Double, ByRef ypt As Double)
         If gch Is Nothing Then Exit Sub
         ' Point at offset along the square bearing: with sinSq 1 and cosSq 0, offset -5 moves x by
         ' -5 and leaves y. If gch is Nothing, xpt and ypt are left unchanged.

@@ -15,7 +15,7 @@ Public Class clsSimplePlotGrid
     ''' Layout: FID, header, gridHMajor, gridHS, gridVMajor, gridVS, each followed by "\G#@".
     ''' breakString reads by position, so this order must match it, and no part may contain "\G#@".
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim sARDtxt As New System.Text.StringBuilder
         sARDtxt.Append(FID)
         sARDtxt.Append("\G#@")
@@ -39,7 +39,7 @@ Public Class clsSimplePlotGrid
     ''' Section 0 (FID) is not checked. On Error Resume Next means a missing section or bad value
     ''' skips that step, so the field keeps its previous value with no error raised.
     ''' </summary>
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements IFormReader.breakString
         Dim leadBreaker() As String
         leadBreaker = Split(data, "\G#@")
         Dim Breaker() As String

@@ -2808,7 +2808,7 @@ done:
     ''' <summary>
     ''' offset is a chainage along the profile. Returns True when getLevel found a level.
     ''' </summary>
-    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef offsetHere As Integer) As Boolean
+    Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, ByRef offsetHere As Integer) As Boolean Implements IUSClipData.FindLevelOnSection
         'Inherited from interface level
         Dim grade As Double
         Dim ipNo As Integer
@@ -2831,7 +2831,7 @@ done:
     End Function
 
     Public Function FindLevelOnSection(ByRef offset As Double, ByRef level As Double, _
-    ByRef code1 As String, ByRef code2 As String) As Boolean
+    ByRef code1 As String, ByRef code2 As String) As Boolean Implements IUSClipData.FindLevelOnSection
         'Inherited from interface level
         Dim grade As Double
         Dim ipNo As Integer
@@ -2860,7 +2860,7 @@ done:
     ''' Adds chainages where a horizontal line at level crosses the profile between leftxval and
     ''' rightxval. Reads plotList, so createElementList must have run since the last edit.
     ''' </summary>
-    Public Sub intersect(ByVal leftxval As Double, ByVal rightxval As Double, ByVal level As Double, ByVal intersects As List(Of Double))
+    Public Sub intersect(ByVal leftxval As Double, ByVal rightxval As Double, ByVal level As Double, ByVal intersects As List(Of Double)) Implements IUSClipData.intersect
         'In future it would be nice for this procedure to live in clsACW if possible.
         ' This was done to make the filtering process easier.
         'Intersections are added to the parameer list intersects by this procedure.
@@ -2930,13 +2930,13 @@ done:
 
     End Sub
 
-    Public Function leftMostOffset() As Double
+    Public Function leftMostOffset() As Double Implements IUSClipData.leftMostOffset
 
         'returns the far left chainage for the given curve limit.
         leftMostOffset = vc(0).chain
     End Function
 
-    Public Function rightMostOffset() As Double
+    Public Function rightMostOffset() As Double Implements IUSClipData.rightMostOffset
 
         'returns the far right chainage of the given curve limit.
         rightMostOffset = vc(NumIp).chain
@@ -3006,7 +3006,7 @@ done:
         Next
     End Sub
 
-    Public Sub DummyHolder()
+    Public Sub DummyHolder() Implements IRoadSUrface.DummyHolder
 
     End Sub
 

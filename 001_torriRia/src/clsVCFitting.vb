@@ -20,7 +20,7 @@ Public Class clsVCFitting
     Public chkActive As String
     Public optDataSelection As Integer
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim parmString As String
 
         parmString = "VCFitting" & zdat.cSep
@@ -45,7 +45,7 @@ Public Class clsVCFitting
 
     End Function
 
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim chunks() As String
 
         ' Index 0 is the tag. There is no error handling here, so a record with fewer than eleven

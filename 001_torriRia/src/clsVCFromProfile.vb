@@ -19,7 +19,7 @@ Public Class clsVCFromProfile
     Public cboProfileToCopy As String
     Public chkActive As String
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
 
         Dim parmString As String
 
@@ -40,7 +40,7 @@ Public Class clsVCFromProfile
 
     End Function
 
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IFormReader.breakString
 
         Dim chunks() As String
 

@@ -13,7 +13,7 @@ Public Class clsVCMaker3dPoly
     Public txtDEndChainage As Double
     Public chkActive As String
 
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim parmString As String
 
         parmString = "VCMaker3dPoly" & zdat.cSep
@@ -26,7 +26,7 @@ Public Class clsVCMaker3dPoly
 
     End Function
 
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim chunks() As String
 
         chunks = Split(param, zdat.cSep)

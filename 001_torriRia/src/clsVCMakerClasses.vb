@@ -95,13 +95,13 @@ Public Class clsVCMakerExisting
     ''' <summary>
     ''' Check state is stored as "1" or "0", the form that SetCheckBox and the chk fields expect.
     ''' </summary>
-    Public Function readCheckBox(ByRef chkBox As CheckBox) As String Implements IFormReader.readCheckBox
+    Public Function readCheckBox(ByRef chkBox As CheckBox) As String
         readCheckBox = If(chkBox.Checked, "1", "0")
     End Function
     ''' <summary>
     ''' Only the exact string "1" checks the box. An empty string, "0" or anything else unchecks it.
     ''' </summary>
-    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String) Implements IFormReader.SetCheckBox
+    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String)
         chkBox.Checked = If(value = "1", True, False)
     End Sub
     Public Sub readFromForm(ByRef aForm As Form) Implements IFormReader.readFromForm
@@ -184,10 +184,10 @@ Public Class clsVCMakerFromFile
         chkActive = Trim(s(11))
 
     End Sub
-    Public Function readCheckBox(ByRef chkBox As CheckBox) As String Implements IFormReader.readCheckBox
+    Public Function readCheckBox(ByRef chkBox As CheckBox) As String
         readCheckBox = If(chkBox.Checked, "1", "0")
     End Function
-    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String) Implements IFormReader.SetCheckBox
+    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String)
         chkBox.Checked = If(value = "1", True, False)
     End Sub
     Public Sub readFromForm(ByRef aForm As Form) Implements IFormReader.readFromForm
@@ -232,10 +232,10 @@ Public Class clsVCMakerImport
         chkTrim = Trim(s(2))
     End Sub
 
-    Public Function readCheckBox(ByRef chkBox As CheckBox) As String Implements IFormReader.readCheckBox
+    Public Function readCheckBox(ByRef chkBox As CheckBox) As String
         readCheckBox = If(chkBox.Checked, "1", "0")
     End Function
-    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String) Implements IFormReader.SetCheckBox
+    Public Sub SetCheckBox(ByRef chkBox As CheckBox, ByRef value As String)
         chkBox.Checked = If(value = "1", True, False)
     End Sub
     Public Sub readFromForm(ByRef aForm As Form) Implements IFormReader.readFromForm

@@ -36,7 +36,7 @@ Public Class BELVETECDesConstraintFromCodeDesign
         Me.create(params)
     End Sub
 
-    Sub copy(objCopy)
+    Sub copy(objCopy) Implements IAJEBDesignData.copy
 
     End Sub
 
@@ -201,7 +201,7 @@ Public Class BELVETECDesConstraintFromAlignmentExisting
         Me.create(params)
     End Sub
 
-    Sub copy(objCopy)
+    Sub copy(objCopy) Implements IAJEBDesignData.copy
 
     End Sub
 
@@ -344,7 +344,7 @@ Public Class BELVETECDesConstraintFromString
         Me.create(params)
     End Sub
 
-    Sub copy(objCopy)
+    Sub copy(objCopy) Implements IAJEBDesignData.copy
 
     End Sub
 
@@ -449,7 +449,7 @@ Public Class BELVETECDesConstraintFromStringAlignment
         Me.create(params)
     End Sub
 
-    Sub copy(objCopy)
+    Sub copy(objCopy) Implements IAJEBDesignData.copy
 
     End Sub
 
@@ -555,7 +555,7 @@ Public Class BELVETECDesConstraintFromStringCode
         Me.create(params)
     End Sub
 
-    Sub copy(objCopy)
+    Sub copy(objCopy) Implements IAJEBDesignData.copy
 
     End Sub
 

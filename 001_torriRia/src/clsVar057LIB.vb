@@ -43,7 +43,7 @@ Public Class clsVar057LIB
     ''' Field 0 is the fID and is skipped. Fields 1 to 12 follow makeARDString's order. With Resume
     ''' Next, a short line leaves later fields unchanged, and Val turns non-numeric text into 0.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim ipVar() As String = Split(param, zdat.cSep)
         On Error Resume Next
         txtD057StartChainage_x1 = Val(ipVar(1))
@@ -65,7 +65,7 @@ Public Class clsVar057LIB
     ''' Display text only, covering fields 1 to 8. The format keeps up to three decimals, so 12.5
     ''' shows as 12.5 and 0 as 0.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim aStr As String
 
         aStr = "Keep Slopes"
@@ -84,7 +84,7 @@ Public Class clsVar057LIB
     ''' Field order must match the indexes in breakString. The trailing separator adds an empty last
     ''' field, which is never read. slopeChange and alignOffset are not written.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
 
         Dim aStr As String = Me.fID & zdat.cSep
         aStr = aStr & Trim$(Format$(txtD057StartChainage_x1, "#######0.###")) & zdat.cSep
@@ -101,10 +101,10 @@ Public Class clsVar057LIB
         aStr = aStr & cbo057AdjustCodeOutside & zdat.cSep
         Return aStr
     End Function
-    Public Sub writeToForm(ByVal aForm As Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double)
+    Public Sub writeToForm(ByVal aForm As Form, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements IDataStore.writeToForm
 
     End Sub
-    Public Sub readFromForm(ByVal aForm As Form)
+    Public Sub readFromForm(ByVal aForm As Form) Implements IDataStore.readFromForm
 
     End Sub
     ''' <summary>
@@ -145,13 +145,13 @@ Public Class clsVar057LIB
 
 
     End Function
-    Public ReadOnly Property startChainage() As Double Implements torriRia.IDataStore.startChainage
+    Public ReadOnly Property startChainage() As Double Implements IDataStore.startChainage
         Get
             startChainage = txtD057StartChainage_x1
         End Get
     End Property
 
-    Public ReadOnly Property endChainage() As Double Implements torriRia.IDataStore.endChainage
+    Public ReadOnly Property endChainage() As Double Implements IDataStore.endChainage
         Get
             endChainage = txtD057EndChainage_x2
         End Get
@@ -176,7 +176,7 @@ Public Class clsVar057LIB
 
     End Sub
 
-    Public Sub DeepCopy(ByRef dObj As Object) Implements IDataStore.DeepCopy
+    Public Sub DeepCopy(ByRef dObj As Object)
 
     End Sub
 

@@ -24,7 +24,7 @@ Public Class clsVaryComment54
     ''' Field 0 is fID and field 1 is the comment. A comment holding "|" keeps only its first piece,
     ''' so "Dat54|a|b" gives "a". A missing field leaves the earlier value.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim allData() As String
 
         allData = Split(param, "|")
@@ -83,13 +83,13 @@ Public Class clsVaryComment54
     ''' <summary>
     ''' changeStartCh and changeEndCh are not set and keep the caller's values.
     ''' </summary>
-    Public Sub writePanel(ByVal aPanel As RoadsDrainsCommunicator.IEditor2, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements RoadsDrainsCommunicator.IDataStore.writePanel
+    Public Sub writePanel(ByVal aPanel As IEditor2, ByRef changeStartCh As Double, ByRef changeEndCh As Double) Implements RoadsDrainsCommunicator.IDataStore.writePanel
         Dim thePanel As clsEd2Tab56
         thePanel = CType(aPanel, clsEd2Tab56)
         thePanel.txt054Comment01.Text = Me.txt054Comment01
     End Sub
 
-    Public Sub readFromPanel(ByVal aPanel As RoadsDrainsCommunicator.IEditor2) Implements RoadsDrainsCommunicator.IDataStore.readFromPanel
+    Public Sub readFromPanel(ByVal aPanel As IEditor2) Implements RoadsDrainsCommunicator.IDataStore.readFromPanel
         Dim thePanel As clsEd2Tab56
         thePanel = CType(aPanel, clsEd2Tab56)
 

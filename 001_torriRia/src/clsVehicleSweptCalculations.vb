@@ -46,7 +46,7 @@ Public Class clsVehicleSweptCalculations
                 vehicle.front.x = east
                 vehicle.front.y = north
                 vehicle.valid = True
-                vehicle.bearing = calcbearing(vehicle.back.x, vehicle.back.y, vehicle.front.x, vehicle.front.y)
+                vehicle.bearing = myUtility.calcbearing(vehicle.back.x, vehicle.back.y, vehicle.front.x, vehicle.front.y)
                 vehicle.computeVectors()
             Else
                 vehicle.valid = False

@@ -88,7 +88,7 @@ Public Class clsWaterNetworkProfiles0
         profilePipes = newprofile
         Return True
     End Function
-    Public Sub draw(eyeShWR As clsEyeShotWrapper, fromChainage As Double, toChainage As Double, selectedPipeNo As Integer)
+    Public Sub draw(eyeShWR As clsEyeShotWrapper, fromChainage As Double, toChainage As Double, selectedPipeNo As Integer) Implements IGenericDraw.draw
 
     End Sub
     Public Sub addpit(apit As clsDrainPits)
@@ -110,7 +110,7 @@ Public Class clsWaterNetworkProfiles0
 
         Return profilePipes(lastItem).pit1No
     End Function
-    Public Sub maxminProfile(fromchainage As Double, tochainage As Double, maxMin As clsMaxMinXY)
+    Public Sub maxminProfile(fromchainage As Double, tochainage As Double, maxMin As clsMaxMinXY) Implements IGenericDraw.maxminProfile
 
     End Sub
     Public Sub makeSureThereArePipeLevels()

@@ -27,7 +27,7 @@ Public Class clsXSectFeatureLines
     Public cboLineLayer As String
     Public useNumber As Boolean
 
-    Function makeARDString() As String
+    Function makeARDString() As String Implements IFormReader.makeARDString
         ' useNumber picks .a or .t of ts(183) as field 0. breakString skips field 0, so either
         ' form reads back.
         If (useNumber) Then
@@ -48,7 +48,7 @@ Public Class clsXSectFeatureLines
         makeARDString = makeARDString & cboLineLayer & zdat.cSep
     End Function
     'sub to break input param into data fields
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IFormReader.breakString
         ' This ts is a local array and hides the ts used in makeARDString.
         Dim ts() As String = Split(param, zdat.cSep)
         On Error Resume Next

@@ -21,7 +21,7 @@ Public Class clsXsctViewSettings
     Public hasData As Boolean
 
     Private _editNumber As Integer
-    Public Property editIDNumber() As Integer
+    Public Property editIDNumber() As Integer Implements IDataStore.editIDNumber
         Get
             Return _editNumber
         End Get
@@ -33,7 +33,7 @@ Public Class clsXsctViewSettings
     ''' Index 0 holds the ID and is skipped. A record with fewer than nine values throws before the
     ''' error handler below is set, and hasData is left unchanged.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IDataStore.breakString
         Dim vals() As String = Split(param, zdat.cSep)
         'data
         '0 ID
@@ -68,14 +68,14 @@ Public Class clsXsctViewSettings
 
         hasData = True
     End Sub
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim stringIn As String = "Xsect Viewer"
         ' Only the end padding is shown, tagged with its field index. For example, 2.5 gives
         ' "Xsect Viewer (6)=2.5 ".
         stringIn = stringIn & " " & "(6)" & "=" & Format(txtDEndPadding, "#########0.###") & " "
         Return stringIn
     End Function
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IDataStore.makeARDString
         'stores data for an XsectData entry in the ard_dat moudule
         'data order
         '0 ID
@@ -171,7 +171,7 @@ Public Class clsXsctViewSettings
     ''' Text is needed only when code, levels, offsets or depth is "1". Percent crossfall and pipes
     ''' do not count.
     ''' </summary>
-    Public Function textRequired() As Boolean Implements IDataStore.textRequired
+    Public Function textRequired() As Boolean
         If chkShowCode = "1" Then Return True
         If chkLevels = "1" Then Return True
         If chkOffsets = "1" Then Return True

@@ -60,7 +60,7 @@ Public Class clsXsectByPoints
     ''' Field order must match the indexes read in breakString. Field 0 is the tag, which
     ''' breakString skips.
     ''' </summary>
-    Function makeARDString() As String
+    Function makeARDString() As String Implements IFormReader.makeARDString
         makeARDString = "XsectFromPoints" & zdat.cSep
         makeARDString = makeARDString & Trim(myUtility.fPbFormat(txtStart, 10, 3)) & zdat.cSep
         makeARDString = makeARDString & Trim(myUtility.fPbFormat(txtEnd, 10, 3)) & zdat.cSep
@@ -78,7 +78,7 @@ Public Class clsXsectByPoints
         makeARDString = makeARDString & Trim(Str(chkShowFile))
     End Function
     'sub to break input param into data fields
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IFormReader.breakString
         ' A shorter line leaves its missing fields at their current values instead of raising.
         On Error Resume Next
         Dim ts() As String = Split(param, zdat.cSep)

@@ -40,7 +40,7 @@ Public Class clsXsectCutFill
     ''' Field order must match indexes 1 to 16 in breakString. The line ends with a separator, so
     ''' splitting yields an empty 17th field that breakString never reads.
     ''' </summary>
-    Function makeARDString() As String
+    Function makeARDString() As String Implements IFormReader.makeARDString
         makeARDString = "XsectCutFill" & zdat.cSep
         makeARDString = makeARDString & cboSurface1 & zdat.cSep
         makeARDString = makeARDString & cboSurface2 & zdat.cSep
@@ -63,7 +63,7 @@ Public Class clsXsectCutFill
 
     End Function
     'sub to break input param into data fields
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IFormReader.breakString
         ' Fields missing from a shorter line keep their current values instead of raising.
         On Error Resume Next
         Dim ts() As String = Split(param, zdat.cSep)

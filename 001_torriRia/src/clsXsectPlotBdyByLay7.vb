@@ -87,7 +87,7 @@ Public Class clsXsectPlotBdyByLay7
     End Sub
     'from Xsect/
 
-    Sub passInSurface(ByRef tXsect() As sectionTYPEQZ) Implements IMultiPlotting.passInSurface
+    Sub passInSurface(ByRef tXsect() As sectionTYPEQZ)
         ' Takes a copy, so later changes to the caller's array do not reach this object.
         xsect = VB6.CopyArray(tXsect)
     End Sub
@@ -227,7 +227,7 @@ finishedtldh1000:
 
     End Sub
 
-    Public Sub adjustOffsets(ByRef offsets() As Double) Implements IMultiPlotting.adjustOffsets
+    Public Sub adjustOffsets(ByRef offsets() As Double)
 
     End Sub
     ''' <summary>
@@ -256,7 +256,7 @@ finishedtldh1000:
     ''' each end with "\G#@". Text fields are written as they are, so they must not contain "|" or
     ''' "\G#@", or every later field moves.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         makeString = FID & "|"
 
         makeString = makeString & data.cboSelectLayer & "|"
@@ -326,7 +326,7 @@ finishedtldh1000:
     ''' Rebuilds the settings from a makeString result. Fields are positional, so the indices here
     ''' must match the order in makeString; index 0 holds FID and is skipped.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim settings() As String
         Dim basicSettings() As String
 
@@ -391,11 +391,11 @@ finishedtldh1000:
         data.breakStack(settings(5))
 
     End Sub
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IXsectPlottingText.addAlignmentToList
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IXsectPlottingText.addLayerToList
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
@@ -403,7 +403,7 @@ finishedtldh1000:
     ''' Names are trimmed and upper-cased before being added, so "Main" and " MAIN" are added only
     ''' once. An empty name is still added as an empty key.
     ''' </summary>
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IXsectPlottingText.addSUrfaceToList
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
         Dim value As String
         value = Trim(UCase(data.cboMainSurface))
         If Not list.ContainsKey(value) Then list.Add(value, value)
@@ -414,7 +414,7 @@ finishedtldh1000:
     End Function
 
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IXsectPlottingText.alignmentUsed
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
@@ -432,7 +432,7 @@ finishedtldh1000:
     ''' It attaches driveway and drawing IDs as extended data, then hands the collection to the
     ''' caller's list.
     ''' </summary>
-    Public Sub drawTheDataNow(ByVal drivewayID As Integer, xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(ByVal drivewayID As Integer, xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
         Dim par As clsFrmOriginAdjustments = cornerAdjustments
 
@@ -456,7 +456,7 @@ finishedtldh1000:
     ''' <summary>
     ''' This ID is written as field 0 of makeString.
     ''' </summary>
-    Public ReadOnly Property FID() As String Implements IPlotBasic.FID
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "sectionPlotBdyByLay7"
         End Get
@@ -464,11 +464,11 @@ finishedtldh1000:
 
     Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS ' dummy method
     End Sub
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IXsectPlottingText.layerUsed
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function makeFormString() As String Implements IPlotBasic.makeFormString
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         makeFormString = "Boundary by Layer " & data.cboSelectLayer & " Surfaces " & data.cboMainSurface & " " & data.cboAlternateSurface & " " &
             data.txtsdescription
     End Function
@@ -675,22 +675,22 @@ ExitHere:
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IPlotBasic.returnMaxMinValsScaled
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
     End Function
     Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IXsectPlottingText.returnOffsets
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub setUpData() Implements IXsectPlottingText.setUpData
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
 
     End Sub
 
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IXsectPlottingText.surfaceUsed
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
 
     End Function
@@ -704,7 +704,7 @@ ExitHere:
         Return lastPosition
     End Function
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IXsectPlottingText.passInSectionClasses
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
@@ -750,7 +750,7 @@ ExitHere:
         basicSettingsProfile = commonSettings
 
     End Sub
-    Public Property drawingID As Integer Implements IPlotBasic.drawingID
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
             Return data.txtIDrawingID
         End Get
@@ -812,17 +812,17 @@ ExitHere:
     ''' Records the layer and maximum offset in use now, so they can be compared with new values
     ''' later.
     ''' </summary>
-    Public Sub storeOldSettings() Implements IXsectPlottingText.storeOldSettings
+    Public Sub storeOldSettings()
         oldlayer = data.cboSelectLayer
         oldOffset = data.txtDMaximumOffset
 
     End Sub
 
-    Public Function settingshavechanged() As Boolean Implements IXsectPlottingText.settingshavechanged
+    Public Function settingshavechanged() As Boolean
 
     End Function
 
-    Public Property CurrentUsage As String Implements IPlotBasic.CurrentUsage
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
 
         Get
             Return _CurrentUsage
@@ -832,7 +832,7 @@ ExitHere:
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String) Implements IXsectPlottingText.returnLayers
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
     Public lineOnlyStyle As clsPlotDrawAllItems
@@ -840,7 +840,7 @@ ExitHere:
     Public leftTextStyle As clsPlotDrawAllItems
 
     Private _editDateTime As String
-    Public Property dateTimeofEdit As String Implements IPlotBasic.dateTimeofEdit
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return _editDateTime
         End Get
@@ -855,7 +855,7 @@ ExitHere:
 
     Private _bandLocation As Integer
 
-    Public Property bandLocation As Integer Implements IPlotBasic.bandLocation
+    Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Get
             Return _bandLocation
         End Get
@@ -864,7 +864,7 @@ ExitHere:
         End Set
     End Property
 
-    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IXsectPlottingText.addXsectData
+    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
 
     End Function
 
@@ -947,15 +947,15 @@ ExitHere:
 
     End Function
 
-    Public Sub setUpClone(ByVal dataEntryObject As IMultiPlotting, ByVal parent As clsObjPlotItems1) Implements IPlotBasic.setUpClone
+    Public Sub setUpClone(ByVal dataEntryObject As IMultiPlotting, ByVal parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
 
     End Sub
 
-    Public Sub createPlotLists(ByVal Globals As clsObjGlobals) Implements IPlotBasic.createPlotLists
+    Public Sub createPlotLists(ByVal Globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
     End Sub
 
-    Public Function returnPlotListName() As String Implements IPlotBasic.returnPlotListName
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 

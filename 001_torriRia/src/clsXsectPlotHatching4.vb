@@ -74,7 +74,7 @@ Public Class clsXsectPlotHatching4
     ''' Builds a pipe-delimited string. Field 0 is FID and fields 1 to 11 follow in fixed order, so
     ''' a change here needs the same change in breakString.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim outstring As String
         outstring = FID & "|"
         outstring = outstring & Me.data.cboSurface1 & "|"
@@ -91,7 +91,7 @@ Public Class clsXsectPlotHatching4
         Return outstring
     End Function
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
     End Sub
 
     ''' <summary>
@@ -99,7 +99,7 @@ Public Class clsXsectPlotHatching4
     ''' error is raised, since there is no error handling. Val gives 0 for text that does not start
     ''' with a number.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim myStrings() As String
         myStrings = Split(param, "|")
         Me.data.cboSurface1 = Trim(myStrings(1))
@@ -143,20 +143,20 @@ Public Class clsXsectPlotHatching4
     'this is done for Alignments,layers and Surfaces in turn
 
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
     
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
 
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
         End Get
         Set(ByVal Value As Double)
@@ -208,11 +208,11 @@ Public Class clsXsectPlotHatching4
         End Get
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
 
     ''' <summary>
@@ -225,29 +225,29 @@ Public Class clsXsectPlotHatching4
                                         Me.data.cboCutPattern
     End Function
 
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
     End Sub
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
-    End Sub
-
-    Public Sub plotProfileLine()
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
+    End Sub
+
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
     End Sub
 
     Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
@@ -256,28 +256,28 @@ Public Class clsXsectPlotHatching4
     Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
     End Function
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
     End Function
 
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
     End Function
 
 
     ''' <summary>
     ''' Hatching takes no band space, so the position passed in is returned unchanged.
     ''' </summary>
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         computeVCGradeAndLengPositions = lastPosition
     End Function
 
@@ -288,14 +288,14 @@ Public Class clsXsectPlotHatching4
                                ByVal section As clsSection2, _
                                ByVal xsectGlobals As clsXsectGlobals1, _
                                ByVal xsectlocal As clsXsectLocal2, _
-                               ByVal sectionlist As clsSectionsAtChainage)
+                               ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
         Me.basicSetting = formBasics
     End Sub
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return Me.topLineY
         End Get
@@ -304,7 +304,7 @@ Public Class clsXsectPlotHatching4
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return Me.bottomLineY
         End Get
@@ -313,7 +313,7 @@ Public Class clsXsectPlotHatching4
         End Set
     End Property
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return Me._bandHeight
         End Get
@@ -327,14 +327,14 @@ Public Class clsXsectPlotHatching4
     ''' Band heights under 0.002 count as zero, so top equals bottom. For example bottom 50 with
     ''' band 12 gives top 62.
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         If Me._bandHeight < 0.002 Then
             Me.topLineY = Me.bottomLineY
         Else
             Me.topLineY = Me.bottomLineY + (Me._bandHeight)
         End If
     End Sub
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         Me.basicSettingsProfile = commonSettings
     End Sub
     ''' <summary>
@@ -353,15 +353,15 @@ Public Class clsXsectPlotHatching4
     ''' Sets the height to 0 only when bands are omitted. Otherwise the current height is left as it
     ''' is.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandheight As Double)
+    Public Sub setdefaultbandheight(ByVal bandheight As Double) Implements IMultiPlotting.setdefaultbandheight
         If Me.basicSetting.data.chkOmitBands = "1" Then
             Me._bandHeight = 0
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
     End Sub
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return Me.headingWidth
         End Get
@@ -370,7 +370,7 @@ Public Class clsXsectPlotHatching4
         End Set
     End Property
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return Me._firstPlotted
         End Get
@@ -379,7 +379,7 @@ Public Class clsXsectPlotHatching4
         End Set
     End Property
 
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return Me._lastPlotted
         End Get
@@ -391,7 +391,7 @@ Public Class clsXsectPlotHatching4
     ''' <summary>
     ''' Always False: hatching is never placed in a band row.
     ''' </summary>
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             Return False
         End Get
@@ -563,7 +563,7 @@ Public Class clsXsectPlotHatching4
     End Sub
 
 
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
     End Function
 
 End Class

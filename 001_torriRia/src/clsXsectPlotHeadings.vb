@@ -13,7 +13,7 @@ Public Class clsXsectPlotHeadings
     ''' Field 0 is the table tag, in number or text form depending on USEnUMBER. Lengths use three
     ''' decimals, so 12.5 gives "12.500" and 0.5 gives ".500", which Val reads back as 0.5.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         '*** remember if changing make new drawing type, this DOES not handle old drawings properly!
         Dim outstring As String
         If Me.USEnUMBER Then
@@ -30,7 +30,7 @@ Public Class clsXsectPlotHeadings
     ''' <summary>
     ''' A missing trailing field leaves its value unchanged instead of raising an error.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim myStrings() As String
         myStrings = Split(param, zdat.cSep)
         On Error Resume Next

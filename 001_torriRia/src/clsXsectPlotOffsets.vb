@@ -10,7 +10,7 @@ Public Class clsXsectPlotOffsets
 
  '*** remember if changing make new drawing type, this DOES not handle old drawings properly!
 
- Public Function makeARDString() As String
+ Public Function makeARDString() As String Implements IFormReader.makeARDString
   Dim outstring As String
   If Me.useNumbers Then
    outstring = ts(180).a & zdat.cSep
@@ -25,7 +25,7 @@ Public Class clsXsectPlotOffsets
  ''' <summary>
  ''' Reads indexes 1 to 3 with no error handling, so a string with fewer than four fields raises.
  ''' </summary>
- Public Sub breakString(ByVal param As String)
+ Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
   Dim myStrings() As String
   myStrings = Split(param, zdat.cSep)
   Me.txtHeading = Trim(myStrings(1))

@@ -15,7 +15,7 @@ Public Class clsXsectPlotSurface
     ''' Fields are tag, plot item, heading, figures flag, decimals, active and masking. Masking is
     ''' last so that a string without it can still be read.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim outstring As String
         If Me.useNumber Then
             outstring = ts(181).a & zdat.cSep
@@ -31,7 +31,7 @@ Public Class clsXsectPlotSurface
         makeARDString = outstring
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim myStrings() As String
         myStrings = Split(param, zdat.cSep)
         Me.cboPlotItem = Trim(myStrings(1))

@@ -12,7 +12,7 @@ Public Class clsXsectPlotVerticalLine
     ''' Uses a fixed tag rather than the ts table. The trailing separator after the layer gives
     ''' Split an empty fifth element. Top and bottom use three decimals.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim outstring As String
         outstring = "XsectVertical" & zdat.cSep
         outstring = outstring & Trim$(VB6.Format(Val(CStr(Me.txtDTop)), "########.000")) & zdat.cSep
@@ -25,7 +25,7 @@ Public Class clsXsectPlotVerticalLine
     ''' Reads indexes 1 to 3 and ignores the empty trailing element. It has no error handling, so
     ''' fewer fields raise.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IFormReader.breakString
         Dim myStrings() As String
         myStrings = Split(param, zdat.cSep)
         Me.txtDTop = Val(myStrings(1))

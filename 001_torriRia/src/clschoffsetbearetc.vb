@@ -421,7 +421,7 @@ Public Class clsCleanup
     ''' Starts with the "CleanUp" tag and ends with a separator. breakString reads the flags from
     ''' index 1 in this same order, which does not follow the numbering.
     ''' </summary>
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim param1 As String
         param1 = "CleanUp" & zdat.cSep
         param1 = param1 & chk14 & zdat.cSep
@@ -433,7 +433,7 @@ Public Class clsCleanup
         Return param1
 
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IFormReader.breakString
 
         Dim Breaks() As String
         ' A short line leaves the remaining flags unchanged instead of raising an error.

@@ -14,11 +14,11 @@ Public Class clsed2Tab5  'RoadLineCode
     ''' straight into it. Each button must stay paired with its own box; swapping them would put a
     ''' picked start into the end field.
     ''' </summary>
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD003StartChainage_x2)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD003EndChainage_x3)
     End Sub
 
@@ -28,7 +28,7 @@ Public Class clsed2Tab5  'RoadLineCode
     ''' parameters; VB's relaxed delegate conversion lets it stand in for an EventHandler. Adding
     ''' parameters would require the (sender, e) shape.
     ''' </summary>
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -36,11 +36,11 @@ Public Class clsed2Tab5  'RoadLineCode
     ''' Raising an event with no subscribers does nothing, so the panel works even if nobody
     ''' listens.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the text box that a pick should fill.
     ''' </summary>
-    Public Event buttonclick(textbox As TextBox)
+    Public Event buttonclick(textbox As TextBox) Implements IEditor2.buttonclick
 
 #End Region
 

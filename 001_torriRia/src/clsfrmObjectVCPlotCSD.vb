@@ -16,7 +16,7 @@ Public Class clsfrmObjectVCPlotCSD
     Public currentDrawing As clsALLData
     Public dataClass As New DATfrmObjectVCPlotCSD
     Public controldict As Dictionary(Of String, Control)
-    Public Sub setUpForm()
+    Public Sub setUpForm() Implements IFormDataEntry.setUpForm
         form.Text = form.Text & " " & currentDrawing.drawingName
         getcontrollist(controldict, form)
 
@@ -47,7 +47,7 @@ Public Class clsfrmObjectVCPlotCSD
     ''' plain control, which gets a LemonChiffon background; any other value casts the control to
     ''' ComboBox and shows it flat and bold.
     ''' </summary>
-    Public Sub highlightForm(changes As List(Of clsDataChecker))
+    Public Sub highlightForm(changes As List(Of clsDataChecker)) Implements IFormDataEntry.highlightForm
         Dim testS As String
         'reset back colors
         For Each kvp As KeyValuePair(Of String, Control) In controldict
@@ -163,7 +163,7 @@ Public Class clsfrmObjectVCPlotCSD
         NamesToGUID()
     End Sub
 
-    Public Property setObjPlan As ITreeViewData Implements IFormDataEntry.setDataClass
+    Public Property setObjPlan As ITreeViewData Implements IFormDataEntry.setObjPlan
         Get
             Return dataClass
         End Get
@@ -172,7 +172,7 @@ Public Class clsfrmObjectVCPlotCSD
         End Set
     End Property
 
-    Public Sub showFormSET() Implements IFormDataEntry.showForm
+    Public Sub showFormSET() Implements IFormDataEntry.showForm, IFormDataEntry.showFormSET
         showForm()
     End Sub
 
@@ -185,7 +185,7 @@ Public Class clsfrmObjectVCPlotCSD
         If form.DialogResult = DialogResult.OK Then Return True Else Return False
     End Function
 
-    Public WriteOnly Property currentDWGSET As clsALLData Implements IFormDataEntry.currentDrawingSET
+    Public WriteOnly Property currentDWGSET As clsALLData Implements IFormDataEntry.currentDWGSET
         Set(value As clsALLData)
             currentDrawing = value
         End Set

@@ -18,7 +18,7 @@ Public Class clsfrmpolylotRoadOffset
     Public Sub dummy() Implements IFormControls.dummy
     End Sub
 
-    Public Sub setUpForm()
+    Public Sub setUpForm() Implements IFormControls.setUpForm
         If firstTime Then
 
             ' setUpForm can run more than once, so the handler is added only on the first call.

@@ -33,7 +33,7 @@ Public Class clsfrmProfBasics
     ''' order. breakString reads the fields back by position, so a field may only be added at the
     ''' end of the "|" list. No field may contain "|".
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim myOut As String
         myOut = FID() & "|"
         myOut = myOut & data.cboTitleBlock & "|"
@@ -128,7 +128,7 @@ Public Class clsfrmProfBasics
     ''' Reads a string written by makeString. Indexes must match the write order there: values(0) is
     ''' the FID and is skipped.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         Dim values() As String
         Dim gridvalues() As String
@@ -245,16 +245,16 @@ Public Class clsfrmProfBasics
         Return answ
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
-    Public Property RowPositionTop As Double
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -264,7 +264,7 @@ Public Class clsfrmProfBasics
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -274,7 +274,7 @@ Public Class clsfrmProfBasics
         End Set
     End Property
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
     ''' <summary>
     ''' Sets defaults for the current unit system. Only the non-metric branch sets the US scale
@@ -379,11 +379,11 @@ Public Class clsfrmProfBasics
     ''' <summary>
     ''' Supplies the settings used when drawTheDataNow runs without localSettings.
     ''' </summary>
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
 
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             Return data.txtIDrawingID
         End Get
@@ -397,13 +397,13 @@ Public Class clsfrmProfBasics
     ''' <summary>
     ''' Sets the band height to zero whatever value is passed in.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         'default approach
         _bandHeight = 0
         Return
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
     End Sub
 
     Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
@@ -416,10 +416,10 @@ Public Class clsfrmProfBasics
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
     End Sub
 
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -432,11 +432,11 @@ Public Class clsfrmProfBasics
     ''' <summary>
     ''' This row has zero height: the top line is put on the bottom line.
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         topLineY = bottomLineY
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
@@ -460,17 +460,17 @@ Public Class clsfrmProfBasics
         End Set
     End Property
 
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             Return False
         End Get
 
     End Property
 
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
@@ -482,7 +482,7 @@ Public Class clsfrmProfBasics
                            ByVal xoffset As Double,
                            ByVal yoffset As Double,
                            plotting As List(Of clsMyObjectCollection),
-                           ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments)
+                           ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         Dim datumtext As New clsAutoCadText
         Dim decimality As Integer
         Dim displayStyle As Boolean
@@ -1060,11 +1060,11 @@ Public Class clsfrmProfBasics
     End Property
 
     Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double,
-                               plotting As List(Of clsMyObjectCollection))
+                               plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
     End Sub
 
     Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double,
-                               plotting As List(Of clsMyObjectCollection))
+                               plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
 
 
@@ -1117,23 +1117,23 @@ Public Class clsfrmProfBasics
         d = Nothing
     End Sub
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return 0.0#
     End Function
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
 
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
 

@@ -62,7 +62,7 @@ Public Class clsfrmProfChainages
     Dim labelsPlotting As List(Of clsMyObjectCollection)
     Public profileChainageOffset As Double
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim thisHeight As Double
         ' A height below 0.001 falls back to 1 so the label styles never carry zero-height text.
         If data.txtDTextHeight < 0.001 Then
@@ -86,7 +86,7 @@ Public Class clsfrmProfChainages
     ''' splits that value and shifts every later field. The trailing '|' leaves one extra empty
     ''' element after a split.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim ch1 As String
 
@@ -109,7 +109,7 @@ Public Class clsfrmProfChainages
         ch1 = ch1 & data.txtdTextDistFromCrank & "|"
         makeString = ch1
     End Function
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         Dim parts() As String
 
@@ -146,7 +146,7 @@ Public Class clsfrmProfChainages
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' Option Compare Text makes these comparisons case-insensitive, so "p" and "imperial" also
         ' match.
         If _CurrentUsage = "P" Then
@@ -526,7 +526,7 @@ Public Class clsfrmProfChainages
 
     End Sub
 
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
             Return 0
         End Get
@@ -639,7 +639,7 @@ Public Class clsfrmProfChainages
 
     End Sub
 
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettingsSection = xsectGlobals
         localSettingsSection = xsectlocal
@@ -659,13 +659,13 @@ Public Class clsfrmProfChainages
     ''' Only the heading and text layers are listed; the line-work layer belongs to the basic
     ''' settings.
     ''' </summary>
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
         returnLayers = New List(Of String)
         returnLayers.Add(data.cboHeadingLayer)
         returnLayers.Add(data.cboTextLayer)
     End Function
 
-    Property dateTimeofEdit As String
+    Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Set(value As String)
             _editDateTime = value
         End Set
@@ -675,11 +675,11 @@ Public Class clsfrmProfChainages
     End Property
     Private _editDateTime As String
 
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 
-    Property bandLocation As Integer
+    Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Set(value As Integer)
             _bandLocation = value
         End Set

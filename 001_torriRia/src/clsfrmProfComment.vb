@@ -6,13 +6,11 @@ Imports torriRia.clsVerticalGeometry1
 Imports torriRia.clsVCCopy
 Imports torriRia.clsProfilesAtChainage1
 Imports torriRia.clsFrmOriginAdjustments
-Imports torriRia.IMultiPlotting
 Imports torriRia.clsMyObjectCollection
 Imports torriRia.clsObjPlotItems1
 Imports torriRia.clsSection2
 Imports torriRia.clsXsectLocal2
 Imports torriRia.clsXsectGlobals1
-Imports torriRia.IXsectCollect
 Imports torriRia.clsSectionsAtChainage
 Imports torriRia.clsfrmProfBasics
 Imports torriRia.clsObjGlobals
@@ -49,7 +47,7 @@ Public Class clsfrmProfComment
     ''' with comment "Check kerb" gives "ProfileREM|12|Check kerb|". The comment must not contain a
     ''' pipe, or breakString reads back only the text before it.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         makeString = FID & "|"
         makeString = makeString & txtIDrawingID & "|"
@@ -57,7 +55,7 @@ Public Class clsfrmProfComment
 
         Return makeString
     End Function
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements IMultiPlotting.breakString
         ' A line with fewer than three fields raises an index error that is skipped here. Any
         ' field that is missing keeps its previous value.
         On Error Resume Next
@@ -194,12 +192,12 @@ Public Class clsfrmProfComment
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements clsPlottingProcedures.gatherProfileAndLevelDataDRIVEWAYS
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
 
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _BandHeight
         End Get
@@ -333,11 +331,11 @@ Public Class clsfrmProfComment
         End Set
     End Property
 
-    Public Sub createDefaultLabelStyles() Implements clsPlottingProcedures.createDefaultLabelStyles
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements clsPlottingProcedures.returnDatum
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 
@@ -357,39 +355,39 @@ Public Class clsfrmProfComment
 
     End Function
 
-    Public Function imultiFunction11() As Integer Implements clsPlottingProcedures.imultiFunction11
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
 
     End Function
 
-    Public Function imultiFunction12() As Integer Implements clsPlottingProcedures.imultiFunction12
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
 
     End Function
 
-    Public Function imultiFunction13() As Integer Implements clsPlottingProcedures.imultiFunction13
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
 
     End Function
 
-    Public Function imultiFunction14() As Integer Implements clsPlottingProcedures.imultiFunction14
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
 
     End Function
 
-    Public Function imultiFunction15() As Integer Implements clsPlottingProcedures.imultiFunction15
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
 
     End Function
 
-    Public Function imultiFunction16() As Integer Implements clsPlottingProcedures.imultiFunction16
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
 
     End Function
 
-    Public Function imultiFunction17() As Integer Implements clsPlottingProcedures.imultiFunction17
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
 
     End Function
 
-    Public Function imultiFunction18() As Integer Implements clsPlottingProcedures.imultiFunction18
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
 
     End Function
 
-    Public Function imultiFunction19() As Integer Implements clsPlottingProcedures.imultiFunction19
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
 
     End Function
 
@@ -402,39 +400,39 @@ Public Class clsfrmProfComment
         End Set
     End Property
 
-    Public Function isActive() As Integer Implements clsPlottingProcedures.isActive
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
     End Function
 
-    Public Function imultiFunction3() As Integer Implements clsPlottingProcedures.imultiFunction3
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer Implements clsPlottingProcedures.imultiFunction4
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer Implements clsPlottingProcedures.imultiFunction5
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer Implements clsPlottingProcedures.imultiFunction6
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer Implements clsPlottingProcedures.imultiFunction7
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer Implements clsPlottingProcedures.imultiFunction8
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer Implements clsPlottingProcedures.imultiFunction9
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 
-    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1) Implements clsPlottingProcedures.setUpClone
+    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
 
     End Sub
 

@@ -97,7 +97,7 @@ Public Class clsfrmProfLevels
     Public lineOnlyStyle As clsPlotDrawAllItems
     Public textStyle As clsPlotDrawAllItems
     Public leftTextStyle As clsPlotDrawAllItems
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
@@ -107,7 +107,7 @@ Public Class clsfrmProfLevels
     ''' "\#@". breakString reads back by position, so the order here and there must stay in step. A
     ''' value that itself contains "|" moves every later header field by one.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim temp As String
         temp = FID & "|"
         temp = temp & cboDecimals & "|"
@@ -196,7 +196,7 @@ Public Class clsfrmProfLevels
     ''' checked, str(1) is cboDecimals and str(45) is cboUSContLayer. Inserting a field anywhere
     ''' shifts every later index in both methods.
     ''' </summary>
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements IMultiPlotting.breakString
         Dim str() As String
         Dim str1() As String
         ' Section 0 holds the "|" header fields, and sections 1 to 7 hold the grids in
@@ -324,31 +324,31 @@ Public Class clsfrmProfLevels
             End If
         Next
     End Sub
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
-    Public ReadOnly Property FID() As String
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "ProfileVC"
         End Get
     End Property
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
     ''' <summary>
     ''' One-line description of the level source. "Design VC" and unknown types add nothing after
     ''' the type name.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         makeFormString = "Profile " & cboProfileType & "  "
 
         Select Case cboProfileType
@@ -375,7 +375,7 @@ Public Class clsfrmProfLevels
     ''' <summary>
     ''' Draws the band's vertical ticks and the level text at each chainage in the shared tick list.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         If plottedInBands = False Then Exit Sub
 
 
@@ -519,7 +519,7 @@ Public Class clsfrmProfLevels
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         If plottedInBands = False Then Exit Sub
 
         Dim external As New clsProfilePlotHeadingValues
@@ -553,7 +553,7 @@ Public Class clsfrmProfLevels
             drawHeadingAndFrame(external, x, 1, 1, globalSettings.topsettings)
         End If
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         If plotVC Is Nothing Then
 
             If profileData IsNot Nothing Then
@@ -1977,7 +1977,7 @@ Public Class clsfrmProfLevels
     ''' Returns False when no range has been gathered, when there is no data at all, or when the VC
     ''' has no IPs. The ByRef values are then left unchanged.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         If worldDataRange Is Nothing Then Return False
         If profileData Is Nothing And plotVC Is Nothing Then Return False
         If plotVC IsNot Nothing Then
@@ -1992,10 +1992,10 @@ Public Class clsfrmProfLevels
         End With
         Return True
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -2004,7 +2004,7 @@ Public Class clsfrmProfLevels
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -2012,14 +2012,14 @@ Public Class clsfrmProfLevels
             bottomLineY = value
         End Set
     End Property
-    Public Sub setCommonSettings(ByVal mycommonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal mycommonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         commonSettings = mycommonSettings
     End Sub
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
@@ -2098,7 +2098,7 @@ Public Class clsfrmProfLevels
     ''' Omitted bands force 0. Otherwise txtDRowHeight overrides the default passed in, unless it is
     ''' under 0.0001.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         If basicSetting IsNot Nothing Then
             If basicSetting.data.chkOmitBands = "1" Then
@@ -2118,7 +2118,7 @@ Public Class clsfrmProfLevels
     ''' Heading width is the wider of the two heading lines. A blank line, or a height of 0.001 or
     ''' less, counts as width 0, and omitted bands give 0.
     ''' </summary>
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
         If basicSetting IsNot Nothing Then
             If basicSetting.data.chkOmitBands = "1" Then
@@ -2140,7 +2140,7 @@ Public Class clsfrmProfLevels
         headingWidth = Math.Max(w1, w2)
 
     End Sub
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -2152,7 +2152,7 @@ Public Class clsfrmProfLevels
     ''' Stores the VC and the sampled profile and builds worldDataRange, the extent that
     ''' returnMaxMinVals reports.
     ''' </summary>
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
         plotVC = vc
         worldDataRange = New clsMaxMinVals
 
@@ -2226,7 +2226,7 @@ Public Class clsfrmProfLevels
     ''' <summary>
     ''' Omitted bands force 0, whatever value is set.
     ''' </summary>
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -2245,7 +2245,7 @@ Public Class clsfrmProfLevels
     ''' <summary>
     ''' The band is zero high when text is not drawn in bands or the height is under 0.002.
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         If chkDrawTextInBands = "1" Then
             If _bandHeight < 0.002 Then
                 topLineY = bottomLineY
@@ -2261,7 +2261,7 @@ Public Class clsfrmProfLevels
     ''' running height. Example: lastPosition 10, datum-to-grade 5 and grade-to-length 4 put grades
     ''' at 15 and lengths at 19. With no grade item shown, lengths go to 14.
     ''' </summary>
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         computeVCGradeAndLengPositions = 0.0#
         midbandPlottingIsUsed = False
         _verticalDetailsGradeOffsetFromDatum = -1.0E+30
@@ -2302,7 +2302,7 @@ Public Class clsfrmProfLevels
 
         Return lastPosition
     End Function
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
 
         Get
             Return _firstPlotted
@@ -2313,7 +2313,7 @@ Public Class clsfrmProfLevels
 
 
     End Property
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
 
         Get
             Return _lastPlotted
@@ -2347,7 +2347,7 @@ Public Class clsfrmProfLevels
     ''' start and end for interior IPs with length over 0.001. Evenly spaced ticks follow at
     ''' priority 0.
     ''' </summary>
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
         If cboProfileType = "Design VC" Then
             Dim chainage As Double
             Dim level As Double
@@ -2416,7 +2416,7 @@ Public Class clsfrmProfLevels
     ''' at each chainage decides where the last band's ticks stop. Passing Nothing resets the
     ''' interpolation search start; do that before a new pass.
     ''' </summary>
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
         If position Is Nothing Then
             startSearch = 0
             nextSearch = 0
@@ -2483,7 +2483,7 @@ Public Class clsfrmProfLevels
 
         plotting.Add(plotobjects)
     End Sub
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
 
         Get
             Return Nothing
@@ -2491,18 +2491,18 @@ Public Class clsfrmProfLevels
         Set(ByVal value As Double)
         End Set
     End Property
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
         Return txtDTextHeight
 
     End Function
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
 
@@ -2510,7 +2510,7 @@ Public Class clsfrmProfLevels
     ''' Same as the other overload but fills the list on localSettings and uses its drivewayspacing.
     ''' specifiedOffsets is not read.
     ''' </summary>
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
         If cboProfileType = "Design VC" Then
             Dim chainage As Double
@@ -2567,7 +2567,7 @@ Public Class clsfrmProfLevels
 
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
         If plottedInBands = False Then Exit Sub
         Dim external As New clsProfilePlotHeadingValues
         With external
@@ -2595,7 +2595,7 @@ Public Class clsfrmProfLevels
     ''' Section form of plotVerticalFrameAndText. Every tick is drawn with no -1000000 test. Levels
     ''' come from plotVC only for "Design VC" and "Existing C.L.", with no prefix or suffix.
     ''' </summary>
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         If plottedInBands = False Then Exit Sub
         Dim line As clsAutocadLine
         Dim text As clsAutocadText
@@ -2699,14 +2699,14 @@ Public Class clsfrmProfLevels
             firsttext = False
         Next
     End Sub
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettings = xsectGlobals
         localSettings = xsectlocal
         basicSetting = formBasics
     End Sub
     Private _CurrentUsage As String
-    Public Property CurrentUsage() As String
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
 
         Get
             Return _CurrentUsage
@@ -2716,7 +2716,7 @@ Public Class clsfrmProfLevels
         End Set
 
     End Property
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
         Dim layer As New List(Of String)
         layer.Add(cboHeadingLayer)
@@ -2743,12 +2743,12 @@ Public Class clsfrmProfLevels
         End Set
     End Property
     Private _editDateTime As String
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
 
     End Function
     Private _bandLocation As Integer
-    Public Property bandLocation() As Integer
+    Public Property bandLocation() As Integer Implements IMultiPlotting.bandLocation
         Get
             Return _bandLocation
         End Get
@@ -2756,35 +2756,35 @@ Public Class clsfrmProfLevels
             _bandLocation = value
         End Set
     End Property
-    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer
+    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
 
 
     End Function
-    Public Function imultiFunction11() As Integer
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
 
     End Function
-    Public Function imultiFunction12() As Integer
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
 
     End Function
-    Public Function imultiFunction13() As Integer
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
 
     End Function
-    Public Function imultiFunction14() As Integer
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
 
     End Function
-    Public Function imultiFunction15() As Integer
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
 
     End Function
-    Public Function imultiFunction16() As Integer
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
 
     End Function
-    Public Function imultiFunction17() As Integer
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
 
     End Function
-    Public Function imultiFunction18() As Integer
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
 
     End Function
-    Public Function imultiFunction19() As Integer
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
 
     End Function
     Private _drawDownTopLeaders As Boolean
@@ -2801,7 +2801,7 @@ Public Class clsfrmProfLevels
 
     End Property
 
-    Public Function isActive() As Integer
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
     End Function
     '--- IMultiPlotting ---

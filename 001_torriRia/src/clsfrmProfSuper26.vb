@@ -28,7 +28,7 @@ Public Class clsfrmProfSuper26
     ''' and the slope text list, each followed by "\G#@". Adding a field means appending it in the
     ''' same position here and in breakString.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim st As String = FID & "|"
         st &= data.txtsHeading1 & "|"
         st &= data.txtsHeading2 & "|"
@@ -61,7 +61,7 @@ Public Class clsfrmProfSuper26
     ''' the FID and is skipped. On Error Resume Next means an index past the end of a shorter string
     ''' skips that assignment, and the field keeps its current value.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         On Error Resume Next
         Dim parts1() As String = Split(param, "\G#@")
         Dim Parts() As String = Split(parts1(0), "|")
@@ -564,7 +564,7 @@ Public Class clsfrmProfSuper26
         Return False
     End Function
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
     Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
@@ -579,7 +579,7 @@ Public Class clsfrmProfSuper26
     ''' When bands are omitted the height is forced to 0. A row height below 0.0001 counts as unset,
     ''' and the height passed in is used instead.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
         Else

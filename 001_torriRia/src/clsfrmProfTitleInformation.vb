@@ -37,7 +37,7 @@ Public Class clsFrmProfTitleInformation
   ''' "\G#@" and the line items. Each item ends with "\#@", so no field may contain "|", "\#@" or
   ''' "\G#@".
   ''' </summary>
-  Public Function makeString() As String
+  Public Function makeString() As String Implements IMultiPlotting.makeString
     Dim temp As String
 
     temp = FID & "|"
@@ -54,7 +54,7 @@ Public Class clsFrmProfTitleInformation
   ''' Missing or bad fields are skipped by On Error Resume Next and keep their previous values.
   ''' Field 0 (FID) is not checked.
   ''' </summary>
-  Public Sub breakString(param As String)
+  Public Sub breakString(param As String) Implements IMultiPlotting.breakString
     On Error Resume Next
 
     Dim tempString() As String
@@ -112,13 +112,13 @@ Public Class clsFrmProfTitleInformation
   ''' <summary>
   ''' Written as the first field of makeString so stored strings can be recognised by type.
   ''' </summary>
-  Public ReadOnly Property FID As String 
+  Public ReadOnly Property FID As String Implements IMultiPlotting.FID 
     Get
       Return "profileTitleInfo"
     End Get
   End Property
 
-  Public Function makeFormString() As String
+  Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
     makeFormString = "Title Information "
     makeFormString = makeFormString & " Position " & data.cboHeadingLocation
   End Function
@@ -126,7 +126,7 @@ Public Class clsFrmProfTitleInformation
   ''' Needs at least 7 entries in plotLineSettings, otherwise the indexing throws. Slot 0 is a
   ''' placeholder so array indexes match line numbers 1 to 7.
   ''' </summary>
-  Public Sub plotVerticalFrameAndText()
+  Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
     Dim linedata(7) As clsTextLineNoSpecification
     linedata(0) = New clsTextLineNoSpecification
     For i As Integer = 0 To 6
@@ -234,10 +234,10 @@ Public Class clsFrmProfTitleInformation
   ''' <summary>
   ''' Empty because the title band has no frame or headings of its own.
   ''' </summary>
-  Public Sub plotHeadingsAndHorFrame()
+  Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
     
   End Sub
-  Public Sub plotProfileLine()
+  Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
   
   End Sub
 #Region "PROPERTIES FOR PROFILE PLOTTING"
@@ -366,7 +366,7 @@ Public Class clsFrmProfTitleInformation
     topLineY = bottomLineY
 
   End Sub
-  Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+  Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
     Return lastPosition
   End Function
 
@@ -398,7 +398,7 @@ Public Class clsFrmProfTitleInformation
     End Get
 
   End Property
-  Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.retuernOffsets
+  Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
   End Sub
   Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
   End Sub
@@ -463,7 +463,7 @@ Public Class clsFrmProfTitleInformation
 
   End Sub
 
-  Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.retuernOffsets
+  Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
   End Sub
   Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection

@@ -101,7 +101,7 @@ Public Class clsfrmProfVehicleEnvelope
 
     '-----------------------------------------------------
     'interface members
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' The first field is the FID, followed by 17 values in the order breakString reads them.
         ' The trailing "|" leaves one empty extra element after Split, which breakString ignores.
         Dim m As String = FID & "|"
@@ -130,7 +130,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' FID and is skipped. Input with fewer than 18 fields throws here. A "|" inside any text field
     ''' shifts every later field. Val turns an empty or non-numeric field into 0.
     ''' </summary>
-    Public Sub breakString(ByVal data As String)
+    Public Sub breakString(ByVal data As String) Implements IMultiPlotting.breakString
         Dim c() As String = Split(data, "|")
         cboForwardsLayer = c(1)
         cboReverseLayer = c(2)
@@ -151,33 +151,33 @@ Public Class clsfrmProfVehicleEnvelope
         txtSTextSuffix = c(17)
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
     ''' <summary>
     ''' This string is the first field written by makeString.
     ''' </summary>
-    Public ReadOnly Property FID() As String
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "ProfileVehicleENvelope"
         End Get
 
     End Property
 
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
 
     End Function
@@ -189,10 +189,10 @@ Public Class clsfrmProfVehicleEnvelope
 
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
         ' Headings and the frame are drawn only when text goes in bands and bands are not omitted.
         If plottedInBands = False Then Return
@@ -232,7 +232,7 @@ Public Class clsfrmProfVehicleEnvelope
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 
         ' The element list is built whenever line work or VC details are on, but only the line
@@ -695,7 +695,7 @@ Public Class clsfrmProfVehicleEnvelope
     'end of interface members
     '-----------------------------------------------------
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         'gets the maximum values of chainage and levels to use to update the commonvariables
         If worldDataRange Is Nothing Then
             Return False
@@ -711,11 +711,11 @@ Public Class clsfrmProfVehicleEnvelope
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Public Property RowPositionTop() As Double Implements IHeaderband.RowPositionTop
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
 
@@ -725,7 +725,7 @@ Public Class clsfrmProfVehicleEnvelope
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double Implements IHeaderband.RowPositionBottom
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
 
@@ -735,15 +735,15 @@ Public Class clsfrmProfVehicleEnvelope
         End Set
     End Property
 
-    Public Sub setCommonSettings(ByVal mycommonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal mycommonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         commonSettings = mycommonSettings
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
@@ -768,7 +768,7 @@ Public Class clsfrmProfVehicleEnvelope
         txtDTextHeight = 2.5
     End Sub
 
-    Public Property drawingID() As Integer Implements IPlottingList.drawingID
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             Return txtIDrawingID
         End Get
@@ -781,7 +781,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' When bands are omitted the height is 0. A row height under 0.0001 counts as unset, and the
     ''' supplied default is used instead.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IHeaderband.setdefaultbandheight
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If basicSettingSectionDataChkOmitBands() = True Then
             _bandHeight = 0
         Else
@@ -809,7 +809,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' A blank line, or a heading height of 0.001 or less, contributes a width of 0. The wider of
     ''' the two lines sets the heading width.
     ''' </summary>
-    Public Sub computeHeadingTextWidth() Implements IHeaderband.computeHeadingTextWidth
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim width1 As Double, width2 As Double, height As Double
         If Trim(txtSHeadingLine1) <> "" And txtDHeadingHeight > 0.001 Then
             clsACW.textSize(txtSHeadingLine1, cboHeadingStyle, txtDHeadingHeight, width1, height)
@@ -820,7 +820,7 @@ Public Class clsfrmProfVehicleEnvelope
         headingWidth = Math.Max(width1, width2)
     End Sub
 
-    Public Property HeadingTextWidthValue As Double Implements IHeaderband.HeadingTextWidthValue
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -833,7 +833,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' This must run before plotting, because it replaces plotVC and resets the range. With no IPs
     ''' the range is seeded at (0, 0), and returnMaxMinVals still returns False in that case.
     ''' </summary>
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
         plotVC = vc
         worldDataRange = New clsMaxMinVals
         If plotVC.getNumIps = 0 Then
@@ -848,7 +848,7 @@ Public Class clsfrmProfVehicleEnvelope
     End Sub
     'in bands 
 
-    Public Property bandHeight() As Double Implements IHeaderband.bandHeight
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
 
@@ -857,7 +857,7 @@ Public Class clsfrmProfVehicleEnvelope
             _bandHeight = value
         End Set
     End Property
-    Public Sub computeRowPositions() Implements IHeaderband.computeRowPositions
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         If chkDrawTextInBands = "1" Then
             ' Band heights under 0.002 give a zero-height band, with the top and bottom on the
             ' same line.
@@ -880,7 +880,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' length row at 23, and 23 is returned. Without shown grade items the length row goes at 18.
     ''' With neither row it returns lastPosition unchanged.
     ''' </summary>
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IHeaderband.computeVCGradeAndLengPositions
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         computeVCGradeAndLengPositions = 0
         midbandPlottingIsUsed = False 'for each new vertical curve this is set to false and is used to
         'set whether the grade and length positions need setting or not.
@@ -922,7 +922,7 @@ Public Class clsfrmProfVehicleEnvelope
 
     End Function
 
-    Public Property firstPlotted() As Boolean Implements IPlottingStart.firstPlotted
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -931,7 +931,7 @@ Public Class clsfrmProfVehicleEnvelope
         End Set
     End Property
 
-    Public Property lastPlotted() As Boolean Implements IPlottingStart.lastPlotted
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return _lastPlotted
 
@@ -944,7 +944,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' <summary>
     ''' Omitting bands in the basic settings overrides chkDrawTextInBands.
     ''' </summary>
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             If basicSettingSectionDataChkOmitBands() = True Then
                 Return False
@@ -957,7 +957,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' Only "Design VC" profiles add chainages. Every IP is added, and for interior IPs with a
     ''' curve length, the curve start and end are added as well, all with priority 10.
     ''' </summary>
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IProfilePlotOffset.returnOffsets
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
         If cboProfileType <> "Design VC" Then Exit Sub
         Dim mych, mylevel, myrad As Double
         Dim numputs As Integer
@@ -1016,7 +1016,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' This only raises actualMaxYValue, never lowers it, so several profiles can share one
     ''' position. When line work is off this profile does not contribute.
     ''' </summary>
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IProfileMaxLevels.maximumYatChainagePositions
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
         If chkProfileLineWork <> "1" Then
             Exit Sub
@@ -1035,7 +1035,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' The collection is shifted by the corner and page offsets plus the driveway offset, then
     ''' handed over whole to the plotting list.
     ''' </summary>
-    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection), ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         With cornerAdjust
             plotobjects.xTrans = .xCornerOffset + .xPageOffset + xoffset
             plotobjects.yTrans = .yCornerOffset + .yPageOffset + yoffset
@@ -1048,7 +1048,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' <summary>
     ''' Always reads as 0, and values set here are discarded.
     ''' </summary>
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
             distanceAboveDatum = 0
         End Get
@@ -1056,32 +1056,32 @@ Public Class clsfrmProfVehicleEnvelope
 
         End Set
     End Property
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
 
-    Public Function bandVerticalTextHeight() As Double Implements IHeaderband.bandVerticalTextHeight
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return txtDTextHeight
     End Function
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IXsectOffset.returnOffsets
-
-
-    End Sub
-
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
 
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
+
+
+    End Sub
+
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
 
@@ -1089,12 +1089,12 @@ Public Class clsfrmProfVehicleEnvelope
     ''' Only the basic profile settings are kept, and they are used to decide whether bands are
     ''' omitted.
     ''' </summary>
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IXsectClasses.setFormClasses
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         basicSettingSection = formBasics
     End Sub
 
     Private _CurrentUsage As String
-    Public Property CurrentUsage() As String Implements IcurrentUsage.CurrentUsage
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
         Get
             Return _CurrentUsage
         End Get
@@ -1103,12 +1103,12 @@ Public Class clsfrmProfVehicleEnvelope
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String) Implements IcurrentUsage.returnLayers
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
         Return Nothing
     End Function
 
     Private _editDateTime As String
-    Public Property dateTimeofEdit() As String Implements ISectionAndProfile.dateTimeofEdit
+    Public Property dateTimeofEdit() As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return _editDateTime
         End Get
@@ -1118,16 +1118,16 @@ Public Class clsfrmProfVehicleEnvelope
     End Property
 
 
-    Public Sub createDefaultLabelStyles() Implements ISectionAndProfile.createDefaultLabelStyles
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IDatumCalc.returnDatum
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 
     Private _bandLocation As Integer
-    Public Property bandLocation() As Integer Implements IHeaderband.bandLocation
+    Public Property bandLocation() As Integer Implements IMultiPlotting.bandLocation
         Get
             Return _bandLocation
         End Get
@@ -1136,50 +1136,50 @@ Public Class clsfrmProfVehicleEnvelope
         End Set
     End Property
 
-    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IXsectData.addXsectData
+    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
         Return Nothing
     End Function
 
-    Public Function imultiFunction11() As Integer Implements IMultiJSON.imultiFunction11
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
         Return Nothing
     End Function
 
-    Public Function imultiFunction12() As Integer Implements IMultiJSON.imultiFunction12
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
         Return Nothing
     End Function
 
-    Public Function imultiFunction13() As Integer Implements IMultiJSON.imultiFunction13
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
         Return Nothing
     End Function
 
-    Public Function imultiFunction14() As Integer Implements IMultiJSON.imultiFunction14
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
         Return Nothing
     End Function
 
-    Public Function imultiFunction15() As Integer Implements IMultiJSON.imultiFunction15
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
         Return Nothing
     End Function
 
-    Public Function imultiFunction16() As Integer Implements IMultiJSON.imultiFunction16
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
         Return Nothing
     End Function
 
-    Public Function imultiFunction17() As Integer Implements IMultiJSON.imultiFunction17
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
         Return Nothing
     End Function
 
-    Public Function imultiFunction18() As Integer Implements IMultiJSON.imultiFunction18
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
         Return Nothing
     End Function
 
-    Public Function imultiFunction19() As Integer Implements IMultiJSON.imultiFunction19
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
         Return Nothing
     End Function
 
 
     Private _drawDownTopLeaders As Boolean
 
-    Public Property drawTopDownLeaders() As Boolean Implements IProfilePlotOffset.drawTopDownLeaders
+    Public Property drawTopDownLeaders() As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
             Return _drawDownTopLeaders
         End Get
@@ -1225,11 +1225,11 @@ Public Class clsfrmProfVehicleEnvelope
 
     End Sub
 
-    Public Sub createPlotLists(ByVal Globals As clsObjGlobals) Implements IPlotLists.createPlotLists
+    Public Sub createPlotLists(ByVal Globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
     End Sub
 
-    Public Function returnPlotListName() As String Implements IPlotLists.returnPlotListName
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 

@@ -17,7 +17,7 @@ Public Class clsfrmProfileManagerSimple
         Me.readfromform()
     End Sub
 
-    Public Property setObjPlan() As ITreeViewData
+    Public Property setObjPlan() As ITreeViewData Implements IFormDataEntry.setObjPlan
         Get
             Return Nothing
         End Get
@@ -26,21 +26,21 @@ Public Class clsfrmProfileManagerSimple
         End Set
     End Property
 
-    Public WriteOnly Property currentDWGSET As clsALLData
+    Public WriteOnly Property currentDWGSET As clsALLData Implements IFormDataEntry.currentDWGSET
 
         Set(value As clsALLData)
             currentDrawing = value
         End Set
     End Property
 
-    Public WriteOnly Property currentRoadSet As clsDummyRoad
+    Public WriteOnly Property currentRoadSet As clsDummyRoad Implements IFormDataEntry.currentRoadSet
 
         Set(value As clsDummyRoad)
             currentRoad = value
         End Set
     End Property
 
-    Public WriteOnly Property dataClassSET As IPlotBandLocation
+    Public WriteOnly Property dataClassSET As IPlotBandLocation Implements IFormDataEntry.dataClassSET
 
         Set(value As IPlotBandLocation)
 
@@ -60,7 +60,7 @@ Public Class clsfrmProfileManagerSimple
     Private defaultFore As System.Drawing.Color
     Private comboFont As Font
 
-    Public Sub setUpForm()
+    Public Sub setUpForm() Implements IFormDataEntry.setUpForm
 
         form.Text = form.Text & " " & currentRoad.name.userName & " " & currentDrawing.drawingName
         ' Controls are later looked up by upper-case name.
@@ -172,7 +172,7 @@ Public Class clsfrmProfileManagerSimple
     ''' <summary>
     ''' Every control is reset first so highlights from an earlier Apply do not persist.
     ''' </summary>
-    Public Sub highlightForm(ByVal changes As List(Of clsDataChecker))
+    Public Sub highlightForm(ByVal changes As List(Of clsDataChecker)) Implements IFormDataEntry.highlightForm
         'back off highlighting on entire form
 
         For Each kvp In controldict
@@ -213,7 +213,7 @@ Public Class clsfrmProfileManagerSimple
 
         Next
     End Sub
-    Public Sub showFormSET() Implements IFormDataEntry.showForm
+    Public Sub showFormSET() Implements IFormDataEntry.showForm, IFormDataEntry.showFormSET
         showForm()
     End Sub
 

@@ -65,7 +65,7 @@ Public Class clsfrmProfileOther35
     Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
     Public Function addXsectData(thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
     End Function
@@ -353,7 +353,7 @@ Public Class clsfrmProfileOther35
     ''' Supplies localSetting (window edges, datum, top line) and globalSetting (scales). Drawing
     ''' and range queries use these, so this must run before them.
     ''' </summary>
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         basicSetting = formBasics
         globalSetting = xsectGlobals
         localSetting = xsectlocal

@@ -429,7 +429,7 @@ Public Class clsfrmProfilePipes34
     ''' <summary>
     ''' objParent must be set by setUpClone before this is called.
     ''' </summary>
-    Public Function adddictionary(atype As DictionaryDraw, element As objectELement, networkNum As Int32, pipeNum As Int32, pitNum As Int32) As clsDictionaryDraw Implements IMultiPlotting.adddictionary
+    Public Function adddictionary(atype As DictionaryDraw, element As objectELement, networkNum As Int32, pipeNum As Int32, pitNum As Int32) As clsDictionaryDraw
         Dim dictionary1 As New clsDictionaryDraw(atype)
 
         dictionary1._drawingElement9.text = element
@@ -1289,7 +1289,7 @@ Public Class clsfrmProfilePipes34
         plotProfileLine() 'Draws the profile at the section location
     End Sub
 
-    Public ReadOnly Property plottedInBands As Boolean
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
         Get
             Return False
         End Get

@@ -23,7 +23,7 @@ Public Class clsfrmProfilePlotChainageSelection
 
     Public data As clsfrmProfilePlotChainageSelectionData
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' breakString reads these fields back by position, so any field added or moved here must
         ' get the same index there.
         Dim outstring As String = FID & "|"
@@ -45,7 +45,7 @@ Public Class clsfrmProfilePlotChainageSelection
         Return outstring
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' Index 0 holds the FID that makeString writes first, so reading starts at 1. The trailing
         ' "|" leaves an empty last element that is never read.
         Dim strarray() As String = Split(param, Chr(124))
@@ -85,7 +85,7 @@ Public Class clsfrmProfilePlotChainageSelection
         thestr &= data.txtsHeading2
         Return thestr
     End Function
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
 
 
         Dim sortedList As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -158,7 +158,7 @@ Public Class clsfrmProfilePlotChainageSelection
         Next
 
     End Sub
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted, because plottedInBands is then False.
         If Not plottedInBands Then Exit Sub
         Dim headingClass As New clsProfilePlotHeadingValues
@@ -188,11 +188,11 @@ Public Class clsfrmProfilePlotChainageSelection
         End With
         modSectionProfileDrawing.drawHeadingAndFrame(headingClass, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -200,7 +200,7 @@ Public Class clsfrmProfilePlotChainageSelection
             topLineY = value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -208,7 +208,7 @@ Public Class clsfrmProfilePlotChainageSelection
             bottomLineY = value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
     Public Sub New(ByVal formatting As String)
@@ -328,11 +328,11 @@ Public Class clsfrmProfilePlotChainageSelection
     End Property
 
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
     End Sub
 
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -441,7 +441,7 @@ Public Class clsfrmProfilePlotChainageSelection
     ''' Replaces the settings sections created in New with the caller's shared ones, so later reads
     ''' see the caller's values.
     ''' </summary>
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettingsSection = xsectGlobals
         localSettingsSection = xsectlocal

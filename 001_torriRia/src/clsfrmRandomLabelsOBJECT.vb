@@ -20,13 +20,13 @@ Public Class clsfrmRandomLabelsOBJECT
     Dim itemChanged As Boolean = False
     Dim ignoreEvents As Boolean
 
-    Public Sub showForm()
+    Public Sub showForm() Implements IFormDataEntry.showForm
         form = New frmRandomLabelsOBJECTCSD
         setUpForm()
         form.ShowDialog()
 
     End Sub
-    Public Sub setUpForm()
+    Public Sub setUpForm() Implements IFormDataEntry.setUpForm
         form.Text = form.Text & " " & currentDrawing.drawingName
         modUtilStandard.getcontrollist(controldict, form)
         fillcombos()

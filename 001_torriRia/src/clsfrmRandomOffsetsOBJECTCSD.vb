@@ -19,7 +19,7 @@ Public Class clsfrmRandomOffsetsOBJECTCSD
 	''' Every control is reset first so highlights from an earlier check do not linger. Keys are
 	''' upper-cased to match the keys used elsewhere in controldict.
 	''' </summary>
-	Public Sub highlightForm(ByVal changes As List(Of clsDataChecker))
+	Public Sub highlightForm(ByVal changes As List(Of clsDataChecker)) Implements IFormDataEntry.highlightForm
 		Dim key As String
 		For Each kvp As KeyValuePair(Of String, Control) In controldict
 			kvp.Value.BackColor = defaultBack
@@ -57,7 +57,7 @@ Public Class clsfrmRandomOffsetsOBJECTCSD
 	''' Order matters: controls are collected before combos are filled and values written, and
 	''' handlers are attached last so the initial fill does not mark the set as changed.
 	''' </summary>
-	Public Sub setUpForm()
+	Public Sub setUpForm() Implements IFormDataEntry.setUpForm
 		form.Text = form.Text & " " & currentDrawing.drawingName
 		' currentDrawing must be set through currentDWGSET before this runs, since the title and
 		' combo lists come from it.

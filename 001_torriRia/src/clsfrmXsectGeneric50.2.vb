@@ -210,7 +210,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' every localSettings or localsettings reference here, including the one that looks up
     ''' plotOffsetsSearchSortedDict, uses the caller's object.
     ''' </summary>
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, returnOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, returnOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
         If profilePlotCodeFound(newData.baseSettings.optDataSource) Then Exit Sub
 
@@ -525,7 +525,7 @@ Partial Public Class clsfrmXsectGeneric50
     End Sub
 
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
         If profilePlotCodeFound(newData.baseSettings.optDataSource) Then Exit Sub
 

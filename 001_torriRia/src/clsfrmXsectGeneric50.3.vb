@@ -11,7 +11,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' end or common end, and the details text. Every entity plotted is also appended to
     ''' labelsPlotting.
     ''' </summary>
-    Public Sub plotvcdetails(ByVal plotsettings As clsfrmxsectVCDetails, ByVal isEdit As Boolean, isflip As Boolean) Implements IMultiPlotting.plotvcdetails
+    Public Sub plotvcdetails(ByVal plotsettings As clsfrmxsectVCDetails, ByVal isEdit As Boolean, isflip As Boolean)
 
 
         If labelsPlotting Is Nothing Then labelsPlotting = New List(Of clsMyObjectCollection)

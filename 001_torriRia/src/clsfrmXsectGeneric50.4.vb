@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports torriRia.RoadsDrainsCommunicator
-Imports torriRia.RoadsDrainsCommunicator.clsXDATAProfilePlot
+Imports torriRia.clsXDATAProfilePlot
 
 Partial Public Class clsfrmXsectGeneric50
     Implements IMultiPlotting, IXsectCollect
@@ -884,7 +884,7 @@ nextOneLabel:
     ''' passthrclass must not be Nothing, since its acadEnt draws the labels. itemNo selects the
     ''' pick to plot.
     ''' </summary>
-    Public Sub plotLayoutItems(ByVal passthrclass As clsProfileEditingUS, itemNo As Integer) Implements IMultiPlotting.plotLayoutItems
+    Public Sub plotLayoutItems(ByVal passthrclass As clsProfileEditingUS, itemNo As Integer)
         Dim moresettings As clsPlotSettings99
 
         setUpForSinglePlot(passthrclass, moresettings)

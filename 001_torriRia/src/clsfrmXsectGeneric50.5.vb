@@ -18,7 +18,7 @@ Partial Public Class clsfrmXsectGeneric50
     Implements IXsectCollect
 
 
-    Public Sub setUpForSinglePlot(passthrclass As clsProfileEditingUS, ByRef moresettings As clsPlotSettings99) Implements IMultiPlotting.setUpForSinglePlot
+    Public Sub setUpForSinglePlot(passthrclass As clsProfileEditingUS, ByRef moresettings As clsPlotSettings99)
         Dim plottingdataLC As clsPlottingInformation0 = passthrclass.plottingInformation
         Dim editxd As clsXDATAProfilePlot = passthrclass.editxd
 
@@ -462,7 +462,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' Stored edits are read again on every call. Items are routed by labelID1, and an unlisted
     ''' label ID does nothing.
     ''' </summary>
-    Public Sub updateProfilePlotting(passthrclass As clsProfileEditingUS) Implements IMultiPlotting.updateProfilePlotting
+    Public Sub updateProfilePlotting(passthrclass As clsProfileEditingUS)
         'check to see whether profile being edited contains the symbol in question
 
         'only do this for the first time - should be buffered really as the cache file gets bigger and bigger

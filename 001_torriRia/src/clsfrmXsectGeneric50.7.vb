@@ -277,12 +277,12 @@ Partial Public Class clsfrmXsectGeneric50
 
         End With
     End Sub
-    Public Sub adjustHorizontalEndsDetailsPolyLine(x1 As Double, x2 As Double, plotitems As List(Of clsMyObjectCollection)) Implements IMultiPlotting.adjustHorizontalEndsDetailsPolyLine
+    Public Sub adjustHorizontalEndsDetailsPolyLine(x1 As Double, x2 As Double, plotitems As List(Of clsMyObjectCollection))
         For Each eachitem As clsMyObjectCollection In plotitems
             eachitem.adjustHorizontalLineEnds(x1, x2)
         Next
     End Sub
-    Public Sub adjustLeftHandSymbol(newSymbol As String, plotitems As List(Of clsMyObjectCollection)) Implements IMultiPlotting.adjustLeftHandSymbol
+    Public Sub adjustLeftHandSymbol(newSymbol As String, plotitems As List(Of clsMyObjectCollection))
         ' Trim of Nothing returns an empty string, so a Nothing symbol also leaves the items
         ' unchanged.
         If Trim(newSymbol) = "" Then Exit Sub
@@ -292,18 +292,18 @@ Partial Public Class clsfrmXsectGeneric50
             eachitem.adjustLeftHandSymbol(newSymbol)
         Next
     End Sub
-    Public Sub adjustRightHandSymbol(newSymbol As String, plotitems As List(Of clsMyObjectCollection)) Implements IMultiPlotting.adjustRightHandSymbol
+    Public Sub adjustRightHandSymbol(newSymbol As String, plotitems As List(Of clsMyObjectCollection))
         If Trim(newSymbol) = "" Then Exit Sub
         For Each eachitem As clsMyObjectCollection In plotitems
             eachitem.adjustRightHandSymbol(newSymbol)
         Next
     End Sub
-    Public Sub verticalTranslate(plotitems As List(Of clsMyObjectCollection), VerticalAdjust As Double) Implements IMultiPlotting.verticalTranslate
+    Public Sub verticalTranslate(plotitems As List(Of clsMyObjectCollection), VerticalAdjust As Double)
         For Each eachitem As clsMyObjectCollection In plotitems
             eachitem.verticaltranslate(VerticalAdjust)
         Next
     End Sub
-    Public Sub adjustPolyLineEndPositions(plotitems As List(Of clsMyObjectCollection), newStartY As Double, textYAdjust As Double, setHiValue As Boolean) Implements IMultiPlotting.adjustPolyLineEndPositions
+    Public Sub adjustPolyLineEndPositions(plotitems As List(Of clsMyObjectCollection), newStartY As Double, textYAdjust As Double, setHiValue As Boolean)
         ' A start Y below -1E+29 is treated as unset, and every item is left unchanged.
         If newStartY < -1.0E+29 Then Exit Sub
         For Each eachitem As clsMyObjectCollection In plotitems
@@ -335,7 +335,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' hival is ByRef and is handed to each collection with polylines in turn, so the caller
     ''' supplies the starting value.
     ''' </summary>
-    Public Sub polylinefound(plotitems As List(Of clsMyObjectCollection), ByRef hival As Double, getHi As Boolean) Implements IMultiPlotting.polylinefound
+    Public Sub polylinefound(plotitems As List(Of clsMyObjectCollection), ByRef hival As Double, getHi As Boolean)
         If getHi Then
             For Each eachcollection As clsMyObjectCollection In plotitems
                 'only collections with polylines 

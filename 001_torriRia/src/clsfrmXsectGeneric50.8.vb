@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class clsfrmXsectGeneric50
     Implements IMultiPlotting, IXsectCollect
     'map settings are transfered to this table...
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         ' Profile annotation takes over completely; nothing else in this routine is drawn.
         If profilePlotCodeFound(newData.baseSettings.optDataSource) Then
             Me.plotProfileAnnotations(0, Nothing)

@@ -225,27 +225,27 @@ Partial Public Class clsfrmXsectGeneric50
         cranking.addjustplottedpositions(adjuststart)
     End Sub
 
-    Sub setUpData()
+    Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
-    Function bandVerticalTextHeight() As Double Implements iBand.bandVerticalTextHeight
+    Function bandVerticalTextHeight() As Double Implements iBand.bandVerticalTextHeight, IMultiPlotting.bandVerticalTextHeight
         Return newData.baseSettings.txtdFiguresHeight
     End Function
 
-    Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
         Return lastPosition
     End Function
 
-    Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettings = xsectGlobals
         localSettings = xsectlocal
         basicSetting = formBasics
     End Sub
 
-    Property RowPositionTop() As Double Implements iBand.RowPositionTop
+    Property RowPositionTop() As Double Implements iBand.RowPositionTop, IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -254,7 +254,7 @@ Partial Public Class clsfrmXsectGeneric50
         End Set
     End Property
 
-    Property RowPositionBottom() As Double Implements iBand.RowPositionBottom
+    Property RowPositionBottom() As Double Implements iBand.RowPositionBottom, IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -263,7 +263,7 @@ Partial Public Class clsfrmXsectGeneric50
         End Set
     End Property
 
-    Property bandHeight() As Double Implements iBand.bandHeight
+    Property bandHeight() As Double Implements iBand.bandHeight, IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -276,7 +276,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' A band height under 0.002 collapses the band so the top line sits on the bottom line.
     ''' Otherwise, bottom 100 with height 15 gives a top of 115.
     ''' </summary>
-    Sub computeRowPositions() Implements iBand.computeRowPositions
+    Sub computeRowPositions() Implements iBand.computeRowPositions, IMultiPlotting.computeRowPositions
 
         If _bandHeight < 0.002 Then
 
@@ -287,11 +287,11 @@ Partial Public Class clsfrmXsectGeneric50
         End If
     End Sub
 
-    Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettingsProfile = commonSettings
     End Sub
 
-    Property drawingID() As Int32 Implements IProfileCollection.drawingID, IXsectCollect.drawingID
+    Property drawingID() As Int32 Implements IMultiPlotting.drawingID, IXsectCollect.drawingID
         Get
             Return newData.baseSettings.txtIDrawingID
         End Get
@@ -303,7 +303,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' The band height is zero when bands are omitted, when the data source is a profile plot code,
     ''' or when the band is not plotted. Otherwise the stored height is used.
     ''' </summary>
-    Sub setdefaultbandheight(ByVal bandHeight As Double) Implements iBand.setdefaultbandheight
+    Sub setdefaultbandheight(ByVal bandHeight As Double) Implements iBand.setdefaultbandheight, IMultiPlotting.setdefaultbandheight
 
         If basicSetting.data.chkOmitBands = "1" Then
             _bandHeight = 0
@@ -341,7 +341,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' result is the wider of the two lines. The second size output goes into w3, which is not
     ''' used.
     ''' </summary>
-    Sub computeHeadingTextWidth() Implements iBand.computeHeadingTextWidth
+    Sub computeHeadingTextWidth() Implements iBand.computeHeadingTextWidth, IMultiPlotting.computeHeadingTextWidth
         Dim w1 As Double
         Dim w2 As Double
         Dim w3 As Double
@@ -355,7 +355,7 @@ Partial Public Class clsfrmXsectGeneric50
 
         headingWidth = Math.Max(w1, w2)
     End Sub
-    Property HeadingTextWidthValue() As Double Implements iBand.HeadingTextWidthValue
+    Property HeadingTextWidthValue() As Double Implements iBand.HeadingTextWidthValue, IMultiPlotting.HeadingTextWidthValue
         Get
 
             Return headingWidth
@@ -388,7 +388,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' Uses the same tests as setdefaultbandheight, so this is False exactly when that sets the
     ''' height to zero.
     ''' </summary>
-    ReadOnly Property plottedInBands() As Boolean Implements iBand.plottingInBands
+    ReadOnly Property plottedInBands() As Boolean Implements iBand.plottingInBands, IMultiPlotting.plottedInBands
         Get
             If profilePlotCodeFound(newData.baseSettings.optDataSource) Then Return False
             If basicSetting.data.chkOmitBands = "1" Then
@@ -402,7 +402,7 @@ Partial Public Class clsfrmXsectGeneric50
         End Get
 
     End Property
-    Public Property CurrentUsage() As String Implements IProfileCollection.CurrentUsage
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
         Get
             Return _CurrentUsage
         End Get
@@ -411,7 +411,7 @@ Partial Public Class clsfrmXsectGeneric50
         End Set
     End Property
 
-    Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers
+    Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers, IMultiPlotting.returnLayers
         Dim returnList As New List(Of String)
         'adds layers used by the functions
         returnList.Add(newData.baseSettings.cboLineLayer)
@@ -426,7 +426,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' selection must match: [EXISTING] for NS C.L. and [DESIGN] for Design C.L. The comparison is
     ''' upper-case.
     ''' </summary>
-    Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IXsectCollect.returnDatum
+    Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IXsectCollect.returnDatum, IMultiPlotting.returnDatum
 
         If PlotLineWork() Then
             If setting = "NS C.L." Then
@@ -472,7 +472,7 @@ Partial Public Class clsfrmXsectGeneric50
         Return False
     End Function
 
-    Property bandLocation() As Int32 Implements IXsectCollect.bandLocation
+    Property bandLocation() As Int32 Implements IXsectCollect.bandLocation, IMultiPlotting.bandLocation
         Get
             Return _bandLocation
         End Get
@@ -480,7 +480,7 @@ Partial Public Class clsfrmXsectGeneric50
             _bandLocation = value
         End Set
     End Property
-    Property dateTimeofEdit() As String Implements IProfileCollection.dateTimeofEdit
+    Property dateTimeofEdit() As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return _editDateTime
         End Get
@@ -495,7 +495,7 @@ Partial Public Class clsfrmXsectGeneric50
     ''' Adds data only for data source 2. HTDIFF adds nothing, and BYSURF data is flagged as a datum
     ''' when a heading names DATUM.
     ''' </summary>
-    Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData
+    Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData, IMultiPlotting.addXsectData
         Select Case newData.baseSettings.optDataSource
             Case 2
                 Select Case newData.baseSettings.cboAdvancedType
@@ -543,7 +543,7 @@ Partial Public Class clsfrmXsectGeneric50
 
     End Function
 
-    Property drawTopDownLeaders() As Boolean Implements IXsectCollect.drawTopDownLeaders
+    Property drawTopDownLeaders() As Boolean Implements IXsectCollect.drawTopDownLeaders, IMultiPlotting.drawTopDownLeaders
         Get
             Return _drawDownTopLeaders
         End Get

@@ -63,7 +63,7 @@ Partial Public Class clsfrmXsectGeneric50
     Public surface2No As Integer
 
     'get initial plotstyles for non banded sections
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim figureHeight As Double
         ' Heights under 0.001 fall back to 1, so the figure styles never get a zero text size.
         If newData.baseSettings.txtdFiguresHeight < 0.001 Then
@@ -88,21 +88,21 @@ Partial Public Class clsfrmXsectGeneric50
         bandLineOnlyStyle = zdat.localPlotItems.getstyle(newData.labelStyles.cboLineLabelStyle)
         onSUrfaceLabelStyle = zdat.localPlotItems.getstyle(newData.labelStyles.cboSUrfaceLabelStyle)
     End Sub
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim line As String = newData.makestring()
         line = Me.FID & "|" & line
         Return line
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         newData.breakstring(param)
 
     End Sub
-    Public ReadOnly Property FID As String Implements IFileIO.FID
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "sectionplotGeneric50"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         'section Name
         'Surface name
         If newData.baseSettings.optDataSource = 100 Then
@@ -134,7 +134,7 @@ Partial Public Class clsfrmXsectGeneric50
         End Select
         Return returnString & formstring
     End Function
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim aline As clsAutocadLine
         Dim crankOneY As Double
         Dim crankTwoY As Double
@@ -229,7 +229,7 @@ Partial Public Class clsfrmXsectGeneric50
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Headings and the horizontal frame are drawn only when the plot is in bands.
         If plottedInBands = False Then Exit Sub
         Dim headingszclass As New clsProfilePlotHeadingValues
@@ -254,7 +254,7 @@ Partial Public Class clsfrmXsectGeneric50
         ' by the band's row and column.
         drawHeadingAndFrame(headingszclass, globalSettings.headingsSetting, localSettings.rowNum, localSettings.columnNum, Me.globalSettings.topsettings)
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
     Public Sub New()
@@ -268,13 +268,13 @@ Partial Public Class clsfrmXsectGeneric50
     End Sub
     Public Sub setupgeneric()
     End Sub
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
         Return Nothing
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
         Return Nothing
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
         Dim sName As String
         If newData.baseSettings.optDataSource = 1 Then
             ' Names are trimmed and upper-cased so the list keys match whatever the spacing or
@@ -319,16 +319,16 @@ Partial Public Class clsfrmXsectGeneric50
             End If
         End If
     End Function
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
         Return Nothing
     End Function
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
         Return Nothing
     End Function
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
         Return Nothing
     End Function
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         ' Bands that draw no linework return False with all four values unchanged.
         If Not PlotLineWork() Then Exit Function
         minx = localSettings.xleftDrawLines.world
@@ -484,18 +484,18 @@ Partial Public Class clsfrmXsectGeneric50
         Return False
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
         Return False
         'For now the returnmaxmin vals don't do anything when the section is made with from, to, between x1 and x2.
     End Function
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
     End Sub
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
     'for fixed and free
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
         ' No level is gathered for bands that draw no linework, so the position keeps its current
         ' maximum.
         If PlotLineWork() = False Then Exit Sub
@@ -516,7 +516,7 @@ Partial Public Class clsfrmXsectGeneric50
     End Sub
 
     '3rd band 1, 2, 3
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean, cornerAdjust As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean, cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         With cornerAdjust
             ' The band is placed at the sum of the corner, page and caller offsets plus the
             ' sheet's left corner. The labels below get the same translation.
@@ -599,9 +599,9 @@ Partial Public Class clsfrmXsectGeneric50
         Set(value As Double)
         End Set
     End Property
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
     End Sub
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
     Public Function allowInterpolation() As Boolean
         ' Height differences can be interpolated, while offset, blank, layer and code bands

@@ -100,12 +100,12 @@ Public Class clsfrmXsectPlottingChainage16
 
         Return i
     End Function
-    Public ReadOnly Property startChainage As Double Implements IMultiPlotting.startChainage
+    Public ReadOnly Property startChainage As Double
         Get
             Return data.txtDStartChainage
         End Get
     End Property
-    Public ReadOnly Property endChainage As Double Implements IMultiPlotting.endChainage
+    Public ReadOnly Property endChainage As Double
         Get
             Return data.txtDEndChainage
         End Get
@@ -117,7 +117,7 @@ Public Class clsfrmXsectPlottingChainage16
             Return "sectionPlotChainage16"
         End Get
     End Property
-    Public Sub showRangeInDrawing() Implements IMultiPlotting.showRangeInDrawing
+    Public Sub showRangeInDrawing()
 
     End Sub
     Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList

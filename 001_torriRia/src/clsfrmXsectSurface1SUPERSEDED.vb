@@ -70,7 +70,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     Private _drawDownTopLeaders As Boolean
 
 
-    Sub createDefaultLabelStyles()
+    Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim usetextheight As Double
         ' A text height under 0.001, including the zero a blank field loads as, falls back to 1.0
         ' so labels keep a visible size.
@@ -95,7 +95,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
         leftTextStyle.addPlotSettingsRight(usetextheight,
                                            basicSetting.data.txtDTextAboveBelowOffset, CDbl(data.txtdcrankdistance), data.txtdTextDistFromCrank, bandHeight, data.cboTextLayer, data.cboTextStyle)
     End Sub
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' The order written here is the stored format. breakString reads the same positions and
         ' skips the FID at index 0.
         Dim str As String = FID & "|"
@@ -143,7 +143,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
         Return str
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         Dim array() As String
         ' Settings and mask are split on the "\G#@" marker first. Any "|" inside the mask string
@@ -233,7 +233,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     ''' Needs setCommonSettings first, since every position and the offset list come from
     ''' basicSettingsProfile.
     ''' </summary>
-    Sub plotVerticalFrameAndText()
+    Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim oneline As clsAutocadLine
         Dim onetext As clsAutocadText
 
@@ -384,15 +384,15 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
         plotobjects.updateText = True
     End Sub
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
@@ -434,20 +434,20 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
 
     End Function
     Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, _
-                              ByRef maxx As Double, ByRef maxy As Double) As Boolean
+                              ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
         Return False
         'return max min at scale
 
     End Function
-    Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
     Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
     End Sub
 
 
-    Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
         Dim lev1 As Double
         Dim index As Integer
@@ -479,7 +479,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     Sub drawTheDataNow(ByVal drivewayID As Integer, _
                  ByVal xoffset As Double, ByVal yoffset As Double, _
                  ByVal plotting As List(Of clsMyObjectCollection), _
-                 ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments)
+                 ByVal drawTitleBlock As Boolean, ByVal cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
         Dim dataX As clsDriveXDATA
         'draws data
@@ -735,7 +735,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     ''' </summary>
     ''' <param name="localSettings"></param>
     ''' <remarks></remarks>
-    Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
         ' Builds this surface's offsets, adds the text-window end markers, then merges the list
         ' into the named offset group.
@@ -983,7 +983,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     End Sub
 
 
-    Sub plotHeadingsAndHorFrameSection()
+    Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
         ' US-format sections draw no band heading or frame.
         If zdat.plotFormatSections = "US" Then Return
@@ -1025,7 +1025,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
     End Sub
 
 
-    Sub plotVerticalFrameAndTextSection()
+    Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
         If zdat.plotFormatSections = "US" Then Return
         ' A band under 0.001 high has no room for labels.
@@ -2169,7 +2169,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
             topLineY = bottomLineY + _bandHeight
         End If
     End Sub
-    Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         Me.basicSettingsProfile = commonSettings
     End Sub
     Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
@@ -2180,7 +2180,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
             data.txtIDrawingID = value
         End Set
     End Property
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         ' Omitted bands and on-surface labels take no band height. A row height under 0.0001 falls
         ' back to the default passed in.

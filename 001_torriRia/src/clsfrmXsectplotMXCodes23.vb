@@ -61,7 +61,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' Builds the text, line-only and left-text label styles from this band's text settings and the
     ''' shared basic settings. basicSetting must be set first.
     ''' </summary>
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim txtSize As Double
         ' A height below 0.001 falls back to 1 so text styles never get a zero or negative size.
         If data.txtDTextHeight < 0.001 Then
@@ -85,7 +85,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' <summary>
     ''' Reads settings written by makeString, split on csep.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         '   <FID> '|' <cboTextLayer> '|' <cboTextStyle> '|' <txtDTextHeight> '|' <txtSTextPrefix> '|' <txtSTextSuffix> '|' <txtDRowHeight> "|" <txtSHeadingLine1> "|" <txtSHeadingLine2> "|" <cboHeadingLayer> "|" <cboHeadingStyle> "|" <txtDHeadingHeight> "|" <txtIDrawingID> "|" <txtscodebandidentifier>
 
         Dim myStrings() As String = Split(param, csep)
@@ -116,7 +116,7 @@ Public Class clsfrmXsectplotMXCodes23
         hasData = True
     End Sub
 
-    Public Function makeFormString() As String Implements iPlotExpress.makeFormString
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim thestring As String = "Plot Codes "
         thestring = thestring & data.txtSHeadingLine1 & " " & data.txtSHeadingLine2
         thestring = thestring & "  Code ID:=" & data.txtscodebandidentifier
@@ -127,7 +127,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' Builds the delimited settings string that breakString reads back. A prefix, suffix or
     ''' heading text that contains "|" shifts every later field by one on reload.
     ''' </summary>
-    Public Function makeString() As String Implements iPlotExpress.makestring 'call this from showform to return a string 
+    Public Function makeString() As String Implements IMultiPlotting.makestring 'call this from showform to return a string 
         '   <FID> '|' <cboTextLayer> '|' <cboTextStyle> '|' <txtDTextHeight> '|' <txtSTextPrefix> '|' <txtSTextSuffix> '|' <txtDRowHeight> "|" <txtSHeadingLine1> "|" <txtSHeadingLine2> "|" <cboHeadingLayer> "|" <cboHeadingStyle> "|" <txtDHeadingHeight> "|" <txtIDrawingID> "|" <txtscodebandidentifier>
         Dim thestring As String = FID & csep
         thestring = thestring & data.cboTextLayer & csep
@@ -151,13 +151,13 @@ Public Class clsfrmXsectplotMXCodes23
         Return thestring
     End Function
 
-    Public ReadOnly Property startChainage As Double Implements IPlotAnnotation.startChainage
+    Public ReadOnly Property startChainage As Double
         Get
             Return 0
         End Get
     End Property
 
-    Public ReadOnly Property endChainage As Double Implements IPlotAnnotation.endChainage
+    Public ReadOnly Property endChainage As Double
         Get
             Return 0
         End Get
@@ -166,7 +166,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' <summary>
     ''' Written as the first field of the settings string.
     ''' </summary>
-    Public ReadOnly Property FID As String Implements iPlotExpress.FID
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "sectionPlotMXLabels23"
         End Get
@@ -175,16 +175,16 @@ Public Class clsfrmXsectplotMXCodes23
     Public Sub showRangeInDrawing()
     End Sub
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IPlotAnnotation.addAlignmentToList
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IPlotAnnotation.addLayerToList
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IPlotAnnotation.addSUrfaceToList
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IPlotAnnotation.alignmentUsed
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
 
     Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
@@ -241,10 +241,10 @@ Public Class clsfrmXsectplotMXCodes23
     Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
     End Sub
 
-    Public Function layerUsed(surfaceName As String) As Boolean Implements IPlotAnnotation.layerUsed
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
 
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
@@ -254,7 +254,7 @@ Public Class clsfrmXsectplotMXCodes23
     Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
         If Not plottedInBands Then Exit Sub
         If Not plottedInBands Then Exit Sub
         Dim plhd As New clsProfilePlotHeadingValues
@@ -310,7 +310,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' Collects design offsets inside the text limits and adds them to the global offset
     ''' dictionary.
     ''' </summary>
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
         Dim priority As Integer = 0
         localOffsetList = New List(Of clsfrmprofilePlotChainagePosition)
         'first filter crossections that precede the vertical alignment boundaries
@@ -361,11 +361,11 @@ Public Class clsfrmXsectplotMXCodes23
     Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IPlotAnnotation.surfaceUsed
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
     End Function
 #End Region
 #Region "Plot"
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         'get maximum
         minx = localSettings.xleftDrawLines.world
         maxx = localSettings.xrightdrawlines.world
@@ -379,7 +379,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' <summary>
     ''' Raises the recorded maximum level of a position to the section level found at its chainage.
     ''' </summary>
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
 
         Dim actualLevel As Double
@@ -395,7 +395,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' <summary>
     ''' Draws vertical lines and chainage labels for every entry in the shared offset dictionary.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim pline As clsAutocadLine
         Dim plabel As clsAutocadText
         Dim first As Boolean = True
@@ -476,7 +476,7 @@ Public Class clsfrmXsectplotMXCodes23
         Next
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
 
 
@@ -485,7 +485,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' cranks them and draws the leaders. Does nothing when bands are omitted or the band height is
     ''' below 0.001.
     ''' </summary>
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         If Not plottedInBands Then Exit Sub
         If bandHeight < 0.001 Then Exit Sub
 
@@ -802,7 +802,7 @@ Public Class clsfrmXsectplotMXCodes23
         Return data.txtDTextHeight
     End Function
 
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
         Return lastPosition
     End Function
@@ -937,11 +937,11 @@ Public Class clsfrmXsectplotMXCodes23
     End Property
 
 
-    Public Function returnLayers() As List(Of String) Implements IPlotAnnotation.returnLayers
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
     End Function
 
 
-    Public Property dateTimeofEdit As String Implements IPlotAnnotation.dateTimeofEdit
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return _editDateTime
         End Get
@@ -949,14 +949,14 @@ Public Class clsfrmXsectplotMXCodes23
             _editDateTime = value
         End Set
     End Property
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
     End Function
 
     Dim _justAdded As Boolean
     Private _editDateTime As String
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
-    Public Property bandLocation As Integer Implements IPlotAnnotation.bandLocation
+    Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Get
             Return _bandLocation
         End Get
@@ -1004,7 +1004,7 @@ Public Class clsfrmXsectplotMXCodes23
 
     End Function
 
-    Public Property drawTopDownLeaders As Boolean Implements IPlotAnnotation.drawTopDownLeaders
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
             Return _drawDownTopLeaders
         End Get

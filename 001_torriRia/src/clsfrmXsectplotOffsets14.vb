@@ -108,12 +108,12 @@ Public Class clsfrmXsectplotOffsets14
 
     Private _editDateTime As String
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
        
     End Sub
 
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         ' The record has three sections split by "\G#@": the header fields, the offsets and the
         ' codes. The marker must not appear in any code.
@@ -140,7 +140,7 @@ Public Class clsfrmXsectplotOffsets14
 
     End Sub
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         makeFormString = "Offsets"
 
@@ -150,7 +150,7 @@ Public Class clsfrmXsectplotOffsets14
     ''' Header is FID|start|end|ignore|drawingID|offsetsActive|codesActive| and ends with "|". The
     ''' offset and code sections follow, each with its own "\G#@".
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim output As String
         output = FID & csep
 
@@ -196,19 +196,19 @@ Public Class clsfrmXsectplotOffsets14
 
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
@@ -224,7 +224,7 @@ Public Class clsfrmXsectplotOffsets14
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -234,60 +234,60 @@ Public Class clsfrmXsectplotOffsets14
         End Set
     End Property
 
-    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
     End Sub
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
 
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
 
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
 
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
     End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
     End Sub
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
 
         'needs to pass a chainage 0, chainage to 
@@ -335,14 +335,14 @@ Public Class clsfrmXsectplotOffsets14
     End Sub
 
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
-    Function bandVerticalTextHeight() As Double
+    Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return 0
     End Function
 
@@ -358,13 +358,13 @@ Public Class clsfrmXsectplotOffsets14
     ''' <param name="lastPosition"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         ' Returns the position unchanged, so this item takes up no vertical space.
         Return lastPosition
 
     End Function
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
@@ -373,7 +373,7 @@ Public Class clsfrmXsectplotOffsets14
     End Sub
 
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -382,7 +382,7 @@ Public Class clsfrmXsectplotOffsets14
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -394,7 +394,7 @@ Public Class clsfrmXsectplotOffsets14
         End Set
     End Property
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -404,7 +404,7 @@ Public Class clsfrmXsectplotOffsets14
         End Set
     End Property
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' A band height below 0.002 counts as none. With bottom 2 and height 4 the top is 6. With
         ' height 0.001 the top stays at 2.
@@ -416,13 +416,13 @@ Public Class clsfrmXsectplotOffsets14
 
     End Sub
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettingsProfile = commonSettings
 
     End Sub
 
 
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             Return data.txtIDrawingID
         End Get
@@ -432,7 +432,7 @@ Public Class clsfrmXsectplotOffsets14
 
     End Property
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' basicSetting must already be set, normally by passInSectionClasses. When bands are not
         ' omitted, _bandHeight keeps its previous value.
         If basicSetting.data.chkOmitBands = "1" Then
@@ -443,14 +443,14 @@ Public Class clsfrmXsectplotOffsets14
 
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
         headingWidth = 0.0#
 
     End Sub
 
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -460,7 +460,7 @@ Public Class clsfrmXsectplotOffsets14
     End Property
 
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -472,7 +472,7 @@ Public Class clsfrmXsectplotOffsets14
     End Property
 
 
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return _lastPlotted
         End Get
@@ -615,11 +615,11 @@ Public Class clsfrmXsectplotOffsets14
 
     End Sub
 
-    Public Sub createPlotLists(ByVal globals As clsObjGlobals)
+    Public Sub createPlotLists(ByVal globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
     End Sub
 
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 

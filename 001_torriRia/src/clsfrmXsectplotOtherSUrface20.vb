@@ -53,7 +53,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
     ''' Call this after the band height is set, since the current bandHeight is passed into the
     ''' styles. A text height below 0.001 falls back to 1.0.
     ''' </summary>
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim texthgt As Double
         If data.txtDTextHeight < 0.001 Then
             texthgt = 1.0#
@@ -91,7 +91,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
     ''' or a failed conversion skips only that one assignment, so a shorter string leaves the
     ''' later properties at their current values and hasData is still set True.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         On Error Resume Next
         ' Split with a string delimiter splits only on the whole four-character sequence. The
         ' settings come first and the mask list second.
@@ -156,7 +156,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
         breakMaskString(holder(1))
         hasData = True
     End Sub
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim makeString = "Other Surface "
         makeString = makeString & data.cboSurfaceName
         Return makeString
@@ -166,7 +166,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
     ''' part before "\G#@" ends with an empty field 48. A "|" inside any text field, such as a
     ''' heading line, prefix or layer name, would shift every later field when read back.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim res As String
 
         res = FID & csep
@@ -246,13 +246,13 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
             End If
         Next
     End Sub
-    Public ReadOnly Property startChainage As Double Implements IMultiPlotting.startChainage
+    Public ReadOnly Property startChainage As Double
         Get
             Return 0
         End Get
     End Property
 
-    Public ReadOnly Property endChainage As Double Implements IMultiPlotting.endChainage
+    Public ReadOnly Property endChainage As Double
         Get
             Return 0
         End Get
@@ -266,7 +266,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
             Return "sectionPlotOther20"
         End Get
     End Property
-    Public Sub showRangeInDrawing() Implements IMultiPlotting.showRangeInDrawing
+    Public Sub showRangeInDrawing()
 
     End Sub
 

@@ -455,7 +455,7 @@ Public Class clsfrmXsectplotVertical3
     End Function
     Private _drawDownTopLeaders As Boolean
 
-    Public Property drawTopDownLeaders As Boolean
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
             Return _drawDownTopLeaders
         End Get
@@ -468,31 +468,31 @@ Public Class clsfrmXsectplotVertical3
     End Function
 
    
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 

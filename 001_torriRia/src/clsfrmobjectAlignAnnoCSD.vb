@@ -13,13 +13,13 @@ Public Class clsfrmobjectAlignAnnoCSD
 
     Public testfrmobjectAlignAnnoCSD As DATfrmobjectAlignAnnoCSD = New DATfrmobjectAlignAnnoCSD
 
-    Public WriteOnly Property currentDWGSET As clsALLData
+    Public WriteOnly Property currentDWGSET As clsALLData Implements IFormDataEntry.currentDWGSET
         Set(value As clsALLData)
             currentDrawing = value
         End Set
     End Property
 
-    Public WriteOnly Property currentRoadSet As clsDummyRoad
+    Public WriteOnly Property currentRoadSet As clsDummyRoad Implements IFormDataEntry.currentRoadSet
         Set(value As clsDummyRoad)
             currentRoad = value
         End Set
@@ -48,7 +48,7 @@ Public Class clsfrmobjectAlignAnnoCSD
 
 
 
-    Sub showForm()
+    Sub showForm() Implements IFormDataEntry.showForm
 
         form = New frmobjectAlignAnnoCSD()
         Call setUpForm()
@@ -56,7 +56,7 @@ Public Class clsfrmobjectAlignAnnoCSD
 
     End Sub
 
-    Sub setUpForm()
+    Sub setUpForm() Implements IFormDataEntry.setUpForm
 
         'change the title 
         form.Text = form.Text & " " & currentDrawing.drawingName
@@ -229,7 +229,7 @@ Public Class clsfrmobjectAlignAnnoCSD
         form.DialogResult = DialogResult.Cancel
 
     End Sub
-    Sub highlightForm(ByVal changes As List(Of clsDataChecker))
+    Sub highlightForm(ByVal changes As List(Of clsDataChecker)) Implements IFormDataEntry.highlightForm
         Dim tb As String
 
 

@@ -30,7 +30,7 @@ Public Class clsfrmprofHGeom27
     ''' Writes FID and the 21 header fields, each followed by "|", then the tangent, arc and spiral
     ''' text lists, each closed by "\G#@". breakString relies on this exact order.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim thestring As String
         thestring = FID & "|"
@@ -67,7 +67,7 @@ Public Class clsfrmprofHGeom27
     ''' at the same position in both methods. Sections are split on "\G#@" and fields on "|", so a
     ''' value containing either sequence shifts or splits the fields after it.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' Errors are resumed, so a shorter string with fewer fields skips the missing assignments
         ' and leaves those settings at their current values instead of failing.
         On Error Resume Next
@@ -123,7 +123,7 @@ Public Class clsfrmprofHGeom27
             Return "ProfileHGEOMSchematic"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim thestring As String
         thestring = "Geometry Schematic "
         thestring = thestring & data.txtsHeading1 & "  " & data.txtsHeading2
@@ -976,11 +976,11 @@ Public Class clsfrmprofHGeom27
         localSettingsSection = New clsXsectLocal2(formatting)
 
     End Sub
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
     Private Class clsAddGeometry
         Public surface As String
@@ -999,23 +999,23 @@ Public Class clsfrmprofHGeom27
     Public data As clsfrmprofHGeom27Data
 
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
     End Function
     ''' <summary>
     ''' Reports no extents: it returns False and leaves the arguments unchanged.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
 
         Return False
 
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
 
         Return False

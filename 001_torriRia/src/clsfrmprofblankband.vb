@@ -9,7 +9,7 @@ Public Class clsfrmProfBlankBand
     ''' breakString reads indexes 1 to 13 in this same order, so add or reorder fields in both
     ''' methods together.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim totalstring As String = FID & "|"
         totalstring = totalstring & data.cboHeadingLayer & "|"
         totalstring = totalstring & data.cboHeadingStyle & "|"
@@ -34,7 +34,7 @@ Public Class clsfrmProfBlankBand
     ''' Index 0 (the FID) is skipped. Because of On Error Resume Next, a line with too few fields
     ''' leaves the remaining fields at their current values instead of failing.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         On Error Resume Next
 
@@ -62,7 +62,7 @@ Public Class clsfrmProfBlankBand
     ''' The band height is read when this runs, so the style keeps the height set at that moment.
     ''' Later changes to the band height do not reach it.
     ''' </summary>
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         lineOnlyStyle = New clsPlotDrawAllItems
         With lineOnlyStyle
             .addPlotSettings(0, 0, data.txtdcrankdistance, 0, bandHeight, "", "", basicSetting.data.cboBasicLineWorkLayer)
@@ -350,7 +350,7 @@ Public Class clsfrmProfBlankBand
         localSettings = New clsXsectLocal2(formatting)
     End Sub
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             HeadingTextWidthValue = headingWidth
         End Get
@@ -359,12 +359,12 @@ Public Class clsfrmProfBlankBand
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             bandHeight = _bandHeight
         End Get
@@ -413,7 +413,7 @@ Public Class clsfrmProfBlankBand
 
     Private datum As Double
 
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             ' Only "1" omits the bands. Any other value, including empty, plots them.
             If basicSetting.data.chkOmitBands = "1" Then

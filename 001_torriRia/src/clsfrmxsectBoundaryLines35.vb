@@ -23,14 +23,14 @@ Public Class clsfrmxsectBoundaryLines35
         data = New clsfrmxsectBoundaryLines35Data()
     End Sub
     Public data As clsfrmxsectBoundaryLines35Data
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
         Dim myString As String
         ' Trimming and uppercasing make names that differ only in case or spacing share one key.
         ' The ContainsKey check prevents Dictionary.Add throwing when the main and alternate
@@ -48,55 +48,55 @@ Public Class clsfrmxsectBoundaryLines35
     Public bottomLineY As Double
     Public topLineY As Double
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
     Private _bandHeight As Double
     Private _lastPlotted As Boolean
     Private _firstPlotted As Boolean
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
 
     End Function
 
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         data.breakString(param)
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastDistanceFromDatum As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
     End Function
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
-    Public Property CurrentUsage As String
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
         Get
         End Get
         Set(value As String)
         End Set
     End Property
 
-    Public Property dateTimeofEdit As String
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
         End Get
         Set(value As String)
         End Set
     End Property
 
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
         End Get
         Set(value As Double)
         End Set
     End Property
 
-    Public Property drawingID As Integer
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
         End Get
         Set(value As Integer)
@@ -105,7 +105,7 @@ Public Class clsfrmxsectBoundaryLines35
 
     ''' <param name="xoffset">The page sheet border top left point - NOT SCALED</param>
     ''' <param name="yoffset">The page sheet border top left point - NOT SCALED</param>
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         ' plotobjects stays Nothing if no section produced a valid point, and then nothing is
         ' added for this sheet.
         If plotobjects Is Nothing Then Exit Sub
@@ -123,14 +123,14 @@ Public Class clsfrmxsectBoundaryLines35
         plotting.Add(plotobjects)
     End Sub
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             ' Must match the prefix written by makeString.
             Return "sectionPlotOldBdy35"
         End Get
     End Property
 
-    Public Property firstPlotted As Boolean
+    Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -139,11 +139,11 @@ Public Class clsfrmxsectBoundaryLines35
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
 
     Public Property lastPlotted As Boolean Implements IMultiPlotting.lastPlotted
         Get
@@ -154,11 +154,11 @@ Public Class clsfrmxsectBoundaryLines35
         End Set
     End Property
 
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim mystring As String = "Plot Boundary "
         ' optOffset 1, 2 and 3 select the alignment, the road label or the fixed offset. Any other
         ' value leaves just "Plot Boundary ".
@@ -168,16 +168,16 @@ Public Class clsfrmxsectBoundaryLines35
         Return mystring
     End Function
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' The leading tag equals FID, and the remaining fields come from data.
         Return "sectionPlotOldBdy35|" & data.obviTia()
     End Function
 
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettings = xsectGlobals
         localSettings = xsectlocal
@@ -185,24 +185,24 @@ Public Class clsfrmxsectBoundaryLines35
     End Sub
 
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
 
 
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
     End Sub
 
@@ -212,7 +212,7 @@ Public Class clsfrmxsectBoundaryLines35
         End Get
     End Property
 
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
 
@@ -230,7 +230,7 @@ Public Class clsfrmxsectBoundaryLines35
     Public oldBoundaryOffsets As List(Of bdy35OffsetAndLevel)
     Public thisChainageOffset As bdy35OffsetAndLevel
     Public plotobjects As clsMyObjectCollection
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         ' Values below -1e29 mean there is no boundary at this chainage. Nothing is drawn, and
         ' plotobjects is not created.
         If thisChainageOffset.offset < -1 * 10 ^ 29 Or thisChainageOffset.level < -1 * 10 ^ 29 Then Exit Sub
@@ -361,27 +361,27 @@ Public Class clsfrmxsectBoundaryLines35
 
     End Sub
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
 
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Property RowPositionTop As Double
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -390,7 +390,7 @@ Public Class clsfrmxsectBoundaryLines35
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -399,7 +399,7 @@ Public Class clsfrmxsectBoundaryLines35
         End Set
     End Property
 
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -409,7 +409,7 @@ Public Class clsfrmxsectBoundaryLines35
     End Property
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' Heights below 0.002 count as no band. For example, bottom 50 with height 12 gives top
         ' 62, and with height 0.001 gives top 50.
@@ -422,11 +422,11 @@ Public Class clsfrmxsectBoundaryLines35
 
     End Sub
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
     End Sub
 
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' The band height is zeroed only when bands are omitted; otherwise the current _bandHeight
         ' is left as it is.
         If basicSetting.data.chkOmitBands = "1" Then
@@ -436,14 +436,14 @@ Public Class clsfrmxsectBoundaryLines35
         End If
     End Sub
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
 

@@ -66,7 +66,7 @@ Public Class clsfrmxsectPlotMasking10
     Private Sub Class_Initialize_Renamed()
     End Sub
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
 
@@ -82,7 +82,7 @@ Public Class clsfrmxsectPlotMasking10
     ''' The record is FID|name|use1|use2|active|align1|align2|start|end|type|drawingID| with a
     ''' trailing "|". Text fields must not contain "|", or breakString shifts every later field.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim output As String
         output = FID & csep
         output &= data.txtsMaskName & csep
@@ -110,7 +110,7 @@ Public Class clsfrmxsectPlotMasking10
     ''' <summary>
     ''' Index 0 holds FID and is skipped. Indexes 1 to 10 follow the order that makeString writes.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim aryIn() As String = Split(param, csep)
         ' A missing or bad field raises an error that is skipped. That field and the ones after it
         ' keep their previous values, and hasData is still set to True.
@@ -140,18 +140,18 @@ Public Class clsfrmxsectPlotMasking10
     Public Sub subsNumbers()
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
@@ -167,7 +167,7 @@ Public Class clsfrmxsectPlotMasking10
     ''' <value></value>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -177,7 +177,7 @@ Public Class clsfrmxsectPlotMasking10
         End Set
     End Property
 
-    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection), ByVal drawtitleblock As Boolean, ByVal cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
     End Sub
     Public ReadOnly Property FID() As String Implements torriRia.IMultiPlotting.FID
         Get
@@ -189,75 +189,75 @@ Public Class clsfrmxsectPlotMasking10
 
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' The name shown for this item is "Masking " followed by the mask name.
         makeFormString = "Masking " & data.txtsMaskName
 
     End Function
 
-    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal position As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
 
-    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 
     End Sub
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
 
-    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(ByVal drivewayID As Integer, ByVal xoffset As Double, ByVal yoffset As Double, ByVal plotting As System.Collections.Generic.List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
     End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
     End Sub
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
-
-    End Function
-
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
-
-    End Sub
-
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
-
-    End Sub
-
-
-    Public Sub setUpData()
-    End Sub
-
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Function bandVerticalTextHeight() As Double
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
+
+    End Sub
+
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
+
+    End Sub
+
+
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
+    End Sub
+
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
+
+    End Function
+
+    Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return 0
     End Function
 
@@ -273,20 +273,20 @@ Public Class clsfrmxsectPlotMasking10
     ''' <param name="lastPosition"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         ' Returns the position unchanged, so this item takes up no vertical space.
         Return lastPosition
       
     End Function
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettings = xsectGlobals
         Me.localSettings = xsectlocal
         basicSetting = formBasics
 
     End Sub
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -294,7 +294,7 @@ Public Class clsfrmxsectPlotMasking10
             topLineY = Value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -303,7 +303,7 @@ Public Class clsfrmxsectPlotMasking10
         End Set
     End Property
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -315,7 +315,7 @@ Public Class clsfrmxsectPlotMasking10
     End Property
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' A band height below 0.002, negative values included, counts as none. With bottom 5 and
         ' height 3 the top is 8. With height 0.001 the top is 5.
@@ -326,11 +326,11 @@ Public Class clsfrmxsectPlotMasking10
         End If
     End Sub
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettingsProfile = commonSettings
 
     End Sub
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             ' Saved as field 10 of makeString.
             Return data.txtIDrawingID
@@ -351,7 +351,7 @@ Public Class clsfrmxsectPlotMasking10
     '''DefaultBandHeight ie y above which no information of this kind can be placed... sometimes bands may be plotted above more central lines.  
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
 
         ' basicSetting must be set first, normally by passInSectionClasses. When bands are not
@@ -364,12 +364,12 @@ Public Class clsfrmxsectPlotMasking10
 
     End Sub
     '
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
         headingWidth = 0.0#
 
     End Sub
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -378,7 +378,7 @@ Public Class clsfrmxsectPlotMasking10
         End Set
     End Property
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -388,7 +388,7 @@ Public Class clsfrmxsectPlotMasking10
         End Set
 
     End Property
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return _lastPlotted
         End Get
@@ -524,12 +524,12 @@ Public Class clsfrmxsectPlotMasking10
 
     End Sub
 
-    Public Sub createPlotLists(ByVal globals As clsObjGlobals)
+    Public Sub createPlotLists(ByVal globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
 
     End Sub
 
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 

@@ -84,7 +84,7 @@ End Sub
  ''' checked. If the text has fewer fields, reading stops at the first missing index: fields read
  ''' before it keep their new values and the rest keep what they had.
  ''' </summary>
- Public Sub breakString(param As String)
+ Public Sub breakString(param As String) Implements IMultiPlotting.breakString
      ' Only the part before the first "\G#@" marker is read; anything after it is ignored here.
      Dim sa() As String = Split(param, "\G#@")
      Dim sb() As String = Split(sa(0), csep)
@@ -128,7 +128,7 @@ End Sub
  ''' Field order here must match the indices in breakString. The trailing separator leaves an empty
  ''' last element after splitting, and breakString never reads it.
  ''' </summary>
- Public Function makeString() As String
+ Public Function makeString() As String Implements IMultiPlotting.makeString
      Dim out As String
      out = FID & csep
      out = out & data.txtIDrawingID & csep
@@ -155,7 +155,7 @@ Get
 End Get
 End Property
 'sectionPlotFormat24
-Public ReadOnly Property FID As String
+Public ReadOnly Property FID As String Implements IMultiPlotting.FID
 
 Get
 Return "sectionPlotFormat24"
@@ -165,16 +165,16 @@ End Property
 Public Sub showRangeInDrawing()
 
 End Sub
-Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
 End Function
 Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
 End Function
-Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
 End Function
-Public Function alignmentUsed(surfaceName As String) As Boolean
+Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
 End Function
 Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
@@ -238,7 +238,7 @@ End Sub
 Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
 End Sub
-Public Sub plotHeadingsAndHorFrameSection()
+Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
 End Sub
 
@@ -253,7 +253,7 @@ Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Doub
 
 
 End Sub
-Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
 
 End Function
@@ -261,7 +261,7 @@ Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implemen
 
 
 End Sub
-Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
 
 End Sub
@@ -271,7 +271,7 @@ End Sub
 Public Sub setUpData() Implements IMultiPlotting.setUpData
 
 End Sub
-Public Function surfaceUsed(surfaceName As String) As Boolean
+Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
 End Function
 
@@ -286,7 +286,7 @@ End Sub
 ''' The x limits are set before yRange is called because they are passed into it. Always returns
 ''' True.
 ''' </summary>
-Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 minx = localSettings.xleftDrawLines.world
 maxx = localSettings.xrightdrawlines.world
 section.design.yRange(miny, maxy, minx, maxx)
@@ -352,7 +352,7 @@ Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFram
         End If
     Next
 End Sub
-Public Sub plotSectionLine()
+Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
 End Sub
 ''' <summary>
@@ -373,7 +373,7 @@ For cnt = 1 To theSection.ptCount
 Next
 
 End Sub
-Public Sub plotVerticalFrameAndTextSection()
+Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
 End Sub
 ''' <summary>

@@ -60,7 +60,7 @@ End Sub
 ''' zero integer part is dropped: 12.5 gives "12.500" and 0.5 gives ".500". Val reads both back
 ''' unchanged. The frame gap uses "G17" so its full Double precision is kept.
 ''' </summary>
-Public Function makeString() As String
+Public Function makeString() As String Implements IMultiPlotting.makeString
 
     
 Dim out As String = FID & "|"
@@ -84,7 +84,7 @@ End Function
 ''' Resume Next, every missing index fails on its own line and is skipped. A short string therefore
 ''' loads the fields it has and leaves the rest at their previous values.
 ''' </summary>
-Public Sub breakString(param As String)
+Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
 ' The "|" literal here must match the separator makeString writes.
 Dim sc() As String = Split(param, "|")
@@ -133,17 +133,17 @@ Public Sub setCheckBoxByRef(ByVal chkBox As System.Windows.Forms.CheckBox, ByRef
 If value = "1" Then chkBox.Checked = True Else chkBox.Checked = False
 End Sub
 
-Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
 
 End Function
 Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
 End Function
-Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
 End Function
-Public Function alignmentUsed(surfaceName As String) As Boolean
+Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
 End Function
 Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
@@ -160,7 +160,7 @@ Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As D
     
 End Sub
 
-Public ReadOnly Property FID As String
+Public ReadOnly Property FID As String Implements IMultiPlotting.FID
     Get
         Return "sectionPlotHeadings9"
     End Get
@@ -181,7 +181,7 @@ End Sub
 Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
 End Sub
-Public Sub plotHeadingsAndHorFrameSection()
+Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
 End Sub
 Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
@@ -192,7 +192,7 @@ Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 End Sub
 
-Public Sub plotSectionLine()
+Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
 End Sub
  
@@ -206,16 +206,16 @@ End Sub
 Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
  
 End Sub
-Public Sub plotVerticalFrameAndTextSection() 
+Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection 
  
 End Sub
 'returns false
-Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
 
 End Function
 
-Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
 
 End Function
@@ -224,7 +224,7 @@ Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implemen
 
 End Sub
 
-Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
 End Sub
 
@@ -233,7 +233,7 @@ Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Impl
 End Sub
 Public Sub setUpData() Implements IMultiPlotting.setUpData
 End Sub
-Public Function surfaceUsed(surfaceName As String) As Boolean
+Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
 End Function
 Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight

@@ -30,7 +30,7 @@ Public Class clsfrmxsectplotVolumeSurface11
     ''' Writes FID, then four check/layer pairs, then the drawing id, each followed by "|". The
     ''' trailing separator makes Split return an eleventh, empty field, which breakString ignores.
     ''' </summary>
-    Public Function makeString() As String Implements IXsectiCAD.makeString
+    Public Function makeString() As String Implements IXsectiCAD.makeString, IMultiPlotting.makeString
         Dim result As String
         result = FID & "|"
         result = result & data.chkPavementDesign & "|"
@@ -53,7 +53,7 @@ Public Class clsfrmxsectplotVolumeSurface11
     ''' is skipped. Input with fewer than ten fields throws IndexOutOfRangeException, so a new field
     ''' must be added to both methods in the same place.
     ''' </summary>
-    Public Sub breakString(param As String) Implements IXsectiCAD.breakString
+    Public Sub breakString(param As String) Implements IXsectiCAD.breakString, IMultiPlotting.breakString
         Dim strarray() As String
 
         strarray = Split(param, "|")
@@ -94,26 +94,26 @@ Public Class clsfrmxsectplotVolumeSurface11
         End If
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addAlignmentToList
+    Public Function addAlignmentToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addAlignmentToList, IMultiPlotting.addAlignmentToList
 
     End Function
 
-    Public Function addLayerToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addLayerToList
+    Public Function addLayerToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addLayerToList, IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addSUrfaceToList
-
-    End Function
-
-
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IXsectiCAD.alignmentUsed
+    Public Function addSUrfaceToList(ByVal list As System.Collections.Generic.Dictionary(Of String, String)) As Boolean Implements IXsectiCAD.addSUrfaceToList, IMultiPlotting.addSUrfaceToList
 
     End Function
 
 
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IXsectiCAD.alignmentUsed, IMultiPlotting.alignmentUsed
 
-    Public Property distanceAboveDatum As Double Implements IXsectiCAD.distanceAboveDatum
+    End Function
+
+
+
+    Public Property distanceAboveDatum As Double Implements IXsectiCAD.distanceAboveDatum, IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -123,7 +123,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IXsectiCAD.drawTheDataNow
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IXsectiCAD.drawTheDataNow, IMultiPlotting.drawTheDataNow
         With cornerAdjustments
             ' The translation adds the corner offset, the caller's offset and the sheet's left
             ' position. For example, 5 + 100 + 20 gives 125 on x.
@@ -143,7 +143,7 @@ Public Class clsfrmxsectplotVolumeSurface11
 
     End Sub
 
-    Public ReadOnly Property FID As String Implements IXsectiCAD.FID
+    Public ReadOnly Property FID As String Implements IXsectiCAD.FID, IMultiPlotting.FID
         Get
             ' Written as the first field of the saved settings string.
             FID = "sectionPlotVolumes11"
@@ -151,24 +151,24 @@ Public Class clsfrmxsectplotVolumeSurface11
 
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IXsectiCAD.gatherProfileAndLevelDataDRIVEWAYS
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IXsectiCAD.gatherProfileAndLevelDataDRIVEWAYS, IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
 
     End Sub
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IXsectiCAD.layerUsed
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IXsectiCAD.layerUsed, IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function makeFormString() As String Implements IXsectiCAD.makeFormString
+    Public Function makeFormString() As String Implements IXsectiCAD.makeFormString, IMultiPlotting.makeFormString
         makeFormString = "Volume Surfaces"
     End Function
 
-    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IXsectiCAD.maximumYatChainagePositions
+    Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IXsectiCAD.maximumYatChainagePositions, IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame() Implements IXsectiCAD.plotHeadingsAndHorFrame
+    Public Sub plotHeadingsAndHorFrame() Implements IXsectiCAD.plotHeadingsAndHorFrame, IMultiPlotting.plotHeadingsAndHorFrame
 
     End Sub
 
@@ -176,7 +176,7 @@ Public Class clsfrmxsectplotVolumeSurface11
     ''' Each surface is plotted only when its check value is exactly "1", as written by
     ''' readCheckBox. Each one goes onto the layer chosen in its paired combo.
     ''' </summary>
-    Public Sub plotHeadingsAndHorFrameSection() Implements IXsectiCAD.plotHeadingsAndHorFrameSection
+    Public Sub plotHeadingsAndHorFrameSection() Implements IXsectiCAD.plotHeadingsAndHorFrameSection, IMultiPlotting.plotHeadingsAndHorFrameSection
         If data.chkPavementDesign = "1" Then plotit(vDesign, data.cboPavementDesign)
         If data.chkPavementDatum = "1" Then plotit(vDatumSurface, data.cboPavementdatum)
         If data.chkBulkDesignAndDatum = "1" Then plotit(vDesignWithDatum, data.cboBulkDesignDatum)
@@ -205,62 +205,62 @@ Public Class clsfrmxsectplotVolumeSurface11
 
     End Sub
 
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IXsectiCAD.plotMidBand
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IXsectiCAD.plotMidBand, IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotProfileLine() Implements IXsectiCAD.plotProfileLine
+    Public Sub plotProfileLine() Implements IXsectiCAD.plotProfileLine, IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Sub plotSectionLine() Implements IXsectiCAD.plotSectionLine
-
-
-    End Sub
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IXsectiCAD.plotTopBand
+    Public Sub plotSectionLine() Implements IXsectiCAD.plotSectionLine, IMultiPlotting.plotSectionLine
 
 
     End Sub
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IXsectiCAD.plotTopBand, IMultiPlotting.plotTopBand
 
-    Public Sub plotVerticalFrameAndText() Implements IXsectiCAD.plotVerticalFrameAndText
-
-    End Sub
-
-    Public Sub plotVerticalFrameAndTextSection() Implements IXsectiCAD.plotVerticalFrameAndTextSection
 
     End Sub
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IXsectiCAD.returnMaxMinVals
+    Public Sub plotVerticalFrameAndText() Implements IXsectiCAD.plotVerticalFrameAndText, IMultiPlotting.plotVerticalFrameAndText
+
+    End Sub
+
+    Public Sub plotVerticalFrameAndTextSection() Implements IXsectiCAD.plotVerticalFrameAndTextSection, IMultiPlotting.plotVerticalFrameAndTextSection
+
+    End Sub
+
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IXsectiCAD.returnMaxMinVals, IMultiPlotting.returnMaxMinVals
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IXsectiCAD.returnMaxMinValsScaled
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IXsectiCAD.returnMaxMinValsScaled, IMultiPlotting.returnMaxMinValsScaled
 
     End Function
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IXsectiCAD.returnOffsets
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IXsectiCAD.returnOffsets, IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IXsectiCAD.returnOffsets
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IXsectiCAD.returnOffsets, IMultiPlotting.returnOffsets
 
     End Sub
 
-    Public Sub setUpData() Implements IXsectiCAD.setUpData
+    Public Sub setUpData() Implements IXsectiCAD.setUpData, IMultiPlotting.setUpData
 
     End Sub
-    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IXsectiCAD.surfaceUsed
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IXsectiCAD.surfaceUsed, IMultiPlotting.surfaceUsed
         ' This plot never reports any surface as used.
         surfaceUsed = False
     End Function
-    Public Function bandVerticalTextHeight() As Double Implements IxsectiCAD.bandVerticalTextHeight
+    Public Function bandVerticalTextHeight() As Double Implements IxsectiCAD.bandVerticalTextHeight, IMultiPlotting.bandVerticalTextHeight
 
 
         bandVerticalTextHeight = 0.0#
     End Function
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IxsectiCAD.computeVCGradeAndLengPositions
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IxsectiCAD.computeVCGradeAndLengPositions, IMultiPlotting.computeVCGradeAndLengPositions
         computeVCGradeAndLengPositions = lastPosition
     End Function
 
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IXsectiCAD.passInSectionClasses
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IXsectiCAD.passInSectionClasses, IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettings = xsectGlobals
         localSettings = xsectlocal
@@ -268,7 +268,7 @@ Public Class clsfrmxsectplotVolumeSurface11
 
     End Sub
 
-    Public Property RowPositionTop As Double Implements IxsectiCAD.RowPositionTop
+    Public Property RowPositionTop As Double Implements IxsectiCAD.RowPositionTop, IMultiPlotting.RowPositionTop
         Get
             RowPositionTop = topLineY
         End Get
@@ -277,7 +277,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double Implements IxsectiCAD.RowPositionBottom
+    Public Property RowPositionBottom As Double Implements IxsectiCAD.RowPositionBottom, IMultiPlotting.RowPositionBottom
         Get
             RowPositionBottom = bottomLineY
         End Get
@@ -286,7 +286,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Property bandHeight As Double Implements IxsectiCAD.bandHeight
+    Public Property bandHeight As Double Implements IxsectiCAD.bandHeight, IMultiPlotting.bandHeight
         Get
             bandHeight = _bandHeight
         End Get
@@ -295,7 +295,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Sub computeRowPositions() Implements IxsectiCAD.computeRowPositions
+    Public Sub computeRowPositions() Implements IxsectiCAD.computeRowPositions, IMultiPlotting.computeRowPositions
         ' A band height under 0.002 is treated as no band, and the top line collapses onto the
         ' bottom. For example, with the bottom at 10, a height of 0.5 gives a top of 10.5, while
         ' 0.001 gives 10.
@@ -308,11 +308,11 @@ Public Class clsfrmxsectplotVolumeSurface11
 
     End Sub
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IxsectiCAD.setCommonSettings
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IxsectiCAD.setCommonSettings, IMultiPlotting.setCommonSettings
         basicSettingsProfile = commonSettings
     End Sub
 
-    Public Property drawingID As Integer Implements IxsectiCAD.drawingID
+    Public Property drawingID As Integer Implements IxsectiCAD.drawingID, IMultiPlotting.drawingID
         Get
             drawingID = data.txtIDrawingID
         End Get
@@ -321,7 +321,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Sub setdefaultbandheight(bandHeight As Double) Implements IxsectiCAD.setdefaultbandheight
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IxsectiCAD.setdefaultbandheight, IMultiPlotting.setdefaultbandheight
         ' Omitting bands forces a zero height. Otherwise the current band height is left
         ' unchanged.
         If basicSetting.data.chkOmitBands = "1" Then
@@ -330,12 +330,12 @@ Public Class clsfrmxsectplotVolumeSurface11
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth() Implements IxsectiCAD.computeHeadingTextWidth
+    Public Sub computeHeadingTextWidth() Implements IxsectiCAD.computeHeadingTextWidth, IMultiPlotting.computeHeadingTextWidth
         headingWidth = 0.0#
 
     End Sub
 
-    Public Property HeadingTextWidthValue As Double Implements IxsectiCAD.HeadingTextWidthValue
+    Public Property HeadingTextWidthValue As Double Implements IxsectiCAD.HeadingTextWidthValue, IMultiPlotting.HeadingTextWidthValue
         Get
             HeadingTextWidthValue = headingWidth
         End Get
@@ -344,7 +344,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Property firstPlotted As Boolean Implements IxsectiCAD.firstPlotted
+    Public Property firstPlotted As Boolean Implements IxsectiCAD.firstPlotted, IMultiPlotting.firstPlotted
         Get
             firstPlotted = _firstPlotted
         End Get
@@ -353,7 +353,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public Property lastPlotted As Boolean Implements IxsectiCAD.lastPlotted
+    Public Property lastPlotted As Boolean Implements IxsectiCAD.lastPlotted, IMultiPlotting.lastPlotted
         Get
             lastPlotted = _lastPlotted
         End Get
@@ -362,7 +362,7 @@ Public Class clsfrmxsectplotVolumeSurface11
         End Set
     End Property
 
-    Public ReadOnly Property plottedInBands As Boolean Implements IxsectiCAD.plottedInBands
+    Public ReadOnly Property plottedInBands As Boolean Implements IxsectiCAD.plottedInBands, IMultiPlotting.plottedInBands
         Get
             ' The whole plot is a single band.
             plottedInBands = False       'this is just one band

@@ -81,7 +81,7 @@ Public Class clsfrmxsectplotXFallAdjustment12
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
 #End Region
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
 
     End Sub
     Public Function makeString() As String Implements IMultiPlotting.makeString
@@ -391,7 +391,7 @@ Public Class clsfrmxsectplotXFallAdjustment12
     Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
         'This is a replacement for returnMaxMinVals to allow for the scaling factor to be applied to elevations
     End Function
     Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
@@ -624,25 +624,25 @@ Public Class clsfrmxsectplotXFallAdjustment12
     Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
     End Function
-    Public Function imultiFunction3() As Integer Implements IMultiPlotting.multiFunction3
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
-    Public Function imultiFunction4() As Integer Implements IMultiPlotting.multiFunction4
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
-    Public Function imultiFunction5() As Integer Implements IMultiPlotting.multiFunction5
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
-    Public Function imultiFunction6() As Integer Implements IMultiPlotting.multiFunction6
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
-    Public Function imultiFunction7() As Integer Implements IMultiPlotting.multiFunction7
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
-    Public Function imultiFunction8() As Integer Implements IMultiPlotting.multiFunction8
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
-    Public Function imultiFunction9() As Integer Implements IMultiPlotting.multiFunction9
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
     Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone

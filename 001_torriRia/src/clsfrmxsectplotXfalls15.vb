@@ -63,7 +63,7 @@ Public Class clsfrmxsectplotXfalls15
         basicSettingsProfile = commonSettings
     End Sub
 
-    Public Property drawingID As Integer Implements IUniversalFunctions.drawingID
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
             Return data.txtIDrawingID
         End Get
@@ -222,14 +222,14 @@ Public Class clsfrmxsectplotXfalls15
 
     End Function
 
-    Public ReadOnly Property startChainage As Double Implements IMultiPlotting.startChainage
+    Public ReadOnly Property startChainage As Double
         Get
             'begin of interval to be processed for profile line plotting
             Return data.txtDStartChainage
         End Get
     End Property
 
-    Public ReadOnly Property endChainage As Double Implements IMultiPlotting.endChainage
+    Public ReadOnly Property endChainage As Double
         Get
             'end of interval to be processed for profile line plotting
             Return data.txtDEndChainage
@@ -243,7 +243,7 @@ Public Class clsfrmxsectplotXfalls15
         End Get
     End Property
 
-    Public Sub showRangeInDrawing() Implements IMultiPlotting.showRangeInDrawing
+    Public Sub showRangeInDrawing()
         'needs to plot a boundary to show what profiles are to be processed
         ' plotting is on a dedicated layer XXXXrange
     End Sub
@@ -252,7 +252,7 @@ Public Class clsfrmxsectplotXfalls15
     ''' Copies values into the data object dObj already holds, so dObj.data must exist. plotobjects
     ''' and the row and band fields are not copied.
     ''' </summary>
-    Public Sub DeepCopy(ByRef dObj As clsfrmxsectplotXfalls15) Implements IMultiPlotting.DeepCopy
+    Public Sub DeepCopy(ByRef dObj As clsfrmxsectplotXfalls15)
         Dim dd As clsfrmxsectplotXfalls15Data
 
         dd = dObj.data
@@ -356,7 +356,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As RddMgd.clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IUniversalFunctions.gatherProfileAndLevelDataDRIVEWAYS
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
         'none specific required
 
@@ -377,7 +377,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection() Implements IUniversalFunctions.plotHeadingsAndHorFrameSection
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
 
     End Sub
@@ -716,7 +716,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Sub plotSectionLine() Implements IUniversalFunctions.plotSectionLine
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
 
     End Sub
@@ -730,7 +730,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection() Implements IUniversalFunctions.plotVerticalFrameAndTextSection
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
 
     End Sub
@@ -749,7 +749,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IUniversalFunctions.returnOffsets
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
@@ -773,7 +773,7 @@ Public Class clsfrmxsectplotXfalls15
         Return lastPosition
 
     End Function
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IUniversalFunctions.passInSectionClasses
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettings = xsectGlobals
         localSettings = xsectlocal
@@ -781,7 +781,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Public Property datumLevel As Double Implements IUniversalFunctions.datumLevel
+    Public Property datumLevel As Double
         Get
             Return _datumLevel
         End Get
@@ -943,7 +943,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Function
 
-    Public Function returnLayers() As List(Of String) Implements IUniversalFunctions.returnLayers
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
 

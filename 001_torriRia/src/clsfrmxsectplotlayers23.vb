@@ -59,7 +59,7 @@ Public Class clsfrmxsectplotlayers23
         End With
         lastSetting = txtSetting.ToString
     End Sub
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim strPath() As String
         ' The marker is a literal four-character delimiter, because a VB string has no escape
         ' sequences. Field values and layer names must not contain it, or the layer list is split
@@ -125,7 +125,7 @@ Public Class clsfrmxsectplotlayers23
         End Try
 
     End Sub
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim s As String
         s = "Plot Layers "
         ' Any value outside 0 to 3 gives the caption "Plot Layers " with nothing after it.
@@ -144,7 +144,7 @@ Public Class clsfrmxsectplotlayers23
 
         makeFormString = s
     End Function
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         'maker string is used to create the command line that will call the form from the ribbon bar
         'most of the data has been placed in data, the lightweight storge class
         'add fid at the start
@@ -185,13 +185,13 @@ Public Class clsfrmxsectplotlayers23
         Next
         makeString = s
     End Function
-    ReadOnly Property startChainage As Double Implements IMultiPlotting.startChainage
+    ReadOnly Property startChainage As Double
         Get
             ' Both chainage properties always return 0.
             Return 0
         End Get
     End Property
-    ReadOnly Property endChainage As Double Implements IMultiPlotting.endChainage
+    ReadOnly Property endChainage As Double
         Get
             Return 0
         End Get
@@ -217,7 +217,7 @@ Public Class clsfrmxsectplotlayers23
     End Sub
 
 
-    Public Sub showRangeInDrawing() Implements IMultiPlotting.showRangeInDrawing
+    Public Sub showRangeInDrawing()
 
     End Sub
 
@@ -449,7 +449,7 @@ Public Class clsfrmxsectplotlayers23
     Public dsUnit As Dictionary(Of String, Object)
 
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         Dim gap As Double
         gap = 1
         textStyle = New clsPlotDrawAllItems
@@ -473,7 +473,7 @@ Public Class clsfrmxsectplotlayers23
     ''' The x range is the draw-lines range. The design supplies the y range over that x range, and
     ''' the function always returns True.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         minx = localSettings.xleftDrawLines.world
         maxx = localSettings.xrightdrawlines.world
         section.design.yRange(miny, maxy, minx, maxx)
@@ -886,7 +886,7 @@ Public Class clsfrmxsectplotlayers23
         End If
     End Function
 
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
         Return lastPosition
     End Function
@@ -1082,7 +1082,7 @@ Public Class clsfrmxsectplotlayers23
 
     End Function
 
-    Public Property justAdded As Boolean Implements IMultiPlotting.justAdded
+    Public Property justAdded As Boolean
 
     Private _drawDownTopLeaders As Boolean
     Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders

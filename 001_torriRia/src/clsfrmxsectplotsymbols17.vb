@@ -443,7 +443,7 @@ Public Class clsfrmxsectplotsymbols17
         Me.basicSetting = formBasics
     End Sub
 
-    Public Property RowPositionTop As Double Implements IObjPlotItems3.RowPositionTop
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return Me.topLineY
         End Get
@@ -452,7 +452,7 @@ Public Class clsfrmxsectplotsymbols17
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double Implements IObjPlotItems3.RowPositionBottom
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return Me.bottomLineY
         End Get
@@ -461,7 +461,7 @@ Public Class clsfrmxsectplotsymbols17
         End Set
     End Property
 
-    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight, IObjPlotItems3.bandHeight
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -470,7 +470,7 @@ Public Class clsfrmxsectplotsymbols17
         End Set
     End Property
 
-    Public Sub computeRowPositions() Implements IObjPlotItems3.computeRowPositions
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         ' Band heights under 0.002 collapse the band, putting the top line on the bottom line.
         If _bandHeight < 0.002 Then
             topLineY = bottomLineY
@@ -492,7 +492,7 @@ Public Class clsfrmxsectplotsymbols17
             data.txtIDrawingID = value
         End Set
     End Property
-    Public Sub setdefaultbandheight(bandHeight As Double) Implements IObjPlotItems3.setdefaultbandheight
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         'needed as we can change the overall heights of the printed area. eg the bottom line is at a specific level. Then make all the bands small
         'eg if chainage string then make bandheight larger as we might have the text vertical and long
         If basicSetting.data.chkOmitBands = "1" Then
@@ -572,7 +572,7 @@ Public Class clsfrmxsectplotsymbols17
         'does nothing here. We add or change
     End Sub
 
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IObjPlotItems3.returnDatum
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IMultiPlotting.returnDatum
         'not really applicable here
         Return False
     End Function

@@ -438,7 +438,7 @@ Public Class clsfrmxsectplottopband31
     ''' <summary>
     ''' This flag is not part of makeString. The saved leaders setting is data.chkDrawDownLeaders.
     ''' </summary>
-    Public Property drawTopDownLeaders As Boolean
+    Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
             Return _drawDownTopLeaders
         End Get
@@ -452,31 +452,31 @@ Public Class clsfrmxsectplottopband31
     End Function
 
   
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 

@@ -14,7 +14,7 @@ Public Class clsobjRandomChain9
             _bandHeight = value
         End Set
     End Property
-    Property bottomYValue As Double Implements IMultiPlotting.bottomYValue
+    Property bottomYValue As Double
         Get
             Return _bottomYValue
         End Get
@@ -23,14 +23,14 @@ Public Class clsobjRandomChain9
         End Set
     End Property
 
-    Public ReadOnly Property topYValue As Double Implements IMultiPlotting.topYValue
+    Public ReadOnly Property topYValue As Double
         Get
             ' Derived, never stored: with a bottom of 100 and a band height of 15 the top is 115.
             Return bottomYValue + bandHeight
         End Get
     End Property
 
-    Public ReadOnly Property noband As Boolean Implements IMultiPlotting.noband
+    Public ReadOnly Property noband As Boolean
         Get
             Return _noBand
         End Get
@@ -96,7 +96,7 @@ Public Class clsobjRandomChain9
     End Sub
 
 
-    Public Sub computePlottedDataZeroLocation() Implements IMultiPlotting.computePlottedDataZeroLocation
+    Public Sub computePlottedDataZeroLocation()
         ' Cleared first so that repeated calls rebuild the list rather than append duplicates.
         actualPlottedData.Clear()
 
@@ -581,7 +581,7 @@ Public Class clsobjRandomChain9
 
     End Sub
 
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
     End Sub
 

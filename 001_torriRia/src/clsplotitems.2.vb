@@ -393,7 +393,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
     End Sub
 
 
-    Sub writetoflex(ByVal row As DataGridViewRow)
+    Sub writetoflex(ByVal row As DataGridViewRow) Implements IlabelsUndelete.writetoflex
         Dim t As String = GETTEXT(-9999, "Point")
 
         row.Cells(0).Value = ""
@@ -407,11 +407,11 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
         flexrow = row
 
     End Sub
-    Public Sub zoomto()
+    Public Sub zoomto() Implements IlabelsUndelete.zoomto
 
     End Sub
 
-    Public Sub setvisibility(ByVal flag As Boolean)
+    Public Sub setvisibility(ByVal flag As Boolean) Implements IlabelsUndelete.setvisibility
         flexrow.Visible = flag
     End Sub
 
@@ -419,7 +419,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
     ''' When the row does not match, the function falls through and returns False. flexrow must
     ''' already be set by writetoflex.
     ''' </summary>
-    Public Function undelete(ByVal rownum As Integer) As Boolean
+    Public Function undelete(ByVal rownum As Integer) As Boolean Implements IlabelsUndelete.undelete
         If flexrow.Index = rownum Then Return True
     End Function
 
@@ -427,7 +427,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
     ''' dataType decides which parent redraws, so only that parent needs to be set. Any other type
     ''' draws nothing.
     ''' </summary>
-    Public Sub tempRedraw(ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport, ByVal update As Boolean)
+    Public Sub tempRedraw(ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport, ByVal update As Boolean) Implements IlabelsUndelete.tempRedraw
         Select Case dataType
             Case objectPlanLabels.objPoints1
                 parentPts1.redraw(Me, thecache, vp, update)
@@ -440,7 +440,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
     End Sub
 
 
-    Public Property rowColour As Color
+    Public Property rowColour As Color Implements IlabelsUndelete.rowColour
         Get
             ' Rows not yet written to the grid report white and ignore colour changes.
             If flexrow Is Nothing Then Return Color.White
@@ -453,7 +453,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
         End Set
     End Property
 
-    Public Function getxy(ByVal rownum As Integer, ByRef pt As clsXYPoint) As Boolean
+    Public Function getxy(ByVal rownum As Integer, ByRef pt As clsXYPoint) As Boolean Implements IlabelsUndelete.getxy
 
         If flexrow.Index = rownum Then
 
@@ -468,7 +468,7 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
     End Function
 
 
-    Public Sub removefromDeletedList(ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport)
+    Public Sub removefromDeletedList(ByVal thecache As clsAutocadEntities, ByVal vp As clsARDViewport) Implements IlabelsUndelete.removefromDeletedList
         Dim plotstylex As clsPlotDrawAllItems = getplotstyle(plotstyle)
 
         Dim daditem As clsDictionaryDraw = Nothing
@@ -509,11 +509,11 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
         End If
     End Function
 
-    Public Function hasRow(ByVal rownum As Integer) As Boolean
+    Public Function hasRow(ByVal rownum As Integer) As Boolean Implements IlabelsUndelete.hasRow
         If flexrow.Index = rownum Then Return True
     End Function
 
-    ReadOnly Property rownum As Integer
+    ReadOnly Property rownum As Integer Implements IlabelsUndelete.rownum
         Get
             Return flexrow.Index
         End Get

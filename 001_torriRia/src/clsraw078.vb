@@ -15,7 +15,7 @@ Public Class clsraw78
     Implements IMultiPlotting
 
     'Return the unique front end description for this item
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim workstr As String
         ' The field order is a format that breakString reads by position, with the FID first. The
         ' trailing "|" makes Split return one extra empty element at the end, which breakString
@@ -36,7 +36,7 @@ Public Class clsraw78
         workstr = workstr & "" & data.txtDHeadingHeight & "|"
         Return workstr
     End Function
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim substring As String()
 
         ' Field 0 holds the FID and is skipped, so the indices here must match the field order in
@@ -68,7 +68,7 @@ Public Class clsraw78
             Return "profileBasicIDString78"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim worksting As String
         'write the variables x - max format of 13 characters
         worksting = "Option 78"

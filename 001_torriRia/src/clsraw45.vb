@@ -25,7 +25,7 @@ Public Class clsraw45
     Public leftTextStyle As clsPlotDrawAllItems
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         makeString = ""
         ' The field order here is the storage format. breakString reads the same order by index,
         ' so both methods must change together.
@@ -37,7 +37,7 @@ Public Class clsraw45
     ''' and the trailing "|" only adds an empty last element. Any "|" inside a text field shifts
     ''' every later field.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim sp() As String = Split(param, "|", -1, CompareMethod.Text)
         ' A short string or a value that fails to convert raises an error that is skipped. The
         ' affected fields keep their earlier values, usually the constructor defaults.
@@ -58,17 +58,17 @@ Public Class clsraw45
         data.txtDHeadingHeight = sp(13)
     End Sub
 
-    Public ReadOnly Property FID() As String
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             FID = "profileBasicIDString45"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         makeFormString = "Option 45"
         makeFormString = makeFormString + data.txtsHeading1 + "  "
         makeFormString = makeFormString & data.txtsHeading2
     End Function
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim lineOB As clsAutocadLine
 
         Dim txtOB As clsAutocadText
@@ -148,7 +148,7 @@ Public Class clsraw45
             End If
         Next
     End Sub
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted. setCommonSettings must have run first, because
         ' basicSettings is read below.
         If plottedInBands = False Then
@@ -179,9 +179,9 @@ Public Class clsraw45
         drawHeadingAndFrame(plotOBJ, Nothing, 1, 1, globalSettingsSection.topsettings)
 
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             RowPositionTop = topLineY
         End Get
@@ -189,7 +189,7 @@ Public Class clsraw45
             topLineY = value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             RowPositionBottom = bottomLineY
 
@@ -198,7 +198,7 @@ Public Class clsraw45
             bottomLineY = value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
     Public Sub New(ByVal formatting As String)
@@ -229,31 +229,31 @@ Public Class clsraw45
         globalSettingsSection = New clsXsectGlobals1
         localSettingsSection = New clsXsectLocal2(formatting)
     End Sub
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
     End Function
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
     ''' <summary>
@@ -269,7 +269,7 @@ Public Class clsraw45
         End Set
     End Property
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' Omitted bands get zero height regardless of any row height setting.
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
@@ -284,7 +284,7 @@ Public Class clsraw45
         End If
 
     End Sub
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim w1 As Double
         Dim w2 As Double
         Dim h As Double
@@ -304,7 +304,7 @@ Public Class clsraw45
         ' The heading column is as wide as the wider of the two heading lines.
         headingWidth = Math.Max(w1, w2)
     End Sub
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -324,7 +324,7 @@ Public Class clsraw45
             _bandHeight = value
         End Set
     End Property
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' A band under 0.002 units collapses the row to zero height, with top equal to bottom.
         ' bottomLineY must already be set before this call.
@@ -336,11 +336,11 @@ Public Class clsraw45
         End If
 
     End Sub
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             firstPlotted = _firstPlotted
         End Get
@@ -348,7 +348,7 @@ Public Class clsraw45
             _firstPlotted = value
         End Set
     End Property
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             lastPlotted = _lastPlotted
         End Get
@@ -388,7 +388,7 @@ Public Class clsraw45
     ''' <summary>
     ''' This row always reports 0, and values assigned to it are discarded.
     ''' </summary>
-    Public Property distanceAboveDatum As Double Implements IXsectOneRowPlot.distanceAboveDatum
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
             Return 0
         End Get
@@ -433,7 +433,7 @@ Public Class clsraw45
         localSettingsSection = xsectlocal
         basicSettingSection = formBasics
     End Sub
-    Public Property CurrentUsage As String
+    Public Property CurrentUsage As String Implements IMultiPlotting.CurrentUsage
         Get
             Return _CurrentUsage
         End Get
@@ -443,11 +443,11 @@ Public Class clsraw45
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
 
     End Function
 
-    Public Property dateTimeofEdit As String Implements IXDATACreate.dateTimeofEdit
+    Public Property dateTimeofEdit As String Implements IMultiPlotting.dateTimeofEdit
         Get
             Return _editDateTime
         End Get
@@ -469,7 +469,7 @@ Public Class clsraw45
         leftTextStyle.addPlotSettingsRight(data.txtDTextHeight, basicSettingSection.data.txtDTextAboveBelowOffset, 1, 1, bandHeight, data.cboTextLayer, data.cboTextStyle) 'THIS LINE PLOTS THE TEXT FORT HE CHAINAGES and DISTANCES.
     End Sub
 
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
     End Function
     Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
@@ -481,7 +481,7 @@ Public Class clsraw45
         End Set
     End Property
 
-    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer
+    Public Function addXsectData(ByVal thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
 
     End Function
 
@@ -568,7 +568,7 @@ Public Class clsraw45
     Public Sub createPlotLists(globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
         'Empty Sub See PlotObjects etc.
     End Sub
-    Public Function returnPlotListName() As String Implements IReturnsPlotListName.returnPlotListName
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
 
     End Function
 

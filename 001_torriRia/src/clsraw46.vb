@@ -32,7 +32,7 @@ Public Class clsraw46
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' Field order here is the saved format that breakString reads by position. Every field
         ' ends with "|", so Split gives one extra empty entry at the end.
         Dim res As String = FID & "|"
@@ -52,7 +52,7 @@ Public Class clsraw46
         Return res
     End Function
 
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim args() As String = Split(param, "|")
         ' Any field that is missing or fails to convert is skipped and keeps its current value, so
         ' a short or damaged string leaves the remaining settings untouched instead of throwing. A
@@ -81,7 +81,7 @@ Public Class clsraw46
             Return ("profileBasicIDString46")
         End Get
     End Property
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         ' List label built from the fixed prefix and both headings. No separator is added after
         ' the prefix.
@@ -91,7 +91,7 @@ Public Class clsraw46
         Return res
     End Function
 
-    Sub plotVerticalFrameAndText()
+    Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim line As clsAutocadLine
         Dim ttext As clsAutocadText
         Dim chList As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition) 'was Dictionary
@@ -168,7 +168,7 @@ Public Class clsraw46
         Next
     End Sub
 
-    Sub plotHeadingsAndHorFrame() 'plot the heading areas i.e. 3 lines with the uprights for chainage positions
+    Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame 'plot the heading areas i.e. 3 lines with the uprights for chainage positions
         'plot out text from top down
         If plottedInBands = False Then Exit Sub 'added 20 Jan 2020
         Dim headingtext As New clsProfilePlotHeadingValues
@@ -200,7 +200,7 @@ Public Class clsraw46
         drawHeadingAndFrame(headingtext, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
-    Sub plotProfileLine()
+    Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         Exit Sub
     End Sub
 
@@ -352,7 +352,7 @@ Public Class clsraw46
             headingWidth = value
         End Set
     End Property
-    Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
         Exit Sub
     End Sub
 

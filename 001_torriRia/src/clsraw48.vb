@@ -35,7 +35,7 @@ Public Class clsraw48
     Private _drawDownTopLeaders As Boolean
 
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim str As String
         ' Fields are written in a fixed order and read back by position in breakString. Every
         ' field ends with "|", so Split later yields one extra empty element. A "|" inside a
@@ -58,7 +58,7 @@ Public Class clsraw48
         Return str
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim str() As String
         str = Split(param, "|")
 
@@ -94,7 +94,7 @@ Public Class clsraw48
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim str As String
 
         str = "Option 48"
@@ -104,7 +104,7 @@ Public Class clsraw48
         Return str
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim mline As clsAutocadLine
         Dim mText As clsAutocadText
         Dim chterPositions As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -196,7 +196,7 @@ Public Class clsraw48
     End Sub
 
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
         ' With bands omitted, no heading or horizontal frame is drawn for this band.
         If plottedInBands() = False Then
@@ -233,11 +233,11 @@ Public Class clsraw48
     End Sub
 
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -247,7 +247,7 @@ Public Class clsraw48
     End Property
 
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -324,12 +324,12 @@ Public Class clsraw48
 
 
     End Function
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
 
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
     End Function
     ''' <summary>
@@ -350,7 +350,7 @@ Public Class clsraw48
         End Set
     End Property
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
         Else
@@ -365,7 +365,7 @@ Public Class clsraw48
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim w1 As Double
         Dim w2 As Double
         Dim H As Double
@@ -404,14 +404,14 @@ Public Class clsraw48
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
     ''' <summary>
     ''' the Height of this band
     ''' </summary>
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -421,7 +421,7 @@ Public Class clsraw48
     End Property
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' A height below 0.002 collapses the band so its top and bottom coincide. This must run
         ' after bottomLineY and the band height are set, because topLineY is derived from both.
@@ -434,7 +434,7 @@ Public Class clsraw48
 
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
 
         Return lastPosition
 

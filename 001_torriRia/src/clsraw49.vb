@@ -33,7 +33,7 @@ Public Class clsraw49
     ''' The field order here must match the indexes in breakString. Element 0 is FID, then the 13
     ''' settings follow. The trailing "|" leaves an empty last element, which breakString ignores.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
             Dim returnString As String
             returnString = FID & "|"
             With data
@@ -61,7 +61,7 @@ Public Class clsraw49
         ''' Reads the string written by makeString. Index 0 (FID) is skipped and indexes 1 to 13
         ''' must stay in step with makeString.
         ''' </summary>
-        Public Sub breakString(param As String)
+        Public Sub breakString(param As String) Implements IMultiPlotting.breakString
             Dim tempstring() As String
             tempstring = Split(param, "|", , CompareMethod.Text)
             ' If a field is missing (a shorter string) or a number will not convert, that
@@ -100,7 +100,7 @@ Public Class clsraw49
                 Return "profileBasicIDString49"
             End Get
         End Property
-        Public Function makeFormString() As String
+        Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
             Dim rt As String
             rt = "Option 49"
             rt = rt & Me.data.txtsHeading1 & "  "
@@ -112,7 +112,7 @@ Public Class clsraw49
         ''' Draws one vertical line per chainage position. The list comes from the common settings
         ''' when present, otherwise from the local section settings.
         ''' </summary>
-        Public Sub plotVerticalFrameAndText()
+        Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
             Dim tline As clsAutocadLine
             Dim ttext As clsAutocadText
             Dim tplist As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -203,7 +203,7 @@ Public Class clsraw49
         ''' Nothing is drawn when bands are omitted. Both rightXOffset and _MaxXValue take the
         ''' largest plotted X.
         ''' </summary>
-        Public Sub plotHeadingsAndHorFrame()
+        Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
              If plottedInBands = False Then Exit Sub
             Dim headingValues As New clsProfilePlotHeadingValues With {.headingWidth = headingWidth, .headingCLearance = headingCLearance, .cboHeadingLayer = Me.data.cboHeadingLayer, .cboHeadingStyle = Me.data.cboHeadingStyle, .bottomLineY = Me.bottomLineY, .topLineY = Me.topLineY, .plotobjects = Me.plotobjects, ._MaxXValue = basicSettings.maximumXValuePlotted, ._lastPlotted = Me._lastPlotted, .txtSHeadingLine1 = data.txtsHeading1, .txtSHeadingLine2 = data.txtsHeading2, ._bandHeight = Me._bandHeight, .txtDHeadingHeight = data.txtDHeadingHeight, .cboLineWorkLayer = Me.basicSettings.basicClass.data.cboBasicLineWorkLayer, .rightXOffset = Me.basicSettings.maximumXValuePlotted}
@@ -212,7 +212,7 @@ Public Class clsraw49
             Call drawHeadingAndFrame(headingValues, Nothing, 1, 1, Me.globalSettingsSection.topsettings)
 
         End Sub
-        Public Sub plotProfileLine()
+        Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
         End Sub
 
@@ -273,11 +273,11 @@ Public Class clsraw49
 
         End Sub
 
-    Public Function addAlignmentToList(list As Generic.Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Generic.Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
-    Public Function addLayerToList(list As Generic.Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Generic.Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
-    Public Function addSUrfaceToList(list As Generic.Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Generic.Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
 
     Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed

@@ -32,7 +32,7 @@ Public Class clsraw50
 
     Public data As clsraw50Data ' settings for the plot form
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim result As String
         ' Field 0 is the FID. Every value, including the last, is followed by "|", so a value
         ' containing "|" would shift every later field on reload.
@@ -53,7 +53,7 @@ Public Class clsraw50
         Return result
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim parts() As String = Split(param, "|")
         ' Resume Next skips a missing or unparsable part, and that field keeps its previous value.
         ' A short string therefore loads only its leading fields.
@@ -85,7 +85,7 @@ Public Class clsraw50
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' No separator follows the prefix. Example: headings "Levels" and "Existing" give "Option
         ' 50Levels  Existing".
         Dim result As String = "Option 50"
@@ -359,7 +359,7 @@ Public Class clsraw50
 
 
     End Sub
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get

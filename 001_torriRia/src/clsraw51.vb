@@ -47,7 +47,7 @@ Public Class clsraw51
     ''' pieces, and the last piece is empty. Numbers are written with the current culture, and
     ''' breakString's CDbl reads them back the same way.
     ''' </summary>
-    Public Function makeString() As String   'This can exceed 255 characters
+    Public Function makeString() As String Implements IMultiPlotting.makeString   'This can exceed 255 characters
         Dim ret As String
         ret = FID & "|"
         With data
@@ -68,7 +68,7 @@ Public Class clsraw51
         Return ret
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim list() As String
         ' Index 0 holds the FID and indexes 1 to 13 follow the order written by makeString. A "|"
         ' inside any text field would shift every later field.
@@ -103,7 +103,7 @@ Public Class clsraw51
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' This is the label shown for the band in lists. It is built from the fixed prefix and
         ' both heading lines.
         makeFormString = "Option 51"
@@ -289,37 +289,37 @@ Public Class clsraw51
     ''' In these Boolean members, Return Nothing yields False. In the Integer members below it
     ''' yields 0.
     ''' </summary>
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
         Return Nothing
     End Function
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
         Return Nothing
     End Function
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
         Return Nothing
     End Function
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
         Return Nothing
     End Function
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
         Return Nothing
     End Function
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
         Return Nothing
     End Function
 
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         Return False
     End Function
     Public Function returnMaxMinValsScaled(ByRef minx As Double,
                                             ByRef miny As Double,
                                             ByRef maxx As Double,
-                                            ByRef maxy As Double) As Boolean
+                                            ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
         Return False
     End Function
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
 
         basicSettings = commonSettings
     End Sub
@@ -334,7 +334,7 @@ Public Class clsraw51
     End Property
 
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' When bands are omitted, the height is forced to 0 whatever row height is stored.
         ' computeRowPositions then collapses the band.
         If basicSettingSection.data.chkOmitBands = "1" Then
@@ -351,7 +351,7 @@ Public Class clsraw51
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim height1 As Double
         Dim width1 As Double
         Dim width2 As Double
@@ -376,7 +376,7 @@ Public Class clsraw51
 
     End Sub
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get

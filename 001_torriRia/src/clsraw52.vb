@@ -301,7 +301,7 @@ Public Class clsraw52
         Return False
     End Function
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 

@@ -43,7 +43,7 @@ Public Class clsraw53
     ''' Saves the settings as "FID|field1|...|field13|". The field order must match the indices in
     ''' breakString. A value that contains "|" would shift every later field when it is read back.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         ' Chunk 0 holds the ID. breakString skips it and starts reading at chunk 1.
         Dim prevData As String = FID & "|"
@@ -68,7 +68,7 @@ Public Class clsraw53
     ''' <summary>
     ''' Reads a string written by makeString, matching each field by its position.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
         Dim chunks() As String
         chunks = Split(param, "|")
@@ -107,7 +107,7 @@ Public Class clsraw53
     ''' Builds the label shown for this option on the form. For example, headings "A" and "B" give
     ''' "Option 53A  B", because no separator is added after the prefix.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         Dim prevData As String
 
@@ -272,7 +272,7 @@ Public Class clsraw53
 
     End Sub
 
-    Public Property RowPositionTop As Double
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
 
@@ -282,7 +282,7 @@ Public Class clsraw53
         End Set
     End Property
 
-    Public Property RowPositionBottom As Double
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
 
@@ -379,7 +379,7 @@ Public Class clsraw53
 #End Region
 
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
 
@@ -453,7 +453,7 @@ Public Class clsraw53
 
     End Sub
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get

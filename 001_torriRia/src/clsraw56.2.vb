@@ -33,7 +33,7 @@ Public Class clsraw56
     ''' field must go at the same index in both. A value that contains "|" shifts every later field.
     ''' The trailing "|" yields an extra empty element on split.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim tmp As String
         tmp = FID & "|"
         tmp = tmp & data.txtsHeading1 & "|"
@@ -54,7 +54,7 @@ Public Class clsraw56
     ''' <summary>
     ''' Reads fields by position, and s(0) (the FID) is never checked.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim s() As String = Split(param, "|")
         ' This covers the rest of the sub, so a short string or a bad number skips that assignment
         ' and the field keeps its current value (the constructor default on a new object).
@@ -79,12 +79,12 @@ Public Class clsraw56
     ''' <summary>
     ''' Written as field 0 of makeString. breakString ignores it.
     ''' </summary>
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "profileBasicIDString56"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' Heading1 follows the prefix with no separator, then two spaces and heading2. For
         ' example, heading1 "Levels" gives "Option 56Levels  ".
         Dim tmp As String = "Option 56"
@@ -225,7 +225,7 @@ Public Class clsraw56
             bottomLineY = value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
     ''' <summary>
     ''' A row height of 0 means the band height passed to setdefaultbandheight is used instead. The
@@ -376,7 +376,7 @@ Public Class clsraw56
             topLineY = bottomLineY + _bandHeight
         End If
     End Sub
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition 'not used here.
     End Function
     Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted

@@ -51,7 +51,7 @@ Public Class clsraw55
     ''' The output starts with FID and ends with a trailing "|", so splitting it yields one empty
     ''' element after the last field.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim outString As String = FID & "|"
         outString = outString & data.txtsHeading1 & "|"
         outString = outString & data.txtsHeading2 & "|"
@@ -69,7 +69,7 @@ Public Class clsraw55
         Return outString
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim parts() As String = Split(param, "|", -1, CompareMethod.Text)
         ' Fields are positional: index 0 holds FID and is skipped, and each later index must match
         ' the order written by makeString. Any field that is missing or fails to convert is
@@ -92,14 +92,14 @@ Public Class clsraw55
         data.txtDHeadingHeight = CDbl(parts(13))
     End Sub
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim outString As String = "Option 55"
         outString = outString & data.txtsHeading1 & "  "
         outString &= data.txtsHeading2
         Return outString
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         '#########################################################################################################################
         '  Raw 55 Plotting 1 of 3/4 - Plot lines and text on the lines WHICH DON'T HAVE ACTUAL CONNECTORS TO THE TOP OF THE PROFILE
         '    e.g.  The previous procedure may have drawn lines as connecting lines have already been adjusted but leader then needs to draw queries (currently out of scope, so no queries, just leaders
@@ -175,7 +175,7 @@ Public Class clsraw55
         Next
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         'Headings are drawn once for the bands' top section
         If plottedInBands = False Then Exit Sub
         Dim plotvalues As New clsProfilePlotHeadingValues
@@ -203,7 +203,7 @@ Public Class clsraw55
         Call modSectionProfileDrawing.drawHeadingAndFrame(plotvalues, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
     Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
@@ -223,7 +223,7 @@ Public Class clsraw55
         End Set
     End Property
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
         Return
     End Sub
     ''' <summary>
@@ -298,7 +298,7 @@ Public Class clsraw55
     ''' Must be called before plotVerticalFrameAndText or plotHeadingsAndHorFrame, which read these
     ''' settings.
     ''' </summary>
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
 
@@ -311,7 +311,7 @@ Public Class clsraw55
         End Set
     End Property
 
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' Omitted bands take no height, whatever is stored or passed in.
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0 ' Not plotted in separate band
@@ -326,7 +326,7 @@ Public Class clsraw55
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         '############################################################
         ' DOES NOT WORK PROPERLY! - Not a significant issue currently
         '############################################################
@@ -362,11 +362,11 @@ Public Class clsraw55
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         ' A band height below 0.002 is treated as zero, so the top line sits on the bottom line.
         ' RowPositionBottom and the band height must be set before this runs.
         If _bandHeight < 0.002 Then
@@ -376,7 +376,7 @@ Public Class clsraw55
         End If
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
@@ -448,28 +448,28 @@ Public Class clsraw55
     Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return data.txtDTextHeight
     End Function
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
         ' Do nothing, not part of xsect
     End Sub
 
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
         'Do nothing
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
         'Do nothing
     End Sub
 
     ''' <summary>
     ''' Replaces the default sections created in the constructor. The section list is not kept.
     ''' </summary>
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettingsSection = xsectGlobals
         Me.localSettingsSection = xsectlocal
@@ -498,7 +498,7 @@ Public Class clsraw55
         End Set
     End Property
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         textStyle = New clsPlotDrawAllItems
         ' Each style captures bandHeight as it is now, so setdefaultbandheight should run before
         ' this.
@@ -604,7 +604,7 @@ Public Class clsraw55
 
     End Function
 
-    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1)
+    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
 
     End Sub
 

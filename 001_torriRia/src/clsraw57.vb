@@ -54,7 +54,7 @@ Public Class clsraw57
     ''' reordering a field means changing both methods together. The trailing separator produces an
     ''' empty final element when split.
     ''' </summary>
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         Dim st As String = FID & bc
         st &= data.txtsHeading1 & bc
         st &= data.txtsHeading2 & bc
@@ -72,7 +72,7 @@ Public Class clsraw57
 
         Return st
     End Function
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
 
         ' Field positions must match makeString exactly. Index 0 holds FID and is not read or
         ' checked here.
@@ -101,12 +101,12 @@ Public Class clsraw57
     ''' <summary>
     ''' Marker stored as the first element of the settings string.
     ''' </summary>
-    ReadOnly Property FID() As String
+    ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "profileBasicIDString57"
         End Get
     End Property
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' The option label is joined directly to heading 1 with no separator. The two headings are
         ' separated by two spaces.
         Dim ss As String = "Option 57"
@@ -227,7 +227,7 @@ Public Class clsraw57
     Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Set(ByVal value As Double)
             topLineY = value
 
@@ -236,7 +236,7 @@ Public Class clsraw57
             Return topLineY
         End Get
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Set(ByVal value As Double)
 
             bottomLineY = value
@@ -245,7 +245,7 @@ Public Class clsraw57
             Return bottomLineY
         End Get
     End Property
-    Sub setUpData()
+    Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
@@ -350,7 +350,7 @@ Public Class clsraw57
     End Sub
 
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get

@@ -27,7 +27,7 @@ Public Class clsraw58
     ''' parts with an empty last part. Any text field that contains "|" will shift every later field
     ''' when the string is loaded.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         Dim strReturn As String
 
@@ -55,7 +55,7 @@ Public Class clsraw58
     ''' match makeString exactly. Because of On Error Resume Next, a missing or unconvertible field
     ''' keeps its current value, and the later fields are still read.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
         Dim arrValues() As String
 
@@ -92,7 +92,7 @@ Public Class clsraw58
     ''' This text labels the option in the form and is built from the fixed option name and the two
     ''' heading lines.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         Dim strHeading As String
 

@@ -35,7 +35,7 @@ Public Class clsraw59
     '
     ' converts all data to string for saving
     '
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         ' The field order here is the saved format and must stay in step with the indexes in
         ' breakString. The string always ends with "|", so splitting it gives one empty element
         ' after the last setting.
@@ -58,7 +58,7 @@ Public Class clsraw59
     '
     ' breaks the string down after opening...
     '
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' Index 0 holds FID and is never read or checked. Indexes 1 to 13 must match the order
         ' written by makeString, and a "|" inside any text field moves every later field along by
         ' one.
@@ -85,7 +85,7 @@ Public Class clsraw59
         data.txtDHeadingHeight = CDbl(bits(13))
 
     End Sub
-    ReadOnly Property FID() As String
+    ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             FID = "profileBasicIDString59"
         End Get
@@ -93,7 +93,7 @@ Public Class clsraw59
     ' 
     ' form string
     ''
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' Nothing separates the label from the first heading, so the defaults give "Option
         ' 59Option 59  " with two trailing spaces.
         makeFormString = "Option 59"
@@ -564,7 +564,7 @@ Public Class clsraw59
     ''' All three settings objects made in the constructor are replaced here. sectionlist is
     ''' accepted but never kept.
     ''' </summary>
-    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2, xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2, sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettingsSection = xsectGlobals
         localSettingsSection = xsectlocal

@@ -36,7 +36,7 @@ Public Class clsraw60
     Private _drawDownTopLeaders As Boolean
 
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim str As String
         ' Field 0 is the FID so that breakString can skip it. Every field, including the last,
         ' ends with "|". Any field added here must be read at the same index in breakString.
@@ -58,7 +58,7 @@ Public Class clsraw60
         ' Integer field is its default text conversion.
         Return str
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim strarr() As String
         ' The string must hold the fields in the same order makeString writes them. Index 0 is the
         ' FID and is skipped. The trailing "|" gives one extra empty element, which is ignored.
@@ -88,7 +88,7 @@ Public Class clsraw60
             Return "profileBasicIDString60"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim str As String
         ' This text is for display in the form list only. breakString does not read it back.
         str = "Option 60"
@@ -96,7 +96,7 @@ Public Class clsraw60
         str = str & data.txtsHeading2
         Return str
     End Function
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         'OUTPUT plots the vertical lines in the frame of this board
         Dim gra As clsAutocadLine
         Dim theText As clsAutocadText
@@ -178,7 +178,7 @@ Public Class clsraw60
         Next
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         'OUTPUT plot the headings For thiS item
         'NOTE: this requires that the variable headingWidth As Double 'width of the heading text
         If Not plottedInBands Then Exit Sub
@@ -215,13 +215,13 @@ Public Class clsraw60
     End Sub
 
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         Exit Sub
         'NO CODE FOR THIS
     End Sub
 
 
-    Public Property RowPositionTop As Double
+    Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -231,7 +231,7 @@ Public Class clsraw60
     End Property
 
 
-    Public Property RowPositionBottom As Double
+    Public Property RowPositionBottom As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -240,7 +240,7 @@ Public Class clsraw60
         End Set
     End Property
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
         Exit Sub 'no code for this
     End Sub
 
@@ -322,12 +322,12 @@ Public Class clsraw60
         Return False
     End Function
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
 
 
-    Public Property drawingID As Integer
+    Public Property drawingID As Integer Implements IMultiPlotting.drawingID
         Get
             Return data.txtIDrawingID
         End Get
@@ -340,7 +340,7 @@ Public Class clsraw60
     ''' If bands are omitted, the height is 0 whatever row height is set. A row height under 0.0001
     ''' counts as unset, and the height passed in is used.
     ''' </summary>
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         'INPUT; bandHeight: the height of the band at this row
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
@@ -351,7 +351,7 @@ Public Class clsraw60
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         'INPUT NONE
         'OUTPUT SETS VARIABLE headingwidth to the width 
         '       of each of two lines of text which make up the 
@@ -381,7 +381,7 @@ Public Class clsraw60
         End If
     End Sub
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -390,7 +390,7 @@ Public Class clsraw60
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
         '           'INPUT: VC, the VC which is to be processed
         '       'output: put data into profLines
 
@@ -401,7 +401,7 @@ Public Class clsraw60
     '''for the profile and horiz text
     '''</summary>
     ''' <returns></returns>
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
 
             Return _bandHeight
@@ -411,7 +411,7 @@ Public Class clsraw60
             _bandHeight = value
         End Set
     End Property
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         ' A band height under 0.002 collapses the band so its top equals its bottom. bottomLineY
         ' and _bandHeight must be set before this is called.
         If _bandHeight < 0.002 Then
@@ -423,11 +423,11 @@ Public Class clsraw60
 
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
 
-    Public Property firstPlotted As Boolean
+    Public Property firstPlotted As Boolean Implements IMultiPlotting.firstPlotted
         Get
             Return _firstPlotted
         End Get
@@ -435,7 +435,7 @@ Public Class clsraw60
             _firstPlotted = value
         End Set
     End Property
-    Public Property lastPlotted As Boolean
+    Public Property lastPlotted As Boolean Implements IMultiPlotting.lastPlotted
         Get
             Return _lastPlotted
         End Get
@@ -443,7 +443,7 @@ Public Class clsraw60
             _lastPlotted = value
         End Set
     End Property
-    Public ReadOnly Property plottedInBands As Boolean
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
         Get
             ' Under Option Compare Text this is a text comparison. Only "1" means bands are
             ' omitted.
@@ -452,13 +452,13 @@ Public Class clsraw60
         End Get
     End Property
 
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
 
 
     Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition,
-                                           commonSettings As clsFrmProfilePlotCommonData)
+                                           commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
 
     End Sub
@@ -514,26 +514,26 @@ Public Class clsraw60
         Implements IMultiPlotting.plotTopBand
     End Sub
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return data.txtDTextHeight
     End Function
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
         'NO CODE
     End Sub
 
-    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean)
+    Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
     End Sub
 
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
     End Sub
 
     Public Sub passInSectionClasses(formBasics As clsfrmProfBasics, section As clsSection2,
                                     xsectGlobals As clsXsectGlobals1, xsectlocal As clsXsectLocal2,
-                                    sectionlist As clsSectionsAtChainage)
+                                    sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         Me.globalSettingsSection = xsectGlobals
         Me.localSettingsSection = xsectlocal
@@ -549,7 +549,7 @@ Public Class clsraw60
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
         'no code for this item here
     End Function
 
@@ -562,7 +562,7 @@ Public Class clsraw60
         End Set
     End Property
 
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         textStyle = New clsPlotDrawAllItems
         ' The label styles take the current bandHeight, so this should run after the band height
         ' is set.
@@ -692,15 +692,15 @@ Public Class clsraw60
         Return 0
     End Function
 
-    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1)
+    Public Sub setUpClone(dataEntryObject As IMultiPlotting, parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
         'nocode for this
     End Sub
 
-    Public Sub createPlotLists(globals As clsObjGlobals)
+    Public Sub createPlotLists(globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
         'no code
     End Sub
 
-    Public Function returnPlotListName() As String
+    Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
         'no code for this
     End Function
 End Class

@@ -33,7 +33,7 @@ Public Class clsraw62
     ''' the order here and there must change together. A value containing "|" shifts every field
     ''' after it.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim result As String = FID & "|"
         With data
             result = result & .txtsHeading1 & "|"
@@ -60,7 +60,7 @@ Public Class clsraw62
     ''' Index 0 holds the FID and is skipped. With On Error Resume Next, a short string or a value
     ''' that fails conversion leaves the current setting untouched and reading goes on.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim strarr() As String = Split(param, "|", , CompareMethod.Text)
         On Error Resume Next
         With data
@@ -344,7 +344,7 @@ Public Class clsraw62
         headingWidth = Math.Max(heightLine1, heightLIne2)
 
     End Sub
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -513,7 +513,7 @@ Public Class clsraw62
             _editDateTime = value
         End Set
     End Property
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         textStyle = New clsPlotDrawAllItems 'contains test position
         ' Uses bandHeight, so the band height must be set before this call. Line-only style gets
         ' zero text height and offsets with no style name.
@@ -525,7 +525,7 @@ Public Class clsraw62
 
 
     End Sub
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
     End Function
     Public Property bandLocation As Integer Implements IMultiPlotting.bandLocation
         Get
@@ -538,9 +538,9 @@ Public Class clsraw62
     Public Function addXsectData(thelist As List(Of IXsectCollect)) As Integer Implements IMultiPlotting.addXsectData
     End Function
     Private _bandLocation As Integer
-    Public Property textStyle As clsPlotDrawAllItems Implements IMultiPlotting.textStyle
-    Public Property lineOnlyStyle As clsPlotDrawAllItems Implements IMultiPlotting.lineOnlyStyle
-    Public Property leftTextStyle As clsPlotDrawAllItems Implements IMultiPlotting.leftTextStyle
+    Public Property textStyle As clsPlotDrawAllItems
+    Public Property lineOnlyStyle As clsPlotDrawAllItems
+    Public Property leftTextStyle As clsPlotDrawAllItems
     Private _drawDownTopLeaders As Boolean
     Public Property drawTopDownLeaders As Boolean Implements IMultiPlotting.drawTopDownLeaders
         Get
@@ -551,7 +551,7 @@ Public Class clsraw62
         End Set
     End Property
 
-    Public Function isActive() As Integer Implements IXsectCollect.isActive
+    Public Function isActive() As Integer Implements IMultiPlotting.isActive
 
     End Function
 
@@ -591,31 +591,31 @@ Public Class clsraw62
 
     End Function
 
-    Public Function imultiFunction3() As Integer Implements IXsectCollect.imultiFunction3
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer Implements IXsectCollect.imultiFunction4
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer Implements IXsectCollect.imultiFunction5
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer Implements IXsectCollect.imultiFunction6
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer Implements IXsectCollect.imultiFunction7
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer Implements IXsectCollect.imultiFunction8
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer Implements IXsectCollect.imultiFunction9
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 

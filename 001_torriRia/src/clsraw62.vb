@@ -31,7 +31,7 @@ Public Class clsraw61
     Dim _bandLocation As Integer
     Dim _drawDownTopLeaders As Boolean
 
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         ' The fields are written in a fixed order, separated by "|", and breakString reads them
         ' back by position. A new field must go at the end of both methods, or older saved text
         ' will load into the wrong fields. The trailing "|" adds one empty element when the text
@@ -54,7 +54,7 @@ Public Class clsraw61
 
         Return theString
     End Function
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim theList() As String = Split(param, "|")
         ' Each assignment below runs on its own. If the text has fewer fields than expected, or a
         ' field cannot be converted to its numeric type, that assignment is skipped and the field
@@ -88,7 +88,7 @@ Public Class clsraw61
         End Get
     End Property
 
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
         ' The form label is "Option 61" followed directly by the first heading, then two spaces
         ' and the second heading.
         Dim theString As String = "Option 61"
@@ -192,7 +192,7 @@ Public Class clsraw61
         Return
     End Sub
 
-    Sub plotHeadingsAndHorFrame()
+    Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
 
         ' When bands are omitted the row has no heading or frame.
         If plottedInBands = False Then Exit Sub
@@ -229,7 +229,7 @@ Public Class clsraw61
 
         Return
     End Sub
-    Sub plotProfileLine()
+    Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         Return
     End Sub
 

@@ -9,7 +9,7 @@ Public Class clsraw63
 
     Private headingWidth As Double
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim returnString As String = ""
         ' The field order here is the order breakString reads back. Both methods must change
         ' together. The trailing "|" leaves an empty last part after Split.
@@ -30,7 +30,7 @@ Public Class clsraw63
         makeString = returnString
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim strParts() As String
         ' Field positions must match makeString: index 0 holds FID and is not read back. A heading
         ' that contains "|" would shift every later field.
@@ -63,7 +63,7 @@ Public Class clsraw63
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim txtString As String
         txtString = "Option 63"
         txtString = txtString & data.txtsHeading1 & "  "
@@ -176,7 +176,7 @@ Public Class clsraw63
         modSectionProfileDrawing.drawHeadingAndFrame(headData, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
@@ -198,7 +198,7 @@ Public Class clsraw63
         End Set
     End Property
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
     Public Sub New(ByVal formatting As String)

@@ -41,7 +41,7 @@ Public Class clsraw65
     ''' them back by index, so a new field must go at the end of both. Every field, the last one
     ''' included, gets a trailing "|", so splitting the result gives one extra empty element.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         makeString = FID & "|"
         makeString = makeString & data.txtsHeading1 & "|"
         makeString = makeString & data.txtsHeading2 & "|"
@@ -63,7 +63,7 @@ Public Class clsraw65
     ''' the leading fields. Val turns a non-numeric drawing ID into 0, while CDbl raises an error,
     ''' so a bad height leaves the old height in place.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
         Dim p() As String
         p = Split(param, "|")
@@ -90,7 +90,7 @@ Public Class clsraw65
     ''' <summary>
     ''' With headings "Ch" and "Lv" this gives "Option 65Ch  Lv".
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         makeFormString = "Option 65"
         makeFormString = makeFormString & data.txtsHeading1 & "  "
         makeFormString = makeFormString & data.txtsHeading2
@@ -100,7 +100,7 @@ Public Class clsraw65
     ''' Draws one vertical line per chainage position. basicSettings is read first, so
     ''' setCommonSettings must have been called.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim oneline As clsAutocadLine
         Dim txt As clsAutocadText
         Dim localOffsetsDictionary As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -191,7 +191,7 @@ Public Class clsraw65
     End Sub
 
     'this is what instigates the drawing of the heading & band
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted.
         If plottedInBands = False Then Exit Sub
 
@@ -228,10 +228,10 @@ Public Class clsraw65
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             RowPositionTop = topLineY
         End Get
@@ -239,7 +239,7 @@ Public Class clsraw65
             topLineY = value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             RowPositionBottom = bottomLineY
         End Get
@@ -247,7 +247,7 @@ Public Class clsraw65
             bottomLineY = value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
     ''' <summary>
@@ -282,51 +282,51 @@ Public Class clsraw65
     End Sub
 
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
 
     End Function
 
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
-
-    End Function
-
-
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
+
+    End Function
+
+
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
     ''' <summary>
     ''' Returns False and leaves the four values untouched.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         Return False
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
         Return False
     End Function
     ''' <summary>
     ''' plotVerticalFrameAndText and plotHeadingsAndHorFrame read these settings, so call this
     ''' before either.
     ''' </summary>
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         basicSettings = commonSettings
     End Sub
-    Public Property drawingID() As Integer
+    Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
         Get
             drawingID = data.txtIDrawingID
         End Get
@@ -339,7 +339,7 @@ Public Class clsraw65
     ''' and the passed default is used. A default of 10 with row height 0 gives 10, and a row height
     ''' of 7.5 gives 7.5.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         Dim userData As clsraw65Data
 
         If basicSettingSection.data.chkOmitBands = "1" Then
@@ -358,7 +358,7 @@ Public Class clsraw65
     ''' or a heading height of 0.001 or less, is not measured and counts as 0, so two blank headings
     ''' give width 0.
     ''' </summary>
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim userData As clsraw65Data
         Dim tw1 As Double
         Dim tw2 As Double
@@ -382,7 +382,7 @@ Public Class clsraw65
 
     End Sub
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             HeadingTextWidthValue = headingWidth
         End Get
@@ -390,7 +390,7 @@ Public Class clsraw65
             headingWidth = value
         End Set
     End Property
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
@@ -407,7 +407,7 @@ Public Class clsraw65
     ''' Run after setdefaultbandheight and after the bottom is set. A height under 0.002 collapses
     ''' the band so that top equals bottom. A bottom of 50 with height 12 puts the top at 62.
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         If _bandHeight < 0.002 Then
             topLineY = bottomLineY
@@ -417,10 +417,10 @@ Public Class clsraw65
 
     End Sub
 
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         Return lastPosition
     End Function
-    Public Property firstPlotted() As Boolean
+    Public Property firstPlotted() As Boolean Implements IMultiPlotting.firstPlotted
         Get
             firstPlotted = _firstPlotted
         End Get
@@ -429,7 +429,7 @@ Public Class clsraw65
         End Set
     End Property
 
-    Public Property lastPlotted() As Boolean
+    Public Property lastPlotted() As Boolean Implements IMultiPlotting.lastPlotted
         Get
             lastPlotted = _lastPlotted
         End Get
@@ -441,7 +441,7 @@ Public Class clsraw65
     ''' <summary>
     ''' True unless the omit-bands flag is "1".
     ''' </summary>
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             If basicSettingSection.data.chkOmitBands = "1" Then
                 Return False
@@ -450,10 +450,10 @@ Public Class clsraw65
             End If
         End Get
     End Property
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub maximumYatChainagePositions(ByVal chainage As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal chainage As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
     ''' <summary>
@@ -466,7 +466,7 @@ Public Class clsraw65
          ByVal yoffset As Double, _
         ByVal plotting As List(Of clsMyObjectCollection), _
         ByVal drawTitleBlock As Boolean, _
-        ByVal cornerAdjust As clsFrmOriginAdjustments)
+        ByVal cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         Dim xd As clsDriveXDATA
 
         ' Usage "X" or "P" also adds the sheet's left corner from the local settings. Any other
@@ -488,7 +488,7 @@ Public Class clsraw65
         plotting.Add(plotobjects)
     End Sub
 
-    Public Property distanceAboveDatum() As Double
+    Public Property distanceAboveDatum() As Double Implements IMultiPlotting.distanceAboveDatum
         Get
 
         End Get
@@ -500,7 +500,7 @@ Public Class clsraw65
                      ByVal drivewayID As Integer, _
             ByVal xoffset As Double, _
             ByVal yoffset As Double, _
-           ByVal plotting As List(Of clsMyObjectCollection))
+           ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
@@ -508,34 +508,34 @@ Public Class clsraw65
                      ByVal drivewayID As Integer, _
             ByVal xoffset As Double, _
             ByVal yoffset As Double, _
-           ByVal plotting As List(Of clsMyObjectCollection))
+           ByVal plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
     End Sub
 
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         bandVerticalTextHeight = data.txtDTextHeight
     End Function
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
-    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean)
+    Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub plotHeadingsAndHorFrameSection()
+    Public Sub plotHeadingsAndHorFrameSection() Implements IMultiPlotting.plotHeadingsAndHorFrameSection
 
     End Sub
-    Public Sub plotVerticalFrameAndTextSection()
+    Public Sub plotVerticalFrameAndTextSection() Implements IMultiPlotting.plotVerticalFrameAndTextSection
 
     End Sub
 
     ''' <summary>
     ''' Replaces the settings sections created in the constructor with the ones supplied.
     ''' </summary>
-    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage)
+    Public Sub passInSectionClasses(ByVal formBasics As clsfrmProfBasics, ByVal section As clsSection2, ByVal xsectGlobals As clsXsectGlobals1, ByVal xsectlocal As clsXsectLocal2, ByVal sectionlist As clsSectionsAtChainage) Implements IMultiPlotting.passInSectionClasses
         Me.section = section
         globalSettingsSection = xsectGlobals
         localSettingsSection = xsectlocal
         basicSettingSection = formBasics
     End Sub
-    Public Property CurrentUsage() As String
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
         Get
             Return _CurrentUsage
         End Get
@@ -544,7 +544,7 @@ Public Class clsraw65
         End Set
     End Property
 
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
     End Function
 
 

@@ -44,7 +44,7 @@ Public Class clsraw64
     Dim _bandLocation As Integer
     Dim _drawDownTopLeaders As Boolean
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' Fields are pipe-separated with a trailing pipe, so splitting gives 15 pieces with an
         ' empty last one. Headings, prefixes or suffixes that contain "|" would shift every later
         ' field when read back.
@@ -95,7 +95,7 @@ Public Class clsraw64
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim strTemp As String = "Option 64"
 
         strTemp &= data.txtsHeading1 & "  "
@@ -209,7 +209,7 @@ Public Class clsraw64
 
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
     Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
@@ -233,7 +233,7 @@ Public Class clsraw64
     End Property
 
 
-    Sub setUpData()
+    Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
     Public Sub New(ByVal formatting As String)
         data = New clsraw64Data
@@ -303,7 +303,7 @@ Public Class clsraw64
         returnMaxMinValsScaled = False
     End Function
 
-    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         Me.basicSettings = commonSettings
     End Sub
     Public Property drawingID() As Integer Implements IMultiPlotting.drawingID
@@ -357,7 +357,7 @@ Public Class clsraw64
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
     End Sub
     Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
@@ -474,7 +474,7 @@ Public Class clsraw64
         localSettingsSection = xsectlocal
         basicSettingSection = formBasics
     End Sub
-    Public Property CurrentUsage() As String
+    Public Property CurrentUsage() As String Implements IMultiPlotting.CurrentUsage
         'Indicates whether  editing[N]
         'creating physical data[X] or just plotting 
         'the plot item [P] 
@@ -485,7 +485,7 @@ Public Class clsraw64
             _CurrentUsage = Value
         End Set
     End Property
-    Public Function returnLayers() As List(Of String)
+    Public Function returnLayers() As List(Of String) Implements IMultiPlotting.returnLayers
         'This is used to pass back a list of layers where plotted items are being stored.
         'it is used in a crude bit of error checking for xrefs and layer equivalents.
         'It is used on an item by item basis and populates a large lisy of layer 

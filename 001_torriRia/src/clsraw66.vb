@@ -20,7 +20,7 @@ Public Class clsraw66
     Public data As clsraw66Data
     Private _CurrentUsage As String
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         ' The field order here is the storage format and must match the indexes in breakString. 13
         ' values plus FID, each followed by "|", split into 15 parts, and the last part is empty.
@@ -47,7 +47,7 @@ Public Class clsraw66
 
 
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         ' Index 0 holds the FID and is not read. Values start at index 1.
         Dim parts() As String = Split(param, "|")
 
@@ -87,7 +87,7 @@ Public Class clsraw66
             Return "profileBasicIDString66"
         End Get
     End Property
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
 
         ' This is display text for the form list only. breakString never parses it back.
         Dim response As String = "Option 66"
@@ -98,7 +98,7 @@ Public Class clsraw66
 
 
     End Function
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         ' uses basic text and basic frame but none unique
         ' basic text includes offsets
         '   basic   frame includes scales
@@ -183,7 +183,7 @@ Public Class clsraw66
 
 
     End Sub
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' No headings or frame are drawn when bands are omitted.
         If plottedInBands = False Then Exit Sub
         ' uses basic text and basic frame but none unique
@@ -213,7 +213,7 @@ Public Class clsraw66
         End With
         modSectionProfileDrawing.drawHeadingAndFrame(tripHead, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
     Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
@@ -309,7 +309,7 @@ Public Class clsraw66
             data.txtIDrawingID = value
         End Set
     End Property
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         ' Omitted bands take no height. A row height below 0.0001 counts as unset, and the passed
         ' default is used instead.
@@ -324,7 +324,7 @@ Public Class clsraw66
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
 
         Dim textWidth1 As Double
         Dim textWidth2 As Double
@@ -342,7 +342,7 @@ Public Class clsraw66
 
     End Sub
 
-    Public Property HeadingTextWidthValue() As Double
+    Public Property HeadingTextWidthValue() As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -352,7 +352,7 @@ Public Class clsraw66
     End Property
 
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
     Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
@@ -365,7 +365,7 @@ Public Class clsraw66
     End Property
 
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         ' bottomLineY must be set through RowPositionBottom, and band height through
         ' setdefaultbandheight, before this runs. A band height under 0.002 gives a zero-height
         ' row.
@@ -411,17 +411,17 @@ Public Class clsraw66
     End Property
 
 
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
 
     End Sub
-    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
 
     End Sub
     Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double,
                                   plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean,
-                                  cornerAdjust As clsFrmOriginAdjustments)
+                                  cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         ' With Option Compare Text these comparisons ignore case. Usages "X" and "P" also add the
         ' sheet origin from the local settings. Other usages use only the corner, page and passed
         ' offsets.
@@ -634,7 +634,7 @@ Public Class clsraw66
 
     End Sub
 
-    Public Sub createPlotLists(globals As clsObjGlobals)
+    Public Sub createPlotLists(globals As clsObjGlobals) Implements IMultiPlotting.createPlotLists
 
     End Sub
 

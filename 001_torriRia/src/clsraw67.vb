@@ -35,7 +35,7 @@ Public Class clsraw67
     ''' Fields are written in a fixed order, each followed by "|", so the result ends with a
     ''' delimiter. Split then returns one extra trailing element, which breakString ignores.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim strToreturn As String
         ' The FID is written first so the stored string can be identified. breakString does not
         ' read it back.
@@ -59,7 +59,7 @@ Public Class clsraw67
     ''' The indices must match the field order written by makeString. Index 0 is the FID and is
     ''' skipped. A field containing "|" would shift every later field.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim bits() As String
         bits = Split(param, "|", , vbTextCompare)
         'the first entry is the FID - not needed for this.
@@ -83,7 +83,7 @@ Public Class clsraw67
     ''' <summary>
     ''' This constant identifies the stored settings string produced by makeString.
     ''' </summary>
-    ReadOnly Property FID() As String Implements IItem.FID
+    ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             Return "profileBasicIDString67"
         End Get
@@ -91,7 +91,7 @@ Public Class clsraw67
     ''' <summary>
     ''' This is a display label for form lists. It is not parsed back.
     ''' </summary>
-    Public Function makeFormString() As String Implements IItem.makeFormString
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim strToreturn As String
         strToreturn = "Option 67"
         strToreturn = strToreturn & data.txtsHeading1 & "  "

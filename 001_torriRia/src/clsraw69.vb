@@ -26,7 +26,7 @@ Public Class clsraw69
     Public leftTextStyle As clsPlotDrawAllItems
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         'form. needs
         '	Heading1
         '	Heading 2
@@ -62,7 +62,7 @@ Public Class clsraw69
         makeString = varString
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim ss() As String
 
         ss = Split(param, "|")
@@ -98,7 +98,7 @@ Public Class clsraw69
     End Property
 
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim vars As String
         vars = "Option 69"
         vars = vars & data.txtsHeading1 & "  "
@@ -106,7 +106,7 @@ Public Class clsraw69
         makeFormString = vars
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim theline As clsAutocadLine
         Dim thetext As clsAutocadText
         Dim thesortedDict As SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -183,7 +183,7 @@ Public Class clsraw69
         Next
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted, because chkOmitBands is "1".
         If Not plottedInBands Then Exit Sub
 
@@ -213,7 +213,7 @@ Public Class clsraw69
 
         drawHeadingAndFrame(theValues, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
     Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get
@@ -231,7 +231,7 @@ Public Class clsraw69
             bottomLineY = value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
     ''' <summary>
@@ -318,7 +318,7 @@ Public Class clsraw69
         End Set
     End Property
 
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
 
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
@@ -333,7 +333,7 @@ Public Class clsraw69
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim newWidth1 As Double
         Dim newwidth As Double
         Dim newHeight As Double
@@ -364,7 +364,7 @@ Public Class clsraw69
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
     Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
@@ -376,7 +376,7 @@ Public Class clsraw69
         End Set
     End Property
 
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
 
         ' A band height under 0.002 collapses the band so top equals bottom. Set the bottom
         ' position and band height before calling this.
@@ -410,7 +410,7 @@ Public Class clsraw69
     ''' <summary>
     ''' Bands are present unless chkOmitBands is exactly "1", compared without regard to case.
     ''' </summary>
-    Public ReadOnly Property plottedInBands As Boolean
+    Public ReadOnly Property plottedInBands As Boolean Implements IMultiPlotting.plottedInBands
         Get
             If basicSettingSection.data.chkOmitBands = "1" Then
                 plottedInBands = False
@@ -420,10 +420,10 @@ Public Class clsraw69
 
         End Get
     End Property
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
     End Sub
-    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub 'do nothing - part of Sub chart
 
@@ -459,11 +459,11 @@ Public Class clsraw69
         End Set
     End Property
 
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
 
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
 

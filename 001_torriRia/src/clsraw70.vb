@@ -38,7 +38,7 @@ Public Class clsraw70
     ''' breakString reads, and a "|" inside any heading, prefix or suffix text shifts every later
     ''' field on restore.
     ''' </summary>
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         Dim returnval As String
         returnval = FID & "|"
         returnval = returnval & data.txtsHeading1 & "|"
@@ -57,7 +57,7 @@ Public Class clsraw70
 
         Return returnval
     End Function
-    Sub breakString(ByVal param As String)
+    Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim p() As String
         p = Split(param, "|")
         ' With errors skipped, a string with fewer fields leaves the remaining settings at their
@@ -95,7 +95,7 @@ Public Class clsraw70
     ''' <summary>
     ''' Short text made of "Option 70" followed by both headings.
     ''' </summary>
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim returnval As String
         returnval = "Option 70"
         returnval = returnval & data.txtsHeading1 & "  "
@@ -304,7 +304,7 @@ Public Class clsraw70
     ''' Omitted bands get zero height. A row height under 0.0001 counts as unset and the passed
     ''' default is used. For example, row height 0 with default 8 gives 8, and row height 6 gives 6.
     ''' </summary>
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
             Exit Sub

@@ -28,7 +28,7 @@ Public Class clsraw71
     ''' back by index. A new field must be added at the same index in both methods. Values must not
     ''' contain "|", or every later field shifts by one.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         'used in plotting in bands
         Dim strLine As String
         strLine = FID & "|"
@@ -48,7 +48,7 @@ Public Class clsraw71
       
         Return strLine
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         ' FID at index 0 is not read back. A short or older string raises an index error on the
         ' missing fields, and the error is skipped, so those fields keep their current values.
         Dim strBreaker() As String = Split(param, "|", , vbText)
@@ -84,7 +84,7 @@ Public Class clsraw71
     ''' No separator is added after "Option 71". For example, headings "A" and "B" give "Option 71A
     ''' B".
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim str As String = "Option 71"
         str = str & data.txtsHeading1 & "  "
         str = str & data.txtsHeading2
@@ -95,7 +95,7 @@ Public Class clsraw71
     ''' basicSettings and both frame line Y values. The offsets from the common settings win, and
     ''' the local section's offsets are used only when those are Nothing.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
 
         Dim level As clsAutocadLine
         Dim txtLevel As clsAutocadText
@@ -172,7 +172,7 @@ Public Class clsraw71
     ''' Draws nothing when bands are omitted. Both the right end of the frame and the maximum X come
     ''' from the widest X plotted.
     ''' </summary>
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         If plottedInBands = False Then Exit Sub
         Dim chainageHeadingValues As New clsProfilePlotHeadingValues
         With chainageHeadingValues
@@ -306,7 +306,7 @@ Public Class clsraw71
     ''' Omitting bands forces the height to 0. Any row height below 0.0001 counts as unset. For
     ''' example, row height 0 with default 10 gives 10, while row height 12 gives 12.
     ''' </summary>
-    Public Sub setdefaultbandheight(bandHeight As Double)
+    Public Sub setdefaultbandheight(bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0
             Exit Sub
@@ -349,7 +349,7 @@ Public Class clsraw71
             headingWidth = value
         End Set
     End Property
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
     Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
@@ -399,7 +399,7 @@ Public Class clsraw71
         End Set
     End Property
 
-    Public ReadOnly Property plottedInBands() As Boolean
+    Public ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             If basicSettingSection.data.chkOmitBands = "1" Then
                 Return False
@@ -407,17 +407,17 @@ Public Class clsraw71
             Return True
         End Get
     End Property
-    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
     End Sub
 
-    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(chainage As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
     ''' <summary>
     ''' Option Compare Text makes the "X" and "P" tests case-insensitive. Those usages also shift
     ''' the drawing by the sheet's left corner.
     ''' </summary>
-    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean, cornerAdjust As clsFrmOriginAdjustments)
+    Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawTitleBlock As Boolean, cornerAdjust As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
 
         If _CurrentUsage = "X" Or _CurrentUsage = "P" Then
             With cornerAdjust
@@ -449,10 +449,10 @@ Public Class clsraw71
 
         End Set
     End Property
-    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotMidBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotMidBand
 
     End Sub
-    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection))
+    Public Sub plotTopBand(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection)) Implements IMultiPlotting.plotTopBand
 
     End Sub
 
@@ -460,7 +460,7 @@ Public Class clsraw71
         Return data.txtDTextHeight
     End Function
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
 
 
     End Sub

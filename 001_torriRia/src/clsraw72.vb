@@ -32,7 +32,7 @@ Public Class clsraw72
     Public data As clsraw72Data
 
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim coli As String
         ' Each field is followed by "|", including the last one, so splitting always yields one
         ' empty trailing element.
@@ -55,7 +55,7 @@ Public Class clsraw72
         Return coli
     End Function
 
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim Prefix() As String
         ' Element 0 holds the FID and is skipped. The field order must match makeString exactly,
         ' so a "|" inside a heading or prefix text shifts every later field.
@@ -81,13 +81,13 @@ Public Class clsraw72
         data.txtDHeadingHeight = Prefix(i) : i += 1
     End Sub
 
-    Public ReadOnly Property FID As String
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return "profileBasicIDString72"
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim coli As String
         ' The option label and first heading are joined without a separator, while the two
         ' headings are separated by two spaces.
@@ -97,7 +97,7 @@ Public Class clsraw72
         Return coli
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         'nb this considers both the Frame and the Text.
         Dim lineX As clsAutocadLine
         Dim txtItem As clsAutocadText
@@ -171,7 +171,7 @@ Public Class clsraw72
 
     End Sub
 
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted, matching the zero height and width set
         ' elsewhere.
         If Not plottedInBands Then Exit Sub
@@ -203,11 +203,11 @@ Public Class clsraw72
         drawHeadingAndFrame(headingsData, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return topLineY
         End Get
@@ -216,7 +216,7 @@ Public Class clsraw72
         End Set
     End Property
 
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return bottomLineY
         End Get
@@ -226,7 +226,7 @@ Public Class clsraw72
         End Set
     End Property
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
     End Sub
 
     Public Sub New(formatting As String)
@@ -263,33 +263,33 @@ Public Class clsraw72
         localSettingsSection = New clsXsectLocal2(formatting)
     End Sub
 
-    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
     End Function
 
-    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean
+    Public Function addSUrfaceToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
     End Function
 
-    Public Function alignmentUsed(surfaceName As String) As Boolean
+    Public Function alignmentUsed(surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
     End Function
 
-    Public Function layerUsed(surfaceName As String) As Boolean
+    Public Function layerUsed(surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
     End Function
 
-    Public Function surfaceUsed(surfaceName As String) As Boolean
+    Public Function surfaceUsed(surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
 
     End Function
 
     ''' <summary>
     ''' Reports that there is no extent. The ByRef arguments are left unchanged.
     ''' </summary>
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
         Return False
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
         Return False
     End Function
 
@@ -356,7 +356,7 @@ Public Class clsraw72
     End Property
 
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(vc As clsVCCopy, profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
@@ -468,7 +468,7 @@ Public Class clsraw72
     ''' <summary>
     ''' The vertical text height is the band's own text height.
     ''' </summary>
-    Public Function bandVerticalTextHeight() As Double
+    Public Function bandVerticalTextHeight() As Double Implements IMultiPlotting.bandVerticalTextHeight
         Return data.txtDTextHeight
     End Function
 

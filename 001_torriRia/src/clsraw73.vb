@@ -14,7 +14,7 @@ Public Class clsraw73
     ''' 0 and a trailing "|" after the last field. Adding a field means appending it here and in
     ''' breakString at the same position.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         makeString = FID & "|"
 
         makeString = makeString & data.txtsHeading1 & "|"
@@ -41,7 +41,7 @@ Public Class clsraw73
     ''' Index 0 holds FID and is skipped. Values must not contain "|", since every field is found by
     ''' position and an extra separator shifts all later fields.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim stringArray() As String = Split(param, "|", , vbTextCompare)
         ' A shorter string raises an out-of-range error on the first missing index, and execution
         ' moves on to the next line. Missing fields therefore keep their current values, usually
@@ -372,7 +372,7 @@ Public Class clsraw73
 
     End Sub
 
-    Public Property bandHeight() As Double
+    Public Property bandHeight() As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get

@@ -49,7 +49,7 @@ Public Class clsraw75
     ''' Values are written unescaped, so none may contain a pipe. The trailing pipe makes Split
     ''' return one extra, empty element.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim txt As String
 
         txt = Me.FID & "|"
@@ -73,7 +73,7 @@ Public Class clsraw75
     ''' A short or malformed string is tolerated: each failing assignment is skipped and leaves that
     ''' setting at its previous value. Field 0, the FID, is not read back.
     ''' </summary>
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim params() As String = Split(param, "|")
         On Error Resume Next
         Me.data.txtsHeading1 = params(1)
@@ -99,7 +99,7 @@ Public Class clsraw75
     ''' <summary>
     ''' Fixed key, also written as the first field of makeString.
     ''' </summary>
-    Public ReadOnly Property FID As String Implements IObjectItem1.FID
+    Public ReadOnly Property FID As String Implements IMultiPlotting.FID
         Get
             Return ("profileBasicIDString75")
 
@@ -111,7 +111,7 @@ Public Class clsraw75
     ''' <summary>
     ''' Short label for listing this band; it does not round-trip through breakString.
     ''' </summary>
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim txt As String = "Option 75"
         txt = txt & Me.data.txtsHeading1 & "  "
         txt = txt & Me.data.txtsHeading2

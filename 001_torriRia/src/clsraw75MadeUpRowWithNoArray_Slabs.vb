@@ -32,7 +32,7 @@ Public Class clsraw74
 
     Dim _drawDownTopLeaders As Boolean
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
 
         ' Each field is followed by "|", including the last. Split therefore yields 15 parts: FID,
         ' 13 settings and a trailing empty part.
@@ -53,7 +53,7 @@ Public Class clsraw74
         Return holdstring
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim temp() As String
         temp = Split(param, "|")
         ' Any missing or unparseable field leaves that setting at its current value and parsing
@@ -91,7 +91,7 @@ Public Class clsraw74
         Return formString
     End Function
 
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         Dim verticalLine As clsAutocadLine
         Dim verticalText As clsAutocadText
         Dim sortChainages As Generic.SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
@@ -193,7 +193,7 @@ Public Class clsraw74
         modSectionProfileDrawing.drawHeadingAndFrame(headingValues, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
     End Sub
 
     Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
@@ -389,7 +389,7 @@ Public Class clsraw74
     ''' Only a value of "1" omits the bands. Any other value, including an empty one, counts as
     ''' plotted in bands.
     ''' </summary>
-    ReadOnly Property plottedInBands() As Boolean
+    ReadOnly Property plottedInBands() As Boolean Implements IMultiPlotting.plottedInBands
         Get
             If basicSettingSection.data.chkOmitBands = "1" Then
                 Return False

@@ -30,7 +30,7 @@ Public Class clsraw77
     ''' can only be added after txtDHeadingHeight. The trailing "|" makes Split return 15 parts, the
     ''' last one empty. Doubles are written in the current culture's number format.
     ''' </summary>
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim temp As String = FID & "|" 'newstring 
         temp = temp & data.txtsHeading1 & "|" 'newstring 
         temp = temp & data.txtsHeading2 & "|" 'newstring 
@@ -51,7 +51,7 @@ Public Class clsraw77
     ''' <summary>
     ''' Reads a makeString result back by position. Field 0, the FID, is skipped and not compared.
     ''' </summary>
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IMultiPlotting.breakString
 
         Dim splitvalue() As String
         splitvalue = Split(param, "|")
@@ -243,7 +243,7 @@ Public Class clsraw77
             bottomLineY = Value
         End Set
     End Property
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
     ''' <summary>
@@ -579,39 +579,39 @@ Public Class clsraw77
     ''' <summary>
     ''' Return Nothing in an Integer function gives 0, here and in the functions below.
     ''' </summary>
-    Public Function imultiFunction11() As Integer
+    Public Function imultiFunction11() As Integer Implements IMultiPlotting.imultiFunction11
         Return Nothing
     End Function
 
-    Public Function imultiFunction12() As Integer
+    Public Function imultiFunction12() As Integer Implements IMultiPlotting.imultiFunction12
         Return Nothing
     End Function
 
-    Public Function imultiFunction13() As Integer
+    Public Function imultiFunction13() As Integer Implements IMultiPlotting.imultiFunction13
         Return Nothing
     End Function
 
-    Public Function imultiFunction14() As Integer
+    Public Function imultiFunction14() As Integer Implements IMultiPlotting.imultiFunction14
         Return Nothing
     End Function
 
-    Public Function imultiFunction15() As Integer
+    Public Function imultiFunction15() As Integer Implements IMultiPlotting.imultiFunction15
         Return Nothing
     End Function
 
-    Public Function imultiFunction16() As Integer
+    Public Function imultiFunction16() As Integer Implements IMultiPlotting.imultiFunction16
         Return Nothing
     End Function
 
-    Public Function imultiFunction17() As Integer
+    Public Function imultiFunction17() As Integer Implements IMultiPlotting.imultiFunction17
         Return Nothing
     End Function
 
-    Public Function imultiFunction18() As Integer
+    Public Function imultiFunction18() As Integer Implements IMultiPlotting.imultiFunction18
         Return Nothing
     End Function
 
-    Public Function imultiFunction19() As Integer
+    Public Function imultiFunction19() As Integer Implements IMultiPlotting.imultiFunction19
         Return Nothing
     End Function
     Private _drawDownTopLeaders As Boolean

@@ -45,7 +45,7 @@ Implements IMultiPlotting
     ''' this order. breakString reads them back by index, so both methods must keep the same order.
     ''' No text field may contain "|", because that would shift every field after it.
     ''' </summary>
-    Function makeString() As String
+    Function makeString() As String Implements IMultiPlotting.makeString
         Dim ss As String = FID & "|"
 
         ss += data.txtsHeading1 & "|"
@@ -75,7 +75,7 @@ Implements IMultiPlotting
     ''' does not stop the load: the failing assignment is skipped and that field keeps its current
     ''' value.
     ''' </summary>
-    Sub breakString(param As String)
+    Sub breakString(param As String) Implements IMultiPlotting.breakString
         Dim vb() = Split(param, "|")
 
         On Error Resume Next
@@ -106,7 +106,7 @@ Implements IMultiPlotting
         End Get
     End Property
 
-    Function makeFormString() As String
+    Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim ss As String = "Option 79"
 
         ss = ss & data.txtsHeading1 & "  "

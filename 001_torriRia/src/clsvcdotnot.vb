@@ -3154,7 +3154,7 @@ Public Class clsvcdotnot
             ymax = Math.Max(ymax, vc(i).ipLevel)
         Next
     End Sub
-    Public Sub xrangeExtents(ByVal xleft As Double, ByVal xright As Double, ByRef ymin As Double, ByRef ymax As Double)
+    Public Sub xrangeExtents(ByVal xleft As Double, ByVal xright As Double, ByRef ymin As Double, ByRef ymax As Double) Implements IVGEDisplay.xrangeExtents
         If checkExtents = False Then Exit Sub
         If NumIp < 2 Then Exit Sub
         Dim testLevel As Double
@@ -3175,7 +3175,7 @@ Public Class clsvcdotnot
             If vc(i).ipChainage >= xright Then Exit Sub
         Next
     End Sub
-    Public Function getLevel(ByVal chainage As Double, ByRef level As Double) As Boolean
+    Public Function getLevel(ByVal chainage As Double, ByRef level As Double) As Boolean Implements IVGEDisplay.getLevel
         Dim grade As Double
         Dim ipNo As Integer
         Dim ipType As Integer
@@ -3190,7 +3190,7 @@ Public Class clsvcdotnot
     Public Function returnABC() As String
         Return a.ToString("G17") & "," & B.ToString("G17") & "," & c.ToString("G17")
     End Function
-    Public ReadOnly Property getStart As Double
+    Public ReadOnly Property getStart As Double Implements IVGEDisplay.getStart
         Get
             Return startChain
         End Get

@@ -30,7 +30,7 @@ Public Class datFrmSightDistanceFlex
         End Set
     End Property
 
-    Public Sub guidMatches(testGUID As String, gather As List(Of String)) Implements IFlexWriter.guidMatches
+    Public Sub guidMatches(testGUID As String, gather As List(Of String)) Implements IGetGUID.guidMatches
     End Sub
 
     Public Sub New()
@@ -66,7 +66,7 @@ Public Class datFrmSightDistanceFlex
         Return 2009
     End Function
 
-    Public Overloads Function makestring() As String
+    Public Overloads Function makestring() As String Implements IFlexWriter.makeString
         ' The id is filled in before writing, so a written line never has a blank GUID. An
         ' existing id is kept, so repeated saves give the same id.
         createGUID()

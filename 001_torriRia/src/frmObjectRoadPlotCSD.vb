@@ -26,7 +26,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
     ''' Order matters: controldict must be filled before fillcombos looks controls up in it.
     ''' Handlers are added last so the first writetoform does not mark the form as changed.
     ''' </summary>
-    Sub setUpForm()
+    Sub setUpForm() Implements IFormDataEntry.setUpForm
         form.Text = form.Text & " " & currentDrawing.drawingName
         getcontrollist(controldict, form)
         fillcombos()
@@ -83,7 +83,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
         dataClass = New DATfrmObjectRoadPlotCSD
     End Sub
 
-    Sub showForm()
+    Sub showForm() Implements IFormDataEntry.showForm
         ' Brings the grid into line with the drawing's current roads before any GUID-to-name
         ' lookup runs.
         fixRoadList()
@@ -199,18 +199,18 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
         End If
     End Function
 
-    WriteOnly Property currentDWGSET() As clsALLData Implements IFormDataEntry.currentDWG
+    WriteOnly Property currentDWGSET() As clsALLData Implements IFormDataEntry.currentDWGSET
         Set(value As clsALLData)
             currentDrawing = value
         End Set
     End Property
 
-    WriteOnly Property currentRoadSet() As clsDummyRoad
+    WriteOnly Property currentRoadSet() As clsDummyRoad Implements IFormDataEntry.currentRoadSet
         Set(value As clsDummyRoad)
         End Set
     End Property
 
-    WriteOnly Property dataClassSET() As IPlotBandLocation
+    WriteOnly Property dataClassSET() As IPlotBandLocation Implements IFormDataEntry.dataClassSET
         Set(value As IPlotBandLocation)
         End Set
     End Property

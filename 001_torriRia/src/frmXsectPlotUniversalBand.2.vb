@@ -292,7 +292,7 @@ Partial Public Class frmXsectPlotUniversalBand
         drawcontrols()
     End Sub
 
-    Private Sub chkSurfaceLabels_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkSurfaceLabels_CheckedChanged(sender As Object, e As EventArgs) Handles chkSurfaceLabels.CheckedChanged
 
         If ignoreEvents Then Exit Sub
         drawcontrols()
@@ -369,7 +369,7 @@ Partial Public Class frmXsectPlotUniversalBand
 
     End Enum
 
-    Private Sub cmdUpdateButtons_Click(sender As Object, e As EventArgs)
+    Private Sub cmdUpdateButtons_Click(sender As Object, e As EventArgs) Handles cmdUpdateButtons.Click
         onoffstuff = New clsFormOff2(pbFixed(zdat.filePaths.commonFolder) & "frmXsectPlotUniversalBand.txt")
         drawcontrols()
     End Sub

@@ -170,7 +170,7 @@ Public Class clsDefaultsLayerStyleItem
     Public txtLabelPrefix As String
     Public txtLabelSuffix As String
     Public chkReplaceUnderscores As String
-    Public Function makeARDString() As String
+    Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim tempstring As String
         ' Field 0 is the "LayerStyle" tag, so breakString starts at st(1); there are eight fields
         ' in all.
@@ -179,7 +179,7 @@ Public Class clsDefaultsLayerStyleItem
 
         Return tempstring
     End Function
-    Public Sub breakString(param As String)
+    Public Sub breakString(param As String) Implements IFormReader.breakString
         Dim st() As String
         st = Split(param, zdat.cSep)
 

@@ -23,7 +23,7 @@ Public Class clsraw44
     Public leftTextStyle As clsPlotDrawAllItems
     Private _bandLocation As Integer
     Private _drawDownTopLeaders As Boolean
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         ' // get ready to save multi_plotting
         Dim thestring As String
         ' Field 0 is the FID and fields 1 to 13 follow in a fixed order that breakString reads
@@ -49,7 +49,7 @@ Public Class clsraw44
         Return thestring
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         ' The trailing "|" written by makeString yields one extra empty element, which is ignored.
         Dim substring() As String = Split(param, "|")
         ' With Resume Next, a missing index from a short string or a value that fails conversion
@@ -93,7 +93,7 @@ Public Class clsraw44
     ''' Draws one vertical leader per chainage offset, starting at the band's bottom line.
     ''' bottomLineY and topLineY must already be set by computeRowPositions.
     ''' </summary>
-    Public Sub plotVerticalFrameAndText()
+    Public Sub plotVerticalFrameAndText() Implements IMultiPlotting.plotVerticalFrameAndText
         '
         Dim nline As clsAutocadLine
         Dim ntext As clsAutocadText
@@ -179,7 +179,7 @@ Public Class clsraw44
         Next
 
     End Sub
-    Public Sub plotHeadingsAndHorFrame()
+    Public Sub plotHeadingsAndHorFrame() Implements IMultiPlotting.plotHeadingsAndHorFrame
         ' Nothing is drawn when bands are omitted, because the band height and heading width are
         ' both zero then.
         If plottedInBands = False Then Exit Sub
@@ -216,7 +216,7 @@ Public Class clsraw44
     Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             RowPositionTop = topLineY
         End Get
@@ -224,7 +224,7 @@ Public Class clsraw44
             topLineY = Value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             RowPositionBottom = bottomLineY
         End Get
@@ -586,35 +586,35 @@ Public Class clsraw44
     Public Function isActive() As Integer Implements IMultiPlotting.isActive
     End Function
 
-    Public Function imultiFunction3() As Integer
+    Public Function imultiFunction3() As Integer Implements IMultiPlotting.imultiFunction3
 
     End Function
 
-    Public Function imultiFunction4() As Integer
+    Public Function imultiFunction4() As Integer Implements IMultiPlotting.imultiFunction4
 
     End Function
 
-    Public Function imultiFunction5() As Integer
+    Public Function imultiFunction5() As Integer Implements IMultiPlotting.imultiFunction5
 
     End Function
 
-    Public Function imultiFunction6() As Integer
+    Public Function imultiFunction6() As Integer Implements IMultiPlotting.imultiFunction6
 
     End Function
 
-    Public Function imultiFunction7() As Integer
+    Public Function imultiFunction7() As Integer Implements IMultiPlotting.imultiFunction7
 
     End Function
 
-    Public Function imultiFunction8() As Integer
+    Public Function imultiFunction8() As Integer Implements IMultiPlotting.imultiFunction8
 
     End Function
 
-    Public Function imultiFunction9() As Integer
+    Public Function imultiFunction9() As Integer Implements IMultiPlotting.imultiFunction9
 
     End Function
 
-    Public Sub setUpClone(ByVal dataEntryObject As IMultiPlotting, ByVal parent As clsObjPlotItems1)
+    Public Sub setUpClone(ByVal dataEntryObject As IMultiPlotting, ByVal parent As clsObjPlotItems1) Implements IMultiPlotting.setUpClone
 
     End Sub
     Public Sub createPlotLists(ByVal Globals As torriRia.clsObjGlobals) Implements torriRia.IMultiPlotting.createPlotLists

@@ -551,18 +551,18 @@ Public Class clsLotSpecifiedHt
         formvar.Add(chkOmit)
     End Sub
 
-    Public Sub makestring(output As List(Of String))
+    Public Sub makestring(output As List(Of String)) Implements IPolyLotRelate.makestring
         Dim outstring As New StringBuilder
         appendItem(outstring, fid)
         appendItem(outstring, txtSpecifiedElevation.text)
         output.Add(outstring.ToString)
     End Sub
-    Public Sub breakString(data As String)
+    Public Sub breakString(data As String) Implements IPolyLotRelate.breakString
         ' Field 0 is the record id. The elevation text is in field 1.
         Dim sp() As String = Split(data, "|")
         txtSpecifiedElevation.setTextAndCompute(sp(1), 0)
     End Sub
-    Public Function fid() As String
+    Public Function fid() As String Implements IPolyLotRelate.fid
         Return CStr(3105)
     End Function
     Public Function zval(x As Double, y As Double, ByRef zv As Double, parent As clsPolylineLotsPoint0) As Boolean Implements IPolyLotRelate.zval
@@ -611,7 +611,7 @@ Public Class clsLotBack
 
     End Sub
 
-    Public Sub makestring(output As List(Of String))
+    Public Sub makestring(output As List(Of String)) Implements IPolyLotRelate.makestring
         Dim outstring As New StringBuilder
         appendItem(outstring, fid)
         For Each dat As clsDataStorage In formvar
@@ -619,7 +619,7 @@ Public Class clsLotBack
         Next
         output.Add(outstring.ToString)
     End Sub
-    Public Sub breakString(data As String)
+    Public Sub breakString(data As String) Implements IPolyLotRelate.breakString
         Dim sp() As String = Split(data, "|")
         For i As Integer = 0 To formvar.Count - 1
             ' Short records are accepted: controls with no matching field keep their current text.
@@ -630,7 +630,7 @@ Public Class clsLotBack
         Next
 
     End Sub
-    Public Function fid() As String
+    Public Function fid() As String Implements IPolyLotRelate.fid
         Return CStr(3111)
     End Function
     Public Function zval(x As Double, y As Double, ByRef zv As Double, parent As clsPolylineLotsPoint0) As Boolean Implements IPolyLotRelate.zval

@@ -11,7 +11,7 @@ Public Class clsraw68
 
     Private headingWidth As Double
 
-    Public Function makeString() As String
+    Public Function makeString() As String Implements IMultiPlotting.makeString
         Dim returnString As String
         ' Field order here must match the indexes read in breakString. FID takes index 0, so the
         ' first data field is index 1. The trailing "|" makes Split return one extra empty
@@ -39,7 +39,7 @@ Public Class clsraw68
         makeString = returnString
     End Function
 
-    Public Sub breakString(ByVal param As String)
+    Public Sub breakString(ByVal param As String) Implements IMultiPlotting.breakString
         Dim bits As String()
         bits = Split(param, "|")
         ' A short or older string with fewer fields stops at the first missing index. Fields not
@@ -67,14 +67,14 @@ Public Class clsraw68
 
     End Sub
 
-    Public ReadOnly Property FID() As String
+    Public ReadOnly Property FID() As String Implements IMultiPlotting.FID
         Get
             ' Written as the first field by makeString; breakString skips it.
             Return "profileBasicIDString68"
         End Get
     End Property
 
-    Public Function makeFormString() As String
+    Public Function makeFormString() As String Implements IMultiPlotting.makeFormString
         Dim returnString As String
         returnString = "Option 68"
         returnString = returnString & data.txtsHeading1 & "  "
@@ -196,11 +196,11 @@ Public Class clsraw68
         drawHeadingAndFrame(hValues, Nothing, 1, 1, Me.globalSettingsSection.topsettings)
     End Sub
 
-    Public Sub plotProfileLine()
+    Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
     End Sub
 
-    Public Property RowPositionTop() As Double
+    Public Property RowPositionTop() As Double Implements IMultiPlotting.RowPositionTop
         Get
             Return Me.topLineY
         End Get
@@ -208,7 +208,7 @@ Public Class clsraw68
             topLineY = Value
         End Set
     End Property
-    Public Property RowPositionBottom() As Double
+    Public Property RowPositionBottom() As Double Implements IMultiPlotting.RowPositionBottom
         Get
             Return Me.bottomLineY
         End Get
@@ -227,7 +227,7 @@ Public Class clsraw68
     Private _firstPlotted As Boolean
     Private _lastPlotted As Boolean
 
-    Public Sub setUpData()
+    Public Sub setUpData() Implements IMultiPlotting.setUpData
 
     End Sub
 
@@ -261,41 +261,41 @@ Public Class clsraw68
         localSettingsSection = New clsXsectLocal2(formatting)
     End Sub
 
-    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addAlignmentToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList
     End Function
 
-    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean
-
-    End Function
-
-    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean
+    Public Function addLayerToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addLayerToList
 
     End Function
 
-    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean
+    Public Function addSUrfaceToList(ByVal list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addSUrfaceToList
 
     End Function
 
-    Public Function layerUsed(ByVal surfaceName As String) As Boolean
+    Public Function alignmentUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.alignmentUsed
 
     End Function
 
-    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean
+    Public Function layerUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.layerUsed
 
     End Function
 
-    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function surfaceUsed(ByVal surfaceName As String) As Boolean Implements IMultiPlotting.surfaceUsed
+
+    End Function
+
+    Public Function returnMaxMinVals(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinVals
 
         ' This band reports no extents, so it never widens the overall plot limits.
         returnMaxMinVals = False
     End Function
 
-    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean
+    Public Function returnMaxMinValsScaled(ByRef minx As Double, ByRef miny As Double, ByRef maxx As Double, ByRef maxy As Double) As Boolean Implements IMultiPlotting.returnMaxMinValsScaled
 
         returnMaxMinValsScaled = False
     End Function
 
-    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub setCommonSettings(commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.setCommonSettings
         'this class is always called for every chainage so use new settings to set up key values
         basicSettings = commonSettings
     End Sub
@@ -313,7 +313,7 @@ Public Class clsraw68
     ''' the standard band height
     ''' </summary>
 
-    Public Sub setdefaultbandheight(ByVal bandHeight As Double)
+    Public Sub setdefaultbandheight(ByVal bandHeight As Double) Implements IMultiPlotting.setdefaultbandheight
         ' Omitting bands forces a zero height, so computeRowPositions collapses the band.
         If basicSettingSection.data.chkOmitBands = "1" Then
             _bandHeight = 0.0
@@ -328,7 +328,7 @@ Public Class clsraw68
         End If
     End Sub
 
-    Public Sub computeHeadingTextWidth()
+    Public Sub computeHeadingTextWidth() Implements IMultiPlotting.computeHeadingTextWidth
         Dim hwidth1 As Double
         Dim hwidth2 As Double
         Dim dummy As Double
@@ -350,7 +350,7 @@ Public Class clsraw68
         End If
     End Sub
 
-    Public Property HeadingTextWidthValue As Double
+    Public Property HeadingTextWidthValue As Double Implements IMultiPlotting.HeadingTextWidthValue
         Get
             Return headingWidth
         End Get
@@ -359,12 +359,12 @@ Public Class clsraw68
         End Set
     End Property
 
-    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1)
+    Public Sub gatherProfileAndLevelDataDRIVEWAYS(ByVal vc As clsVCCopy, ByVal profLines As clsProfilePlotOnePt1) Implements IMultiPlotting.gatherProfileAndLevelDataDRIVEWAYS
 
     End Sub
 
 
-    Public Property bandHeight As Double
+    Public Property bandHeight As Double Implements IMultiPlotting.bandHeight
         Get
             Return _bandHeight
         End Get
@@ -376,7 +376,7 @@ Public Class clsraw68
     ''' <summary>
     '''positioning of the rows when not plotting using vc's
     ''' </summary>
-    Public Sub computeRowPositions()
+    Public Sub computeRowPositions() Implements IMultiPlotting.computeRowPositions
         ' A band height below 0.002 gives a zero height band. Example: bottom 50 and height 10 put
         ' the top at 60.
         If _bandHeight < 0.002 Then
@@ -387,7 +387,7 @@ Public Class clsraw68
     End Sub
 
 
-    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double
+    Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
         computeVCGradeAndLengPositions = lastPosition
     End Function
 
@@ -421,12 +421,12 @@ Public Class clsraw68
     End Property
 
 
-    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub returnOffsets(ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.returnOffsets
 
 
     End Sub
 
-    Public Sub maximumYatChainagePositions(ByVal chainage As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData)
+    Public Sub maximumYatChainagePositions(ByVal chainage As clsfrmprofilePlotChainagePosition, ByVal commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions
 
     End Sub
 
@@ -456,7 +456,7 @@ Public Class clsraw68
         plotting.Add(plotobjects)
     End Sub
 
-    Public Property distanceAboveDatum As Double
+    Public Property distanceAboveDatum As Double Implements IMultiPlotting.distanceAboveDatum
         Get
             ' Always 0; the setter ignores its value.
             Return 0
@@ -483,7 +483,7 @@ Public Class clsraw68
 
 
 
-    Public Sub plotSectionLine()
+    Public Sub plotSectionLine() Implements IMultiPlotting.plotSectionLine
     End Sub
     Public Sub returnOffsets(ByVal localSettings As clsXsectLocal2, ByVal specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
 
@@ -549,7 +549,7 @@ Public Class clsraw68
     ''' Reads bandHeight, so setdefaultbandheight or the bandHeight setter must run first or the
     ''' styles get height 0.
     ''' </summary>
-    Public Sub createDefaultLabelStyles()
+    Public Sub createDefaultLabelStyles() Implements IMultiPlotting.createDefaultLabelStyles
         textStyle = New clsPlotDrawAllItems
         textStyle.addPlotSettings(data.txtDTextHeight, basicSettingSection.data.txtDTextAboveBelowOffset, _
                                                     1.0, 1.0, bandHeight, data.cboTextLayer, data.cboTextStyle, data.cboTextLayer)
@@ -561,7 +561,7 @@ Public Class clsraw68
                                                     1.0, 1.0, bandHeight, data.cboTextLayer, data.cboTextStyle)
 
     End Sub
-    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean
+    Public Function returnDatum(ByVal minx As Double, ByVal maxx As Double, ByRef miny As Double, ByVal setting As String) As Boolean Implements IMultiPlotting.returnDatum
 
 
     End Function

@@ -110,7 +110,7 @@ Public Class clsSweptTable0
         Return sb.ToString
     End Function
 
-    Public Sub breakString(data As String) Implements IFlexWriter.breakString
+    Public Sub breakString(data As String)
         Dim t() As String
         t = Split(data, "|", )
 

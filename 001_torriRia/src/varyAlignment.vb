@@ -49,7 +49,7 @@ Public Class AJEBvarDeleteSection
     ''' Only the grid-editable values are copied; index, type, dataString, the flags and the edit
     ''' number stay as they were. Passing an object of another type fails with InvalidCastException.
     ''' </summary>
-    Public Sub copy(objCopy As Object)
+    Public Sub copy(objCopy As Object) Implements IAJEBDesignData.copy
         Dim cop As AJEBvarDeleteSection = objCopy
         startChainage = cop.startChainage
         endChainage = cop.endChainage
@@ -152,7 +152,7 @@ Public Class AJEBvarAlignmentSlopeandOffset
         _index = index
         create(params)
     End Sub
-    Public Sub copy(objCopy As Object)
+    Public Sub copy(objCopy As Object) Implements IAJEBDesignData.copy
         Dim cop As AJEBvarAlignmentSlopeandOffset = objCopy
         startChainage = cop.startChainage
         endChainage = cop.endChainage
@@ -270,7 +270,7 @@ Public Class AJEBvarWidenToAlignment
         _index = index
         create(params)
     End Sub
-    Public Sub copy(objCopy As Object)
+    Public Sub copy(objCopy As Object) Implements IAJEBDesignData.copy
         Dim cop As AJEBvarWidenToAlignment = objCopy
         startChainage = cop.startChainage
         endChainage = cop.endChainage
@@ -377,7 +377,7 @@ Public Class AJEBvarSetCodeToString
         _index = index
         create(params)
     End Sub
-    Public Sub copy(objCopy As Object)
+    Public Sub copy(objCopy As Object) Implements IAJEBDesignData.copy
         Dim cop As AJEBvarSetCodeToString = objCopy
         startChainage = cop.startChainage
         endChainage = cop.endChainage

@@ -342,6 +342,13 @@ namespace BricscadDb
         /// <summary>Redraws the entity (nothing to do without a screen).</summary>
         public void Update() { }
 
+        /// <summary>Moves the entity by the vector from the one point to the other.</summary>
+        public void Move(object FromPoint, object ToPoint)
+        {
+            ent.TransformBy(Matrix3d.Displacement(Com.Pt(ToPoint) - Com.Pt(FromPoint)));
+            Com.Changed(obj);
+        }
+
         /// <summary>Scales the entity about the base point.</summary>
         public void ScaleEntity(object BasePoint, double ScaleFactor)
         {
@@ -483,6 +490,11 @@ namespace BricscadDb
         Polyline pl => (Polyline)obj;
 
         public double Length => pl.Length;
+        public double Elevation
+        {
+            get => pl.Elevation;
+            set { pl.Elevation = value; Com.Changed(obj); }
+        }
         public object Normal => Com.Arr(new Point3d(pl.Normal.X, pl.Normal.Y, pl.Normal.Z));
         public bool LinetypeGeneration
         {

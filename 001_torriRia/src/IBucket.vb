@@ -1,0 +1,6 @@
+''' <summary>
+''' Something that sorts its data into buckets for fast lookup.
+''' </summary>
+Public Interface IBucket
+    Sub BucketRoutine()
+End Interface

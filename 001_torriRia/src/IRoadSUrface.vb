@@ -1,0 +1,6 @@
+''' <summary>
+''' A road surface made of triangles.
+''' </summary>
+Public Interface IRoadSUrface
+    Sub DummyHolder()
+End Interface

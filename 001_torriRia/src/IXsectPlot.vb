@@ -1,0 +1,6 @@
+''' <summary>
+''' A cross-section plot band.
+''' </summary>
+Public Interface IXsectPlot
+    Property bandHeight As Double
+End Interface

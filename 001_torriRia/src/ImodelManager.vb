@@ -1,0 +1,6 @@
+''' <summary>
+''' A model manager step.
+''' </summary>
+Public Interface ImodelManager
+    Function fid() As String
+End Interface
