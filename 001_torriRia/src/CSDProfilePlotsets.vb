@@ -147,7 +147,7 @@ Public Class clsRoadLineSegment
     Public Function makeString() As String
         Dim s As Double
         Dim sb As New StringBuilder
-        sb.Append("P1  " & fPbFormat(p1.pegged.chainage, 12, 3) & "  " & fPbFormat(p1.level, 12, 3))
+        sb.Append("P1  " & myUtility.fPbFormat(p1.pegged.chainage, 12, 3) & "  " & myUtility.fPbFormat(p1.level, 12, 3))
         ' The length is the plan distance in x and y, not the chainage difference. A zero-length
         ' segment logs P1 only.
         s = lineLength()
@@ -155,8 +155,8 @@ Public Class clsRoadLineSegment
             Return (sb.ToString)
         End If
         sb.Append("  P2  ")
-        sb.Append(fPbFormat(p2.pegged.chainage, 12, 3) & "  " & fPbFormat(p2.level, 12, 3) & _
-         "  Length " & fPbFormat(s, 12, 3))
+        sb.Append(myUtility.fPbFormat(p2.pegged.chainage, 12, 3) & "  " & myUtility.fPbFormat(p2.level, 12, 3) & _
+         "  Length " & myUtility.fPbFormat(s, 12, 3))
         Return (sb.ToString)
     End Function
     Public Function lineLength() As Double
@@ -856,25 +856,25 @@ Public Class clsLocalData
         output.Add("")
         output.Add("Band Information")
         output.Add("")
-        s.Append("LOCALS Start/End " & fPbFormat(startChainage, 10, 3) & fPbFormat(endChainage, 10, 3))
+        s.Append("LOCALS Start/End " & myUtility.fPbFormat(startChainage, 10, 3) & myUtility.fPbFormat(endChainage, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Y Range " & fPbFormat(minimumWorldDataValueY, 10, 3) & fPbFormat(maximumWorldDataValueY, 10, 3))
+        s.Append("Y Range " & myUtility.fPbFormat(minimumWorldDataValueY, 10, 3) & myUtility.fPbFormat(maximumWorldDataValueY, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Corner " & fPbFormat(xCorner, 10, 3) & fPbFormat(yCorner, 10, 3))
+        s.Append("Corner " & myUtility.fPbFormat(xCorner, 10, 3) & myUtility.fPbFormat(yCorner, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Datum " & fPbFormat(datumYValue, 10, 3))
+        s.Append("Datum " & myUtility.fPbFormat(datumYValue, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Bottom Band " & fPbFormat(bandPositions(0).bottomOfBands, 10, 3) & "  " & fPbFormat(bandPositions(0).topOfBands, 10, 3))
+        s.Append("Bottom Band " & myUtility.fPbFormat(bandPositions(0).bottomOfBands, 10, 3) & "  " & myUtility.fPbFormat(bandPositions(0).topOfBands, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Mid Band " & fPbFormat(bandPositions(1).bottomOfBands, 10, 3) & "  " & fPbFormat(bandPositions(1).topOfBands, 10, 3))
+        s.Append("Mid Band " & myUtility.fPbFormat(bandPositions(1).bottomOfBands, 10, 3) & "  " & myUtility.fPbFormat(bandPositions(1).topOfBands, 10, 3))
         output.Add(s.ToString)
         s = New StringBuilder
-        s.Append("Top Band " & fPbFormat(bandPositions(2).bottomOfBands, 10, 3) & "  " & fPbFormat(bandPositions(2).topOfBands, 10, 3))
+        s.Append("Top Band " & myUtility.fPbFormat(bandPositions(2).bottomOfBands, 10, 3) & "  " & myUtility.fPbFormat(bandPositions(2).topOfBands, 10, 3))
         output.Add(s.ToString)
         output.Add("")
 

@@ -187,7 +187,7 @@ Public Class clsfrmxsectplotHeightDiff5
         ' Top bands draw leaders only for the first-plotted band, and only when the global top
         ' settings ask for down leaders. Other bands draw only when last-plotted, with no such
         ' switch.
-        If Me.bandLocation = enumRowNumbers.reportTop Then
+        If Me.bandLocation = bandLocationEnum.top Then
             If Me.firstPlotted = False Then
                 Exit Sub
             End If
@@ -232,7 +232,7 @@ Public Class clsfrmxsectplotHeightDiff5
             ' get no leader.
             If Tempval.Value.actualMaxYValue > -1.0E+29 Then
 
-                If bandLocation = enumRowNumbers.reportTop Then
+                If bandLocation = bandLocationEnum.top Then
                     If drawlines = True Then
                         ' Crank distances are floored at 0.001, so both crank points always lie
                         ' below the band's bottom line.

@@ -20,7 +20,7 @@ Public Class bucketChainages
         Return Trim(UCase(bucketType)) & "_" & Trim(UCase(roadName)) & "_" & Trim(UCase(chainageListName))
     End Function
 
-    Public Function returnKey() As String Implements IBucket.returnKey
+    Public Function returnKey() As String
         Return key()
     End Function
 

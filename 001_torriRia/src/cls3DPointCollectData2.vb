@@ -303,7 +303,7 @@ Public Class cls3DPointCollectData2
         Next
     End Sub
     Public Function makestring() As String
-        Dim output As New Text.StringBuilder
+        Dim output As New System.Text.StringBuilder
         output.Append(1)
         output.Append("/*\")
         appendItem(output, cboCOllectionName)

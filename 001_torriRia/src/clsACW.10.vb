@@ -163,8 +163,8 @@ Partial Public Class clsACW
             Catch ex As Exception
             End Try
 
-            ZoomCenter({.drawingXModelMiddle, .drawingYModelMiddle, 0}, 1)
             Dim acadApp As BricscadApp.AcadApplication = CType(Bricscad.ApplicationServices.Application.AcadApplication, BricscadApp.AcadApplication)
+            acadApp.ZoomCenter({.drawingXModelMiddle, .drawingYModelMiddle, 0}, 1)
             ' When the result is "M", the zoom factor is scaleP × 1000. For example, 0.5 gives
             ' 500.
             If zdat.myU.Text("M", "I") = "M" Then

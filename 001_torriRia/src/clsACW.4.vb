@@ -527,7 +527,7 @@ Partial Public Class clsACW
         ed = doc.Editor
 
         ' Writes a backspace and a fresh "Command:" prompt on the command line.
-        ed.WriteMessage(Chr$(8))
+        ed.WriteMessage(Chr(8))
         ed.WriteMessage(vbLf & "Command:")
 
         ' Lets pending window messages run so the focus change shows at once.

@@ -103,7 +103,7 @@ Public Class clsAlignmentPointStyle2
         Dim retVal As New List(Of String)
         ' The leading blank entry shifts names by one: entry i+1 is styleList(i).
         retVal.Add("")
-        For Each text In styleList
+        For Each text As clsAlignmentPointStyle1 In styleList
             retVal.Add(text.name)
         Next
         Return retVal

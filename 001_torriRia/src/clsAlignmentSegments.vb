@@ -89,6 +89,8 @@ Public Class clsAlignmentSegments
                 AlType = alignments.typeEntity(ardAlignment, loop1 - 1)
                 nextelement = nextelement + 1
                 ReDim Preserve alignSeg(nextelement)
+                Dim segStart, segEnd, segRadius As Double, segType As String = ""
+                ardAlignment.returnSegment(loop1, segStart, segEnd, segRadius, segType, alignSeg(nextelement).ipNumber)
                 Select Case AlType
                     Case "C", "A"
                         ' Fill curve data structures

@@ -403,7 +403,7 @@ Public Class clsALLData
         list.Add(newc)
         newc = New clsVariableTerms0(6, "Omit")
         list.Add(newc)
-        comboDict.addStandardItems(comboSpecial.pitOptions55, list)
+        comboDict.addStandardItems(comboSpecial.roadPitItemList55, list)
 
     End Sub
     Public Sub addRoadPlotCodeGroups()
@@ -417,7 +417,7 @@ Public Class clsALLData
             newc = New clsVariableTerms0(ed, ed)
             li2.Add(newc)
         Next
-        comboDict.addStandardItems(comboSpecial.roadPlotCodes53, li2)
+        comboDict.addStandardItems(comboSpecial.roadPlotCodeGroup53, li2)
     End Sub
 
     Public Sub addScaleCombos()
@@ -466,23 +466,23 @@ Public Class clsALLData
             newc = New clsVariableTerms0("5000", "5000")
             listScale.Add(newc)
         End If
-        comboDict.addStandardItems(comboSpecial.localscale52, listScale)
+        comboDict.addStandardItems(comboSpecial.scaleValues52, listScale)
         Dim com As New clsComboOptions
         com.addTRX2("ScDraw1", "Always use drawing scale")
         com.addTRX2("ScDrawUser3", "User Scale")
-        comboDict.addStandardItems(comboSpecial.TRXscaleDraw51, com.comboitems)
+        comboDict.addStandardItems(comboSpecial.scaleOptions51, com.comboitems)
     End Sub
 
 
     Public Sub addLayoutsToCombo()
         Dim mllist As List(Of String) = clsACW.getlayoutnames()
-        comboDict.addStandardItems(comboSpecial.addLayoutsToCombo56, mllist)
+        comboDict.addStandardItems(comboSpecial.layoutNames56, mllist)
     End Sub
 
     Public Sub addAlignmentPointsToCombo()
         Dim com As New clsComboOptions
         clsChainageKeyList1.createComboList(com)
-        comboDict.addStandardItems(comboSpecial.labelPoints24, com.comboitems)
+        comboDict.addStandardItems(comboSpecial.alignmentPointsGeom24, com.comboitems)
     End Sub
     Public Sub addLabelStylesToComboDict(ByVal item As comboSpecial)
         Dim listST As New List(Of String)
@@ -502,7 +502,7 @@ Public Class clsALLData
     End Sub
     Public Sub addAlignLabelAnnoSetToCombo(ByVal isGlobal As Boolean)
         Dim com As clsComboOptions = HOLDtestfrmAlignTextSettings.fillcomboOpt
-        comboDict.addStandardItems(comboSpecial.TRXLabelSet25, com.comboitems)
+        comboDict.addStandardItems(comboSpecial.alignmentAnnoLabelSet25, com.comboitems)
     End Sub
     Public Sub addSightDistTableToCombo()
         Dim wholelist As New List(Of clsVariableTerms0)
@@ -512,7 +512,7 @@ Public Class clsALLData
         For Each bse As clsVariableTerms0 In com.comboitems
             wholelist.Add(bse)
         Next
-        comboDict.addStandardItems(comboSpecial.sightDistTable18, wholelist)
+        comboDict.addStandardItems(comboSpecial.sightDistances18, wholelist)
     End Sub
     Public Sub addLabelChainageToCombo()
         Dim wholelist As New List(Of clsVariableTerms0)
@@ -530,7 +530,7 @@ Public Class clsALLData
             aitem.VariableText = s
             wholelist.Add(aitem)
         Next
-        comboDict.addStandardItems(comboSpecial.roadLabel14, wholelist)
+        comboDict.addStandardItems(comboSpecial.labelstyleChainage14, wholelist)
     End Sub
     Public Sub adddecimalsToCombo()
         Dim wholelist As New List(Of clsVariableTerms0)
@@ -546,7 +546,7 @@ Public Class clsALLData
         wholelist.Add(aitem)
         aitem = New clsVariableTerms0(4, "4")
         wholelist.Add(aitem)
-        comboDict.addStandardItems(comboSpecial.labelDecimals15, wholelist)
+        comboDict.addStandardItems(comboSpecial.cbodecimals15, wholelist)
     End Sub
     Public Sub addHorizJustToCombo()
         Dim wholelist As New List(Of clsVariableTerms0)
@@ -561,7 +561,7 @@ Public Class clsALLData
         wholelist.Add(aitem)
         aitem = New clsVariableTerms0(1, "Centre")
         wholelist.Add(aitem)
-        comboDict.addStandardItems(comboSpecial.labelJust16, wholelist)
+        comboDict.addStandardItems(comboSpecial.horizontalJust16, wholelist)
     End Sub
 
 
@@ -580,7 +580,7 @@ Public Class clsALLData
             aitem.VariableText = s
             wholelist.Add(aitem)
         Next
-        comboDict.addStandardItems(comboSpecial.headigText27, wholelist)
+        comboDict.addStandardItems(comboSpecial.labelStyleHeadings27, wholelist)
     End Sub
     Public Sub addChainageListToCombo(ByVal roadName As String, ByVal addroadname As Boolean)
 
@@ -641,9 +641,9 @@ Public Class clsALLData
         ' With addroadname the key joins the enum with the road name, giving each road its own
         ' list. Otherwise the list goes under the shared key.
         If addroadname = True Then
-            comboDict.addStandardItems(comboSpecial.allChainageGroups11 & roadName, newlist)
+            comboDict.addStandardItems(comboSpecial.chainageList11 & roadName, newlist)
         Else
-            comboDict.addStandardItems(comboSpecial.allChainageGroups11, newlist)
+            comboDict.addStandardItems(comboSpecial.chainageList11, newlist)
         End If
     End Sub
 
@@ -660,13 +660,13 @@ Public Class clsALLData
         wholelist.Add(aitem)
         aitem = New clsVariableTerms0(5, "Chainages List 4")
         wholelist.Add(aitem)
-        comboDict.addStandardItems(comboSpecial.allChainageGroups11, wholelist)
+        comboDict.addStandardItems(comboSpecial.chainageList11, wholelist)
     End Sub
 
     Public Sub addPitShapesCOMBO()
         Dim tx As clsComboOptions
         tx = globals.fillPitShapeCombo
-        comboDict.addStandardItems(comboSpecial.TRXRoadPitShape2001, tx.comboitems)
+        comboDict.addStandardItems(comboSpecial.pitShape10, tx.comboitems)
     End Sub
 
     Public Sub readroads()
@@ -755,7 +755,7 @@ Public Class clsALLData
         wholelist.Add(aitem)
         aitem = New clsVariableTerms0(5, "Special4")
         wholelist.Add(aitem)
-        comboDict.addStandardItems(comboSpecial.addspecialToCombo1, wholelist)
+        comboDict.addStandardItems(comboSpecial.special1, wholelist)
     End Sub
 
     Public Sub addAboveBelowToCombo()
@@ -766,7 +766,7 @@ Public Class clsALLData
         wholelist.Add(aitem)
         aitem = New clsVariableTerms0(2, "Below")
         wholelist.Add(aitem)
-        comboDict.addStandardItems(comboSpecial.labelAboveBelow17, wholelist)
+        comboDict.addStandardItems(comboSpecial.pipeabovebelow17, wholelist)
     End Sub
 
 
@@ -774,11 +774,11 @@ Public Class clsALLData
         Dim ls As New List(Of String)
         getLayerList(ls)
         Dim others As List(Of clsVariableTerms0) = fillVarList(ls)
-        comboDict.addStandardItems(comboSpecial.addLayersToCombo3, others)
+        comboDict.addStandardItems(comboSpecial.layers3, others)
     End Sub
 
     Public Sub addAllCodesToCombo(ByVal alist As List(Of clsVariableTerms0))
-        comboDict.addStandardItems(comboSpecial.allPipeCodes6, alist)
+        comboDict.addStandardItems(comboSpecial.AllCode6, alist)
     End Sub
 
     Public Sub addAllCodesToCombo()
@@ -794,11 +794,11 @@ Public Class clsALLData
         ls.Add("RFP")
         ls.Add("ALL")
         Dim others As List(Of clsVariableTerms0) = fillVarList(ls)
-        comboDict.addStandardItems(comboSpecial.allPipeCodes6, others)
+        comboDict.addStandardItems(comboSpecial.AllCode6, others)
     End Sub
 
     Public Sub addOneRoadCodesToCombo(ByVal alist As List(Of clsVariableTerms0))
-        comboDict.addStandardItems(comboSpecial.pipeCodesSingle5, alist)
+        comboDict.addStandardItems(comboSpecial.oneCode5, alist)
     End Sub
 
     Public Sub addOneRoadCodesToCombo()
@@ -811,14 +811,14 @@ Public Class clsALLData
         ls.Add("LBAT")
         ls.Add("RBAT")
         Dim others As List(Of clsVariableTerms0) = fillVarList(ls)
-        comboDict.addStandardItems(comboSpecial.pipeCodesSingle5, others)
+        comboDict.addStandardItems(comboSpecial.oneCode5, others)
     End Sub
 
     Public Sub addTextStylesToComboDict()
         Dim ls As New List(Of String)
         zdat.myFonts.getTextStyleList(ls)
         Dim others As List(Of clsVariableTerms0) = fillVarList(ls)
-        comboDict.addStandardItems(comboSpecial.TRXtextStyle4, others)
+        comboDict.addStandardItems(comboSpecial.textStyle4, others)
     End Sub
     Public Function fillVarList(ByVal alist As List(Of String)) As List(Of clsVariableTerms0)
         Dim newList As New List(Of clsVariableTerms0)
@@ -838,11 +838,11 @@ Public Class clsALLData
     Public Sub addAlignToComboDict()
         Dim tx As New clsComboOptions
         myalign.fillComboList(tx, True)
-        comboDict.addStandardItems(comboSpecial.TRXAlignments7, tx.comboitems)
+        comboDict.addStandardItems(comboSpecial.align7, tx.comboitems)
     End Sub
 
     Public Sub addTemplateToComboDict(ByVal data As List(Of clsVariableTerms0))
-        comboDict.addStandardItems(comboSpecial.roadSectionsTEMPLATE9, data)
+        comboDict.addStandardItems(comboSpecial.templates9, data)
     End Sub
 
     Public Sub addTemplateToComboDict()
@@ -853,13 +853,13 @@ Public Class clsALLData
         bitem = New clsVariableTerms0("Temp2", "Temp2")
         leveldata.Add(bitem)
         leveldata = fillVarList(lstmplates)
-        comboDict.addStandardItems(comboSpecial.roadSectionsTEMPLATE9, leveldata)
+        comboDict.addStandardItems(comboSpecial.templates9, leveldata)
     End Sub
 
     Public Sub addSurfaceToCOmboDict()
         Dim tx As New clsComboOptions
         zdat.mysurface.fillComboBox(tx, True)
-        comboDict.addStandardItems(comboSpecial.TRXsurfaces8, tx.comboitems)
+        comboDict.addStandardItems(comboSpecial.surfaces8, tx.comboitems)
     End Sub
     Public Sub addRoadsToComboDict()
         Dim list As New List(Of clsVariableTerms0)
@@ -880,7 +880,7 @@ Public Class clsALLData
                 Case Else
             End Select
         Next
-        comboDict.addStandardItems(comboSpecial.TRXRoads2, list)
+        comboDict.addStandardItems(comboSpecial.roads2, list)
     End Sub
     Public Sub addAlignmentsToComboDict()
         Dim list As New List(Of clsVariableTerms0)
@@ -907,7 +907,7 @@ Public Class clsALLData
                 Case Else
             End Select
         Next
-        comboDict.addStandardItems(comboSpecial.labelsAlignments54, list)
+        comboDict.addStandardItems(comboSpecial.alignmentGUIDNameList54, list)
     End Sub
 
     Public Function findRoadByName(ByVal nameToCheck As String) As clsDummyRoad
@@ -920,7 +920,7 @@ Public Class clsALLData
 
 
     Public Sub fillroads(ByVal cbo As ComboBox)
-        comboDict.fillcombo(cbo, comboSpecial.TRXRoads2)
+        comboDict.fillcombo(cbo, comboSpecial.roads2)
     End Sub
     Public Sub compare(ByVal previous As clsALLData, ByVal currentroadName As String, ByRef thisRoadChanges As List(Of clsDataChecker), ByVal item As DataID)
         Dim templist As List(Of String) = New List(Of String)

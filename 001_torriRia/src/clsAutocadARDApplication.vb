@@ -2293,7 +2293,7 @@ Public Class clsAutocadARDApplication
         ' location supplies x and y by index, and z is always 0. pmajor is the major-axis vector
         ' from the centre, so it takes no offset. Example: pmajor (10, 0, 0) with radiusRatio 0.5
         ' gives semi-axes of 10 and 5 along X.
-        Dim centerpoint As New Point3d(newline.location.Item(0) + xoff, newline.location.Item(1) + yoff, 0)
+        Dim centerpoint As New Point3d(newline.location(0) + xoff, newline.location(1) + yoff, 0)
         Dim normal As New Vector3d(0, 0, 1)
         Dim majortMajor As New Vector3d(newline.pmajor)
 

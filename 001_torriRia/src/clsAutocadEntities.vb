@@ -1542,7 +1542,7 @@ Public Class clsAutocadEntities
             ' or locking the document fails. An exception inside the inner Try is swallowed and
             ' still counts as success, so it is not retried.
             If drawSetOutObjectsRoutine(objectsToPlot) Then Return
-            Threading.Thread.Sleep(20)
+            System.Threading.Thread.Sleep(20)
         Next
         Debug.Print("Unable to draw")
     End Sub

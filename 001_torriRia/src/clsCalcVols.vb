@@ -444,11 +444,11 @@ Public Class clsCalcVols
                 End If
             End If
         End If
-        DefY1 = Py2 - Py1level : DefY2 = Py3 - Py4
+        DefY1 = Py2 - Px1level : DefY2 = Py3 - Py4
         If DefY1 < 0 Then
-            BoundY2 = Py2 : BoundY1 = Py1level
+            BoundY2 = Py2 : BoundY1 = Px1level
         Else
-            BoundY2 = Py1level : BoundY1 = Py2
+            BoundY2 = Px1level : BoundY1 = Py2
         End If
         If DefY2 > 0 Then
             If BoundY1 < Py4 Or Py3 < BoundY2 Then

@@ -535,7 +535,7 @@ Public Class clsChainageKeyList1
     ''' </summary>
     Public Sub writeflex(ByVal flex As DataGridView)
 
-        Call clearChFlex(flex)
+        Call clearFlex(flex)
         Dim ialign As Integer
         Dim usenum As Integer = -1
 

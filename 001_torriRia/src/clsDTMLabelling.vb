@@ -206,7 +206,7 @@ Public Class clsDTMLabelling
             If currentValue > maximumValue Then doneBoth = True
         Loop
         ' Blank entries are skipped. Val reads the leading number, so text without one gives 0.
-        For Each data In INPUTspecifiedContours
+        For Each data As String In INPUTspecifiedContours
             If Trim(data) <> "" Then
                 specifiedList.Add(Val(data))
             End If

@@ -408,7 +408,7 @@ nextTriangle:
             theCol.blue = ob.colour.Blue
             theCol.green = ob.colour.Green
             With zdat.myLayers
-                .createLayer(hskey, theCol)
+                .createLayer(hskey, theCol, "Continuous", 0)
             End With
         Next
 
@@ -485,7 +485,7 @@ nextTriangle:
             theCol.blue = ob.colour.Blue
             theCol.green = ob.colour.Green
             With zdat.myLayers
-                .createLayer(hskey, theCol)
+                .createLayer(hskey, theCol, "Continuous", 0)
             End With
         Next
 
@@ -622,7 +622,7 @@ nextTriangle:
             theCol.blue = ob.colour.Blue
             theCol.green = ob.colour.Green
             With zdat.myLayers
-                .createLayer(hskey, theCol)
+                .createLayer(hskey, theCol, "Continuous", 0)
             End With
         Next
         Dim cName As String = "CSDAR|" & surfaceName
@@ -715,7 +715,7 @@ nextTriangle:
             theCol.blue = ob.colour.Blue
             theCol.green = ob.colour.Green
             With zdat.myLayers
-                .createLayer(hskey, theCol)
+                .createLayer(hskey, theCol, "Continuous", 0)
             End With
         Next
         ' The cache name for surface "EG" is "CSDHS|EG".

@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.Text.RegularExpressions
+Imports Microsoft.VisualBasic.Interaction
 Imports BricscadDb
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry

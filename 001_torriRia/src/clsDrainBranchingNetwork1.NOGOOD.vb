@@ -1519,7 +1519,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
     Sub assignEpaNETIDs()
         curveNumbers = New List(Of Integer)
 
-        For Each pi In allPits
+        For Each pi As clsDrainPitOnBranch In allPits
             pi.epaNETID = "J" & pi.globalPitNumber
         Next
     End Sub
@@ -2596,7 +2596,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         endNode = nodeIncomingPipeList.Item(pitnumber)
         Dim lowest As Double
         lowest = 1.0E+30
-        For Each pi In endNode.incomingPipes
+        For Each pi As clsDrainPipeOnBranch In endNode.incomingPipes
             lowest = Math.Min(pi.pipeObject.dsInvertLevel1, lowest)
         Next
         Return lowest

@@ -156,7 +156,7 @@ Partial Public Class clsDrainNetwork1
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub deletepitsonscreen()
-        Dim object1 As String = drainageNodeID(networkGUID.text)
+        Dim object1 As String = garsaTor.drainageNodeID(networkGUID.text)
         Dim adict = zdat.myCache.matchKeyListAlignAnnotate(object1)
         zdat.myCache.deleteKey(adict)
         SetUpdateFlag()

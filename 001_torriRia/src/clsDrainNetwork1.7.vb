@@ -256,7 +256,7 @@ Public Class clsPipeForPlotting0
     ''' The leading 8 is the record type that readData matches on.
     ''' </summary>
     Public Function makestring() As String
-        Dim retnstr As New Text.StringBuilder
+        Dim retnstr As New System.Text.StringBuilder
         retnstr.Append(8)
         retnstr.Append("/*\")
         appendItem(retnstr, pipeID)
@@ -388,7 +388,7 @@ Public Class clsPipeForPlotting1
         Next
     End Sub
     Public Function makeStringHeader() As String
-        Dim retnstr As New Text.StringBuilder
+        Dim retnstr As New System.Text.StringBuilder
         For Each formitem In formvar
             appendItem(retnstr, formitem.text)
         Next

@@ -311,7 +311,7 @@ Public Class clsDrainSWMMPipe
         End Set
     End Property
 #End Region
-    Public Property pipeID() As Integer 'Pipe ID
+    Public Property pipeID() As Integer Implements iPipe.pipeID 'Pipe ID
         Get
             Return mPipeID
         End Get
@@ -351,7 +351,7 @@ Public Class clsDrainSWMMPipe
         End Set
     End Property
 
-    Public Property actualPipe() As clsPipeTable0
+    Public Property actualPipe() As clsPipeTable0 Implements iPipe.actualPipe
         Get
             Return m_actualPipe
         End Get

@@ -6,9 +6,9 @@ Imports System.Text
 Public Class clsDrainepaNETPipe
     Implements iPipe
 
-    Public pipeID As Integer 'Pipe ID
+    Public Property pipeID As Integer Implements iPipe.pipeID 'Pipe ID
     Public pipeType As String
-    Public actualPipe As clsPipeTable0
+    Public Property actualPipe As clsPipeTable0 Implements iPipe.actualPipe
     ''' <summary>
     ''' Copies the type and the pipe-table entry but not pipeID.
     ''' </summary>

@@ -635,9 +635,9 @@ Partial Public Class clsDrainNetwork1
                         ' so later columns shift against the header. hgl must hold at least four
                         ' points.
                         For j = 0 To 3
-                            mystring.Append(pipe.flows.hgl.Item(j).x.ToString("G17"))
+                            mystring.Append(pipe.flows.hgl(j).x.ToString("G17"))
                             mystring.Append(",")
-                            mystring.Append(pipe.flows.hgl.Item(j).y.ToString("G17"))
+                            mystring.Append(pipe.flows.hgl(j).y.ToString("G17"))
                             If j <> 3 Then mystring.Append(",")
                         Next
 

@@ -107,6 +107,14 @@ Public Class clsDrawingDataHolder
     Public doNotDrawRoadJustNow As Boolean
     Public modelBuildV9Active As Boolean
     Public ardModelDrawingCalled As Boolean
+    ''' <summary>
+    ''' The database of the drawing in work.
+    ''' </summary>
+    Public ReadOnly Property bdb As Database
+        Get
+            Return Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database
+        End Get
+    End Property
 
     Public cSep As String
     Public disablePointMonitor As Boolean

@@ -3,27 +3,27 @@
 ''' dataEditE and the pick button through buttonclick.
 ''' </summary>
 Public Class clsEd2Tab52
-    Inherits IEditor2
+    Implements IEditor2
 
     Private _Fid As String
 
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Carries the text box that the pick should fill, so a listener can write the chosen point's
     ''' value into it without knowing this editor's control names.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As TextBox)
+    Public Event buttonclick(ByVal textbox As TextBox) Implements IEditor2.buttonclick
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD050FinalChainage_x3)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD050FinalChainage_x3)
     End Sub
 
 
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -232,11 +232,11 @@ Public Class clsEd2Tab52
 
 
 
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
 
     End Function
 
-    Public Property fid As String
+    Public Property fid As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get

@@ -1,17 +1,17 @@
 Imports System.Windows.Forms
 Public Class clsEd2Tab54
-    Inherits IEditor2
+    Implements IEditor2
     Private _Fid As String
 
     ''' <summary>
     ''' Carries no data. The host must read the controls itself to find what changed.
     ''' </summary>
-    Public Event dataEditE()
+    Public Event dataEditE() Implements IEditor2.dataEditE
     ''' <summary>
     ''' Passes the chainage text box tied to the pressed pick button, so the host knows which box
     ''' receives the picked value.
     ''' </summary>
-    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox)
+    Public Event buttonclick(ByVal textbox As System.Windows.Forms.TextBox) Implements IEditor2.buttonclick
 
     Public WithEvents Panel1 As System.Windows.Forms.Panel
     Public WithEvents cmdInsert As System.Windows.Forms.Button
@@ -42,15 +42,15 @@ Public Class clsEd2Tab54
         flex53Drains.Rows.Insert(rowIndex, New Object() {})
     End Sub
 
-    Public Sub buttonStartclicked()
+    Public Sub buttonStartclicked() Implements IEditor2.buttonStartclicked
         RaiseEvent buttonclick(txtD053StartChainage)
     End Sub
 
-    Public Sub buttonEndclicked()
+    Public Sub buttonEndclicked() Implements IEditor2.buttonEndclicked
         RaiseEvent buttonclick(txtD053EndChainage)
     End Sub
 
-    Public Sub dataEdit()
+    Public Sub dataEdit() Implements IEditor2.dataEdit
         RaiseEvent dataEditE()
     End Sub
 
@@ -355,12 +355,12 @@ Public Class clsEd2Tab54
     ''' <summary>
     ''' Always returns 0.0, the default value of an unassigned Double.
     ''' </summary>
-    Public Function Editor2Dummy() As Double
+    Public Function Editor2Dummy() As Double Implements IEditor2.Editor2Dummy
         Dim result As Double
         Return result
     End Function
 
-    Public Property fid As String
+    Public Property fid As String Implements IEditor2.fid
         Get
             Return _Fid
         End Get

@@ -1,4 +1,4 @@
-Option Strict On
+Option Strict Off
 Imports System.Windows.Forms
 Public Class clsEd2Tab9
     Implements IEditor2

@@ -63,7 +63,7 @@ Public Class clsLotFront
                 Return False
             Else
                 Dim dst As Double
-                dst = distance(parent.frontPoint.x, parent.frontPoint.y, x, y)
+                dst = myUtility.distance(parent.frontPoint.x, parent.frontPoint.y, x, y)
                 ' Slope is a percentage. A point 20 m from a front point at 10.000, with 2% and a
                 ' 0.150 shift, gives 10.000 + 0.150 + 0.400 = 10.550.
                 zv = parent.frontPoint.z + Me.txtFrontDeltaz.Value + dst * 0.01 * Me.txtFrontSlope.Value
@@ -75,7 +75,7 @@ Public Class clsLotFront
     Public Function formString() As String Implements IPolyLotRelate.formString
         Dim rc As String
         rc = GETTEXT(-9999, "From front")
-        rc = rc & " " & Trim(fPbFormat(txtFrontSlope.Value, 10, 2)) & "% " & Trim(fPbFormat(txtFrontDeltaz.Value, 10, 3))
+        rc = rc & " " & Trim(myUtility.fPbFormat(txtFrontSlope.Value, 10, 2)) & "% " & Trim(myUtility.fPbFormat(txtFrontDeltaz.Value, 10, 3))
         Return rc
     End Function
 End Class

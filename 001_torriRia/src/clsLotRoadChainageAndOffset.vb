@@ -95,7 +95,7 @@ Public Class clsLotRoadChainageAndOffset
         dx = returnCurrentDrawing()
         Dim nm As String
         nm = dx.nameFromGUID(cboRoadOffset.text)
-        rc = rc & " " & nm & " " & Trim(fPbFormat(txtdChainage.Value, 10, 3)) & "  " & Trim(fPbFormat(txtdRoadOffsetOffset.Value, 10, 3))
+        rc = rc & " " & nm & " " & Trim(myUtility.fPbFormat(txtdChainage.Value, 10, 3)) & "  " & Trim(myUtility.fPbFormat(txtdRoadOffsetOffset.Value, 10, 3))
         Return rc
     End Function
 

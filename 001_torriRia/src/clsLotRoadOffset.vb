@@ -91,7 +91,7 @@ Public Class clsLotRoadOffset
         dx = returnCurrentDrawing()
         Dim nm As String
         nm = dx.nameFromGUID(cboRoadOffset.text)
-        rc = rc & " " & nm & "  Offset " & Trim(fPbFormat(txtdRoadOffsetOffset.Value, 12, 3))
+        rc = rc & " " & nm & "  Offset " & Trim(myUtility.fPbFormat(txtdRoadOffsetOffset.Value, 12, 3))
         Return rc
     End Function
 

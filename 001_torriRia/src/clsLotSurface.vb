@@ -77,7 +77,7 @@ Public Class clsLotSurface
     Public Function formString() As String Implements IPolyLotRelate.formString
         Dim rc As String
         rc = GETTEXT(-9999, "Surface")
-        rc = rc & " " & cboSurface.text & " " & Trim(fPbFormat(txtSurfaceDeltaz.Value, 12, 3))
+        rc = rc & " " & cboSurface.text & " " & Trim(myUtility.fPbFormat(txtSurfaceDeltaz.Value, 12, 3))
         Return rc
     End Function
 

@@ -95,7 +95,7 @@ Public Class clsLotSurfaceXY
             Return True
         End If
         Dim dst As Double
-        dst = distance(txtDSurfacex.Value, txtdSurfacey.Value, x, y)
+        dst = myUtility.distance(txtDSurfacex.Value, txtdSurfacey.Value, x, y)
         ' A point 25 m away, on a surface at 8.000 with a 0.100 shift and 3% slope, gives 8.000 +
         ' 0.100 + 0.750 = 8.850.
         zv = zz + txtsurfacexydeltaz.Value + dst * 0.01 * txtsurfacexySlope.Value

@@ -136,9 +136,11 @@ Public Class clsMYAlignments
         Return GetAlignmentByNo(no).endingStation
     End Function
     ''' <summary>The alignment's first chainage.</summary>
-    Public Function item(ByVal no As Integer) As Double
-        Return startingStation(no)
-    End Function
+    Default Public ReadOnly Property item(ByVal no As Integer) As Double
+        Get
+            Return startingStation(no)
+        End Get
+    End Property
     ''' <summary>A station before the start becomes the start, one past the end the end.</summary>
     Public Function checkSTation(ByVal no As Integer, ByVal station As Double) As Double
         Return Math.Min(Math.Max(station, startingStation(no)), endingStation(no))
@@ -148,6 +150,12 @@ Public Class clsMYAlignments
         If clearFirst Then cbo.Items.Clear()
         For Each al As clsMyAlignment In aligns
             cbo.Items.Add(al.name)
+        Next
+    End Sub
+    Public Sub fillComboList(ByVal cbo As clsComboOptions, ByVal clearFirst As Boolean)
+        If clearFirst Then cbo.comboitems.Clear()
+        For Each al As clsMyAlignment In aligns
+            cbo.addTRX1(al.name)
         Next
     End Sub
 
@@ -162,23 +170,28 @@ Public Class clsMYAlignments
     ''' The station and offset of x,y and the bearing there. A point beside neither end's
     ''' perpendicular throws, as callers expect; checkStartEndOffsets then allows the ends.
     ''' </summary>
-    Public Sub stationOffset(ByVal no As Integer, ByVal x As Double, ByVal y As Double, ByRef station As Double, ByRef offset As Double, Optional ByRef bear As Double = 0)
-        Dim al As clsMyAlignment = GetAlignmentByNo(no)
+    Public Sub stationOffset(ByVal no As Integer, ByVal x As Double, ByVal y As Double, ByRef station As Double, ByRef offset As Double, Optional ByRef bear As Double = 0, Optional ByVal maxOffset As Double = 0)
+        stationOffset(GetAlignmentByNo(no), x, y, station, offset, bear, maxOffset)
+    End Sub
+    ''' <summary>A maxOffset over 0 also throws for a point farther than that from the alignment.</summary>
+    Public Sub stationOffset(ByVal al As clsMyAlignment, ByVal x As Double, ByVal y As Double, ByRef station As Double, ByRef offset As Double, Optional ByRef bear As Double = 0, Optional ByVal maxOffset As Double = 0)
         If Not al.checkOffsetSeg(x, y, station, offset) Then Throw New ArgumentException("Point is not beside the alignment")
+        If maxOffset > 0 AndAlso Math.Abs(offset) > maxOffset Then Throw New ArgumentException("Point is too far from the alignment")
         Dim px, py As Double
         al.pointLocation(station, 0, px, py, bear)
     End Sub
 
-    ''' <summary>As stationOffset, allowing up to limit beyond either end; a miss gives -1E+30.</summary>
-    Public Sub checkStartEndOffsets(ByVal no As Integer, ByVal x As Double, ByVal y As Double, ByRef station As Double, ByRef offset As Double, ByRef bear As Double, ByVal limit As Double)
+    ''' <summary>As stationOffset, allowing up to limit beyond either end; a miss gives -1E+30 and False.</summary>
+    Public Function checkStartEndOffsets(ByVal no As Integer, ByVal x As Double, ByVal y As Double, ByRef station As Double, ByRef offset As Double, ByRef bear As Double, ByVal limit As Double) As Boolean
         Dim al As clsMyAlignment = GetAlignmentByNo(no)
         If Not al.checkOffsetSeg(x, y, station, offset, limit) Then
             station = -1.0E+30
-            Exit Sub
+            Return False
         End If
         Dim px, py As Double
         al.pointLocation(station, 0, px, py, bear)
-    End Sub
+        Return True
+    End Function
 
     ''' <summary>
     ''' From station on alignment from, square across to alignment other: its station there and
@@ -188,6 +201,10 @@ Public Class clsMYAlignments
         Dim x, y, b As Double
         If Not pointLocation(from, station, 0, x, y, b) Then Return False
         Return GetAlignmentByNo(other).checkOffsetSeg(x, y, otherStation, offset)
+    End Function
+    ''' <summary>The form with one more ByRef before mode; that one is left as it was.</summary>
+    Public Function getSHift(ByVal from As Integer, ByVal other As Integer, ByVal station As Double, ByRef otherStation As Double, ByRef offset As Double, ByRef unused As Double, ByVal mode As Integer) As Boolean
+        Return getSHift(from, other, station, otherStation, offset, mode)
     End Function
 
     Public Sub getRadius(ByVal no As Integer, ByVal station As Double, ByRef radius As Double)

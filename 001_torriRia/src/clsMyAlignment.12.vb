@@ -576,7 +576,7 @@ Partial Public Class clsMyAlignment
 
                         Me.expandPt(position).OutTanX = startX
                         Me.expandPt(position).OutTanY = startY
-                        Dim dis As Double = distance(expandPt(position).InTanX, expandPt(position).InTanY, startX, startY)
+                        Dim dis As Double = myUtility.distance(expandPt(position).InTanX, expandPt(position).InTanY, startX, startY)
 
                         ' The end chainage is recomputed from the in-point to the split point
                         ' rather than taken from the requested chainage.

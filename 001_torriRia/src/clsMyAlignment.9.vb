@@ -433,7 +433,7 @@ Partial Public Class clsMyAlignment
 						' CByte throws if a colour component falls outside 0 to 255.
 						clsACW.layerColours(lineLayer, r, g, b)
 						Dim lineColour As EntityColor = New EntityColor(CByte(r), CByte(b), CByte(g))
-						Dim tangent As New BELVETECAlignmentGeom(New Point(expandPt(i).OutTanX, expandPt(i).OutTanY), New Point(expandPt(i).InTanX, expandPt(i).InTanY), lineColour)
+						Dim tangent As New BELVETECAlignmentGeom(New BELVETECGeom.point(expandPt(i).OutTanX, expandPt(i).OutTanY), New BELVETECGeom.point(expandPt(i).InTanX, expandPt(i).InTanY), lineColour)
 						results.Add(tangent)
 
 					Case "CURVE"
@@ -457,7 +457,7 @@ Partial Public Class clsMyAlignment
 						' geometry is fixed by start, end and a point between them.
 						Dim midPoint As Point3d = p.GetPointAtDist(p.Length / 2)
 
-						Dim arcAlign As New BELVETECAlignmentGeom(New Point(.StartCveX, .StartCveY), New Point(.EndCveX, .EndCveY), New Point(midPoint.X, midPoint.Y), lineColour)
+						Dim arcAlign As New BELVETECAlignmentGeom(New BELVETECGeom.point(.StartCveX, .StartCveY), New BELVETECGeom.point(.EndCveX, .EndCveY), New BELVETECGeom.point(midPoint.X, midPoint.Y), lineColour)
 						results.Add(arcAlign)
 
 					Case "INSPIRAL"
@@ -482,7 +482,7 @@ Partial Public Class clsMyAlignment
 							Dim r, g, b As Integer
 							clsACW.layerColours(lineSprialLayer, r, g, b)
 							Dim lineColour As EntityColor = New EntityColor(CByte(r), CByte(b), CByte(g))
-							Dim l As New BELVETECAlignmentGeom(New Point(x1, y1), New Point(lX2, lY2), lineColour)
+							Dim l As New BELVETECAlignmentGeom(New BELVETECGeom.point(x1, y1), New BELVETECGeom.point(lX2, lY2), lineColour)
 							results.Add(l)
 							x1 = lX2
 							y1 = lY2
@@ -508,7 +508,7 @@ Partial Public Class clsMyAlignment
 							Dim r, g, b As Integer
 							clsACW.layerColours(lineSprialLayer, r, g, b)
 							Dim lineColour As EntityColor = New EntityColor(CByte(r), CByte(b), CByte(g))
-							Dim l As New BELVETECAlignmentGeom(New Point(x1, y1), New Point(lX2, lY2), lineColour)
+							Dim l As New BELVETECAlignmentGeom(New BELVETECGeom.point(x1, y1), New BELVETECGeom.point(lX2, lY2), lineColour)
 							results.Add(l)
 							x1 = lX2
 							y1 = lY2

@@ -512,7 +512,7 @@ Partial Public Class clsMySurfaces
                     Dim thisContour As New List(Of clsAutocadPolyLine)
                     Dim cont As Double = lev
                     .surface.computeContours(contSettings, cont, thisContour, False, Nothing, "")
-                    For Each poly In thisContour
+                    For Each poly As clsAutocadPolyLine In thisContour
                         poly.polyLineLayer = minorOrLayer
                         poly.elevation = lev
                         If storeas3D Then
@@ -542,7 +542,7 @@ Partial Public Class clsMySurfaces
                         .surface.computeContours(contSettings, cont, thisContour, storeLabels, textObj, majorContourLabelLayer)
                     End If
                     If storeMajor And storePolylines Then
-                        For Each poly In thisContour
+                        For Each poly As clsAutocadPolyLine In thisContour
                             poly.polyLineLayer = majorLayer
                             poly.elevation = lev
                             If storeas3D Then
@@ -567,7 +567,7 @@ Partial Public Class clsMySurfaces
                     Dim thisContour As New List(Of clsAutocadPolyLine)
                     Dim cont As Double = lev
                     .surface.computeContours(contSettings, cont, thisContour, False, Nothing, "")
-                    For Each poly In thisContour
+                    For Each poly As clsAutocadPolyLine In thisContour
                         poly.polyLineLayer = minorOrLayer
                         poly.elevation = lev
                         If storeas3D Then

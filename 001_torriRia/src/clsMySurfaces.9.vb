@@ -27,8 +27,8 @@ Partial Public Class clsMySurfaces
         Dim x As Double
         Dim y As Double
 
-        x = CType(areas(position).points.Item(1), brivaRix.clsPointXY).X
-        y = CType(areas(position).points.Item(1), brivaRix.clsPointXY).Y
+        x = CType(areas(position).points(1), brivaRix.clsPointXY).X
+        y = CType(areas(position).points(1), brivaRix.clsPointXY).Y
         nbr = UBound(areas)
 
         For i = 1 To nbr

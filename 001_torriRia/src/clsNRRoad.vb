@@ -358,7 +358,7 @@ Public Class clsNRRoad
         Return names
     End Function
     Public Function makestring() As String
-        Dim buffer As New Text.StringBuilder
+        Dim buffer As New System.Text.StringBuilder
 
         buffer.Append(101)
         buffer.Append("/*\")

@@ -143,7 +143,7 @@ Public Class clsObjProfileGrid3
     Public Sub passInData(data As clsSection1)
         plotList.Clear()
         For i = 1 To data.ptCount
-            plotList.Add(data.xsectCLS.Item(i))
+            plotList.Add(data.xsectCLS(i))
         Next i
     End Sub
     Dim leftLim As Double

@@ -109,7 +109,7 @@ Public Class clsPlotAnnoByStyles
 
         PointsAtLocations.Add("")
 
-        For Each r In chainageList.annoList
+        For Each r As clsAlignAnnoChainageLabelStyle0 In chainageList.annoList
             PointsAtLocations.Add(r.startCh & "  " & r.endCh & "  " & r.chainageFile & "  " & r.annoAlignLabelStyle)
         Next
 
@@ -152,7 +152,7 @@ Public Class clsPlotAnnoByStyles
 
         Dim returnlist As New List(Of clsObjectPlotVariables)
 
-        For Each r In chainageList.annoList
+        For Each r As clsAlignAnnoChainageLabelStyle0 In chainageList.annoList
             '   locate list of chainages needed
             Dim groupname As String = r.chainageFile
             ' A blank chainage file or label style in a range falls back to the defaults passed

@@ -13,7 +13,7 @@ Public Class clsPlotDrawAllItems
     Public comboName As String = ""
     Public sourceType As String = ""
     Public isGlobal As Boolean
-    Public internalID As Integer
+    Public Property internalID As Integer
     Public fileNameUsed As String = ""
     Public FORMeNTRIES As New List(Of IPlotItems)
     Public plotVar As New Dictionary(Of String, textDataToDraw)

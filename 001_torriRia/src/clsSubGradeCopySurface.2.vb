@@ -90,7 +90,7 @@ Public Class clsSubGradeCopySurfacePoly
             total = 0                                  'total starts a 0 for every loop run
             ' A strictly-between edge adds 2. An edge ending at the ray's y adds +1 or -1 by
             ' direction, so passing through a vertex adds ±2 and touching a peak adds 0.
-            Select Case Sgn((Poly(vertex - 1).y - y) * (y - Poly(vertex).y))
+            Select Case Math.Sign((Poly(vertex - 1).y - y) * (y - Poly(vertex).y))
                 Case -1 ' Point is not between vertex.y and vertex - 1.y rays
                     Continue For
                 Case 0  'y is equal either to vertex or vertex - 1. For both situations:
@@ -114,7 +114,7 @@ Public Class clsSubGradeCopySurfacePoly
             End Select
             total = total + 2
             ' The denominator is never zero here, because horizontal edges were handled above.
-            Select Case Sgn((y - Poly(vertex - 1).y) * (Poly(vertex).x - Poly(vertex - 1).x) / (Poly(vertex).y - Poly(vertex - 1).y) + Poly(vertex - 1).x - x)
+            Select Case Math.Sign((y - Poly(vertex - 1).y) * (Poly(vertex).x - Poly(vertex - 1).x) / (Poly(vertex).y - Poly(vertex - 1).y) + Poly(vertex - 1).x - x)
                 Case -1
                 Case 0
                     ' A point exactly on a sloped edge returns True.
@@ -162,7 +162,7 @@ Public Class clsSubGradeCopySurfacePoly
     ''' </summary>
     Public Function onPolySide(ByVal x As Double, ByVal y As Double) As Boolean
         Dim t As Double, ang As Double, dist As Double
-        For r = 2 To counter
+        For r As Integer = 2 To counter
             t = 0
             If theSamePoint(x, y, Poly(r - 1).x, Poly(r - 1).y) Then
                 Return True

@@ -390,7 +390,7 @@ Public Class clsTriVolumes2
 
                                 If myUtility.LineIntersectPts(tVolct.p(ss).x, tVolct.p(ss).y, tVolct.p(endP).x,
                                                               tVolct.p(endP).y, existPts(start).x, existPts(start).y, existPts(innerEnd).x,
-                                                              existPts(innerEnd).y, i1, i2) =
+                                                              existPts(innerEnd).y, i1, i2, False) =
                                     True Then
                                     finalPt = New clsXyzPointBear
                                     finalPt.x = i1

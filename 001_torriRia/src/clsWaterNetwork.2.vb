@@ -127,7 +127,7 @@ Public Class clsWaterNetworks
         pipelist = New List(Of clsWaterClashBasicPipe)
         Dim scaler As Double = 1
 
-        For Each net In networks
+        For Each net As clsWaterNetwork In networks
             net.addpipesToBoundingBox(clashes, pipelist, scaler)
         Next
     End Sub
@@ -524,7 +524,7 @@ Public Class clsEpaTable0
                         Dim pp = options.search(temstr(0))
                         If pp >= 0 Then
                             pp = pp + 1
-                            For Each item In drawingData.pipeFittings.Item(pp).returnpREFIXList
+                            For Each item In drawingData.pipeFittings(pp).returnpREFIXList
                                 If fittings.Contains(item) = False Then fittings.Add(item)
                             Next
                         End If
@@ -533,7 +533,7 @@ Public Class clsEpaTable0
                         Dim pp = options.search(temstr(0))
                         If pp > 0 Then
                             pp = pp + 1
-                            Dim item As clsXFitting1 = drawingData.pipeFittings.Item(pp).findGroup(temstr(1))
+                            Dim item As clsXFitting1 = drawingData.pipeFittings(pp).findGroup(temstr(1))
                             If item IsNot Nothing Then
                                 If fittings.Contains(item.txtSReportPrefix) = False Then
                                     fittings.Add(item.txtSReportPrefix)

@@ -564,7 +564,7 @@ Public Class clsfrmProfilePipes34
             ' been built by plotProfileLine or plotSectionLine.
             plotobjects.setOutXData = thexdata.makeString()
             'removeunder goes throug and makes sure that underscore is eliminated
-            For Each text In plotobjects.text
+            For Each text As clsAutocadText In plotobjects.text
                 text.text = removeUnder(text.text)
             Next
             plotting.Add(plotobjects)

@@ -266,6 +266,12 @@ Partial Public Class clsfrmXsectGeneric50
         ' mergeWith starts empty, so the surface getters skip merging until other bands are added.
         mergeWith = New List(Of clsfrmXsectGeneric50)
     End Sub
+    ''' <summary>
+    ''' Gives a copied band an identifier of its own.
+    ''' </summary>
+    Public Sub resetGUID()
+        newData.baseSettings.profileGUID = System.Guid.NewGuid.ToString
+    End Sub
     Public Sub setupgeneric()
     End Sub
     Public Function addAlignmentToList(list As Dictionary(Of String, String)) As Boolean Implements IMultiPlotting.addAlignmentToList

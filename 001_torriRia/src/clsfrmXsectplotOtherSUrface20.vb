@@ -675,7 +675,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
             End If
 
             text.y = topLineY - basicSettingsProfile.basicClass.data.txtDTextStartEndOffset
-            text.text = Trim(myUtility.fPbFormat(position.Value.actualChainage, 10, decimals))
+            text.text = Trim(myUtility.fPbFormat(position.Value.actualChainage, 10, CInt(decimals)))
             text.textSize = data.txtDTextHeight
             text.textAngle = Math.PI / 2
             text.textStyle = data.cboTextStyle
@@ -949,7 +949,7 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
             Dim lev As Double
             Dim pt As Integer
             If asection.FindLevelOnSection(position.Value.actualChainage, lev, pt) Then
-                text.text = Trim(myUtility.fPbFormat(lev, 10, decimals))
+                text.text = Trim(myUtility.fPbFormat(lev, 10, CInt(decimals)))
                 text.textSize = data.txtDTextHeight
                 text.textAngle = Math.PI / 2
                 text.textStyle = data.cboTextStyle

@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports torriRia.modUtilStandard
 Imports System.Windows.Forms.Control
-Imports System.Drawing.Imaging.ColorMatrix
 
 Public Class clsfrmobjectAlignAnnoCSD
     Implements IFormDataEntry

@@ -502,7 +502,7 @@ Public Class clsfrmxsectplotXfalls15
             ofs = ""
         End If
 
-        xfs = Trim(myUtility.fPbFormat(xf, 10, data.cboXFallDecimalPlaces))
+        xfs = Trim(myUtility.fPbFormat(xf, 10, CInt(data.cboXFallDecimalPlaces)))
         ' Only YES, in any case, keeps the formatted text as it is. Anything else, including
         ' blank, sends it through sRemoveTrailingZeroes. The trailing decimal setting below
         ' follows the same rule.

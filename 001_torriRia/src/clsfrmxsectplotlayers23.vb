@@ -656,7 +656,7 @@ Public Class clsfrmxsectplotlayers23
                         'so set this sole item to plotnormal.....everything else will
                         'be controlled by the setting data...hence no tagphantom.plotstyle
                         If v.plotmode = whatToPlot.plotlinetextnormal Then
-                            If Math.Abs(v.actualChainage() - Me.localSettings.xleftDrawText.world) < 0.001 Then
+                            If Math.Abs(v.actualChainage - Me.localSettings.xleftDrawText.world) < 0.001 Then
                                 v.plotmode = whatToPlot.plotlinetextnormal
                             End If
                         End If

@@ -198,7 +198,7 @@ Public Class clsraw67
             If bandLocation = 2 Then .topSection = True
         End With
 
-        drawHeadingAndFrame(tblock, Nothing, 1, 1, globalSettingsSection.topsettings())
+        drawHeadingAndFrame(tblock, Nothing, 1, 1, globalSettingsSection.topsettings)
     End Sub
     Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         'this one does nothing.

@@ -117,7 +117,7 @@ Partial Public Class frmProfBasics
     Sub saveTabs()
         'for then adding and subtracting them to the tab control
         listoftabs = New List(Of TabPage)
-        For Each tab In TabControl1.TabPages
+        For Each tab As TabPage In TabControl1.TabPages
             listoftabs.Add(tab)
         Next
     End Sub

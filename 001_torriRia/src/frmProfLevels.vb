@@ -33,6 +33,15 @@ Partial Public Class frmProfLevels
     Friend WithEvents DataGridViewCheckBoxColumn9 As System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents DataGridViewCheckBoxColumn10 As System.Windows.Forms.DataGridViewCheckBoxColumn
 
+    Public passedInClass As clsfrmProfLevels
+    Public codeNameList() As String
+    Public plotType As String
+    Public roadList() As String
+    ''' <summary>
+    ''' Filled by setUpTabs from slot 1; displayTabs adds pages back from it.
+    ''' </summary>
+    Dim TABsSuck() As TabPage
+
     Sub setupcaptions()
         GroupBox6.Text = zdat.variableItems.returnString(9, "Chainages")
         chkCrestChainages.Text = zdat.variableItems.returnString(74, "Include Crest Chainages")

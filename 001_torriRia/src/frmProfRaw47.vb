@@ -24,7 +24,7 @@ Public Class frmProfRaw47
 
 
         Dim vList As List(Of String)
-        getLayerlistComboTelsaLor(vList)
+        getLayerlistComboARDColours(vList)
         ' AddRange appends, so calling fillcombos twice lists every layer twice.
         cboHeadingLayer.Items.AddRange(vList.ToArray)
         cboTextLayer.Items.AddRange(vList.ToArray)

@@ -14,7 +14,7 @@ Public Class frmProfRaw50
         Label17.Text = "Height " & zdat.drDefaultMMText
 
 
-        Frame2.Text = zdat.variableItems.returnString(71, "Chainage Text Definition", , )
+        Frame2.Text = zdat.variableItems.returnString(71, "Chainage Text Definition")
         belvetecTrans.evaluateForm(Me)
     End Sub
 

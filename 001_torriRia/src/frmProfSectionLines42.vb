@@ -27,7 +27,7 @@ Public Class frmProfSectionLines42
 
         Dim g As List(Of String)
 
-        getLayerlistComboRALLAVIOColours(g)
+        getLayerlistComboARDColours(g)
 
         cboHeadingLayer.Items.AddRange(g.ToArray)
 

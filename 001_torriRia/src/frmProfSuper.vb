@@ -6,7 +6,7 @@ Public Class frmProfSuper
 
     Public Sub setupcaptions()
         Me.TabPage1.Text = zdat.variableItems.returnString(9, "Chainages")
-        midaZo.evaluateForm(Me)
+        belvetecTrans.evaluateForm(Me)
     End Sub
 
     Private Sub frmProfVCDrawInBands_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -21,7 +21,7 @@ Public Class frmProfSuper
 
         Dim allLayers As List(Of String), textonlylayers As List(Of String), combo As DataGridViewComboBoxColumn
 
-        Call getLayerlistComboTelsaLor(allLayers)
+        Call getLayerlistComboARDColours(allLayers)
 
         ' Columns are taken by index, so these indexes must follow the designer's column order: 0
         ' Item, 3 Decimals, 4 Override Layer.
@@ -39,7 +39,7 @@ Public Class frmProfSuper
         Call colComboList(combo, allLayers)
 
         zdat.myFonts.fontsAddToCombo(cboHeadingStyle)
-        Call getLayerlistComboTelsaLor(allLayers)
+        Call getLayerlistComboARDColours(allLayers)
         Me.cboHeadingLayer.Items.AddRange(allLayers.ToArray)
         Me.cboLineLayer.Items.AddRange(allLayers.ToArray)
 

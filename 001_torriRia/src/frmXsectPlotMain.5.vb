@@ -753,7 +753,7 @@ Partial Public Class frmXsectPlotMain
         If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, newdia, False) = System.Windows.Forms.DialogResult.OK Then
             newdia.readFromForm()
             newdia.passedinclass.dateTimeofEdit = "hello"
-            newdia.passedinclass.txtIDrawingID = getNextPlotItemID()
+            newdia.passedinclass.data.txtIDrawingID = getNextPlotItemID()
             addedClass = newdia.passedinclass
         Else
             editCancelled = True
@@ -786,6 +786,43 @@ Partial Public Class frmXsectPlotMain
             editCancelled = True
         End If
     End Sub
+
+    ' No settings dialog exists for the next four bands; they join the tree with their class's
+    ' defaults and a new drawing ID.
+
+    Private Sub cmdSubgrade_Click(sender As Object, e As EventArgs)
+        Dim band As New clsfrmxsectplotSubgrade21
+        band.dateTimeofEdit = "hello"
+        band.data.txtIDrawingID = getNextPlotItemID()
+        addedClass = band
+    End Sub
+
+    Private Sub codelabelinband()
+        Dim band As New clsfrmXsectplotMXCodes23
+        band.dateTimeofEdit = "hello"
+        band.data.txtIDrawingID = getNextPlotItemID()
+        addedClass = band
+    End Sub
+
+    Private Sub profileannotationstyles()
+        addedClass = profileAnnotationBand(100)
+    End Sub
+
+    Private Sub profileannotationRANDOM()
+        addedClass = profileAnnotationBand(101)
+    End Sub
+
+    ''' <summary>
+    ''' Data source 100 plots the profile annotation styles, 101 the random labels.
+    ''' </summary>
+    Private Function profileAnnotationBand(ByVal dataSource As Integer) As clsfrmXsectGeneric50
+        Dim band As New clsfrmXsectGeneric50
+        band.newData.baseSettings.optDataSource = dataSource
+        band.newData.baseSettings.txtIDrawingID = getNextPlotItemID()
+        band.newData.baseSettings.profileGUID = System.Guid.NewGuid.ToString
+        band.dateTimeofEdit = "hello"
+        Return band
+    End Function
 
     ''' <summary>
     ''' A band from the surface model, set up like cmdExisting_Click with its own fixed type.

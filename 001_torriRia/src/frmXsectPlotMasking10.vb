@@ -66,9 +66,9 @@ Public Class frmXsectPlotMasking10
     End Sub
 
     Public Sub setUpCaptions()
-        Me.Text = gettxt(3985, "Cross Section Masking")
-        Me.cmdOK.Text = gettxt(3556, "OK")
-        Me.cmdCancel.Text = gettxt(3557, "Cancel")
+        Me.Text = GETTEXT(3985, "Cross Section Masking")
+        Me.cmdOK.Text = GETTEXT(3556, "OK")
+        Me.cmdCancel.Text = GETTEXT(3557, "Cancel")
 
         Me.Label6.Text = zdat.variableItems.returnString(97, "End Chainage")
         Me.Label5.Text = zdat.variableItems.returnString(85, "Start Chainage")

@@ -11,6 +11,9 @@ Public Interface iPipe
 
     Function returnID() As Integer
 
+    Property pipeID As Integer
+    Property actualPipe As clsPipeTable0
+
     Property dsInvertLevel1 As Double
 
     Property usInvertLevel2 As Double 'at end of pipe segment

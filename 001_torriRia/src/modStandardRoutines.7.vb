@@ -169,7 +169,7 @@ Partial Public Module modStandardRoutines
     ''' around y1.
     ''' </summary>
     Public Sub arrangeTextStackAbove(x1 As Double, y1 As Double, textclear As Double, textlist As List(Of clsAutocadText),
-                            plotObjects As clsMyObjectCollection, angle As Double)
+                            plotObjects As clsMyObjectCollection, Optional angle As Double = 0)
         ' ELEMENTS ARRANGED STACKED UPWARDS TOWARDS Y1. INDEX ORDER FIRST ELEMENT IS NEAREST Y1
 
         Dim textitem As clsAutocadText
@@ -229,7 +229,7 @@ Partial Public Module modStandardRoutines
     ''' lower.
     ''' </summary>
     Public Sub arrangeTextStackBelow(x1 As Double, y1 As Double, textclear As Double, textlist As List(Of clsAutocadText),
-                            plotObjects As clsMyObjectCollection, angle As Double)
+                            plotObjects As clsMyObjectCollection, Optional angle As Double = 0)
         ' ELEMENTS ARRANGED TOP DOWN .  INDEX ORDER FIRST ELEMENT IS NEAREST Y1
 
         For Each textitem As clsAutocadText In textlist
@@ -378,7 +378,7 @@ Partial Public Module modStandardRoutines
     End Sub
 
     Public Sub clearFlex(ByRef grid As DataGridView, Optional setWhite As Boolean = False)
-        For r = 0 To grid.Rows.Count - 1
+        For r As Integer = 0 To grid.Rows.Count - 1
             For rc = 0 To grid.Rows.Item(r).Cells.Count - 1
                 ' An error on any cell is skipped, and the loop carries on with the next cell.
                 On Error Resume Next
@@ -389,7 +389,7 @@ Partial Public Module modStandardRoutines
     End Sub
 
     Public Sub clearFlex(ByRef grid As DataGridView, startColumn As Integer)
-        For r = 0 To grid.Rows.Count - 1
+        For r As Integer = 0 To grid.Rows.Count - 1
             ' Columns before startColumn keep their values.
             For rc = startColumn To grid.Rows.Item(r).Cells.Count - 1
                 On Error Resume Next
@@ -532,7 +532,7 @@ Partial Public Module modStandardRoutines
         num = num + InStr(alignmentName, "\", CompareMethod.Text)
         num = num + InStr(alignmentName, "<", CompareMethod.Text)
         num = num + InStr(alignmentName, ">", CompareMethod.Text)
-        num = num + InStr(alignmentName, Chr$(34), CompareMethod.Text)
+        num = num + InStr(alignmentName, Chr(34), CompareMethod.Text)
         num = num + InStr(alignmentName, ":", CompareMethod.Text)
         num = num + InStr(alignmentName, ";", CompareMethod.Text)
         num = num + InStr(alignmentName, "|", CompareMethod.Text)
@@ -556,7 +556,7 @@ Partial Public Module modStandardRoutines
         num = num + InStr(alignmentName, "\", CompareMethod.Text)
         num = num + InStr(alignmentName, "<", CompareMethod.Text)
         num = num + InStr(alignmentName, ">", CompareMethod.Text)
-        num = num + InStr(alignmentName, Chr$(34), CompareMethod.Text)
+        num = num + InStr(alignmentName, Chr(34), CompareMethod.Text)
         num = num + InStr(alignmentName, ":", CompareMethod.Text)
         num = num + InStr(alignmentName, ";", CompareMethod.Text)
         num = num + InStr(alignmentName, "|", CompareMethod.Text)
@@ -575,7 +575,7 @@ Partial Public Module modStandardRoutines
     Public Function invalidCharString() As String
         ' Lists the characters checked by invalidCharacterInName, separated by spaces for
         ' messages. The "^" from the label check is not included.
-        Return " * ? / \ < > : ; | , = ` ~ " & Chr$(34)
+        Return " * ? / \ < > : ; | , = ` ~ " & Chr(34)
 
     End Function
 

@@ -299,12 +299,14 @@ Partial Public Module modStandardRoutines
 
     End Sub
 
+    <System.Runtime.CompilerServices.Extension>
     Public Sub appendItem(sb As StringBuilder, item As String, sep As String)
         ' The separator follows every item, including the last.
         sb.Append(item)
         sb.Append(sep)
     End Sub
 
+    <System.Runtime.CompilerServices.Extension>
     Public Sub appendItem(sb As StringBuilder, item As String)
         sb.Append(item)
         sb.Append("|")

@@ -43,6 +43,8 @@ Public Module modStructures
         Dim endChain As Double
         Dim spiralLength As Double
         Dim spiralDirection As String
+        ''' <summary>The alignment's IP counter for the element (clsMyAlignment.returnSegment).</summary>
+        Dim ipNumber As Integer
     End Structure
 
     ''' <summary>

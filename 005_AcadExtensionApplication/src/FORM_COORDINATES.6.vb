@@ -613,7 +613,7 @@ Partial Public Class FORM_COORDINATES
 
 
 
-    Private Sub cmd_closecoords_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_closecoords.Click
+    Private Sub cmd_closecoords_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_closecoords.Click, CommandButton2.Click
         Me.Close()
 
 

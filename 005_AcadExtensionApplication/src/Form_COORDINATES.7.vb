@@ -236,7 +236,7 @@ userpressedcancel:
 
     End Sub
 
-    Private Sub ToolStripMenuItem25_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem25.Click
+    Private Sub ToolStripMenuItem25_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem25.Click, collateshots.Click
         'COLLATES SHOTS -- Coord and Orient -- to included orientation points
 
         dosave = MsgBox("Save Current File First?" & vbLf & "(There is NO UNDO)", MsgBoxStyle.YesNo)
@@ -255,7 +255,7 @@ userpressedcancel:
         Next
     End Sub
 
-    Private Sub ToolStripMenuItem27_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem27.Click
+    Private Sub ToolStripMenuItem27_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem27.Click, cb_replacenumcodes.Click
         'THIS CODE CONVERTS TERMS IN SHOTS TO NUMERICS OR NUMERIC WHERE POSIBLE
         MODMAIN.replacingcodes = True
         ' replacingcodes stays True until the resection start clears it.

@@ -416,7 +416,7 @@ skipit:
 
     End Sub
 
-    Private Sub titlebar_Click(sender As Object, e As EventArgs)
+    Private Sub titlebar_Click(sender As Object, e As EventArgs) Handles Me.DoubleClick
         Dim o As Object
         o = CreateObject("InternetExplorer.Application")
         o.Navigate("www.vendor.example")

@@ -62,7 +62,7 @@ Public Class Stringer_Function_calls
 
     <CommandMethod("strHandlersOn")> _
     Public Shared Sub strHandlersOn()
-        handlerToggle = handlerToggle
+        handlerToggle = True
         HandlersToAdd()
     End Sub
 
@@ -2019,7 +2019,7 @@ Public Class Stringer_Function_calls
 
         Next
 
-        FileOpen(1, "c:\programdata\temp.csv", Microsoft.VisualBasic.OpenMode.Output)
+        FileOpen(1, Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\temp.csv", Microsoft.VisualBasic.OpenMode.Output)
 
         Try
             For Each selectblockname In arrayofblocks

@@ -484,14 +484,13 @@ namespace BricscadApp
         }
 
         // The entities of every space (model and layouts) that pass the filter (the editor's filter test).
-        static readonly System.Reflection.MethodInfo matches = typeof(SelectionFilter).GetMethod("Matches", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic);
         IEnumerable<Entity> Everywhere(SelectionFilter f)
         {
             var bt = (BlockTable)doc.Database.BlockTableId.GetObject(OpenMode.ForRead);
             foreach (ObjectId bid in bt)
                 if (bid.GetObject(OpenMode.ForRead) is BlockTableRecord b && b.IsLayout)
                     foreach (ObjectId id in b)
-                        if (!id.IsErased && id.GetObject(OpenMode.ForRead) is Entity e && (f == null || (bool)matches.Invoke(f, new object[] { e }))) yield return e;
+                        if (!id.IsErased && id.GetObject(OpenMode.ForRead) is Entity e && (f == null || f.Matches(e))) yield return e;
         }
 
         // The entities of the current space that pass the filter.

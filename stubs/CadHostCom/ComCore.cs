@@ -46,7 +46,7 @@ namespace CadHostCom
                 case Solid _: return new AcadSolid(o);
                 case Hatch _: return new AcadHatch(o);
                 case Viewport _: return new AcadPViewport(o);
-                case LeaderEntity _: return new AcadLeader(o);
+                case Leader _: return new AcadLeader(o);
                 case Entity _: return new AcadEntity(o);
                 case BlockTableRecord b:
                     if (b.Name.Equals(BlockTableRecord.ModelSpace, StringComparison.OrdinalIgnoreCase)) return new AcadModelSpace(o);
@@ -58,7 +58,8 @@ namespace CadHostCom
                 case DBDictionary _: return new AcadDictionary(o);
                 case Group _: return new AcadGroup(o);
                 case Layout _: return new AcadLayout(o);
-                default: return o.GetType().Name == "TableStyle" ? new AcadTableStyle(o) : new AcadObject(o);
+                case TableStyle _: return new AcadTableStyle(o);
+                default: return new AcadObject(o);
             }
         }
 
@@ -124,8 +125,8 @@ namespace CadHostCom
         public static void Changed(DBObject o)
         {
             if (o.Database == null) return;
-            o.UpgradeOpen();
-            o.Close();
+            var tr = o.Database.TransactionManager.TopTransaction;
+            if (tr != null) tr.NoteWritten(o); else o.Database.RaiseModified(o);
         }
 
         public static string Hex(Handle h) => h.ToString();

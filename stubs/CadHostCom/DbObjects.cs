@@ -31,7 +31,6 @@ namespace BricscadDb
                     case AttributeReference _: return "AcDbAttribute";
                     case DBText _: return "AcDbText";
                     case DBPoint _: return "AcDbPoint";
-                    case LeaderEntity _: return "AcDbLeader";
                     case BlockTableRecord _: return "AcDbBlockTableRecord";
                     case LayerTableRecord _: return "AcDbLayerTableRecord";
                     case TextStyleTableRecord _: return "AcDbTextStyleTableRecord";
@@ -108,6 +107,7 @@ namespace BricscadDb
                     case BlockReference b: return b.Name;
                     case Group g: return g.Name;
                     case Layout l: return l.LayoutName;
+                    case TableStyle t: return t.Name;
                     default: return obj.OwnerId.GetObject(OpenMode.ForRead) is DBDictionary d ? d.NameAt(obj.ObjectId) : throw NoSuch("Name");
                 }
             }
@@ -785,21 +785,21 @@ namespace BricscadDb
     public class AcadLeader : AcadEntity
     {
         internal AcadLeader(DBObject o) : base(o) { }
-        LeaderEntity l => (LeaderEntity)obj;
+        Leader l => (Leader)obj;
         public double ArrowheadSize
         {
-            get => l.ArrowheadSize;
-            set { l.ArrowheadSize = value; Com.Changed(obj); }
+            get => l.Dimasz;
+            set { l.Dimasz = value; Com.Changed(obj); }
         }
         public double ScaleFactor
         {
-            get => l.ScaleFactor;
-            set { l.ScaleFactor = value; Com.Changed(obj); }
+            get => l.Dimscale;
+            set { l.Dimscale = value; Com.Changed(obj); }
         }
         public AcDimVerticalJustification VerticalTextPosition
         {
-            get => (AcDimVerticalJustification)l.VerticalTextPosition;
-            set { l.VerticalTextPosition = (int)value; Com.Changed(obj); }
+            get => (AcDimVerticalJustification)l.Dimtad;
+            set { l.Dimtad = (int)value; Com.Changed(obj); }
         }
     }
 

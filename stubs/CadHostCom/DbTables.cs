@@ -149,7 +149,8 @@ namespace BricscadDb
         /// <summary>A leader through the points (x,y,z triples) pointing at the annotation.</summary>
         public AcadLeader AddLeader(object PointsArray, object Annotation, AcLeaderType Type)
         {
-            var l = new LeaderEntity { Vertices = Com.Points(PointsArray, 3), HasArrowHead = Type == AcLeaderType.acLineWithArrow || Type == AcLeaderType.acSplineWithArrow };
+            var l = new Leader { HasArrowHead = Type == AcLeaderType.acLineWithArrow || Type == AcLeaderType.acSplineWithArrow };
+            foreach (var p in Com.Points(PointsArray, 3)) l.AppendVertex(p);
             if (Annotation is AcadObject a) l.Annotation = a.obj.ObjectId;
             return Add<AcadLeader>(l);
         }
@@ -362,7 +363,7 @@ namespace BricscadDb
         DBDictionary Nod => (DBDictionary)db.NamedObjectsDictionaryId.GetObject(OpenMode.ForRead);
         internal override IList<DBObject> Items => Nod.Cast<DBDictionaryEntry>().Select(e => e.Value.GetObject(OpenMode.ForRead)).ToList();
         internal override DBObject Find(string name) => Nod.Contains(name) ? Nod.GetAt(name).GetObject(OpenMode.ForRead) : null;
-        public AcadObject Item(object Index) => Com.Wrap(At(Index));
+        public object Item(object Index) => Com.Wrap(At(Index));
     }
 
     /// <summary>A dictionary: its entries in turn.</summary>
@@ -377,11 +378,7 @@ namespace BricscadDb
     public class AcadTableStyle : AcadObject
     {
         internal AcadTableStyle(DBObject o) : base(o) { }
-        public double GetTextHeight(AcRowType rowType)
-        {
-            var m = obj.GetType().GetMethod("TextHeight", new[] { typeof(RowType) }) ?? throw NoSuch("GetTextHeight");
-            return (double)m.Invoke(obj, new object[] { (RowType)(int)rowType });
-        }
+        public double GetTextHeight(AcRowType rowType) => ((TableStyle)obj).TextHeight((RowType)(int)rowType);
     }
 
     public class AcadGroups : AcadNamedCollection
@@ -449,25 +446,5 @@ namespace BricscadDb
             }
             return r.ToArray();
         }
-    }
-}
-
-namespace CadHostCom
-{
-    /// <summary>A leader: a line (with an arrow head at its first vertex) towards an annotation. The .NET side has no
-    /// leader, so the COM side keeps it as an entity of its own in the drawing.</summary>
-    internal class LeaderEntity : Entity
-    {
-        internal const string DxfTypeName = "LEADER";
-        public List<Point3d> Vertices = new List<Point3d>();
-        public bool HasArrowHead;
-        public ObjectId Annotation;
-        public double ArrowheadSize = 2.5, ScaleFactor = 1;
-        public int VerticalTextPosition;
-
-        public override void TransformBy(Matrix3d m) { for (int i = 0; i < Vertices.Count; i++) Vertices[i] = Vertices[i].TransformBy(m); }
-        protected override void DeepCopyParts() { Vertices = new List<Point3d>(Vertices); }
-        public override string Describe() => "leader " + string.Join(" ", Vertices.Select(p => F(p.X) + "," + F(p.Y) + "," + F(p.Z))) + (HasArrowHead ? " arrow " + F(ArrowheadSize * ScaleFactor) : "");
-        static string F(double v) => Math.Round(v, 4).ToString(System.Globalization.CultureInfo.InvariantCulture);
     }
 }

@@ -1,6 +1,6 @@
-// Part of the stand-in for the CAD host's COM-style API: the plane maths of bulged (light-weight) polylines
-// that AcadLWPolyline computes with: area, length, bounding box and the offset curve (Offset), which trims
-// the loops that an offset makes where the polyline turns tighter than the offset distance.
+// Part of the stand-in for the CAD host's COM-style API: the plane maths of the offset curve of a bulged
+// (light-weight) polyline (AcadLWPolyline.Offset), which trims the loops that an offset makes where the polyline
+// turns tighter than the offset distance.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -28,8 +28,6 @@ namespace CadHostCom
         }
 
         public double StartAngle { get { Center(out var cx, out var cy); return Math.Atan2(Y0 - cy, X0 - cx); } }
-
-        public double Length => IsArc ? Radius * Math.Abs(Sweep) : Chord;
 
         public void PointAt(double t, out double x, out double y)
         {
@@ -136,55 +134,6 @@ namespace CadHostCom
         {
             int j = (i + 1) % X.Count;
             return new Seg(X[i], Y[i], X[j], Y[j], B[i]);
-        }
-
-        public IEnumerable<Seg> Segments()
-        {
-            for (int i = 0; i < SegmentCount; i++) yield return Segment(i);
-        }
-
-        public double Length => Segments().Sum(s => s.Length);
-
-        // Signed area (counter-clockwise positive) of the figure closed by a chord from the last vertex to the first.
-        public double SignedArea
-        {
-            get
-            {
-                double a = 0;
-                int n = X.Count;
-                for (int i = 0; i < n; i++)
-                {
-                    int j = (i + 1) % n;
-                    a += (X[i] - X[0]) * (Y[j] - Y[0]) - (X[j] - X[0]) * (Y[i] - Y[0]);
-                }
-                a /= 2;
-                foreach (var s in Segments())
-                    if (s.IsArc) { double th = Math.Abs(s.Sweep), r = s.Radius; a += Math.Sign(s.Bulge) * r * r / 2 * (th - Math.Sin(th)); }
-                return a;
-            }
-        }
-
-        // Smallest and largest X and Y, arcs included.
-        public void Extents(out double minX, out double minY, out double maxX, out double maxY)
-        {
-            minX = minY = double.MaxValue; maxX = maxY = double.MinValue;
-            for (int i = 0; i < X.Count; i++)
-            {
-                minX = Math.Min(minX, X[i]); maxX = Math.Max(maxX, X[i]); minY = Math.Min(minY, Y[i]); maxY = Math.Max(maxY, Y[i]);
-            }
-            foreach (var s in Segments())
-            {
-                if (!s.IsArc) continue;
-                s.Center(out var cx, out var cy);
-                double r = s.Radius;
-                for (int k = 0; k < 4; k++)
-                {
-                    double t = s.ParamOf(cx + r * Math.Cos(k * Math.PI / 2), cy + r * Math.Sin(k * Math.PI / 2));
-                    if (t < 0 || t > 1) continue;
-                    s.PointAt(t, out var px, out var py);
-                    minX = Math.Min(minX, px); maxX = Math.Max(maxX, px); minY = Math.Min(minY, py); maxY = Math.Max(maxY, py);
-                }
-            }
         }
 
         void Add(double x, double y, double b) { X.Add(x); Y.Add(y); B.Add(b); }

@@ -297,7 +297,7 @@ Namespace dtmOverRuleLIB
                                         roadBridge.roadNum = cdtm.roadNumber
                                         roadBridge.modelName = cdtm.modelName
                                         Dim doAll As Boolean
-                                        If zdat.rallavioModelDrawingCalled Then
+                                        If zdat.ardModelDrawingCalled Then
                                             doAll = False
                                         Else
                                             doAll = True

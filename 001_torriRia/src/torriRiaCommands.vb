@@ -1,0 +1,322 @@
+Option Compare Text
+Imports Bricscad.ApplicationServices
+Imports Bricscad.EditorInput
+Imports Teigha.Runtime
+Imports torriRia.modUtilStandard
+
+''' <summary>
+''' The commands that open the library's screens, each as the code that owns the screen's data
+''' would open it. The plotting screens are handed to clsPlotScreenHost, which draws for them.
+''' </summary>
+Public Class torriRiaCommands
+
+    ''' <summary>A typed answer, or "" when the prompt was cancelled.</summary>
+    Private Shared Function ask(prompt As String) As String
+        Dim res As PromptResult = Application.DocumentManager.MdiActiveDocument.Editor.GetString(prompt)
+        If res.Status <> PromptStatus.OK Then Return ""
+        Return Trim(res.StringResult)
+    End Function
+
+    Private Shared Sub tell(message As String)
+        Application.DocumentManager.MdiActiveDocument.Editor.WriteMessage(vbLf & message & vbLf)
+    End Sub
+
+#Region "Profiles"
+
+    ''' <summary>Road Profile Plotting: the road's profile band list (Roads\road\Profiles.Plotting.Txt).</summary>
+    <CommandMethod("CSDROADPROFILE")>
+    Public Sub roadProfile()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim form As New frmRoadProfilePlotting
+        form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.roadprofile, road)
+        form.plotItems.read(zdat.plotFormatProfiles)
+        If form.plotItems.pagesetting Is Nothing Then form.plotItems.pagesetting = New clsfrmXsectPlotPageParam
+        form.pageSetting = form.plotItems.pagesetting
+        form.roadName = road
+        form.layoutName = "Prof-" & road
+        form.plotType = "Road"
+        form.roadlist = {road}
+        form.codeNameList = {""}
+        Dim host As New clsPlotScreenHost(form)
+        Application.ShowModalDialog(form)
+    End Sub
+
+    ''' <summary>Driveway Profile Plotting: the driveway band list (DriveWays\Drive.Plotting.Txt).</summary>
+    <CommandMethod("CSDDRIVEWAYPROFILE")>
+    Public Sub drivewayProfile()
+        Dim form As New frmProfMainForm
+        form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.driveway, "")
+        form.plotType = "Drive"
+        form.roadlist = {""}
+        form.codeNameList = {""}
+        Dim host As New clsPlotScreenHost(form)
+        Application.ShowModalDialog(form)
+    End Sub
+
+    ''' <summary>
+    ''' Scales, settings and grid of a road's object profile: the item is taken from the road's
+    ''' list (clsObjPlotItems1), made by findObjectProfileclass when the list has none, and the list
+    ''' is saved on OK.
+    ''' </summary>
+    Private Shared Function objectProfileBand(road As String, id As modEnums.objectDraw, ByRef items As clsObjPlotItems1) As IMultiPlotting
+        Dim globals As New clsObjGlobals
+        globals.roadName = road
+        items = New clsObjPlotItems1(globals, New clsObjLocals)
+        For Each band As IMultiPlotting In items.plotItems1
+            If band.FID = findObjectProfileclass(id).FID Then Return band
+        Next
+        Dim made As IMultiPlotting = findObjectProfileclass(id)
+        items.plotProfilesAdd(made)
+        Return made
+    End Function
+
+    <CommandMethod("CSDPROFILESCALES")>
+    Public Sub profileScales()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim items As clsObjPlotItems1 = Nothing
+        Dim form As New frmObjProfileScales
+        form.dataclass = objectProfileBand(road, modEnums.objectDraw.scales4, items)
+        If Application.ShowModalDialog(form) = Windows.Forms.DialogResult.OK Then items.writeData(items.filename)
+    End Sub
+
+    <CommandMethod("CSDPROFILESETTINGS")>
+    Public Sub profileSettings()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim items As clsObjPlotItems1 = Nothing
+        Dim form As New frmObjectProfilesSettings
+        form.dataClass = objectProfileBand(road, modEnums.objectDraw.settings5, items)
+        If Application.ShowModalDialog(form) = Windows.Forms.DialogResult.OK Then items.writeData(items.filename)
+    End Sub
+
+    <CommandMethod("CSDPROFILEGRID")>
+    Public Sub profileGrid()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim items As clsObjPlotItems1 = Nothing
+        Dim form As New frmObjectGrid
+        form.dataclass = objectProfileBand(road, modEnums.objectDraw.grid3, items)
+        If Application.ShowModalDialog(form) = Windows.Forms.DialogResult.OK Then items.writeData(items.filename)
+    End Sub
+
+    ''' <summary>Plotting Grid: a simple plot grid, shown as its saved string on OK.</summary>
+    <CommandMethod("CSDPLOTGRID")>
+    Public Sub plotGrid()
+        Dim form As New frmGridOnly
+        form.passedInClass = New clsSimplePlotGrid
+        If Application.ShowModalDialog(form) = Windows.Forms.DialogResult.OK Then tell(form.passedInClass.makeARDString)
+    End Sub
+
+#End Region
+
+#Region "Cross sections"
+
+    ''' <summary>
+    ''' Cross Section Plotting: the start-up form shows while the road's section band list
+    ''' (Roads\road\Section.Plotting.Txt) is read, then the main form opens on it.
+    ''' </summary>
+    <CommandMethod("CSDXSECTPLOT")>
+    Public Sub xsectPlot()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim loadUp As New frmxsectPlotLoadUp
+        loadUp.Show()
+        Dim form As New frmXsectPlotMain
+        form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.sections, road)
+        form.plotItems.read(zdat.plotFormatSections)
+        If form.plotItems.pagesetting Is Nothing Then form.plotItems.pagesetting = New clsfrmXsectPlotPageParam
+        form.pageSetting = form.plotItems.pagesetting
+        form.roadname = road
+        form.layoutName = "Sect-" & road
+        form.plotType = "XSect"
+        form.plotEngineType = modEnums.plotEngineType.sections
+        form.roadlist = {road}
+        form.codeNameList = {""}
+        loadUp.Close()
+        Dim host As New clsPlotScreenHost(form)
+        Application.ShowModalDialog(form)
+    End Sub
+
+    ''' <summary>The band-type tree prototype (clsTreeNodeZ1).</summary>
+    <CommandMethod("CSDXSECTTREE")>
+    Public Sub xsectTree()
+        Application.ShowModalDialog(New frmXsectTreeViewExample)
+    End Sub
+
+#End Region
+
+#Region "Decision tables"
+
+    ''' <summary>
+    ''' A row of the first decision table, made by decisionTableClassFactory and edited in its
+    ''' dialog; on OK it is added to the cut or fill side and the tables are saved.
+    ''' </summary>
+    <CommandMethod("CSDDECISIONROW")>
+    Public Sub decisionRow()
+        Dim fid As String = ask("Row type [RDBatter/RDCheckBatter/RDCheckSUrface/RDProfilewidth/RDUnDoTo/RDSUrfaceWidth/RDWidthSlope/RDWidthXFall]")
+        If fid = "" Then Exit Sub
+        Dim isCut As Boolean = ask("Side [Cut/Fill]") <> "Fill"
+        Dim table As clsDecisionTable0 = zdat.decisionTableCollection.firstItem
+        Dim row As IDecisionCalcs = decisionTableClassFactory(fid)
+        Dim form As Windows.Forms.Form
+        Select Case fid
+            Case "RDBatter"
+                Dim f As New frmDecCalcBatter : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDCheckBatter"
+                Dim f As New frmDecCalcCheckBatter : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDCheckSUrface"
+                Dim f As New frmDecCalcCheckDepthToSurface : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDProfilewidth"
+                Dim f As New frmDecCalcProfileWidth : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDUnDoTo"
+                Dim f As New frmDecCalcRemoveToMarker : f.passedInClass = row : f.markerList = table.returnMarkerList(isCut) : form = f
+            Case "RDSUrfaceWidth"
+                Dim f As New frmDecCalcSurfaceWidth : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDWidthSlope"
+                Dim f As New frmDecCalcWidthSlope : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case "RDWidthXFall"
+                Dim f As New frmDecCalcWidthXFall : f.passedInClass = row : f.gotoList = table.returnGoToList(isCut) : form = f
+            Case Else
+                tell("No dialog for " & fid)
+                Exit Sub
+        End Select
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        CallByName(form, "readfromform", CallType.Method)
+        table.decisionTableAdd(row, isCut, -1, Nothing, Nothing)
+        zdat.decisionTableCollection.save()
+    End Sub
+
+#End Region
+
+#Region "Plan objects, model manager, lots, labels"
+
+    ''' <summary>
+    ''' A new plan object: its form from objectPlanClassFactoryFORM; on OK the object is added to
+    ''' the drawing's object plan and the drawing data is written, as the Object Plan tree adds one.
+    ''' </summary>
+    <CommandMethod("CSDPLANOBJECT")>
+    Public Sub planObject()
+        Dim id As Integer = CInt(Val(ask("Object [3049 random labels/3053 VC plot/3054 slopes/3056 road plot/3058 random offsets/3060 alignment annotation]")))
+        Dim entry As IFormDataEntry = csd2018ClassFactories.objectPlanClassFactoryFORM(id)
+        If entry Is Nothing Then Exit Sub
+        Dim drawing As clsALLData = returnCurrentDrawing()
+        entry.currentDWGSET = drawing
+        entry.showFormSET()
+        If Not entry.formResult Then Exit Sub
+        entry.readFromForm()
+        drawing.objectPlan.addItem(entry.setObjPlan)
+        drawing.writeCommon("")
+    End Sub
+
+    ''' <summary>The Object Plan tree of the drawing.</summary>
+    <CommandMethod("CSDOBJECTPLAN")>
+    Public Sub objectPlan()
+        Dim plan As New clsfrmObjectPlanCSD
+        plan.showFOrm()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the steps of a saved model: each saved line is turned into its step by
+    ''' modelManClassFactory.
+    ''' </summary>
+    <CommandMethod("CSDMODELMAN")>
+    Public Sub modelManager()
+        Dim name As String = ask("Model name")
+        If name = "" Then Exit Sub
+        Dim steps() As RoadsDrainsCommunicator.ITrimming = Nothing
+        Dim saver As New clsModelSaver
+        saver.returnData(name, steps)
+        For i As Integer = 1 To UBound(steps)
+            If steps(i) IsNot Nothing Then tell(steps(i).makeStr1Form)
+        Next
+    End Sub
+
+    ''' <summary>The lot sites (plate manager); a site's editor opens the lot dialogs.</summary>
+    <CommandMethod("CSDLOTS")>
+    Public Sub lots()
+        Dim manager As New clsfrmPlateManager
+        manager.showform()
+    End Sub
+
+    ''' <summary>The road label styles, with the text, line and symbol item dialogs.</summary>
+    <CommandMethod("CSDLABELSTYLE")>
+    Public Sub labelStyle()
+        editLabelStyle(comboSpecial.labelStyleRoads28, "")
+    End Sub
+
+#End Region
+
+#Region "Drainage reports, chainage lists, others"
+
+    ''' <summary>
+    ''' The job's drainage report of this name (made when missing), with a new item from the
+    ''' report's dialog added on OK.
+    ''' </summary>
+    Private Shared Function drainageReport(ByRef reports As clsDrainReportLists2) As clsDrainReportLists1
+        Dim name As String = ask("Report name")
+        If name = "" Then Return Nothing
+        reports = New clsDrainReportLists2(False)
+        Dim report As clsDrainReportLists1 = reports.finditem(name)
+        If report Is Nothing Then
+            report = New clsDrainReportLists1
+            report.cboReportName.text = name
+            reports.fullList.Add(report)
+        End If
+        Return report
+    End Function
+
+    <CommandMethod("CSDREPORTITEM")>
+    Public Sub reportItem()
+        Dim reports As clsDrainReportLists2 = Nothing
+        Dim report As clsDrainReportLists1 = drainageReport(reports)
+        If report Is Nothing Then Exit Sub
+        Dim form As New frmReportItem
+        form.DATACLASS = New clsDrainReportCode5
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        report.list.Add(form.DATACLASS)
+        reports.writeStructureData("")
+    End Sub
+
+    <CommandMethod("CSDTABLESTYLE")>
+    Public Sub tableStyle()
+        Dim reports As clsDrainReportLists2 = Nothing
+        Dim report As clsDrainReportLists1 = drainageReport(reports)
+        If report Is Nothing Then Exit Sub
+        Dim form As New frmautocadTableStyle
+        form.dataclass = New clsTableStyleCode1
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        report.list.Add(form.dataclass)
+        reports.writeStructureData("")
+    End Sub
+
+    ''' <summary>
+    ''' The roads and alignments whose chainage lists are to be updated; the ticked names are
+    ''' added to chainageListChanges.
+    ''' </summary>
+    <CommandMethod("CSDCHAINAGEUPDATE")>
+    Public Sub chainageUpdate()
+        Dim form As New frmChainageListSelectedUpdate
+        form.workALignmentList = New List(Of clsChListUpdate)
+        For Each road As String In clsPlotScreenHost.roadNames()
+            form.workRoadList.Add(New clsChListUpdate With {.displayName = road})
+        Next
+        For i As Integer = 1 To myalign.count
+            form.workALignmentList.Add(New clsChListUpdate With {.displayName = myalign.GetAlignmentByNo(i).name, .isAlignment = True, .IDNumber = i})
+        Next
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        For Each item As clsChListUpdate In form.workRoadList.Concat(form.workALignmentList)
+            If item.isChecked Then chainageListChanges.Add(item.displayName)
+        Next
+    End Sub
+
+    ''' <summary>The default text layer, style and height controls.</summary>
+    <CommandMethod("CSDBLANK")>
+    Public Sub blank()
+        Application.ShowModalDialog(New frmBlank)
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,91 @@
+Option Compare Text
+Imports Teigha.Runtime
+Imports Teigha.DatabaseServices
+
+''' <summary>
+''' The start of the design library in the host. Initialize creates the program state that
+''' modPublics holds for the whole library and registers the overrules; Terminate removes them.
+''' </summary>
+Public Class torriRiaStart
+    Implements IExtensionApplication
+
+    Private Shared dtmOverrules As dtmOverRuleLIB.DTMOverruleBag
+
+    ''' <summary>
+    ''' zdat comes first, because the settings classes read zdat while they are built, and
+    ''' clsDirectories needs iniHandler. The term table ts is sized to the highest term the code
+    ''' reads; its terms stay blank until a translation is loaded.
+    ''' </summary>
+    Public Sub Initialize() Implements IExtensionApplication.Initialize
+        zdat = New clsDrawingDataHolder
+        zdat.cSep = mySep
+        ReDim ts(241)
+        Dim shipped As String = installSettings()
+        iniHandler = New clsINI
+        ' The installed copy's common files are the ones shipped beside it.
+        If shipped <> "" Then iniHandler.addAmendItem("Common", shipped)
+        zdat.filePaths = New clsDirectories
+        myUtility = New clsMyUtility
+        myMessages = New clsMessages
+        logNotifications = New clsNotifications
+        helpSystem = New clsHelpRun
+        myalign = New clsMYAlignments
+        profileExtendPlotting = New clsProfileExtendPlotting
+        complexBattersGLOBAL = New clsComplexBatStringSaver
+        complexBattersTEMP = New clsComplexBatStringSaver
+        datumSplit = New clsProfileSplitDatum
+        vgeProfileDisplayManager = New clsfrmVGEProfileDisplaySelection
+
+        ' As the alignment import does: the job's defaults file when there is one, else the
+        ' working defaults of clsDefaultValues.
+        zdat.myDefaults = New clsDefaultValues(False)
+        Dim defaultsFile As String = pbFixed(zdat.filePaths.datafolder) & "ARDV7Defaults.DEF"
+        If PBFileExists(defaultsFile) Then
+            Dim f As New clsMyFileRead
+            f.open(defaultsFile)
+            zdat.myDefaults.readFromDisk(f)
+        End If
+        country = New clsCountry
+        zdat.myU = New clsUnits
+        zdat.localPlotItems = New clsPlotTextItem3(False)
+        zdat.localPlotItems.loadfiles()
+        zdat.decisionTableCollection = New clsDecisionTables
+
+        dtmOverrules = New dtmOverRuleLIB.DTMOverruleBag(RXObject.GetClass(GetType(Mline)))
+        Overrule.AddOverrule(RXObject.GetClass(GetType(Polyline)), comsPLine.GripVectorOverrule.theOverrule, False)
+    End Sub
+
+    Public Sub Terminate() Implements IExtensionApplication.Terminate
+        Overrule.RemoveOverrule(RXObject.GetClass(GetType(Polyline)), comsPLine.GripVectorOverrule.theOverrule)
+        dtmOverrules.Unregister()
+    End Sub
+
+    ''' <summary>
+    ''' What the installer does: clsINI finds ardNETInitialise.ini through the IniFilePath registry
+    ''' value. When that value names no such file, the settings that ship with the library
+    ''' (001_torriRia\data, found from the library's folder or the current folder up) are copied to
+    ''' the machine's program settings folder and registered there. Returns the shipped folder when
+    ''' it installed them, else "".
+    ''' </summary>
+    Private Function installSettings() As String
+        Dim key As String = "HKEY_LOCAL_MACHINE\Software\SyroTo\" + Licensing_Info.Software_Name + " " + Licensing_Info.IniFilePath + "\"
+        Dim current As String = My.Computer.Registry.GetValue(key, "IniFilePath", String.Empty)
+        If Trim(current) <> "" AndAlso PBFileExists(pbFixed(current) & "ardNETInitialise.ini") Then Return ""
+        For Each start As String In {IO.Path.GetDirectoryName(GetType(torriRiaStart).Assembly.Location), IO.Directory.GetCurrentDirectory()}
+            Dim folder As New IO.DirectoryInfo(start)
+            Do While folder IsNot Nothing
+                Dim shipped As String = IO.Path.Combine(folder.FullName, "001_torriRia", "data")
+                If PBFileExists(IO.Path.Combine(shipped, "ardNETInitialise.ini")) Then
+                    Dim settings As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DORMELIA", "ARD", "Program Settings")
+                    IO.Directory.CreateDirectory(settings)
+                    IO.File.Copy(IO.Path.Combine(shipped, "ardNETInitialise.ini"), IO.Path.Combine(settings, "ardNETInitialise.ini"), True)
+                    My.Computer.Registry.SetValue(key, "IniFilePath", settings)
+                    Return shipped
+                End If
+                folder = folder.Parent
+            Loop
+        Next
+        Return ""
+    End Function
+
+End Class
