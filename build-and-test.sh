@@ -6,7 +6,7 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Parts.sln -nologo -v:q -clp:NoSummary || { echo "build failed"; exit 1; }
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
-xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -xml /tmp/parts-tests.xml
+xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml /tmp/parts-tests.xml
 rc=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET

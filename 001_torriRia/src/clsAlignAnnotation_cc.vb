@@ -195,77 +195,77 @@ Public Class clsAlignAnnotation_cc
         Select Case cdata(rowNum).itemName
             Case "cboDefaultStyle"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboStartStyle"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboEndStyle"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboMajorChainageStyle"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboMinorChainageStyle"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboGeometryPoints"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboArcTangent"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboArcArc"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboTangentArc"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboTangentToSpiral"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboSpiralToTangent"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboArcSpiral"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboSpiralArc"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboTangentTangent"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case "cboSpiralSpiral"
                 Dim cboLabelElement As New DataGridViewComboBoxCell()
-                addLabelElementStyleToCOmbo(cboLabelElement)
+                alignAnnotateStuffJob.addElementToCombo(cboLabelElement)
                 grid.Rows(rowNum).Cells(2) = cboLabelElement
                 cdata(rowNum).isCombo = True
             Case Else

@@ -1569,7 +1569,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         For Each res In epaReservoirs.reservoirs
             ' Reservoirs and tanks take the "J" id of their pit, the same id assignEpaNETIDs gives
             ' pits.
-            epaString = "J" & res.globalPitNumber & vbTab & vbTab
+            epaString = "J" & res.pit.globalPitID & vbTab & vbTab
             epaString = epaString & Format(res.Head, header1)
             output.Add(epaString)
         Next
@@ -1581,7 +1581,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
              "MaxLevel    " & vbTab & "Diameter    " & vbTab &
              "MinVol      " & vbTab & "VolCurve")
         For Each tank In Me.epaTanks.tanks
-            epaString = "J" & tank.globalPitNumber & vbTab
+            epaString = "J" & tank.pit.globalPitID & vbTab
             epaString = epaString & Format(tank.elevation, header1) & "     "
             epaString = epaString & Format(tank.txtdTankInitial, header1) & "     "
             epaString = epaString & Format(tank.txtdTankBottom, header1) & "     "

@@ -419,7 +419,7 @@ Public Class clsGradeBL1
         avar = Split(data, "\#@")
         blList = New List(Of IDataStore)
         Dim bd0 As clsGradeBL0
-        Dim bd2 As clsGradeBLFloat0
+        Dim bd2 As clsSpotHeights01
         Dim bd21 As clsGradeBLFixFloat
         Dim bd3 As clsGradeBLVIP0
         Dim bd4 As clsGradeBLFullObject
@@ -432,7 +432,7 @@ Public Class clsGradeBL1
             ' silently.
             Select Case sID.stringID
                 Case Is = "GRADECHFLOAT"
-                    bd2 = New clsGradeBLFloat0
+                    bd2 = New clsSpotHeights01
                     bd2.breakString(bla)
                     blList.Add(bd2)
                 Case Is = "GRADECHFIXFLOAT"

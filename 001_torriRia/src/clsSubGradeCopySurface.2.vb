@@ -94,12 +94,12 @@ Public Class clsSubGradeCopySurfacePoly
                 Case -1 ' Point is not between vertex.y and vertex - 1.y rays
                     Continue For
                 Case 0  'y is equal either to vertex or vertex - 1. For both situations:
-                    Select Case Sgn(Poly(vertex - 1).y - Poly(vertex).y)
+                    Select Case Math.Sign(Poly(vertex - 1).y - Poly(vertex).y)
                         Case 1
                             total = total - 2
                             total = total - 1
                         Case 0 ' Segment is parallel to y
-                            Select Case Sgn((Poly(vertex - 1).x - x) * (x - Poly(vertex).x))
+                            Select Case Math.Sign((Poly(vertex - 1).x - x) * (x - Poly(vertex).x))
                                 Case -1
                                     Continue For
                                 ' A point lying on a horizontal edge returns True.

@@ -605,7 +605,7 @@ Public Class clsfrmObjectVCPlotCSD
 
             ' The list is keyed by the row's design string, which holds the GUID at this point
             ' because readfromform ended with NamesToGUID.
-            Dim ROADNAMES As List(Of String) = currentDrawing.comboDict.findcombo(comboSpecial.roadsAndAlignmentsCove11 & VCRecord.txtsDesignString.text).returnDisplayList(True)
+            Dim ROADNAMES As List(Of String) = currentDrawing.comboDict.findcombo(comboSpecial.chainageList11 & VCRecord.txtsDesignString.text).returnDisplayList(True)
             Dim column As New DataGridViewComboBoxCell
             column.Items.AddRange(ROADNAMES.ToArray)
             ignoreEvents = True

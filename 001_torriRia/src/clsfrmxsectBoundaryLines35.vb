@@ -170,7 +170,7 @@ Public Class clsfrmxsectBoundaryLines35
 
     Public Function makeString() As String Implements IMultiPlotting.makeString
         ' The leading tag equals FID, and the remaining fields come from data.
-        Return "sectionPlotOldBdy35|" & data.obviTia()
+        Return "sectionPlotOldBdy35|" & data.makeARDString()
     End Function
 
     Public Sub maximumYatChainagePositions(position As clsfrmprofilePlotChainagePosition, commonSettings As clsFrmProfilePlotCommonData) Implements IMultiPlotting.maximumYatChainagePositions

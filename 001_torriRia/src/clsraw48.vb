@@ -224,7 +224,7 @@ Public Class clsraw48
             ' The frame's right edge is set to the furthest X plotted across the sheet, so
             ' basicSettings must already hold that value.
             .rightXOffset = basicSettings.maximumXValuePlotted
-            If bandLocation = mcsLocationCode.TopSection Then
+            If bandLocation = bandLocationEnum.top Then
                 .topSection = True
             End If
 

@@ -520,7 +520,7 @@ Public Class clsraw57
         Me.leftTextStyle = New clsPlotDrawAllItems
         ' Right-aligned text offsets come from shared driveway and property plot distances, not
         ' from this band's own settings.
-        Me.leftTextStyle.addPlotSettingsRight(data.txtDTextHeight, drivewayTextAboveBelowOffset, propertyPlotDistanceTextOffset, 1.0, bandHeight, data.cboTextLayer, data.cboTextStyle)
+        Me.leftTextStyle.addPlotSettingsRight(data.txtDTextHeight, Me.basicSettingSection.data.txtDTextAboveBelowOffset, Me.basicSettingSection.data.txtDTextStartEndOffset, 1.0, bandHeight, data.cboTextLayer, data.cboTextStyle)
 
 
     End Sub

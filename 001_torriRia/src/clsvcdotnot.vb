@@ -2450,6 +2450,8 @@ Public Class clsvcdotnot
             Next
         End With
     End Sub
+    ''' <summary>The viewport layer of the design line; the viewports draw on their first layer.</summary>
+    Private Const designLayerIndex As Integer = 0
     ''' <summary>
     ''' Draws the IP polygon in cyan on the design layer. Each interior curve longer than 0.1 then
     ''' follows as 20 yellow chords on layer 0.

@@ -281,7 +281,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
                 addrowtoflexIfNeeded(i, form.DataGridView1)
                 ' Each row gets its own combo cell in column 5 because each road has its own
                 ' chainage lists. The key is the road-names prefix joined to that row's name.
-                Dim names As List(Of String) = currentDrawing.comboDict.findcombo(comboSpecial.roadNamesDesignRoadsData & code.txtSDesignString.text) _
+                Dim names As List(Of String) = currentDrawing.comboDict.findcombo(comboSpecial.chainageList11 & code.txtSDesignString.text) _
                                                      .returnDisplayList(True)
                 Dim cboChainLists As New DataGridViewComboBoxCell
                 cboChainLists.Items.AddRange(names.ToArray)
@@ -344,7 +344,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
                 ignoreEvents = False
                 Dim cgName As String = Me.form.cboCodeGroup.Text
                 currentDrawing.addRoadPlotCodeGroups()
-                Dim co As clsComboOptions = currentDrawing.comboDict.combos(comboSpecial.objLabelPlot)
+                Dim co As clsComboOptions = currentDrawing.comboDict.combos(comboSpecial.roadPlotCodeGroup53)
                 co.fillcombo(Me.form.cboCodeGroup, True)
                 Me.form.cboCodeGroup.Text = cgName
                 colComboList(Me.form.DataGridView1.Columns(3), co.returnDisplayList(True))
@@ -459,7 +459,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
         ignoreEvents = False
         Dim cgName As String = Me.form.cboCodeGroup.Text
         currentDrawing.addRoadPlotCodeGroups()
-        Dim co As clsComboOptions = currentDrawing.comboDict.combos(comboSpecial.objLabelPlot)
+        Dim co As clsComboOptions = currentDrawing.comboDict.combos(comboSpecial.roadPlotCodeGroup53)
         co.fillcombo(Me.form.cboCodeGroup, True)
         Me.form.cboCodeGroup.Text = cgName
         colComboList(Me.form.DataGridView1.Columns(3), co.returnDisplayList(True))

@@ -27,7 +27,7 @@ Public Class frmPlotItemEditList
         lstItems.Items.Clear()
         If currentStyle Is Nothing Then Exit Sub
         Dim names As clsComboOptions = returnCurrentDrawing().comboDict.combos("17")
-        For Each item As IPlotItems In currentStyle.plotItems
+        For Each item As IPlotItems In currentStyle.FORMeNTRIES
             lstItems.Items.Add(item.makeFormString(names))
         Next
     End Sub
@@ -58,7 +58,7 @@ Public Class frmPlotItemEditList
     ''' <summary>Opens the editor that fits the selected item.</summary>
     Private Sub cmdEditItem_Click(sender As Object, e As EventArgs) Handles cmdEditItem.Click
         If currentStyle Is Nothing OrElse lstItems.SelectedIndex < 0 Then Exit Sub
-        Dim item As IPlotItems = currentStyle.plotItems(lstItems.SelectedIndex)
+        Dim item As IPlotItems = currentStyle.FORMeNTRIES(lstItems.SelectedIndex)
         Dim editor As Form
         If TypeOf item Is clsPlotDrawTextItem1 Then
             Dim textForm As New frmPlotItemEditListText

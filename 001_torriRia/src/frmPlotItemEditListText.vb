@@ -142,7 +142,7 @@ Public Class frmPlotItemEditListText
     End Sub
     Sub fillcombos()
         Dim workingDrawing As clsALLData = returnCurrentDrawing()
-        Dim cmBstart As clsComboOptions = workingDrawing.comboDict.combos(clsSheetDraw.enumPlotItem.polyline2plot)
+        Dim cmBstart As clsComboOptions = workingDrawing.comboDict.combos(comboSpecial.pipeabovebelow17)
         colComboList(flexSomeData.Columns(1), cmBstart.returnDisplayList(False))
 
         ' Pipe-separated choices 0 to 5 for the Decimals column.

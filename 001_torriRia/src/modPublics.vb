@@ -209,6 +209,10 @@ Public Module modPublics
 
     Public myCombos As New clsSTandardItems
     ''' <summary>
+    ''' The alignment annotation styles and their label element styles.
+    ''' </summary>
+    Public alignAnnotateStuffJob As clsAlignAnnotateCompleteContainer
+    ''' <summary>
     ''' As a .NET custom numeric format this pads to 9 integer and 4 decimal digits, so 123.45 gives
     ''' 000000123.4500. Text order then matches numeric order only for non-negative values.
     ''' </summary>

@@ -239,6 +239,8 @@ Public Module modUtilStandard
         makerLocation2999 = 2999
 
         'NEW
+        ''' <summary>The pipes node of the object plan; the class factories make nothing for it yet.</summary>
+        DATfrmobjectPipe = 3063
         objectPlanCounter3062 = 3062
 
         DATfrmobjectAlignAnnoCSDFLEX3061 = 3061

@@ -34,6 +34,7 @@ Public Module modenumsVGE
         rescale = 1
         fixedthenrescale = 2
         fixed = 3
+        freescaling = 4
     End Enum
     ''' <summary>
     ''' The test pair sits a factor of ten inside the sentinel pair, 1e43 against 1e44.

@@ -843,6 +843,11 @@ namespace BricscadDb
             ColorMethod = AcColorMethod.acColorMethodByRGB;
         }
 
+        /// <summary>The colour's red, green and blue (an index colour's from the palette).</summary>
+        public int Red => ToColor().Red;
+        public int Green => ToColor().Green;
+        public int Blue => ToColor().Blue;
+
         internal Teigha.Colors.Color ToColor()
         {
             switch (ColorMethod)
