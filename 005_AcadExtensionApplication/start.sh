@@ -6,6 +6,7 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 reg=$(mktemp -d)
+trap 'rm -rf "$reg"' EXIT
 key="$reg/LocalMachine/software/dormelia/stringer cad 2013"
 mkdir -p "$key"
 printf '<values>\n<value name="dataPath" type="string">%s</value>\n</values>\n' "$PWD/005_AcadExtensionApplication/data" > "$key/values.xml"

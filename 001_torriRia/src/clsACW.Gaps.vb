@@ -152,4 +152,15 @@ Partial Public Class clsACW
         Return sd
     End Function
 
+    ''' <summary>
+    ''' The drawing's own spelling of the layer name (names match ignoring case), or the name as
+    ''' given when the drawing has no such layer.
+    ''' </summary>
+    Public Shared Function lookupLayer(ByVal layerName As String) As String
+        For Each lay As BricscadDb.AcadLayer In acadDWG().Layers
+            If lay.Name = layerName Then Return lay.Name
+        Next
+        Return layerName
+    End Function
+
 End Class

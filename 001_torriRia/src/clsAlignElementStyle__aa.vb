@@ -827,4 +827,42 @@ Public Class clsAlignElementStyle__aa
 
 #End Region
 
+    ' The drop-down lists of the grid cells (createCombos).
+    Private Sub addLayerCombo(cbo As DataGridViewComboBoxCell)
+        Dim ls As New List(Of String)
+        getLayerList(ls)
+        ls.Sort()
+        cbo.Items.AddRange(ls.ToArray)
+    End Sub
+    Private Sub addTextStyleCombo(cbo As DataGridViewComboBoxCell)
+        Dim ls As New List(Of String)
+        zdat.myFonts.getTextStyleList(ls)
+        cbo.Items.AddRange(ls.ToArray)
+    End Sub
+    Private Sub addSymbolsCombo(cbo As DataGridViewComboBoxCell)
+        zdat.symbolList.fillCombo(cbo)
+    End Sub
+    Private Sub addArrowCombo(cbo As DataGridViewComboBoxCell)
+        zdat.symbolList.fillComboArrow(cbo)
+    End Sub
+    Private Sub addDecimalCombo(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("0", "1", "2", "3", "4")
+    End Sub
+    Private Sub textAtStartEndCombo(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("", "Start", "End")
+    End Sub
+    ''' <summary>draw puts the text and line on the left for "Left" and on the right otherwise.</summary>
+    Private Sub addPositionCombo(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("Left", "Right")
+    End Sub
+    Private Sub addLinePosition(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("Left", "Right")
+    End Sub
+    Private Sub addAboveBelowCombo(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("Above", "Middle", "Below")
+    End Sub
+    Private Sub cboLeaderTextAngles(cbo As DataGridViewComboBoxCell)
+        cbo.Items.AddRange("", "Horizontal", "Aligned")
+    End Sub
+
 End Class

@@ -182,6 +182,7 @@ Public Class clsDrawingDataHolder
     Public ardCurve As modStructures.curveType
 
     Public symbolList As clsSymbolsSelect  'list of Autocad symbols
+    Public defaultSettings As New clsDefaultSettings
 
     Public copycodecheck As Boolean
 

@@ -742,6 +742,19 @@ Partial Public Class clsfrmXsectGeneric50
             plotOneXFall(xfall)
         Next
     End Sub
+    ''' <summary>
+    ''' Labels one crossfall with the crossfall band's routine, given this band's settings, sheet
+    ''' and plot objects.
+    ''' </summary>
+    Private Sub plotOneXFall(xfall As clsfrmXsectPlotXfall0)
+        Dim band As New clsfrmxsectplotXfalls15 With {.globalSettings = globalSettings, .localSettings = localSettings,
+            .plotobjects = plotobjects, .fontName = fontName, .textLayer = textLayer, .xfCharacterHeight = xfCharacterHeight}
+        band.data.txtDXFallMaxSlope = maximumslope
+        band.data.cboXFallDecimalPlaces = cboXFallDecimalPlaces
+        band.data.cboXFallTrailingZero = cboXFallTrailingZero
+        band.data.cboXFallTrailingDecimal = cboXFallTrailingDecimal
+        band.plotOneXFall(xfall, False, newData.xfall)
+    End Sub
     Private Sub plotall()
         For Each xfall In crossFallData.xfalllist
             ' Empty entries in the list are skipped.

@@ -57,7 +57,7 @@ Partial Public Class clsfrmXsectGeneric50
     Public lineOnlyStyle As clsPlotDrawAllItems
     Public textStyle As clsPlotDrawAllItems
     Public leftTextStyle As clsPlotDrawAllItems
-    Public ruralText As clsfrmxsectRural
+    Public ruralText As New clsfrmxsectRural
     Public chainageData As clsUniversalDataSection0
     Public surface1No As Integer
     Public surface2No As Integer
@@ -679,6 +679,10 @@ Partial Public Class clsfrmXsectGeneric50
             End If
         End If
         Return False
+    End Function
+    ''' <summary>True while no section has been passed in for this chainage.</summary>
+    Public Function isundefined() As Boolean
+        Return section Is Nothing
     End Function
     Public Function isCSDSurface() As Boolean
         If newData.baseSettings.optDataSource = 2 Then

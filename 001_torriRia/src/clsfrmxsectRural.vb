@@ -16,6 +16,13 @@ Public Class clsfrmxsectRural
     Public plotobjects As clsMyObjectCollection
     Public plotCodes As clsfrmXsectplotOffsets14
 
+    ''' <summary>The format the level text is laid over the section with; Nothing plots no rural text.</summary>
+    Public ReadOnly Property textOverlay As clsfrmxsectplotFormat24
+        Get
+            Return formatData
+        End Get
+    End Property
+
     ''' <summary>
     ''' Exits without drawing anything when there is no design section, no C.L. code on it, or no
     ''' natural-surface level at that offset.

@@ -329,11 +329,11 @@ Public Class clsfrmxsectplotXfalls15
     End Property
 
     Private tempHeight As Single
-    Private xfCharacterHeight As Single
-    Private textLayer As String
+    Friend xfCharacterHeight As Single
+    Friend textLayer As String
     Private lineLayer As String
 
-    Private fontName As String
+    Friend fontName As String
     Public Sub drawTheDataNow(drivewayID As Integer, xoffset As Double, yoffset As Double, plotting As List(Of clsMyObjectCollection), drawtitleblock As Boolean, cornerAdjustments As clsFrmOriginAdjustments) Implements IMultiPlotting.drawTheDataNow
         'assemble the data ready to draw the object
         'plotting is the list to which the object is to be added
@@ -404,7 +404,7 @@ Public Class clsfrmxsectplotXfalls15
 
     End Sub
 
-    Private Sub plotOneXFall(t As clsfrmXsectPlotXfall0, filtered As Boolean, settings As clsgenericXFalls)
+    Friend Sub plotOneXFall(t As clsfrmXsectPlotXfall0, filtered As Boolean, settings As clsgenericXFalls)
 
 
         Dim topLine As Double

@@ -22,9 +22,10 @@ Public Class clsPlotScreenHost
     End Sub
 
     ''' <summary>
-    ''' Every band is given the sheet's classes, then draws itself into one plotting list, which
-    ''' is written to model space, or to the named layout (made when missing) when layoutName is
-    ''' not blank. Returns the number of entity groups written.
+    ''' Every band is given the sheet's classes, then draws itself into one plotting list. The
+    ''' writer first scans the drawing, so the set-out entities of an earlier plot are replaced,
+    ''' and writes the list to model space, or to the named layout (made when missing) when
+    ''' layoutName is not blank. Returns the number of entity groups written.
     ''' </summary>
     Public Shared Function plot(plotItems As clsMultiPlottingInputData, roadName As String, engine As modEnums.plotEngineType, layoutName As String) As Integer
         Dim sheet As New clsxsectplotNewSection0
@@ -46,7 +47,8 @@ Public Class clsPlotScreenHost
             writer.useCurrentPaperSpace = True
             writer.actualLayoutname = layoutName
         End If
-        writer.drawWithDictionary(plotting)
+        writer.scanDrawing()
+        writer.drawSetOutObjects(plotting)
         Return plotting.Count
     End Function
 

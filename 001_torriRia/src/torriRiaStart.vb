@@ -22,8 +22,12 @@ Public Class torriRiaStart
         ReDim ts(241)
         Dim shipped As String = installSettings()
         iniHandler = New clsINI
-        ' The installed copy's common files are the ones shipped beside it.
-        If shipped <> "" Then iniHandler.addAmendItem("Common", shipped)
+        ' The installed copy's common, message and translation files are the ones shipped beside it.
+        If shipped <> "" Then
+            For Each item As String In {"Common", "Messages", "TranslateFiles"}
+                iniHandler.addAmendItem(item, shipped)
+            Next
+        End If
         zdat.filePaths = New clsDirectories
         myUtility = New clsMyUtility
         myMessages = New clsMessages
@@ -62,15 +66,13 @@ Public Class torriRiaStart
 
     ''' <summary>
     ''' What the installer does: clsINI finds ardNETInitialise.ini through the IniFilePath registry
-    ''' value. When that value names no such file, the settings that ship with the library
-    ''' (001_torriRia\data, found from the library's folder or the current folder up) are copied to
-    ''' the machine's program settings folder and registered there. Returns the shipped folder when
-    ''' it installed them, else "".
+    ''' value. When the library runs beside the settings it ships with (001_torriRia\data, found
+    ''' from the library's folder or the current folder up), they are copied to the machine's
+    ''' program settings folder and registered there. Returns the shipped folder, or "" when it is
+    ''' not found and the registered settings stay as they are.
     ''' </summary>
     Private Function installSettings() As String
         Dim key As String = "HKEY_LOCAL_MACHINE\Software\SyroTo\" + Licensing_Info.Software_Name + " " + Licensing_Info.IniFilePath + "\"
-        Dim current As String = My.Computer.Registry.GetValue(key, "IniFilePath", String.Empty)
-        If Trim(current) <> "" AndAlso PBFileExists(pbFixed(current) & "ardNETInitialise.ini") Then Return ""
         For Each start As String In {IO.Path.GetDirectoryName(GetType(torriRiaStart).Assembly.Location), IO.Directory.GetCurrentDirectory()}
             Dim folder As New IO.DirectoryInfo(start)
             Do While folder IsNot Nothing

@@ -15,7 +15,8 @@ Module Mod_for64
 
 
     Public Function SubClass() As Integer
-
+        ' Where user32 lacks these calls (Mono), the style is left as it is.
+        On Error Resume Next
         Dim p As Integer
 
         p = GetWindowLong(ThisHwnd, GWL_STYLE)

@@ -37,19 +37,19 @@ namespace Bricscad.ApplicationServices
 
         public static MainWindow MainWindow { get; } = new MainWindow();
 
-        /// <summary>Set by a host runner: drives a modal dialog (e.g. from typed input) once it is shown.</summary>
-        public static Action<Form> DialogDriver { get; set; }
+        static Action<Form> dialogDriver;
+        /// <summary>Set by a host runner or a test: drives each modal window once it is shown (see CadHost.Dialogs),
+        /// message boxes and file dialogs included.</summary>
+        public static Action<Form> DialogDriver
+        {
+            get => dialogDriver;
+            set { dialogDriver = value; if (value != null) CadHost.Dialogs.Watch(); }
+        }
 
         public static DialogResult ShowModalDialog(Form formToShow) => ShowModalDialog(null, formToShow, true);
         public static DialogResult ShowModalDialog(IWin32Window owner, Form formToShow) => ShowModalDialog(owner, formToShow, true);
         public static DialogResult ShowModalDialog(IWin32Window owner, Form formToShow, bool persist)
-        {
-            var driver = DialogDriver;
-            EventHandler shown = null;
-            if (driver != null) { shown = (s, e) => formToShow.BeginInvoke(new Action(() => driver(formToShow))); formToShow.Shown += shown; }
-            try { return owner == null ? formToShow.ShowDialog() : formToShow.ShowDialog(owner); }
-            finally { if (shown != null) formToShow.Shown -= shown; }
-        }
+            => owner == null ? formToShow.ShowDialog() : formToShow.ShowDialog(owner);
         public static void ShowModelessDialog(Form formToShow) => ShowModelessDialog(null, formToShow, true);
         public static void ShowModelessDialog(IWin32Window owner, Form formToShow) => ShowModelessDialog(owner, formToShow, true);
         public static void ShowModelessDialog(IWin32Window owner, Form formToShow, bool persist)
@@ -174,6 +174,9 @@ namespace Bricscad.ApplicationServices
         public DocumentLock LockDocument() => new DocumentLock(this);
 
         /// <summary>Queues the text as typed input: it runs once the current command is over.</summary>
+        /// <summary>The host's SAVEAS (for the runner): the drawing goes to the file, which names the document.</summary>
+        internal void SaveDrawingAs(string fileName) { Database.SaveAs(fileName, DwgVersion.Current); Name = System.IO.Path.GetFullPath(fileName); }
+
         public void SendStringToExecute(string command, bool activate, bool wrapUpInactiveDoc, bool echoCommand)
             => Bricscad.EditorInput.Editor.Queue(command);
 
@@ -218,6 +221,18 @@ namespace Bricscad.ApplicationServices
         }
         public IEnumerator GetEnumerator() => docs.ToArray().GetEnumerator();
         public Document GetDocument(Database db) => docs.Find(d => d.Database == db);
+
+        /// <summary>The host's OPEN (for the runner): the drawing file becomes a new document, made current.</summary>
+        internal Document OpenDrawing(string fileName)
+        {
+            var db = new Database(false, true);
+            db.ReadDwgFile(fileName, System.IO.FileShare.Read, true, null);
+            var d = new Document(db, System.IO.Path.GetFullPath(fileName));
+            docs.Add(d);
+            DocumentCreated?.Invoke(this, new DocumentCollectionEventArgs(d));
+            MdiActiveDocument = d;
+            return d;
+        }
 
     }
 }

@@ -288,6 +288,9 @@ namespace Teigha.DatabaseServices
         public Face() { }
         public Face(Point3d pt0, Point3d pt1, Point3d pt2, Point3d pt3, bool edge1visibility, bool edge2visibility, bool edge3visibility, bool edge4visibility)
         { v = new[] { pt0, pt1, pt2, pt3 }; visible = new[] { edge1visibility, edge2visibility, edge3visibility, edge4visibility }; }
+        /// <summary>A triangle: the fourth corner is the third.</summary>
+        public Face(Point3d pt0, Point3d pt1, Point3d pt2, bool edge1visibility, bool edge2visibility, bool edge3visibility, bool edge4visibility)
+            : this(pt0, pt1, pt2, pt2, edge1visibility, edge2visibility, edge3visibility, edge4visibility) { }
         public Point3d GetVertexAt(short vertexIndex) { if (vertexIndex < 0 || vertexIndex > 3) throw new Exception(ErrorStatus.InvalidIndex); return v[vertexIndex]; }
         public void SetVertexAt(short vertexIndex, Point3d point) { if (vertexIndex < 0 || vertexIndex > 3) throw new Exception(ErrorStatus.InvalidIndex); v[vertexIndex] = point; }
         internal override void AddExtents(ref Extents3d e) { foreach (var p in v) e.AddPoint(p); }
@@ -410,7 +413,15 @@ namespace Teigha.DatabaseServices
             e.AddPoint(new Point3d(CenterPoint.X + Width / 2, CenterPoint.Y + Height / 2, CenterPoint.Z));
         }
         public override void TransformBy(Matrix3d m) { CenterPoint = CenterPoint.TransformBy(m); Width *= m.ScaleFactor; Height *= m.ScaleFactor; }
-        public override string Describe() => "centre " + F(CenterPoint) + " size " + F(Width) + "x" + F(Height) + " view centre " + F(ViewCenter.X) + "," + F(ViewCenter.Y) + " view height " + F(ViewHeight);
+        List<ObjectId> frozen = new List<ObjectId>();
+        /// <summary>Freezes the layers (ids of layer records) in this viewport only.</summary>
+        public void FreezeLayersInViewport(IEnumerator layerIds)
+        {
+            while (layerIds.MoveNext()) if (!frozen.Contains((ObjectId)layerIds.Current)) frozen.Add((ObjectId)layerIds.Current);
+        }
+        protected override void DeepCopyParts() { frozen = new List<ObjectId>(frozen); }
+        public override string Describe() => "centre " + F(CenterPoint) + " size " + F(Width) + "x" + F(Height) + " view centre " + F(ViewCenter.X) + "," + F(ViewCenter.Y) + " view height " + F(ViewHeight)
+            + (frozen.Count == 0 ? "" : " frozen layers " + string.Join(",", frozen.ConvertAll(id => ((LayerTableRecord)id.GetObject(OpenMode.ForRead)).Name)));
     }
 
     /// <summary>A table: a grid of text cells at a position.</summary>

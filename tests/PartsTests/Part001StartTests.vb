@@ -1,0 +1,43 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+Imports Bricscad.EditorInput
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' Part 001 started as the host starts it (torriRiaStart.Initialize, with the settings that ship in
+' 001_torriRia/data), and a job run through its command: typed answers for the prompts, and a dialog
+' driver acting on the dialog once it is shown.
+Public Class Part001StartTests
+
+    Private Shared ReadOnly Started As Boolean = Start()
+
+    Private Shared Function Start() As Boolean
+        Call New torriRiaStart().Initialize()
+        Return True
+    End Function
+
+    <Fact>
+    Public Sub DecisionRow_AddsTheDialogsRowToTheFirstTableAndSavesIt()
+        Assert.True(Started)
+        Dim table As clsDecisionTable0 = zdat.decisionTableCollection.firstItem
+        Dim before As Integer = table.cutTable.Count
+        Editor.InputReader = New StringReader("RDWidthSlope" & vbLf & "Cut" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  f.Controls.Find("txtDWidth", True)(0).Text = "3.5"
+                                  f.Controls.Find("txtdSlope", True)(0).Text = "4"
+                                  f.Controls.Find("txtSCode", True)(0).Text = "EDGE"
+                                  CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                              End Sub
+        Try
+            Call New torriRiaCommands().decisionRow()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Assert.Equal(before + 1, table.cutTable.Count)
+        Dim row As String = table.cutTable.Last().makeString
+        Assert.StartsWith("RDWidthSlope||EDGE|4|", row)
+        Assert.Contains(row, File.ReadAllLines(zdat.decisionTableCollection.defaultFileName))
+    End Sub
+
+End Class

@@ -1,0 +1,378 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports AcadExtensionApplication
+Imports Bricscad.EditorInput
+Imports Teigha.DatabaseServices
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' Part 005's jobs as its commands run them in the host stand-in: each test starts on an empty drawing with a
+' copy of the shipped data folder loaded as Initialize loads it (NUMERIC.dat, the key file, the templates),
+' answers prompts from typed lines and message boxes from a list, and checks what the job leaves behind.
+' A job behind the licence check is entered where its command goes on after the check.
+Public Class Part005JobsTests
+
+    Private Shared ReadOnly Data As String = CopyData()
+    Private ReadOnly shown As New List(Of String)
+    Private answers As New Queue(Of String)
+
+    ''' <summary>
+    ''' A copy of the shipped data folder (found above the tests or the working folder), its NUMERIC.dat
+    ''' pointing at the copy's symbols and key file.
+    ''' </summary>
+    Private Shared Function CopyData() As String
+        Dim dirs As New List(Of String)
+        For Each start As String In {Path.GetDirectoryName(GetType(Part005JobsTests).Assembly.Location), Environment.GetEnvironmentVariable("PWD")}
+            Dim d As DirectoryInfo = If(start Is Nothing, Nothing, New DirectoryInfo(start))
+            While d IsNot Nothing
+                dirs.Add(Path.Combine(d.FullName, "005_AcadExtensionApplication", "data"))
+                d = d.Parent
+            End While
+        Next
+        Dim source As String = dirs.First(Function(d) Directory.Exists(d))
+        Dim target As String = Path.Combine(Path.GetTempPath(), "p005data" & Guid.NewGuid().ToString("N"))
+        ' cp keeps the folder's links (the spellings of one file or folder that the code uses).
+        Process.Start("cp", "-a """ & source & """ """ & target & """").WaitForExit()
+        File.WriteAllLines(Path.Combine(target, "NUMERIC.dat"), {"Int,3", "Max,50", "Tol,2", "FL,0", "Cogo," & target & "/SYMBOLS/",
+                                                                  "Correlation," & target & "/CORRELATION/STANDARD.SDB"})
+        Return target & "/"
+    End Function
+
+    ''' <summary>An empty drawing and the data folder read as at start-up.</summary>
+    Public Sub New()
+        sub_registry.App = CadApp.AcadApplication
+        StringerData = Data
+        StringerDatalocation = Data
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            For Each id As ObjectId In ms.Cast(Of ObjectId)().ToList()
+                tr.GetObject(id, OpenMode.ForWrite).Erase()
+            Next
+            tr.Commit()
+        End Using
+        Answering(Sub() registry())
+        get_all_blockpts()
+        Typed()
+        While Editor.ReadAnswer("") IsNot Nothing ' what an earlier command queued (SendCommand)
+        End While
+    End Sub
+
+    Private Shared Sub Typed(ParamArray lines() As String)
+        Editor.InputReader = New StringReader(String.Join(vbLf, lines) & vbLf)
+    End Sub
+
+    ''' <summary>
+    ''' Runs act, answering each message box with the next reply (its first button when none is left) and each
+    ''' file dialog with the next reply as the file; any other modal window is closed unless a dialog driver is set.
+    ''' What they showed is kept in shown.
+    ''' </summary>
+    Private Sub Answering(act As Action, ParamArray replies() As String)
+        answers = New Queue(Of String)(replies)
+        Dim h As EventHandler = Sub(o, a)
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Modal).ToList()
+                                        Dim all As List(Of Control) = Controls(f)
+                                        Dim text As Object = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)?.GetValue(f)
+                                        If text Is Nothing AndAlso Not all.Any(Function(c) c.GetType().Name = "MWFFileView") Then
+                                            If CadApp.DialogDriver Is Nothing Then shown.Add(f.Name) : f.Close()
+                                            Continue For
+                                        End If
+                                        Dim reply As String = If(answers.Count > 0, answers.Dequeue(), "")
+                                        shown.Add(If(text, f.Text).ToString())
+                                        If text Is Nothing Then all.OfType(Of ComboBox)().Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = reply
+                                        Dim buttons = all.OfType(Of Button)()
+                                        Dim b As Button = buttons.FirstOrDefault(Function(x) {reply, "Open", "Save"}.Contains(x.Text.Replace("&", "")))
+                                        If b Is Nothing Then b = buttons.First()
+                                        b.PerformClick()
+                                    Next
+                                End Sub
+        AddHandler Application.Idle, h
+        Try
+            act()
+        Finally
+            RemoveHandler Application.Idle, h
+        End Try
+    End Sub
+
+    Private Shared Function Controls(c As Control) As List(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controls(x))).ToList()
+    End Function
+
+    Private Shared Function Model() As List(Of Entity)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Return ms.Cast(Of ObjectId)().Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), Entity)).ToList()
+        End Using
+    End Function
+
+    Private Shared Function Temp(extension As String, ParamArray lines() As String) As String
+        Dim name As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
+        File.WriteAllLines(name, lines)
+        Return name
+    End Function
+
+    ''' <summary>COORDIN after its dialog: a P,E,N,Z,D file read and made into survey points.</summary>
+    Private Sub Import(ParamArray lines() As String)
+        rw5filename = Temp(".csv", lines)
+        read_new_file("P,E,N,Z,D", "0")
+        Answering(Sub() createnewpoints(rw5filename))
+    End Sub
+
+    Private Shared Function Handle(e As Entity) As String
+        Return e.Handle.ToString()
+    End Function
+
+    Private Shared ReadOnly Site() As String = {"1,1000,5000,10.1,KERB1", "2,1010,5000.5,10.15,KERB1", "3,1020,5001,10.2,KERB1",
+                                               "4,1000,5005,10.3,FE1", "5,1010,5005.5,10.35,FE1", "6,1005,5010,10.5,TREE"}
+
+    ' STRC: a neutral field file becomes the raw (RW5) records that the coordinates form reduces.
+    <Fact>
+    Public Sub FieldFile_NeutralFileBecomesRawRecords()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".neu"), ".rw5")
+        convert_neutral(Temp(".neu", "ST,STN1,1.5", "XY,ID=101,E=1000,N=5000,H=10.5"), rw5)
+        Assert.Equal({"LS,HI 1.500,HR 0.000", "SP ,PN 101,E 1000.0000,N 5000.0000,EL 10.5000,--"}, File.ReadAllLines(rw5).Skip(2).ToArray())
+    End Sub
+
+    ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
+    <Fact>
+    Public Sub Import_PointsFileMakesSurveyPointsOnTheirCodeLayers()
+        Import(Site)
+        Dim pts = Model().OfType(Of BlockReference)().ToList()
+        Assert.Equal(6, pts.Count)
+        Assert.Equal({"KERB_PT", "KERB_PT", "KERB_PT", "FE_PT", "FE_PT", "TREES_PT"}, pts.Select(Function(p) p.Layer).ToArray())
+        Assert.Equal(10.15, all_pointsarray(2).True_elevation)
+        Assert.Equal("FE1", all_pointsarray(4).Rawdescription)
+    End Sub
+
+    ' str_create_point picks points with level and code; RENUM_PTS_BY_ADD then shifts the numbers of a selection.
+    <Fact>
+    Public Sub Points_PickedThenRenumberedByAdding()
+        Typed("1000,5000", "12.5", "NS", "1005,5000", "13", "NS", "")
+        Call New Stringer_Function_calls().create_point()
+        get_all_blockpts()
+        Assert.Equal({1L, 2L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
+        Assert.Equal(13.0, all_pointsarray(2).True_elevation)
+        Typed("100", "all")
+        Answering(Sub() Call New Stringer_Function_calls().RENUMBER_POINTS_BY_ADD())
+        get_all_blockpts()
+        Assert.Equal({101L, 102L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
+    End Sub
+
+    ' ccu: the codes of the selected points go to upper case.
+    <Fact>
+    Public Sub Codes_ChangedToUpperCase()
+        Import("1,1000,5000,10,kerb1 top", "2,1010,5000,10,fe1")
+        Typed("all")
+        changecaseupper()
+        get_all_blockpts()
+        Assert.Equal({"KERB1 TOP", "FE1"}, all_pointsarray.Values.Select(Function(p) p.Rawdescription).ToArray())
+    End Sub
+
+    ' The key file: a code with its string number finds the record of the code.
+    <Fact>
+    Public Sub KeyFile_CodeWithStringNumberFindsItsRecord()
+        Assert.Equal("KERB12", checkifstring("KERB12"))
+        Assert.True(join_by_code.isstring)
+        Assert.True(Setkeyrecord(curcodeonly))
+        Assert.Equal("KERB_3D", keyrecord.layer3d)
+        Assert.Equal(3, keyrecord.bline)
+    End Sub
+
+    ' jac: every code's points are joined into its strings (2D, 3D with the template's offsets), trees stay points.
+    <Fact>
+    Public Sub Join_AllStringsByCode()
+        Import(Site)
+        Answering(Sub() joinall())
+        Dim lines = Model().Where(Function(e) TypeOf e Is Curve).Select(Function(e) e.Layer).ToList()
+        Assert.Equal({"FENCE", "KERB", "KERB_3D", "KERB_INVERT", "KERB_INVERT_3D", "KERB_TOP", "KERB_TOP_3D"}, lines.OrderBy(Function(l) l).ToArray())
+        Dim kerb As Polyline3d = Model().OfType(Of Polyline3d)().First(Function(p) p.Layer = "KERB_3D")
+        Assert.Equal(10.2, kerb.EndPoint.Z, 6)
+    End Sub
+
+    ' strHandlersOn joins the plug-in to the drawing's events: a point erased by the ERASE command leaves its string,
+    ' which is joined again without it.
+    <Fact>
+    Public Sub Join_ErasedPointLeavesItsString()
+        Import(Site)
+        Answering(Sub() joinall())
+        Stringer_Function_calls.strHandlersOn()
+        Dim point As BlockReference = Model().OfType(Of BlockReference)().Single(Function(b) b.Position.X = 1020)
+        Answering(Sub() CadApp.DocumentManager.MdiActiveDocument.RunCommand("ERASE", Sub() sub_registry.App.ActiveDocument.HandleToObject(Handle(point)).Delete()))
+        Dim kerb As Polyline = Model().OfType(Of Polyline)().Single(Function(p) p.Layer = "KERB")
+        Assert.Equal(2, kerb.NumberOfVertices)
+    End Sub
+
+    ' FXR: a nearly square four-sided polyline is squared up.
+    <Fact>
+    Public Sub LineWork_FixRectangleSquaresUpAPolyline()
+        Dim pl As Object = sub_registry.App.ActiveDocument.ModelSpace.AddLightWeightPolyline(New Double() {0, 0, 10, 0.2, 10, 10, 0, 10})
+        pl.Closed = True
+        Typed(pl.Handle & " 5,0.1")
+        Answering(Sub() Call New Stringer_Function_calls().str_FIXRECTANGLE())
+        Dim p As Polyline = Model().OfType(Of Polyline)().Single()
+        Dim a = p.GetPoint2dAt(1) - p.GetPoint2dAt(0), b = p.GetPoint2dAt(2) - p.GetPoint2dAt(1)
+        Assert.Equal(0, a.DotProduct(b), 6)
+    End Sub
+
+    ' dynamicsurface: the dynamic surface is turned off and on, kept in the drawing's stringerprofile data.
+    <Fact>
+    Public Sub Terrain_DynamicSurfaceTurnedOffAndOn()
+        Dim cmds As New Stringer_Function_calls()
+        Answering(Sub() cmds.sub_dynamicsurface())
+        Assert.True(export_to_dtm_file.dumbdownsurface)
+        Answering(Sub() cmds.sub_dynamicsurface())
+        Assert.False(export_to_dtm_file.dumbdownsurface)
+        Assert.Equal({"Dynamic Surface is OFF", "Dynamic Surface is ON"}, shown.ToArray())
+    End Sub
+
+    ' export12d: the points go out by code as 12d strings.
+    <Fact>
+    Public Sub Export_PointsWrittenAs12dStringsByCode()
+        Import(Site)
+        Dim file12d As String = Path.ChangeExtension(Temp(".tmp"), ".12da")
+        CadApp.DialogDriver = Sub(f) f.DialogResult = DialogResult.OK
+        Typed("all", "all", "all", "all")
+        Try
+            Answering(Sub() exportto12dfile(), file12d)
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Dim text As String = File.ReadAllText(file12d)
+        Assert.Contains("name ""KERB1""", text)
+        Assert.Contains(" 1010.0000 5000.5000 10.1500", text)
+    End Sub
+
+    ' PTGROUPS: a point group is kept in the drawing beside the two standard ones, listed, and deleted.
+    <Fact>
+    Public Sub PointGroups_CreatedListedAndDeleted()
+        Answering(Sub() xrecords_class.listpointgroups())
+        xrecords_class.creategroup("stringer_group_3", "Kerbs", "KERB*", "", "", "", "", 1, 0, 0, "", "")
+        xrecords_class.listpointgroups()
+        Assert.Equal({"All Points", "Contourable", "Kerbs"}, point_group_array.Select(Function(g) g.pointgroupname).ToArray())
+        xrecords_class.deletegroup("stringer_group_3")
+        xrecords_class.listpointgroups()
+        Assert.Equal(2, point_group_array.Length)
+    End Sub
+
+    ' legend: a table of the codes in use with their descriptions.
+    <Fact>
+    Public Sub Legend_ListsTheCodesInUse()
+        Import(Site)
+        Typed("0,0")
+        Answering(Sub() legendtable(1))
+        Dim table As Table = Model().OfType(Of Table)().Single()
+        Assert.Equal({"BLD", "FE", "KERB", "TREE"}.Where(Function(c) c <> "BLD").ToArray(),
+                     Enumerable.Range(2, table.NumRows - 2).Select(Function(r) table.TextString(r, 0)).ToArray())
+        Assert.Equal("Kerb", table.TextString(3, 1))
+    End Sub
+
+    ' rts: a tree point coded with trunk, spread and height gets those symbols of treeinfo.dat, on layers named
+    ' from its point layer.
+    <Fact>
+    Public Sub Trees_TreePointsGetTheirSymbols()
+        Import("6,1005,5010,10.5,TREE 0.4 5 7")
+        For Each name As String In {"TREEBASE", "TREETRUNK", "TREESPREAD", "TREE3D"}
+            sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, name).AddCircle(New Double() {0, 0, 0}, 1)
+        Next
+        Answering(Sub() replacetrees())
+        Dim trees = Model().OfType(Of BlockReference)().Where(Function(b) b.Name.StartsWith("TREE")).ToDictionary(Function(b) b.Name)
+        Assert.Equal({"TREE3D", "TREESPREAD", "TREETRUNK"}, trees.Keys.OrderBy(Function(k) k).ToArray())
+        Assert.Equal(5.0, trees("TREESPREAD").ScaleFactors.X)
+        Assert.Equal(10.5, trees("TREE3D").Position.Z)
+        Assert.Equal({"TREES_SYM3D", "TREES_SYM", "TREES_SYM"}, {trees("TREE3D").Layer, trees("TREESPREAD").Layer, trees("TREETRUNK").Layer})
+    End Sub
+
+    ' str_swap_text: two texts trade their contents.
+    <Fact>
+    Public Sub Annotation_TwoTextsSwapped()
+        Dim ms As Object = sub_registry.App.ActiveDocument.ModelSpace
+        Dim t1 As Object = ms.AddText("10.50", New Double() {0, 0, 0}, 1), t2 As Object = ms.AddText("KERB", New Double() {0, 5, 0}, 1)
+        Typed(t1.Handle, t2.Handle)
+        Answering(Sub() Call New Stringer_Function_calls().swap_text())
+        Assert.Equal({"KERB", "10.50"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).ToArray())
+    End Sub
+
+    ' erasebypoly: what lies inside or crosses a picked polyline is erased (points 4 and 5 by their labels),
+    ' what lies clear of it stays.
+    <Fact>
+    Public Sub Geometry_EraseInsideAPolyline()
+        Import(Site)
+        Dim pl As Object = sub_registry.App.ActiveDocument.ModelSpace.AddLightWeightPolyline(New Double() {990, 4990, 1030, 4990, 1030, 5002, 990, 5002})
+        pl.Closed = True
+        Typed(pl.Handle & " 990,4995")
+        Answering(Sub() Call New Stringer_Function_calls().sub_deletebypoly())
+        get_all_blockpts()
+        Assert.Equal({6L}, all_pointsarray.Keys.ToArray())
+    End Sub
+
+    ' remxd: the strings lose the plug-in's extended data.
+    <Fact>
+    Public Sub Blocks_StringerDataRemovedFromStrings()
+        Import(Site)
+        Answering(Sub() joinall())
+        Call New Stringer_Function_calls().str_removestringerxdata()
+        Assert.All(Model().OfType(Of Curve)(), Sub(c) Assert.Null(c.GetXDataForApplication("STRINGER-PTS")))
+    End Sub
+
+    ' strsts: the settings dialog writes NUMERIC.dat and they are read back.
+    <Fact>
+    Public Sub Settings_SavedToNumericDatAndReadBack()
+        CadApp.DialogDriver = Sub(f)
+                                  f.Controls.Find("TextBox1", True)(0).Text = "4"
+                                  f.Controls.Find("TextBox3", True)(0).Text = "75"
+                                  CType(f.Controls.Find("CommandButton2", True)(0), Button).PerformClick()
+                              End Sub
+        Try
+            Call New Stringer_Function_calls().strsts()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        integerlength = 0
+        getbaseinfo()
+        Assert.Equal(4, integerlength)
+        Assert.Equal(75.0, str_maxstraight)
+        Assert.Contains("Int,4", File.ReadAllLines(StringerData & "NUMERIC.dat"))
+    End Sub
+
+    ' A command behind the licence check stops there: the licence manager shows and nothing is joined.
+    <Fact>
+    Public Sub Licence_GatedCommandIsRefused()
+        Import(Site)
+        Answering(Sub() Call New Stringer_Function_calls().jac())
+        Assert.Equal({"DORMELIA_Licence_Manager"}, shown.ToArray())
+        Assert.Empty(Model().OfType(Of Curve)())
+    End Sub
+
+    ' A points-file line with too few fields, or without an easting, is passed over.
+    <Fact>
+    Public Sub Import_MalformedLinesArePassedOver()
+        Import("1,1000,5000,10,NS", "2,1010", "3,,5000,10,NS", "4,1020,5000,11,NS")
+        Assert.Equal({1L, 4L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
+    End Sub
+
+    ' kdfcheck: a code missing from the key file is listed; its point still goes in, on layer 0.
+    <Fact>
+    Public Sub KeyFile_UnknownCodeIsListed()
+        Import("1,1000,5000,10,XYZ1", "2,1010,5000,10,KERB1")
+        Assert.False(Setkeyrecord("XYZ"))
+        Answering(Sub() Call New Stringer_Function_calls().find_no_kdf())
+        Dim listed As form_listview = Application.OpenForms.OfType(Of form_listview)().Last()
+        Assert.Equal({"XYZ"}, listed.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray())
+        listed.Close()
+    End Sub
+
+    ' A data folder without NUMERIC.dat is reported and the values read before stay.
+    <Fact>
+    Public Sub DataFile_MissingNumericDatIsReported()
+        integerlength = 3
+        StringerData = Path.GetTempPath() & Guid.NewGuid().ToString("N") & "/"
+        Answering(Sub() getbaseinfo())
+        Assert.Equal({"Problem with Numeric.DAT file"}, shown.ToArray())
+        Assert.Equal(3, integerlength)
+    End Sub
+
+End Class
