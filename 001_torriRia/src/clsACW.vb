@@ -3,7 +3,10 @@ Option Explicit On
 Imports Teigha.DatabaseServices
 
 Partial Public Class clsACW
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    ' kernel32 is not there under Mono; Environment.TickCount is the same count.
+    Private Shared Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     Private Declare Auto Function FindWindow Lib "user32.dll" Alias "FindWindow" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
 

@@ -2,7 +2,10 @@ Option Compare Text
 Imports GeoAPI = NetTopologySuite
 
 Partial Public Class clsDelaunay
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    ' kernel32 is not there under Mono; Environment.TickCount is the same count.
+    Private Shared Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
     Public AJEBv(,) As Integer
     Public AJEBx() As Double
     Public AJEBy() As Double

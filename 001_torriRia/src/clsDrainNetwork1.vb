@@ -81,7 +81,7 @@ Partial Public Class clsDrainNetwork1
     ''' </summary>
     Public nodeIncomingPipeList As Dictionary(Of Integer, clsDrainNodePipes)
     Private tempPitNumbers As Integer
-    Public specifiedFlows As clsPitSpecifiedFlow2
+    Public specifiedFlows As New clsPitSpecifiedFlow2
     Public exportToEPANET As clsWaterexporttoepanet
     Public epaNETtables As clsepanetJobTable1
 

@@ -126,7 +126,10 @@ Partial Public Class clsMyAlignment
     Public startLine As clsMyLine
     Public endLine As clsMyLine
 
-    Private Declare Function GetTickCount Lib "kernel32" () As Integer
+    ' kernel32 is not there under Mono; Environment.TickCount is the same count.
+    Private Shared Function GetTickCount() As Integer
+        Return Environment.TickCount
+    End Function
 
     Public Sub saveIPs(ByVal output As List(Of String))
 

@@ -17,7 +17,10 @@ Imports csdControls.formHelpers
 
 
 Partial Public Class clsMySurfaces
-    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Int32
+    ' kernel32 is not there under Mono; Environment.TickCount is the same count.
+    Private Shared Function GetTickCount() As Int32
+        Return Environment.TickCount
+    End Function
     Private readStringer As stringerCollection
 
     Private majorCOntour As Double

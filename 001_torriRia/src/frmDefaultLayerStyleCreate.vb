@@ -5,11 +5,11 @@ Public Class frmDefaultLayerStyleCreate
         belvetecTrans.evaluateForm(Me, True)
     End Sub
 
-    ''' <summary>The parts a layer name can be built from; fills both order lists.</summary>
+    ''' <summary>The parts a layer name can be built from; fills both order lists (terms not yet translated are left out).</summary>
     Public Sub New()
         InitializeComponent()
         For Each cbo As ComboBox In New ComboBox() {cboDIsplayOrderOne, cboDisplayOrderTwo}
-            cbo.Items.AddRange(New String() {ts(111).t, ts(112).t, ts(113).t, "ModelName", "Road-Model", "Model-Road"})
+            cbo.Items.AddRange(New String() {ts(111).t, ts(112).t, ts(113).t, "ModelName", "Road-Model", "Model-Road"}.Where(Function(s) s <> "").ToArray)
         Next
     End Sub
 

@@ -51,6 +51,18 @@ Partial Class frmPitToRoadData
         Me.colLevel6 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdOK = New System.Windows.Forms.Button()
+        Me.chkApplyOther = New System.Windows.Forms.CheckBox()
+        Me.cboOtherOptions = New System.Windows.Forms.ComboBox()
+        Me.txtOther = New System.Windows.Forms.TextBox()
+        Me.chkApplyCurb = New System.Windows.Forms.CheckBox()
+        Me.cboKerbReturnOptions = New System.Windows.Forms.ComboBox()
+        Me.txtCurbReturn = New System.Windows.Forms.TextBox()
+        Me.chkApplyRoadKerb = New System.Windows.Forms.CheckBox()
+        Me.cboRoadKerbOptions = New System.Windows.Forms.ComboBox()
+        Me.txtRoadCurb = New System.Windows.Forms.TextBox()
+        Me.chkApplyRoadCL = New System.Windows.Forms.CheckBox()
+        Me.cboRoadCLOptions = New System.Windows.Forms.ComboBox()
+        Me.txtRoadCL = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
         'cmdAutoFill
         Me.cmdAutoFill.Location = New System.Drawing.Point(12, 12)
@@ -200,8 +212,76 @@ Partial Class frmPitToRoadData
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.cmdCancel
+        'chkApplyOther
+        Me.chkApplyOther.Location = New System.Drawing.Point(140, 41)
+        Me.chkApplyOther.Name = "chkApplyOther"
+        Me.chkApplyOther.Size = New System.Drawing.Size(130, 23)
+        Me.chkApplyOther.TabIndex = 20
+        Me.chkApplyOther.Text = "Other pits"
+        Me.cboOtherOptions.Location = New System.Drawing.Point(280, 41)
+        Me.cboOtherOptions.Name = "cboOtherOptions"
+        Me.cboOtherOptions.Size = New System.Drawing.Size(180, 21)
+        Me.cboOtherOptions.TabIndex = 21
+        Me.txtOther.Location = New System.Drawing.Point(470, 41)
+        Me.txtOther.Name = "txtOther"
+        Me.txtOther.Size = New System.Drawing.Size(80, 20)
+        Me.txtOther.TabIndex = 22
+        'chkApplyCurb
+        Me.chkApplyCurb.Location = New System.Drawing.Point(140, 70)
+        Me.chkApplyCurb.Name = "chkApplyCurb"
+        Me.chkApplyCurb.Size = New System.Drawing.Size(130, 23)
+        Me.chkApplyCurb.TabIndex = 23
+        Me.chkApplyCurb.Text = "Kerb returns"
+        Me.cboKerbReturnOptions.Location = New System.Drawing.Point(280, 70)
+        Me.cboKerbReturnOptions.Name = "cboKerbReturnOptions"
+        Me.cboKerbReturnOptions.Size = New System.Drawing.Size(180, 21)
+        Me.cboKerbReturnOptions.TabIndex = 24
+        Me.txtCurbReturn.Location = New System.Drawing.Point(470, 70)
+        Me.txtCurbReturn.Name = "txtCurbReturn"
+        Me.txtCurbReturn.Size = New System.Drawing.Size(80, 20)
+        Me.txtCurbReturn.TabIndex = 25
+        'chkApplyRoadKerb
+        Me.chkApplyRoadKerb.Location = New System.Drawing.Point(140, 99)
+        Me.chkApplyRoadKerb.Name = "chkApplyRoadKerb"
+        Me.chkApplyRoadKerb.Size = New System.Drawing.Size(130, 23)
+        Me.chkApplyRoadKerb.TabIndex = 26
+        Me.chkApplyRoadKerb.Text = "Road kerb"
+        Me.cboRoadKerbOptions.Location = New System.Drawing.Point(280, 99)
+        Me.cboRoadKerbOptions.Name = "cboRoadKerbOptions"
+        Me.cboRoadKerbOptions.Size = New System.Drawing.Size(180, 21)
+        Me.cboRoadKerbOptions.TabIndex = 27
+        Me.txtRoadCurb.Location = New System.Drawing.Point(470, 99)
+        Me.txtRoadCurb.Name = "txtRoadCurb"
+        Me.txtRoadCurb.Size = New System.Drawing.Size(80, 20)
+        Me.txtRoadCurb.TabIndex = 28
+        'chkApplyRoadCL
+        Me.chkApplyRoadCL.Location = New System.Drawing.Point(140, 128)
+        Me.chkApplyRoadCL.Name = "chkApplyRoadCL"
+        Me.chkApplyRoadCL.Size = New System.Drawing.Size(130, 23)
+        Me.chkApplyRoadCL.TabIndex = 29
+        Me.chkApplyRoadCL.Text = "Road centreline"
+        Me.cboRoadCLOptions.Location = New System.Drawing.Point(280, 128)
+        Me.cboRoadCLOptions.Name = "cboRoadCLOptions"
+        Me.cboRoadCLOptions.Size = New System.Drawing.Size(180, 21)
+        Me.cboRoadCLOptions.TabIndex = 30
+        Me.txtRoadCL.Location = New System.Drawing.Point(470, 128)
+        Me.txtRoadCL.Name = "txtRoadCL"
+        Me.txtRoadCL.Size = New System.Drawing.Size(80, 20)
+        Me.txtRoadCL.TabIndex = 31
         Me.ClientSize = New System.Drawing.Size(1208, 309)
         Me.Controls.Add(Me.cmdOK)
+        Me.Controls.Add(Me.chkApplyOther)
+        Me.Controls.Add(Me.cboOtherOptions)
+        Me.Controls.Add(Me.txtOther)
+        Me.Controls.Add(Me.chkApplyCurb)
+        Me.Controls.Add(Me.cboKerbReturnOptions)
+        Me.Controls.Add(Me.txtCurbReturn)
+        Me.Controls.Add(Me.chkApplyRoadKerb)
+        Me.Controls.Add(Me.cboRoadKerbOptions)
+        Me.Controls.Add(Me.txtRoadCurb)
+        Me.Controls.Add(Me.chkApplyRoadCL)
+        Me.Controls.Add(Me.cboRoadCLOptions)
+        Me.Controls.Add(Me.txtRoadCL)
         Me.Controls.Add(Me.cmdCancel)
         Me.Controls.Add(Me.DataGridView1)
         Me.Controls.Add(Me.cmdZoomPan)
@@ -255,4 +335,16 @@ Partial Class frmPitToRoadData
     Friend WithEvents colLevel6 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdOK As System.Windows.Forms.Button
+    Friend WithEvents chkApplyOther As System.Windows.Forms.CheckBox
+    Friend WithEvents cboOtherOptions As System.Windows.Forms.ComboBox
+    Friend WithEvents txtOther As System.Windows.Forms.TextBox
+    Friend WithEvents chkApplyCurb As System.Windows.Forms.CheckBox
+    Friend WithEvents cboKerbReturnOptions As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCurbReturn As System.Windows.Forms.TextBox
+    Friend WithEvents chkApplyRoadKerb As System.Windows.Forms.CheckBox
+    Friend WithEvents cboRoadKerbOptions As System.Windows.Forms.ComboBox
+    Friend WithEvents txtRoadCurb As System.Windows.Forms.TextBox
+    Friend WithEvents chkApplyRoadCL As System.Windows.Forms.CheckBox
+    Friend WithEvents cboRoadCLOptions As System.Windows.Forms.ComboBox
+    Friend WithEvents txtRoadCL As System.Windows.Forms.TextBox
 End Class

@@ -37,7 +37,8 @@ Public Class frmProfPipeProfiles
             Me.txtIDrawingID.Text = Trim(Str(.txtIDrawingID))
         End With
         ' Any other code plots at the invert.
-        cboPipeTextLocation.SelectedIndex = Math.Max(Array.IndexOf(textLocations, passedInClass.data.cboPipeTextLocation), 3)
+        Dim location As Integer = Array.IndexOf(textLocations, passedInClass.data.cboPipeTextLocation)
+        cboPipeTextLocation.SelectedIndex = If(location < 0, 3, location)
     End Sub
 
     Public Sub readFromForm()

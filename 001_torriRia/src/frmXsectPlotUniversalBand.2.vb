@@ -529,9 +529,11 @@ Partial Public Class frmXsectPlotUniversalBand
 
     ''' <summary>
     ''' Shows every control, hides or disables those that the settings file lists for the band's
-    ''' kind, then greys the parts that the ticked boxes and the data source switch off.
+    ''' kind, then greys the parts that the ticked boxes and the data source switch off. Boxes the
+    ''' designer ticks call it before Load has listed the controls; it then does nothing.
     ''' </summary>
     Public Sub drawcontrols()
+        If myCOntrols Is Nothing Then Exit Sub
         formSTate = bandState()
         turnOnAllControls()
         onoffstuff.setOff(myCOntrols, formSTate.ToString)

@@ -10,7 +10,10 @@ Partial Public Module modStandardRoutines
     ''' Option Compare Text makes the string "=" comparisons in this module case-insensitive.
     ''' </summary>
     Private bigTrans As clsTranslate1 = Nothing
-    Private Declare Function GetTickCount Lib "kernel32" () As Int32
+    ' kernel32 is not there under Mono; Environment.TickCount is the same count.
+    Private Function GetTickCount() As Int32
+        Return Environment.TickCount
+    End Function
     Public Sub fillImperialScales(ByVal cbo As ComboBox)
         Dim scalestrings As New List(Of String)
         scalestrings.Add("1"" = 1'")

@@ -214,6 +214,7 @@ Public Class torriRiaCommands
     <CommandMethod("CSDOBJECTPLAN")>
     Public Sub objectPlan()
         Dim plan As New clsfrmObjectPlanCSD
+        plan.currentDrawing = returnCurrentDrawing()
         plan.showFOrm()
     End Sub
 

@@ -20,12 +20,12 @@ Public Class torriRiaStart
         zdat = New clsDrawingDataHolder
         zdat.cSep = mySep
         ReDim ts(241)
-        Dim shipped As String = installSettings()
+        Dim installed As String = installSettings()
         iniHandler = New clsINI
-        ' The installed copy's common, message and translation files are the ones shipped beside it.
-        If shipped <> "" Then
+        ' The installed copy holds the common, message and translation files too.
+        If installed <> "" Then
             For Each item As String In {"Common", "Messages", "TranslateFiles"}
-                iniHandler.addAmendItem(item, shipped)
+                iniHandler.addAmendItem(item, installed)
             Next
         End If
         zdat.filePaths = New clsDirectories
@@ -54,6 +54,21 @@ Public Class torriRiaStart
         zdat.localPlotItems = New clsPlotTextItem3(False)
         zdat.localPlotItems.loadfiles()
         zdat.decisionTableCollection = New clsDecisionTables
+        ' The drawing's working holders that the code reads and nothing else creates.
+        zdat.mysurface = New clsMySurfaces
+        zdat.myCache = New clsAutocadEntities
+        zdat.myFonts = New clsFonts
+        zdat.myLayers = New clsACADLayers
+        zdat.templateIDS = New clsTemplateIDS("")
+        zdat.storedEditStuff = New clsStoreDrawingEdits1
+        zdat.labelsdelete = New clsLabelsDeleteDictionary
+        zdat.dictionaryData = New clsEntitiesManager
+        zdat.errorReport = New clsErrorReporter
+        zdat.guidList = New clsGUIDListInDict
+        zdat.plottingInformation = New clsPlottingInformation1
+        zdat.AutocadIndexColours = New clsAutocadIndexColours
+        zdat.sagcresttext = New clsSagCrestText
+        zdat.fNumWatchRoad = New List(Of String)
 
         dtmOverrules = New dtmOverRuleLIB.DTMOverruleBag(RXObject.GetClass(GetType(Mline)))
         Overrule.AddOverrule(RXObject.GetClass(GetType(Polyline)), comsPLine.GripVectorOverrule.theOverrule, False)
@@ -68,8 +83,9 @@ Public Class torriRiaStart
     ''' What the installer does: clsINI finds ardNETInitialise.ini through the IniFilePath registry
     ''' value. When the library runs beside the settings it ships with (001_torriRia\data, found
     ''' from the library's folder or the current folder up), they are copied to the machine's
-    ''' program settings folder and registered there. Returns the shipped folder, or "" when it is
-    ''' not found and the registered settings stay as they are.
+    ''' program settings folder, which is registered; the files written at run time go there.
+    ''' Returns that folder, or "" when nothing ships beside the library and the registered
+    ''' settings stay as they are.
     ''' </summary>
     Private Function installSettings() As String
         Dim key As String = "HKEY_LOCAL_MACHINE\Software\SyroTo\" + Licensing_Info.Software_Name + " " + Licensing_Info.IniFilePath + "\"
@@ -79,10 +95,9 @@ Public Class torriRiaStart
                 Dim shipped As String = IO.Path.Combine(folder.FullName, "001_torriRia", "data")
                 If PBFileExists(IO.Path.Combine(shipped, "ardNETInitialise.ini")) Then
                     Dim settings As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DORMELIA", "ARD", "Program Settings")
-                    IO.Directory.CreateDirectory(settings)
-                    IO.File.Copy(IO.Path.Combine(shipped, "ardNETInitialise.ini"), IO.Path.Combine(settings, "ardNETInitialise.ini"), True)
+                    My.Computer.FileSystem.CopyDirectory(shipped, settings, True)
                     My.Computer.Registry.SetValue(key, "IniFilePath", settings)
-                    Return shipped
+                    Return settings
                 End If
                 folder = folder.Parent
             Loop

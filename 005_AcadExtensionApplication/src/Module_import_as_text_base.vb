@@ -76,7 +76,7 @@ Module Module_import_as_text_base
             ' use the layer for the light weight polyline
             checklayer_exists = True
         Catch
-            acadrgb = CType(Activator.CreateInstance(System.Runtime.InteropServices.Marshal.GetTypeFromCLSID(New Guid("0F586EAF-30A7-4E4E-B827-A528BA81E2B6"))), AcadAcCmColor)
+            acadrgb = New AcadAcCmColor()
             With acadrgb
                 .ColorMethod = AcColorMethod.acColorMethodByACI
                 .ColorIndex = CShort(Format(layercolour, ""))
