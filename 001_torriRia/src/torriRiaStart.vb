@@ -55,10 +55,12 @@ Public Class torriRiaStart
         zdat.localPlotItems.loadfiles()
         zdat.decisionTableCollection = New clsDecisionTables
         ' The drawing's working holders that the code reads and nothing else creates.
+        zdat.myLayers = New clsACADLayers
+        zdat.acadState = New clsACADDefaults
+        startUpOverRuleDrawing()
         zdat.mysurface = New clsMySurfaces
         zdat.myCache = New clsAutocadEntities
         zdat.myFonts = New clsFonts
-        zdat.myLayers = New clsACADLayers
         zdat.templateIDS = New clsTemplateIDS("")
         zdat.storedEditStuff = New clsStoreDrawingEdits1
         zdat.labelsdelete = New clsLabelsDeleteDictionary

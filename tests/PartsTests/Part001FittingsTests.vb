@@ -18,25 +18,26 @@ Public Class Part001FittingsTests
         Return fit.spawnLists()
     End Function
 
-    Private Shared Function tees() As clsXFitting2
-        Dim fitting As New clsXFitting2(modEnums.pipeFittings.tFitting3)
-        fitting.allFittings.Add(New clsXFitting1 With {.txtSName = "Equal", .txtSReportPrefix = "T", .txtSAngles = "90,180", .txtSTolerance = "2"})
+    ' A lateral: the branch leaves 45 degrees off the run.
+    Private Shared Function laterals() As clsXFitting2
+        Dim fitting As New clsXFitting2(modEnums.pipeFittings.LFitting6)
+        fitting.allFittings.Add(New clsXFitting1 With {.txtSName = "45", .txtSReportPrefix = "L", .txtSAngles = "45,180", .txtSTolerance = "2"})
         Return fitting
     End Function
 
     <Fact>
-    Public Sub Tee_FitsWhicheverSideTheBranchLeavesAndInAnyPipeOrder()
-        For Each branchY In {10.0, -10.0}
+    Public Sub Lateral_FitsItsMirrorImageAndAnyPipeOrder()
+        For Each branchY In {7.0, -7.0}
             Dim pit As New clsDrainPits
-            Assert.True(tees().findAFitting(arrangements(pit, 0, branchY, 10, 0.1, -10, 0), pit))
-            Assert.Equal("T", pit.fittingType.fittingPrefix)
+            Assert.True(laterals().findAFitting(arrangements(pit, 7, branchY, -10, 0.1, 10, 0), pit))
+            Assert.Equal("L", pit.fittingType.fittingPrefix)
         Next
     End Sub
 
     <Fact>
-    Public Sub Tee_DoesNotFitPipesOutsideTheTolerance()
+    Public Sub Lateral_DoesNotFitPipesOutsideTheTolerance()
         Dim pit As New clsDrainPits
-        Assert.False(tees().findAFitting(arrangements(pit, 10, 0, -5, 8.66, -5, -8.66), pit))
+        Assert.False(laterals().findAFitting(arrangements(pit, 10, 0, -5, 8.66, -5, -8.66), pit))
         Assert.Null(pit.fittingType)
     End Sub
 End Class
