@@ -1,0 +1,151 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+
+' The plotting forms of issue 11, opened under Xvfb after the library's own start. Each test acts on
+' the shown form through its controls and checks what the form's handlers did.
+Public Class Part001FormsTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
+
+    Public Class LibraryStarted
+        Public Sub New()
+            If modPublics.zdat Is Nothing Then Call New torriRiaStart().Initialize()
+        End Sub
+    End Class
+
+    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>
+    ''' Shows frm modally and runs act once it is on screen; returns the dialog result. A failure
+    ''' in act, or in a handler it sets off, closes the form and is thrown here.
+    ''' </summary>
+    Private Shared Function ShowAndDo(frm As Form, act As Action) As DialogResult
+        Dim failure As Exception = Nothing
+        AddHandler frm.Shown, Sub() frm.BeginInvoke(Sub()
+                                                        Try
+                                                            act()
+                                                        Catch ex As Exception
+                                                            failure = ex
+                                                            frm.Dispose()
+                                                        End Try
+                                                    End Sub)
+        Dim result = frm.ShowDialog()
+        If failure IsNot Nothing Then Throw failure
+        Return result
+    End Function
+
+    Private Shared Sub ClickLabel(lbl As Label)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lbl, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub ProfBasics_OpensWithItsSettingsAndToLeftSelectsTheLeftPadding()
+        Dim frm As New frmProfBasics With {.passedInClass = New clsfrmProfBasics, .plotType = "Profile"}
+        frm.passedInClass.data.chkEnableGrid = "1"
+        frm.passedInClass.data.gridpad.txtdGridPadLeft = 2.5
+        Dim shown As String = Nothing, selected As Boolean
+        ShowAndDo(frm, Sub()
+                           Dim pad = Ctl(Of TextBox)(frm, "txtdGridPadLeft")
+                           shown = pad.Text
+                           Dim page As Control = pad.Parent
+                           Do Until TypeOf page Is TabPage
+                               page = page.Parent
+                           Loop
+                           Ctl(Of TabControl)(frm, "TabControl1").SelectedTab = page
+                           ClickLabel(Ctl(Of Label)(frm, "Label76"))
+                           selected = frm.ActiveControl Is pad
+                           pad.Text = "4"
+                           Ctl(Of Button)(frm, "cmdCancel").PerformClick()
+                       End Sub)
+        Assert.Equal(2.5, Val(shown))
+        Assert.True(selected)
+        frm.ReadFromForm()
+        Assert.Equal(4.0, frm.passedInClass.data.gridpad.txtdGridPadLeft)
+        Assert.Equal("1", frm.passedInClass.data.chkEnableGrid)
+    End Sub
+
+    ''' <summary>A cross-section plot of two bands, as the host hands it to frmXsectPlotMain.</summary>
+    Private Shared Function NewPlotForm() As frmXsectPlotMain
+        Dim frm As New frmXsectPlotMain With {.roadname = "R1", .plotEngineType = 1} ' sections
+        frm.plotItems = New clsMultiPlottingInputData(1, "R1") With {.pagesetting = New clsfrmXsectPlotPageParam}
+        Dim basics As New clsfrmProfBasics
+        basics.data.cboHorizontalGridLocation = "Top" ' a new band leaves it Nothing, which its makeString cannot write
+        frm.plotItems.plotProfiles.Add(basics)
+        frm.plotItems.plotProfiles.Add(New clsfrmXsectGeneric50)
+        frm.pageSetting = frm.plotItems.pagesetting
+        Return frm
+    End Function
+
+    <Fact>
+    Public Sub XsectPlotMain_OpenDrawsOnceAndCloseSavesTheBands()
+        Dim frm = NewPlotForm()
+        Dim draws As Integer
+        AddHandler frm.doThePlotting, Sub() draws += 1
+        Dim bands As Integer
+        ShowAndDo(frm, Sub()
+                           bands = frm.plotItems.plotProfiles.Count
+                           Ctl(Of Button)(frm, "cmdOK").PerformClick()
+                       End Sub)
+        Assert.Equal(1, draws)
+        Assert.Equal(2, bands)
+        Assert.True(frm.formclosed)
+        Assert.Equal(4, IO.File.ReadAllLines(frm.plotItems.fName).Length)
+    End Sub
+
+    <Fact>
+    Public Sub XsectPlotMain_ButtonsAndSheetCombosRaiseTheirEvents()
+        Dim frm = NewPlotForm()
+        Dim raised As New List(Of String)
+        AddHandler frm.doThePlotting, Sub() raised.Add("draw")
+        AddHandler frm.plotToLayout, Sub() raised.Add("layout")
+        AddHandler frm.plotToFile, Sub() raised.Add("file")
+        AddHandler frm.plotsettingPageChange, Sub() raised.Add("page " & frm.pageSetting.pageNo & " " & frm.pageSetting.chainage)
+        Dim updateHidden As Boolean
+        ShowAndDo(frm, Sub()
+                           raised.Clear()
+                           frm.showUpdateButton()
+                           Ctl(Of Button)(frm, "cmdUpdate").PerformClick()
+                           updateHidden = Not frm.cmdUpdate.Visible
+                           Ctl(Of Button)(frm, "cmdPlotToLayout").PerformClick()
+                           Ctl(Of Button)(frm, "cmdFile").PerformClick()
+                           frm.cboPage.Items.AddRange({"1", "2"})
+                           frm.cboPage.SelectedIndex = 1
+                           frm.cboChainage.Items.Add("120.000")
+                           frm.cboChainage.SelectedIndex = 0
+                           frm.Close()
+                       End Sub)
+        Assert.True(updateHidden)
+        Assert.Equal({"draw", "layout", "file", "page 2 ", "page 2 120.000"}, raised)
+    End Sub
+
+    <Fact>
+    Public Sub UniversalBand_SourceAndTicksSwitchControlsAndOkKeepsTheBand()
+        Dim frm As New frmXsectPlotUniversalBand With {.passedInClass = New clsfrmXsectGeneric50}
+        frm.passedInClass.newData.baseSettings.txtdHeadingHeight = 3
+        Dim before, after As Boolean(), result As DialogResult
+        result = ShowAndDo(frm, Sub()
+                                    before = {Ctl(Of ComboBox)(frm, "cboStandardSelection").Enabled, Ctl(Of ComboBox)(frm, "cboAdvancedType").Enabled}
+                                    Ctl(Of RadioButton)(frm, "optDataSourceAdvanced").Checked = True
+                                    Ctl(Of ComboBox)(frm, "cboAdvancedType").Text = "Height Difference"
+                                    Ctl(Of CheckBox)(frm, "chkDrawLines").Checked = False
+                                    after = {Ctl(Of ComboBox)(frm, "cboStandardSelection").Enabled, Ctl(Of ComboBox)(frm, "cboAdvancedType").Enabled,
+                                             Ctl(Of ComboBox)(frm, "cboLineLayer").Enabled}
+                                    Ctl(Of TextBox)(frm, "txtdFiguresHeight").Text = "2.5"
+                                    Ctl(Of Button)(frm, "cmdOK").PerformClick()
+                                End Sub)
+        Assert.Equal({True, False}, before)
+        Assert.Equal({False, True, False}, after)
+        Assert.Equal(DialogResult.OK, result)
+        frm.readFromForm()
+        With frm.passedInClass.newData.baseSettings
+            Assert.Equal(2, .optDataSource)
+            Assert.Equal("HTDIFF", .cboAdvancedType)
+            Assert.Equal(3.0, .txtdHeadingHeight)
+            Assert.Equal("0", .chkDrawLines)
+        End With
+    End Sub
+
+End Class
