@@ -6,11 +6,12 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 dotnet build Parts.sln -nologo -v:q -clp:NoSummary || { echo "build failed"; exit 1; }
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
-xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml /tmp/parts-tests.xml
+rm -f tests/PartsTests/bin/parts-tests.xml
+xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml tests/PartsTests/bin/parts-tests.xml
 rc=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
-a = ET.parse('/tmp/parts-tests.xml').getroot().find('assembly')
+a = ET.parse('tests/PartsTests/bin/parts-tests.xml').getroot().find('assembly')
 passed = int(a.get('passed')); failed = int(a.get('failed')) + int(a.get('errors', 0))
 print(f"{passed} passed, {failed} failed")
 PY
