@@ -72,7 +72,7 @@ Public Class clsFrmProfBasicsData
     Public chkOmitBands As String
     Public chkOffsetsAbsolute As String
     Public txtdGapToGrid As Double
-    Public cboHorizontalGridLocation As String
+    Public cboHorizontalGridLocation As String = ""
 
     Public gridHM As New clsPlotGridSpec
     Public gridHS As New clsPlotGridSpec

@@ -39,6 +39,7 @@ Public Class clsPlotScreenHost
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.passInSectionClasses(sheet.basicSetting, sheet.section, sheet.globalSettings, sheet.localSettings, Nothing)
         Next
+        If engine = modEnums.plotEngineType.roadprofile Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName))
         Dim plotting As New List(Of clsMyObjectCollection)
         sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, engine, New List(Of String))
         Dim writer As New clsAutocadEntities
@@ -51,6 +52,73 @@ Public Class clsPlotScreenHost
         writer.drawSetOutObjects(plotting)
         Return plotting.Count
     End Function
+
+    ''' <summary>
+    ''' The road's design profile in the job: the IP string clsVCCopy.makeString writes, kept in
+    ''' Roads\road\Design.VC.Txt (the road designs hand the library no profile file of their own
+    ''' here). Nothing when the road has none.
+    ''' </summary>
+    Public Shared Function roadProfile(roadName As String) As clsVCCopy
+        Dim file As String = pbFixed(zdat.filePaths.datafolder) & "Roads\" & roadName & "\Design.VC.Txt"
+        If Not PBFileExists(file) Then Return Nothing
+        Dim vc As New clsVCCopy
+        vc.breakString(IO.File.ReadAllText(file).Trim)
+        Return vc
+    End Function
+
+    ''' <summary>
+    ''' The profile sheet, in the order the band classes describe: each band gets the common
+    ''' scales, the default band height and the road's profile; the bands stack upwards from 0 in
+    ''' list order to the datum line; the chainage positions of every band are scaled from the
+    ''' first chainage and their highest profile level found; then each band draws its headings
+    ''' and frame, its profile line and its vertical text. The datum level is a metre below the
+    ''' whole metre under the lowest IP.
+    ''' </summary>
+    Public Shared Sub plotProfileBands(plotItems As clsMultiPlottingInputData, basic As clsfrmProfBasics, vc As clsVCCopy)
+        If vc Is Nothing OrElse vc.getNumIps < 2 Then Exit Sub
+        Dim common As New clsFrmProfilePlotCommonData
+        common.passInBasicSettings(basic)
+        common.vc = vc
+        common.startChainage = vc.firstChainageValue
+        common.endChainage = vc.lastChainageValue
+        common.lowestXValueWorld = common.startChainage
+        common.maximumXValuePlotted = plotmm(common.endChainage, 0, common.lowestXValueWorld, common.xScale)
+        common.offsetListPlot = New List(Of clsfrmprofilePlotChainagePosition)
+        common.plotOffsetsSearchSortedDict = New SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
+        Dim y As Double = 0
+        For Each band As IMultiPlotting In plotItems.plotProfiles
+            band.setCommonSettings(common)
+            band.gatherProfileAndLevelDataDRIVEWAYS(vc, Nothing)
+            band.setdefaultbandheight(basic.data.txtDDefaultBandHeight)
+            band.RowPositionBottom = y
+            band.computeRowPositions()
+            y = band.RowPositionTop
+            band.returnOffsets(common)
+        Next
+        common.positionOfTopLine = y
+        Dim lowest As Double = 1.0E+30
+        Dim ch, level As Double
+        For ip As Integer = 1 To vc.getNumIps
+            vc.getIP(ip, ch, level)
+            lowest = Math.Min(lowest, level)
+        Next
+        common.datumLevel = Math.Floor(lowest) - 1
+        For Each item As clsfrmprofilePlotChainagePosition In common.offsetListPlot
+            If common.plotOffsetsSearchSortedDict.ContainsKey(item.makeKey) Then Continue For
+            item.originalScaledPosition = plotmm(item.actualChainage, 0, common.lowestXValueWorld, common.xScale)
+            item.crankedScalePosition = item.originalScaledPosition
+            For Each band As IMultiPlotting In plotItems.plotProfiles
+                band.maximumYatChainagePositions(item, common)
+            Next
+            item.maximumScaledYValue = plotmm(item.actualMaxYValue, common.positionOfTopLine, common.datumLevel, common.yScale)
+            common.plotOffsetsSearchSortedDict.Add(item.makeKey, item)
+        Next
+        For Each band As IMultiPlotting In plotItems.plotProfiles
+            band.plotHeadingsAndHorFrame()
+            band.plotProfileLine()
+            band.plotVerticalFrameAndText()
+        Next
+    End Sub
 
     Private Sub roadForm_doThePlotting() Handles roadForm.doThePlotting, roadForm.plotSettingModeChange, roadForm.plotSettingPageChange
         plot(roadForm.plotItems, roadForm.roadName, modEnums.plotEngineType.roadprofile, "")

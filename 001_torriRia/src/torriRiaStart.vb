@@ -29,6 +29,11 @@ Public Class torriRiaStart
             Next
         End If
         zdat.filePaths = New clsDirectories
+        ' The example road that ships with the settings stands in for a road the road designs
+        ' saved in the job: it is copied to the drawing's data folder.
+        If installed <> "" AndAlso IO.Directory.Exists(IO.Path.Combine(installed, "Roads")) Then
+            My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads", True)
+        End If
         myUtility = New clsMyUtility
         myMessages = New clsMessages
         logNotifications = New clsNotifications
@@ -58,6 +63,7 @@ Public Class torriRiaStart
         zdat.myLayers = New clsACADLayers
         zdat.acadState = New clsACADDefaults
         startUpOverRuleDrawing()
+        clsACW.createTextStyleID()
         zdat.mysurface = New clsMySurfaces
         zdat.myCache = New clsAutocadEntities
         zdat.myFonts = New clsFonts

@@ -114,7 +114,8 @@ namespace BricscadDb
                 blockName = System.IO.Path.GetFileNameWithoutExtension(Name.Replace('\\', System.IO.Path.DirectorySeparatorChar));
                 if (!bt.Has(blockName))
                 {
-                    var path = Name.EndsWith(".dwg", StringComparison.OrdinalIgnoreCase) ? Name : Name + ".dwg";
+                    var path = Name.Replace('\\', System.IO.Path.DirectorySeparatorChar);
+                    if (!path.EndsWith(".dwg", StringComparison.OrdinalIgnoreCase)) path += ".dwg";
                     using (var src = new Database(false, true))
                     {
                         try { src.ReadDwgFile(path, System.IO.FileShare.Read, false, ""); }

@@ -173,12 +173,12 @@ namespace Bricscad.ApplicationServices
 
         public DocumentLock LockDocument() => new DocumentLock(this);
 
-        /// <summary>Queues the text as typed input: it runs once the current command is over.</summary>
         /// <summary>The host's SAVEAS (for the runner): the drawing goes to the file, which names the document.</summary>
         internal void SaveDrawingAs(string fileName) { Database.SaveAs(fileName, DwgVersion.Current); Name = System.IO.Path.GetFullPath(fileName); }
 
+        /// <summary>Sends the text to the command line: it runs as typed once the current command is over.</summary>
         public void SendStringToExecute(string command, bool activate, bool wrapUpInactiveDoc, bool echoCommand)
-            => Bricscad.EditorInput.Editor.Queue(command);
+            => Bricscad.EditorInput.Editor.Send(command);
 
         /// <summary>Runs a command as the host does: CommandWillStart, the command, then CommandEnded.</summary>
         public void RunCommand(string globalName, Action command)

@@ -231,6 +231,15 @@ namespace Bricscad.EditorInput
             int n = parts.Length; while (n > 0 && parts[n - 1].Length == 0) n--;
             for (int i = 0; i < n; i++) pending.Enqueue(parts[i]);
         }
+        static readonly Queue<string> sent = new Queue<string>();
+        /// <summary>Keeps text sent to run as commands (SendStringToExecute) until the command line is free again.</summary>
+        internal static void Send(string text) => sent.Enqueue(text);
+        /// <summary>The Command prompt: text sent earlier is typed first (a command, then its answers), then the input.</summary>
+        internal static string ReadCommand()
+        {
+            while (sent.Count > 0) Queue(sent.Dequeue());
+            return ReadAnswer("Command");
+        }
         /// <summary>Shows the prompt and reads one answer (queued input first); null at the end of input.</summary>
         public static string ReadAnswer(string prompt)
         {
