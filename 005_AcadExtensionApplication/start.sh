@@ -11,4 +11,6 @@ key="$reg/LocalMachine/software/dormelia/stringer cad 2013"
 mkdir -p "$key"
 printf '<values>\n<value name="dataPath" type="string">%s</value>\n</values>\n' "$PWD/005_AcadExtensionApplication/data" > "$key/values.xml"
 plugin=${PLUGIN:-"005_AcadExtensionApplication/src/bin/Debug/net48/AcadExtensionApplication Survey 2013.dll"}
-MONO_REGISTRY_PATH="$reg" MONO_IOMAP=all xvfb-run -a mono stubs/HostRunner/bin/Debug/net48/HostRunner.exe "$plugin" "$@"
+# The survey plug-in calls into the design library's state (surfaces), so the host loads part 001 beside it.
+library=001_torriRia/src/bin/Debug/net48/torriRia.dll
+MONO_REGISTRY_PATH="$reg" MONO_IOMAP=all xvfb-run -a mono stubs/HostRunner/bin/Debug/net48/HostRunner.exe "$plugin" "$library" "$@"
