@@ -104,6 +104,10 @@ Public Class torriRiaStart
                 If PBFileExists(IO.Path.Combine(shipped, "ardNETInitialise.ini")) Then
                     Dim settings As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DORMELIA", "ARD", "Program Settings")
                     My.Computer.FileSystem.CopyDirectory(shipped, settings, True)
+                    ' Mono's CopyDirectory leaves out the files at the top of the folder.
+                    For Each f As String In IO.Directory.GetFiles(shipped)
+                        IO.File.Copy(f, IO.Path.Combine(settings, IO.Path.GetFileName(f)), True)
+                    Next
                     My.Computer.Registry.SetValue(key, "IniFilePath", settings)
                     Return settings
                 End If
