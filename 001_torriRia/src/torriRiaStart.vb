@@ -103,11 +103,10 @@ Public Class torriRiaStart
                 Dim shipped As String = IO.Path.Combine(folder.FullName, "001_torriRia", "data")
                 If PBFileExists(IO.Path.Combine(shipped, "ardNETInitialise.ini")) Then
                     Dim settings As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DORMELIA", "ARD", "Program Settings")
+                    ' Under Mono with MONO_IOMAP a file written into a folder that doesn't exist yet lands in
+                    ' an upper-cased copy of the path, so the folder is made first.
+                    IO.Directory.CreateDirectory(settings)
                     My.Computer.FileSystem.CopyDirectory(shipped, settings, True)
-                    ' Mono's CopyDirectory leaves out the files at the top of the folder.
-                    For Each f As String In IO.Directory.GetFiles(shipped)
-                        IO.File.Copy(f, IO.Path.Combine(settings, IO.Path.GetFileName(f)), True)
-                    Next
                     My.Computer.Registry.SetValue(key, "IniFilePath", settings)
                     Return settings
                 End If
