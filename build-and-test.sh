@@ -7,7 +7,7 @@ export MONO_IOMAP=all
 dotnet build Parts.sln -nologo -v:q -clp:NoSummary || { echo "build failed"; exit 1; }
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
 rm -f tests/PartsTests/bin/parts-tests.xml
-xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml tests/PartsTests/bin/parts-tests.xml
+timeout 1800 xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml tests/PartsTests/bin/parts-tests.xml
 rc=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
