@@ -32,6 +32,8 @@ Public Class torriRiaStart
         ' The example road that ships with the settings stands in for a road the road designs
         ' saved in the job: it is copied to the drawing's data folder.
         If installed <> "" AndAlso IO.Directory.Exists(IO.Path.Combine(installed, "Roads")) Then
+            ' The folder is made first for the same reason as in installSettings.
+            IO.Directory.CreateDirectory(pbFixed(zdat.filePaths.datafolder) & "Roads")
             My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads", True)
         End If
         myUtility = New clsMyUtility

@@ -41,4 +41,26 @@ Public Class Part001StartTests
         Assert.Contains(row, File.ReadAllLines(zdat.decisionTableCollection.defaultFileName))
     End Sub
 
+    <Fact>
+    Public Sub RoadProfile_PlotsTheShippedRoadsBandsIntoTheDrawing()
+        Assert.True(Started)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f) f.Close()
+        Try
+            Call New torriRiaCommands().roadProfile()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Dim drawn = ms.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).ToList()
+            ' The design profile rises 2 m from chainage 0 to its curve's start at 40: 10 at 1:200.
+            Dim line As Polyline = drawn.OfType(Of Polyline)().Single()
+            Assert.Equal(10, line.GetPoint2dAt(1).Y - line.GetPoint2dAt(0).Y, 6)
+            Assert.Contains("Profile Data", drawn.OfType(Of DBText)().Select(Function(t) t.TextString))
+        End Using
+    End Sub
+
 End Class
