@@ -60,7 +60,10 @@ Public Class clsMYAlignments
         Return Nothing
     End Function
 
-    ''' <summary>Reads every alignment (AL-*.xml) of the data folder, in file name order.</summary>
+    ''' <summary>
+    ''' Reads every alignment (AL-name.xml) of the data folder, in file name order, with its
+    ''' geometry built.
+    ''' </summary>
     Public Sub createAlignmentList()
         aligns.Clear()
         Dim folder As String = pbFixed(zdat.filePaths.datafolder)
@@ -69,7 +72,9 @@ Public Class clsMYAlignments
         files.Sort(StringComparer.OrdinalIgnoreCase)
         For Each f As String In files
             Dim al As New clsMyAlignment
-            al.readAlignment(f, False)
+            al.name = System.IO.Path.GetFileNameWithoutExtension(f).Substring(3)
+            al.dataFolder = folder
+            al.readAlignment(False)
             aligns.Add(al)
         Next
     End Sub

@@ -115,7 +115,7 @@ Public Class torriRiaCommands
 
     ''' <summary>
     ''' Cross Section Plotting: the start-up form shows while the road's section band list
-    ''' (Roads\road\Section.Plotting.Txt) is read, then the main form opens on it.
+    ''' (Roads\road\Section.Plotting.Txt) is read, then the main form opens on it and the road's data.
     ''' </summary>
     <CommandMethod("CSDXSECTPLOT")>
     Public Sub xsectPlot()
@@ -129,6 +129,7 @@ Public Class torriRiaCommands
         If form.plotItems.pagesetting Is Nothing Then form.plotItems.pagesetting = New clsfrmXsectPlotPageParam
         form.pageSetting = form.plotItems.pagesetting
         form.roadname = road
+        form.roadSurfaceData = clsPlotScreenHost.roadData(road)
         form.layoutName = "Sect-" & road
         form.plotType = "XSect"
         form.plotEngineType = modEnums.plotEngineType.sections

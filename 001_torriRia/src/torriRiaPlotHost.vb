@@ -67,6 +67,32 @@ Public Class clsPlotScreenHost
     End Function
 
     ''' <summary>
+    ''' The road's data the cross-section screen reads (its chainage lists and profile sheets): the
+    ''' design profile, and a section at its first and last chainage, with those clsVCCopy.addVCToList
+    ''' adds at each curve, in chainage order, each at the profile's level.
+    ''' </summary>
+    Public Shared Function roadData(roadName As String) As clsProfileRoadDataVC
+        Dim road As New clsProfileRoadDataVC
+        road.roadname = roadName
+        Dim vc As clsVCCopy = roadProfile(roadName)
+        If vc Is Nothing OrElse vc.getNumIps < 2 Then Return road
+        road.vc = vc
+        Dim sections As New List(Of clsSection2)
+        For Each ch As Double In {vc.firstChainageValue, vc.lastChainageValue}
+            Dim section As New clsSection2
+            section.gch.chainage = ch
+            sections.Add(section)
+        Next
+        vc.addVCToList(sections)
+        sections.Sort()
+        For Each section As clsSection2 In sections
+            vc.getLevel(section.gch.chainage, section.designVCLevel)
+            road.RD.SL.Add(section)
+        Next
+        Return road
+    End Function
+
+    ''' <summary>
     ''' The profile sheet, in the order the band classes describe: each band gets the common
     ''' scales, the default band height and the road's profile; the bands stack upwards from 0 in
     ''' list order to the datum line; the chainage positions of every band are scaled from the

@@ -30,11 +30,14 @@ Public Class torriRiaStart
         End If
         zdat.filePaths = New clsDirectories
         ' The example road that ships with the settings stands in for a road the road designs
-        ' saved in the job: it is copied to the drawing's data folder.
+        ' saved in the job: it and its alignment are copied to the drawing's data folder.
         If installed <> "" AndAlso IO.Directory.Exists(IO.Path.Combine(installed, "Roads")) Then
             ' The folder is made first for the same reason as in installSettings.
             IO.Directory.CreateDirectory(pbFixed(zdat.filePaths.datafolder) & "Roads")
             My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads", True)
+            For Each alignment As String In IO.Directory.GetFiles(installed, "AL-*.xml")
+                IO.File.Copy(alignment, pbFixed(zdat.filePaths.datafolder) & IO.Path.GetFileName(alignment), True)
+            Next
         End If
         myUtility = New clsMyUtility
         myMessages = New clsMessages
@@ -56,6 +59,7 @@ Public Class torriRiaStart
             f.open(defaultsFile)
             zdat.myDefaults.readFromDisk(f)
         End If
+        myalign.createAlignmentList()
         country = New clsCountry
         zdat.myU = New clsUnits
         zdat.localPlotItems = New clsPlotTextItem3(False)
@@ -109,6 +113,15 @@ Public Class torriRiaStart
                     ' an upper-cased copy of the path, so the folder is made first.
                     IO.Directory.CreateDirectory(settings)
                     My.Computer.FileSystem.CopyDirectory(shipped, settings, True)
+                    ' The code looks some settings files up under the upper-cased path (block files):
+                    ' on a case-sensitive file system that is another folder, so it gets a copy too.
+                    For Each shippedFolder As String In IO.Directory.GetDirectories(shipped)
+                        Dim upper As String = UCase(IO.Path.Combine(settings, IO.Path.GetFileName(shippedFolder)))
+                        If Not IO.Directory.Exists(upper) Then
+                            IO.Directory.CreateDirectory(upper)
+                            My.Computer.FileSystem.CopyDirectory(shippedFolder, upper, True)
+                        End If
+                    Next
                     My.Computer.Registry.SetValue(key, "IniFilePath", settings)
                     Return settings
                 End If

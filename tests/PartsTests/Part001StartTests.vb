@@ -63,4 +63,30 @@ Public Class Part001StartTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CrossSectionChainageList_TakesTheRoadsStationsFromItsAlignment()
+        Assert.True(Started)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        Dim stations As New List(Of String)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmChainageManagement Then
+                                      f.Controls.Find("txtNewName", True)(0).Text = "Test" & Now.Ticks
+                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                                      For Each row As DataGridViewRow In CType(f.Controls.Find("flexChainages", True)(0), DataGridView).Rows
+                                          stations.Add(CStr(row.Cells(0).Value))
+                                      Next
+                                  ElseIf stations.Count = 0 Then
+                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        ' The list's label stations, every 10 m along R1's alignment (AL-R1.xml, 120 m long).
+        Assert.Equal(Enumerable.Range(0, 13).Select(Function(i) (i * 10).ToString("0.000")), stations.Where(Function(s) s <> ""))
+    End Sub
+
 End Class
