@@ -14,18 +14,27 @@ Public Class torriRiaStart
     ''' <summary>
     ''' zdat comes first, because the settings classes read zdat while they are built, and
     ''' clsDirectories needs iniHandler. The term table ts is sized to the highest term the code
-    ''' reads; its terms stay blank until a translation is loaded.
+    ''' reads and loaded from Terms.txt in the translation folder.
     ''' </summary>
     Public Sub Initialize() Implements IExtensionApplication.Initialize
         zdat = New clsDrawingDataHolder
         zdat.cSep = mySep
-        ReDim ts(241)
+        ReDim ts(266)
         Dim installed As String = installSettings()
         iniHandler = New clsINI
         ' The installed copy holds the common, message and translation files too.
         If installed <> "" Then
             For Each item As String In {"Common", "Messages", "TranslateFiles"}
                 iniHandler.addAmendItem(item, installed)
+            Next
+        End If
+        ' A term a line, "index|word": the word is the term's abbreviation, English and translated
+        ' text, and U its upper case.
+        Dim translateFolder As String = Nothing
+        If iniHandler.findItem("TranslateFiles", translateFolder) AndAlso PBFileExists(pbFixed(translateFolder) & "Terms.txt") Then
+            For Each line As String In IO.File.ReadAllLines(pbFixed(translateFolder) & "Terms.txt")
+                Dim term() As String = Split(line, "|")
+                ts(CInt(term(0))) = New tsTYPE With {.i = CInt(term(0)), .a = term(1), .E = term(1), .t = term(1), .U = UCase(term(1))}
             Next
         End If
         zdat.filePaths = New clsDirectories

@@ -89,4 +89,15 @@ Public Class Part001StartTests
         Assert.Equal(Enumerable.Range(0, 13).Select(Function(i) (i * 10).ToString("0.000")), stations.Where(Function(s) s <> ""))
     End Sub
 
+    <Fact>
+    Public Sub ConditionalDelete_ReadsBackTheConditionsItWrites()
+        Assert.True(Started)
+        Dim written As New AJEBvarConditionalDelete With {.condition1 = BELVETECDesignDataEnums.BELVETECDeleteCondition.fillLessThan,
+            .andOr = BELVETECDesignDataEnums.BELVETECAndOr._Or, .condition2 = BELVETECDesignDataEnums.BELVETECDeleteCondition.cutGreaterThan}
+        written.prepare()
+        Dim read As New AJEBvarConditionalDelete(written.dataString, 0)
+        Assert.Equal({written.condition1, written.condition2}, {read.condition1, read.condition2})
+        Assert.Equal(written.andOr, read.andOr)
+    End Sub
+
 End Class
