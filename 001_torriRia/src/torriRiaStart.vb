@@ -39,13 +39,14 @@ Public Class torriRiaStart
         End If
         zdat.filePaths = New clsDirectories
         ' The example road that ships with the settings stands in for a road the road designs
-        ' saved in the job: it and its alignment are copied to the drawing's data folder.
+        ' saved in the job: it and its alignment are copied to the drawing's data folder where the
+        ' job has no file of that name.
         If installed <> "" AndAlso IO.Directory.Exists(IO.Path.Combine(installed, "Roads")) Then
             ' The folder is made first for the same reason as in installSettings.
             IO.Directory.CreateDirectory(pbFixed(zdat.filePaths.datafolder) & "Roads")
-            My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads", True)
+            copyMissing(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads")
             For Each alignment As String In IO.Directory.GetFiles(installed, "AL-*.xml")
-                IO.File.Copy(alignment, pbFixed(zdat.filePaths.datafolder) & IO.Path.GetFileName(alignment), True)
+                If Not PBFileExists(pbFixed(zdat.filePaths.datafolder) & IO.Path.GetFileName(alignment)) Then IO.File.Copy(alignment, pbFixed(zdat.filePaths.datafolder) & IO.Path.GetFileName(alignment))
             Next
         End If
         myUtility = New clsMyUtility
@@ -105,8 +106,9 @@ Public Class torriRiaStart
     ''' <summary>
     ''' What the installer does: clsINI finds ardNETInitialise.ini through the IniFilePath registry
     ''' value. When the library runs beside the settings it ships with (001_torriRia\data, found
-    ''' from the library's folder or the current folder up), they are copied to the machine's
-    ''' program settings folder, which is registered; the files written at run time go there.
+    ''' from the library's folder or the current folder up), those the machine's program settings
+    ''' folder doesn't have yet are copied there, and it is registered; the files written at run
+    ''' time go there.
     ''' Returns that folder, or "" when nothing ships beside the library and the registered
     ''' settings stay as they are.
     ''' </summary>
@@ -121,7 +123,7 @@ Public Class torriRiaStart
                     ' Under Mono with MONO_IOMAP a file written into a folder that doesn't exist yet lands in
                     ' an upper-cased copy of the path, so the folder is made first.
                     IO.Directory.CreateDirectory(settings)
-                    My.Computer.FileSystem.CopyDirectory(shipped, settings, True)
+                    copyMissing(shipped, settings)
                     ' The code looks some settings files up under the upper-cased path (block files):
                     ' on a case-sensitive file system that is another folder, so it gets a copy too.
                     For Each shippedFolder As String In IO.Directory.GetDirectories(shipped)
@@ -139,5 +141,19 @@ Public Class torriRiaStart
         Next
         Return ""
     End Function
+
+    ''' <summary>
+    ''' Copies the files of source and its folders that target doesn't have yet, so that what the
+    ''' user or the job saved there stays.
+    ''' </summary>
+    Private Shared Sub copyMissing(source As String, target As String)
+        For Each file As String In IO.Directory.GetFiles(source, "*", IO.SearchOption.AllDirectories)
+            Dim copy As String = IO.Path.Combine(target, file.Substring(source.Length + 1))
+            If Not PBFileExists(copy) Then
+                IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(copy))
+                IO.File.Copy(file, copy)
+            End If
+        Next
+    End Sub
 
 End Class

@@ -100,4 +100,25 @@ Public Class Part001StartTests
         Assert.Equal(written.andOr, read.andOr)
     End Sub
 
+    <Fact>
+    Public Sub Start_KeepsTheUsersEditOfAProgramSetting()
+        Assert.True(Started)
+        Dim setting As String = pbFixed(zdat.filePaths.commonFolder) & "StandardProfile-M.profileplt"
+        ' Read as it is written (opened as for writing): under MONO_IOMAP a write goes to the
+        ' upper-cased twin of the settings folder where there is one (README).
+        Dim read As Func(Of String) = Function()
+                                          Using r As New StreamReader(New FileStream(setting, FileMode.OpenOrCreate, FileAccess.Read))
+                                              Return r.ReadToEnd()
+                                          End Using
+                                      End Function
+        Dim saved As String = read()
+        File.WriteAllText(setting, saved & "edited" & vbCrLf)
+        Try
+            Call New torriRiaStart().Initialize()
+            Assert.Equal(saved & "edited" & vbCrLf, read())
+        Finally
+            File.WriteAllText(setting, saved)
+        End Try
+    End Sub
+
 End Class
