@@ -38,6 +38,7 @@ Partial Class frmRoadSightDist7
         Me.RevTable2 = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.RevTable3 = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.RevTable4 = New System.Windows.Forms.DataGridViewComboBoxColumn()
+        Me.GUID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdApply = New System.Windows.Forms.Button()
         Me.cmdOK = New System.Windows.Forms.Button()
@@ -81,7 +82,7 @@ Partial Class frmRoadSightDist7
         Me.flexRoadSpeeds.Size = New System.Drawing.Size(720, 180)
         Me.flexRoadSpeeds.TabIndex = 5
         Me.flexRoadSpeeds.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.flexRoadSpeeds.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colChain, Me.maxSuper, Me.Table1, Me.Table2, Me.Table3, Me.Table4, Me.RevTable1, Me.RevTable2, Me.RevTable3, Me.RevTable4})
+        Me.flexRoadSpeeds.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colChain, Me.maxSuper, Me.Table1, Me.Table2, Me.Table3, Me.Table4, Me.RevTable1, Me.RevTable2, Me.RevTable3, Me.RevTable4, Me.GUID})
         'colChain
         Me.colChain.HeaderText = "Chainage"
         Me.colChain.Name = "colChain"
@@ -112,6 +113,8 @@ Partial Class frmRoadSightDist7
         'RevTable4
         Me.RevTable4.HeaderText = "Reverse 4"
         Me.RevTable4.Name = "RevTable4"
+        'GUID
+        Me.GUID.Name = "GUID"
         'cmdCancel
         Me.cmdCancel.Location = New System.Drawing.Point(657, 315)
         Me.cmdCancel.Name = "cmdCancel"
@@ -173,6 +176,7 @@ Partial Class frmRoadSightDist7
     Friend WithEvents RevTable2 As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents RevTable3 As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents RevTable4 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents GUID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdApply As System.Windows.Forms.Button
     Friend WithEvents cmdOK As System.Windows.Forms.Button

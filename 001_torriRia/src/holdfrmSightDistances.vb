@@ -7,13 +7,9 @@ Public Class holdfrmSightDistances
 
         Dim output As New clsComboOptions
 
-        ' Combo entries are the .xml files found in the common Sight Distance Styles folder. Each
-        ' returned name is passed as both arguments.
-        Dim S As String = pbFixed(zdat.filePaths.commonFolder) & "Visualisation\Sight Distance Styles\*.xml"
-        Dim files As List(Of String) = loadDirectory(S)
-
-        For Each item In files
-            output.addTRX2(item, item)
+        ' Combo entries are the names of the tables held here, keyed by their GUID.
+        For Each item In DATfrmSightDistances
+            output.addTRX2(item.GUID.text, item.cboCurrentItem.text)
         Next
 
         Return output

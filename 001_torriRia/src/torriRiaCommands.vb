@@ -250,6 +250,42 @@ Public Class torriRiaCommands
 
 #End Region
 
+#Region "Drainage, sight distances, section checks and surfaces"
+
+    ''' <summary>Structure Shape Definition: the drawing's structure shapes, saved on add, delete and OK.</summary>
+    <CommandMethod("CSDPITSHAPE")>
+    Public Sub pitShape()
+        Call New clsfrmDrainPitShape().showForm()
+    End Sub
+
+    ''' <summary>The drawing's sight distance tables, saved on add, delete and OK.</summary>
+    <CommandMethod("CSDSIGHTDISTANCES")>
+    Public Sub sightDistances()
+        Call New clsfrmSightDistances().showForm()
+    End Sub
+
+    ''' <summary>A road's sight distance settings and speed table, saved with the road on OK.</summary>
+    <CommandMethod("CSDROADSIGHT")>
+    Public Sub roadSight()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim sight As New clsfrmRoadSightDist7
+        sight.selectedRoadName = road
+        sight.showForm()
+    End Sub
+
+    ''' <summary>The section checking window of a road, one per road (clsCheckSections).</summary>
+    <CommandMethod("CSDCHECKSECTIONS")>
+    Public Sub checkSections()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim isNew As Boolean
+        Dim form As frmXsectChecking = clsCheckSections.findOrADDCheckingForm(road, isNew)
+        If isNew Then Application.ShowModalDialog(form)
+    End Sub
+
+#End Region
+
 #Region "Drainage reports, chainage lists, others"
 
     ''' <summary>
