@@ -284,6 +284,33 @@ Public Class torriRiaCommands
         If isNew Then Application.ShowModalDialog(form)
     End Sub
 
+    ''' <summary>
+    ''' Surfaces read from a LandXML file: the file's surfaces are listed to tick, and those read
+    ''' are named.
+    ''' </summary>
+    <CommandMethod("CSDXMLSURFACES")>
+    Public Sub xmlSurfaces()
+        Dim file As String = ask("LandXML file")
+        If file = "" Then Exit Sub
+        Dim newNames As New List(Of String)
+        zdat.mysurface.readInXml(file, newNames, New clsUSFootConversion)
+        tell("Surfaces read: " & Join(newNames.ToArray, ", "))
+    End Sub
+
+    ''' <summary>
+    ''' Of the surface names given, those the drawing already holds are duplicates: the drawing's
+    ''' list of duplicate names shows each of them once.
+    ''' </summary>
+    <CommandMethod("CSDDUPLICATESURFACES")>
+    Public Sub duplicateSurfaces()
+        Dim names As New List(Of String)
+        For Each name As String In Split(ask("Surface names (comma separated)"), ",")
+            If zdat.mysurface.findSurface(Trim(name)) <> 0 Then names.Add(Trim(name))
+        Next
+        If zdat.duplicatesurfacenames Is Nothing Then zdat.duplicatesurfacenames = New clsDuplicateSurfaceNames
+        zdat.duplicatesurfacenames.addDuplicateNames(names)
+    End Sub
+
 #End Region
 
 #Region "Drainage reports, chainage lists, others"
