@@ -258,6 +258,15 @@ Public Class torriRiaCommands
         Call New clsfrmDrainPitShape().showForm()
     End Sub
 
+    ''' <summary>
+    ''' The structures' roads, stations and offsets (clsfrmPitToRoadData); saved on OK. The road
+    ''' side's pipe data comes through clsRoadBridge.
+    ''' </summary>
+    <CommandMethod("CSDPITTOROAD")>
+    Public Sub pitToRoad()
+        Call New clsfrmPitToRoadData().showform()
+    End Sub
+
     ''' <summary>The drawing's sight distance tables, saved on add, delete and OK.</summary>
     <CommandMethod("CSDSIGHTDISTANCES")>
     Public Sub sightDistances()
