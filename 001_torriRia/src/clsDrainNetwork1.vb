@@ -48,15 +48,15 @@ Partial Public Class clsDrainNetwork1
 
     Public layer As String
 
-    Public counters As clsNetworkCOunters
+    Public counters As New clsNetworkCOunters
     Public hasLoop As clsDataStorage
 
     ''' <summary>
     ''' Record order matters to the reader: each pit and pipe record must come before the extra
     ''' records that belong to it.
     ''' </summary>
-    Public pits As List(Of clsDrainPits)
-    Public pipes As List(Of clsDrainPipes)
+    Public pits As New List(Of clsDrainPits)
+    Public pipes As New List(Of clsDrainPipes)
     Private loops As List(Of clsDrainPipes)
     Public profilePipes As List(Of clsDrainPipes)
     Private networkUP As List(Of clsDrainPipes)
@@ -64,22 +64,22 @@ Partial Public Class clsDrainNetwork1
     ''' <summary>
     ''' Keyed by globalPitID; rebuilt after the pits file is read, so it can be stale until then.
     ''' </summary>
-    Public pitListByNumber As Dictionary(Of Integer, clsDrainPits)
+    Public pitListByNumber As New Dictionary(Of Integer, clsDrainPits)
     Public pipeListByNumber As Dictionary(Of Integer, clsDrainPipes)
     Public pipeListByUSPit As Dictionary(Of Integer, clsDrainPipes)
     Public pipeDict As Dictionary(Of String, clsDrainPipes)
-    Public rationalCatchments As List(Of clsDrainRationalData)
+    Public rationalCatchments As New List(Of clsDrainRationalData)
     Public swmmCatchments As List(Of clsDrainCatchmentSWMM)
     Public exportInformation As clsexporttoswmm
     ''' <summary>
     ''' Keyed by createCatchmentPitKey(pit ID, return period), so results for several return periods
     ''' can sit here together.
     ''' </summary>
-    Public catchmentFlows As Dictionary(Of String, clsDrainRational1)
+    Public catchmentFlows As New Dictionary(Of String, clsDrainRational1)
     ''' <summary>
     ''' Keyed by the globalPitID of the pit the pipes flow into.
     ''' </summary>
-    Public nodeIncomingPipeList As Dictionary(Of Integer, clsDrainNodePipes)
+    Public nodeIncomingPipeList As New Dictionary(Of Integer, clsDrainNodePipes)
     Private tempPitNumbers As Integer
     Public specifiedFlows As New clsPitSpecifiedFlow2
     Public exportToEPANET As clsWaterexporttoepanet
@@ -123,7 +123,7 @@ Partial Public Class clsDrainNetwork1
     Public vgeSUrfaces As clsVGESurface1
     Private pipeIndex As myBoundingBox.RTree(Of clsDrainPipes)
     Private tightIndex As myBoundingBox.RTree(Of clsDrainPipes)
-    Public pitsbycoords As Dictionary(Of String, clsDrainPits)
+    Public pitsbycoords As New Dictionary(Of String, clsDrainPits)
     Private bigTrans As clsTranslate1
     Public Sub clearOtherPipesList()
         For Each pip In pipes

@@ -267,6 +267,51 @@ Public Class torriRiaCommands
         Call New clsfrmPitToRoadData().showform()
     End Sub
 
+    ''' <summary>
+    ''' The drawing's drainage data (fixupdrawingdata reads its networks, pipe tables and rain
+    ''' gauges) and the network of the pipe picked, or of the name chosen in frmDrainSelectNetwork
+    ''' when Enter is pressed.
+    ''' </summary>
+    Private Shared Function drainNetwork() As clsDrainNetwork1
+        fixupdrawingdata()
+        Dim network As clsDrainNetwork1 = drawingData.pipenetworks.getNetwork("Pick a pipe of the network <Enter to select by name>", modEnums.pipesEnumNew.drainage, 0)
+        If network Is Nothing Then tell("No network picked (the drawing holds " & drawingData.pipenetworks.networks.Count & ")")
+        Return network
+    End Function
+
+    ''' <summary>The network picked (frmDrainSelectNetwork on Enter), told with its pits and pipes.</summary>
+    <CommandMethod("CSDDRAINSELECT")>
+    Public Sub drainSelect()
+        Dim network As clsDrainNetwork1 = drainNetwork()
+        If network Is Nothing Then Exit Sub
+        tell("Network " & network.txtsNetworkName.text & ": " & network.pits.Count & " pits, " & network.pipes.Count & " pipes")
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the pipe picked from its network; where pipes hang on it, frmZoomPanQuestion asks
+    ''' whether they go too.
+    ''' </summary>
+    <CommandMethod("CSDDRAINDELETEPIPE")>
+    Public Sub drainDeletePipe()
+        fixupdrawingdata()
+        Dim pipe As clsDrainPipes = Nothing
+        Dim network As clsDrainNetwork1 = Nothing
+        If Not drawingData.pipenetworks.findPipeAndNetwork(clsACW.GetPoint("Pick the pipe to delete"), pipe, network) Then Exit Sub
+        network.deletePipe(pipe, True)
+        tell("Network " & network.txtsNetworkName.text & ": " & network.pipes.Count & " pipes")
+    End Sub
+
+    ''' <summary>
+    ''' The network's rational flows for a return period, shown in frmshowResults: the catchment
+    ''' flows at the pits and the pipe flows.
+    ''' </summary>
+    <CommandMethod("CSDDRAINRESULTS")>
+    Public Sub drainResults()
+        Dim network As clsDrainNetwork1 = drainNetwork()
+        If network Is Nothing Then Exit Sub
+        network.computeFlows(ask("Return period"), True)
+    End Sub
+
     ''' <summary>The drawing's sight distance tables, saved on add, delete and OK.</summary>
     <CommandMethod("CSDSIGHTDISTANCES")>
     Public Sub sightDistances()

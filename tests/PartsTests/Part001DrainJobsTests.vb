@@ -3,6 +3,8 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports torriRia
 Imports Bricscad.EditorInput
+Imports Teigha.DatabaseServices
+Imports Teigha.Geometry
 Imports CadApp = Bricscad.ApplicationServices.Application
 
 ' The drainage, sight distance, section checking and surface jobs of issue 21, each run through its
@@ -89,6 +91,75 @@ Public Class Part001DrainJobsTests
         Run(Sub() Call New torriRiaCommands().duplicateSurfaces(), name & ",NoSuchSurface", driver)
         Run(Sub() Call New torriRiaCommands().duplicateSurfaces(), name, driver)
         Assert.Equal({name}, listed)
+    End Sub
+
+    ''' <summary>
+    ''' A drainage network of the drawing, as the network's own code builds one from the lines on a
+    ''' layer: an outlet pipe from (0,0) to (50,0), a branch up to (50,50) and a run on to (150,0).
+    ''' </summary>
+    Private Shared Function Network(name As String) As clsDrainNetwork1
+        fixupdrawingdata()
+        Dim colour As modStructFromRoads.myColourRec
+        zdat.myLayers.createLayer(name, colour, "Continuous", 0, False)
+        Dim outlet As String = Nothing
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim ms As BlockTableRecord = tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
+            For Each p As Double() In New Double()() {New Double() {0, 0, 50, 0}, New Double() {50, 0, 50, 50}, New Double() {50, 0, 100, 0}, New Double() {100, 0, 150, 0}}
+                Dim pipe As New Line(New Point3d(p(0), p(1), 0), New Point3d(p(2), p(3), 0)) With {.Layer = name}
+                ms.AppendEntity(pipe)
+                If outlet Is Nothing Then outlet = pipe.Handle.ToString()
+            Next
+            tr.Commit()
+        End Using
+        Dim made As New clsDrainNetwork1
+        made.txtsNetworkName.text = name
+        made.settype("")
+        made.createNetworkWATERSUPPLY(name, "")
+        made.createnetBranchingNetwork(outlet, New Point3d(10, 0, 0), False, False)
+        drawingData.pipenetworks.networks.Add(made)
+        Return made
+    End Function
+
+    <Fact>
+    Public Sub DrainSelect_TakesTheNetworkChosenByName()
+        Dim name As String = Unique("Net")
+        Network(name)
+        Dim told As New StringWriter
+        Editor.Output = told
+        Try
+            Run(Sub() Call New torriRiaCommands().drainSelect(), "|lstNetworks=" & name & "|cmdOK")
+        Finally
+            Editor.Output = Console.Out
+        End Try
+        Assert.Contains("Network " & name & ": 5 pits, 4 pipes", told.ToString())
+    End Sub
+
+    <Fact>
+    Public Sub DrainDeletePipe_AsksAboutTheUpstreamPipesAndKeepsThemOnNo()
+        Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+        Dim question As String = Nothing
+        Run(Sub() Call New torriRiaCommands().drainDeletePipe(), "75,0",
+            Sub(f)
+                question = f.Controls.Find("Label1", True)(0).Text
+                CType(f.Controls.Find("cmdCancel", True)(0), Button).PerformClick()
+            End Sub)
+        Assert.Equal("The selected pipe has upstream pipes. Do you want to delete all the pipes?", question)
+        Assert.Equal(4, made.pipes.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DrainResults_ShowsTheCatchmentAndPipeFlows()
+        Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+        made.cboLocation.text = made.txtsNetworkName.text
+        Dim gauge As New clsRainTable0 With {.txtsLocation = made.cboLocation.text, .tables = New List(Of clsRainTable00)}
+        gauge.tables.Add(New clsRainTable00 With {.cboReturnPeriod = "10"})
+        gauge.tables(0).intensity.Add(New clsRainTable000 With {.time = 5, .intensity = 100})
+        drawingData.gauges.raingauges.Add(gauge)
+        Run(Sub() Call New torriRiaCommands().drainResults(), "|lstNetworks=" & made.txtsNetworkName.text & "|cmdOK|10")
+        Dim shown = Application.OpenForms.OfType(Of frmshowResults)().Where(Function(f) f.Text.Contains(made.txtsNetworkName.text)).ToList()
+        Assert.Equal({"Catchment Flow Results " & made.txtsNetworkName.text & " 10", "Pipe Flow Results " & made.txtsNetworkName.text & " 10"}, shown.Select(Function(f) f.Text))
+        shown.ForEach(Sub(f) f.Close())
     End Sub
 
 End Class
