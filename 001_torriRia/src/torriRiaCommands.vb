@@ -250,6 +250,123 @@ Public Class torriRiaCommands
 
 #End Region
 
+#Region "Drainage, sight distances, section checks and surfaces"
+
+    ''' <summary>Structure Shape Definition: the drawing's structure shapes, saved on add, delete and OK.</summary>
+    <CommandMethod("CSDPITSHAPE")>
+    Public Sub pitShape()
+        Call New clsfrmDrainPitShape().showForm()
+    End Sub
+
+    ''' <summary>
+    ''' The structures' roads, stations and offsets (clsfrmPitToRoadData); saved on OK. The road
+    ''' side's pipe data comes through clsRoadBridge.
+    ''' </summary>
+    <CommandMethod("CSDPITTOROAD")>
+    Public Sub pitToRoad()
+        Call New clsfrmPitToRoadData().showform()
+    End Sub
+
+    ''' <summary>
+    ''' The drawing's drainage data (fixupdrawingdata reads its networks, pipe tables and rain
+    ''' gauges) and the network of the pipe picked, or of the name chosen in frmDrainSelectNetwork
+    ''' when Enter is pressed.
+    ''' </summary>
+    Private Shared Function drainNetwork() As clsDrainNetwork1
+        fixupdrawingdata()
+        Dim network As clsDrainNetwork1 = drawingData.pipenetworks.getNetwork("Pick a pipe of the network <Enter to select by name>", modEnums.pipesEnumNew.drainage, 0)
+        If network Is Nothing Then tell("No network picked (the drawing holds " & drawingData.pipenetworks.networks.Count & ")")
+        Return network
+    End Function
+
+    ''' <summary>The network picked (frmDrainSelectNetwork on Enter), told with its pits and pipes.</summary>
+    <CommandMethod("CSDDRAINSELECT")>
+    Public Sub drainSelect()
+        Dim network As clsDrainNetwork1 = drainNetwork()
+        If network Is Nothing Then Exit Sub
+        tell("Network " & network.txtsNetworkName.text & ": " & network.pits.Count & " pits, " & network.pipes.Count & " pipes")
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the pipe picked from its network; where pipes hang on it, frmZoomPanQuestion asks
+    ''' whether they go too.
+    ''' </summary>
+    <CommandMethod("CSDDRAINDELETEPIPE")>
+    Public Sub drainDeletePipe()
+        fixupdrawingdata()
+        Dim pipe As clsDrainPipes = Nothing
+        Dim network As clsDrainNetwork1 = Nothing
+        If Not drawingData.pipenetworks.findPipeAndNetwork(clsACW.GetPoint("Pick the pipe to delete"), pipe, network) Then Exit Sub
+        network.deletePipe(pipe, True)
+        tell("Network " & network.txtsNetworkName.text & ": " & network.pipes.Count & " pipes")
+    End Sub
+
+    ''' <summary>
+    ''' The network's rational flows for a return period, shown in frmshowResults: the catchment
+    ''' flows at the pits and the pipe flows.
+    ''' </summary>
+    <CommandMethod("CSDDRAINRESULTS")>
+    Public Sub drainResults()
+        Dim network As clsDrainNetwork1 = drainNetwork()
+        If network Is Nothing Then Exit Sub
+        network.computeFlows(ask("Return period"), True)
+    End Sub
+
+    ''' <summary>The drawing's sight distance tables, saved on add, delete and OK.</summary>
+    <CommandMethod("CSDSIGHTDISTANCES")>
+    Public Sub sightDistances()
+        Call New clsfrmSightDistances().showForm()
+    End Sub
+
+    ''' <summary>A road's sight distance settings and speed table, saved with the road on OK.</summary>
+    <CommandMethod("CSDROADSIGHT")>
+    Public Sub roadSight()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim sight As New clsfrmRoadSightDist7
+        sight.selectedRoadName = road
+        sight.showForm()
+    End Sub
+
+    ''' <summary>The section checking window of a road, one per road (clsCheckSections).</summary>
+    <CommandMethod("CSDCHECKSECTIONS")>
+    Public Sub checkSections()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim isNew As Boolean
+        Dim form As frmXsectChecking = clsCheckSections.findOrADDCheckingForm(road, isNew)
+        If isNew Then Application.ShowModalDialog(form)
+    End Sub
+
+    ''' <summary>
+    ''' Surfaces read from a LandXML file: the file's surfaces are listed to tick, and those read
+    ''' are named.
+    ''' </summary>
+    <CommandMethod("CSDXMLSURFACES")>
+    Public Sub xmlSurfaces()
+        Dim file As String = ask("LandXML file")
+        If file = "" Then Exit Sub
+        Dim newNames As New List(Of String)
+        zdat.mysurface.readInXml(file, newNames, New clsUSFootConversion)
+        tell("Surfaces read: " & Join(newNames.ToArray, ", "))
+    End Sub
+
+    ''' <summary>
+    ''' Of the surface names given, those the drawing already holds are duplicates: the drawing's
+    ''' list of duplicate names shows each of them once.
+    ''' </summary>
+    <CommandMethod("CSDDUPLICATESURFACES")>
+    Public Sub duplicateSurfaces()
+        Dim names As New List(Of String)
+        For Each name As String In Split(ask("Surface names (comma separated)"), ",")
+            If zdat.mysurface.findSurface(Trim(name)) <> 0 Then names.Add(Trim(name))
+        Next
+        If zdat.duplicatesurfacenames Is Nothing Then zdat.duplicatesurfacenames = New clsDuplicateSurfaceNames
+        zdat.duplicatesurfacenames.addDuplicateNames(names)
+    End Sub
+
+#End Region
+
 #Region "Drainage reports, chainage lists, others"
 
     ''' <summary>
