@@ -321,4 +321,116 @@ Public Class torriRiaCommands
 
 #End Region
 
+#Region "Profile manager, labels, lot viewports, dictionary, road pick"
+
+    ''' <summary>The drawing's road of this name, added to the drawing (and read) when missing.</summary>
+    Private Shared Function drawingRoad(drawing As clsALLData, road As String) As clsDummyRoad
+        drawing.addRoad(road)
+        Return drawing.findRoadByName(road)
+    End Function
+
+    ''' <summary>The Profile Manager tree of a road's plot bands (edit, copy and delete save the road).</summary>
+    <CommandMethod("CSDPROFILEMANAGER")>
+    Public Sub profileManager()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        profileManagerClass = New clsProfileManager
+        profileManagerClass.selectedRoadName = road
+        profileManagerClass.showForm()
+    End Sub
+
+    ''' <summary>A new profile of the road's profile manager, added to its list and saved on OK.</summary>
+    <CommandMethod("CSDPROFILEMANAGERSIMPLE")>
+    Public Sub profileManagerSimple()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim drawing As clsALLData = returnCurrentDrawing()
+        Dim entry As New clsfrmProfileManagerSimple
+        entry.currentDWGSET = drawing
+        entry.currentRoadSet = drawingRoad(drawing, road)
+        entry.dataClassSET = treeviewClassFactory(DataID.DATfrmProfileManagerSimple3045)
+        entry.showFormSET()
+        If Not entry.formResult Then Exit Sub
+        entry.currentRoad.profileManager.formBandlist.Add(entry.dataClass)
+        entry.currentRoad.save("")
+    End Sub
+
+    ''' <summary>Add Stations: the road's station band settings, shown as their saved string on OK.</summary>
+    <CommandMethod("CSDPROFILESTATIONS")>
+    Public Sub profileStations()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim stations As New clsfrmUSProfileChainage
+        stations.currentDrawing = returnCurrentDrawing()
+        stations.currentRoad = drawingRoad(stations.currentDrawing, road)
+        stations.showForm()
+        If stations.OKPressed Then tell(stations.currentRoad.testfrmUSProfileChainage.makestring)
+    End Sub
+
+    ''' <summary>The profiles a road's profile group shows, saved with the road on OK.</summary>
+    <CommandMethod("CSDVGEPROFILES")>
+    Public Sub vgeProfiles()
+        Dim road As String = ask("Road name")
+        If road = "" Then Exit Sub
+        Dim group As String = ask("Profile group")
+        If group = "" Then Exit Sub
+        vgeProfileDisplayManager.currentDrawing = returnCurrentDrawing()
+        vgeProfileDisplayManager.currentRoad = drawingRoad(vgeProfileDisplayManager.currentDrawing, road)
+        vgeProfileDisplayManager.roadName = road
+        vgeProfileDisplayManager.profileType = group
+        vgeProfileDisplayManager.showform()
+    End Sub
+
+    ''' <summary>Rotate Labels: draws a circle of sample labels of a road label style.</summary>
+    <CommandMethod("CSDROTATELABELS")>
+    Public Sub rotateLabels()
+        Dim labels As New clsFRMRotateLabels
+    End Sub
+
+    ''' <summary>The legacy labels warning, for the drawing's labels found by a scan of the drawing.</summary>
+    <CommandMethod("CSDLEGACYLABELS")>
+    Public Sub legacyLabels()
+        zdat.myCache.scanDrawing()
+        useOld()
+    End Sub
+
+    ''' <summary>The layout and scale of a lot viewport (a new layout is added to the drawing).</summary>
+    <CommandMethod("CSDLOTVIEWPORT")>
+    Public Sub lotViewport()
+        Dim viewport As New clsfrmPolyViewportScaleAndLayout
+        viewport.showForm()
+        If viewport.okFromForm Then tell(viewport.form.cboLayoutName.Text & " " & viewport.cboScaleOption & " " & viewport.cboUserScale)
+    End Sub
+
+    ''' <summary>Deletes the ticked entries of the drawing's named objects dictionary.</summary>
+    <CommandMethod("CSDDELETENOD")>
+    Public Sub deleteNOD()
+        Call New clsEntityDictionary().listNODEntries()
+    End Sub
+
+    ''' <summary>The GUIDs in use in the drawing and their drawing numbers (the _GUID_ dictionary).</summary>
+    <CommandMethod("CSDINUSE")>
+    Public Sub inUse()
+        Dim records As New List(Of clsKeyAndData)
+        Call New clsEntityDictionary().returnAllKeyData("_GUID_", records)
+        Dim display As New clsFrmInUse
+        display.message = "GUIDs in use in the drawing"
+        display.heading1 = "GUID"
+        display.heading2 = "Drawing number"
+        display.moreDisplay = records.Select(Function(r) r.key & "|" & r.data).ToList()
+        display.showForm()
+    End Sub
+
+    ''' <summary>Picks a road of the drawing (an alignment, or Enter for the list) and names it.</summary>
+    <CommandMethod("CSDSELECTROAD")>
+    Public Sub selectRoad()
+        fixupdrawingdata()
+        Dim alignment As String = ""
+        Dim road As clsNRRoad = Nothing
+        If Not nrselectRoadFORM(alignment, False, road) Then Exit Sub
+        If road IsNot Nothing Then tell("Road " & road.name) Else tell("Alignment " & alignment)
+    End Sub
+
+#End Region
+
 End Class
