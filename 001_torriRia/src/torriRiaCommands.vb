@@ -428,7 +428,7 @@ Public Class torriRiaCommands
         Dim alignment As String = ""
         Dim road As clsNRRoad = Nothing
         If Not nrselectRoadFORM(alignment, False, road) Then Exit Sub
-        If road IsNot Nothing Then tell("Road " & road.name) Else tell("Alignment " & alignment)
+        If road IsNot Nothing Then tell("Road " & road.name) Else tell("Alignment " & alignment & " (no road of the road list is on it)")
     End Sub
 
 #End Region
