@@ -105,6 +105,11 @@ Public Class Part001ManagerJobsTests
         Assert.Contains("3051|Plan|", Settings(road))
     End Sub
 
+    Private Shared Function ModelSpace(tr As Transaction, mode As OpenMode) As BlockTableRecord
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Return tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), mode)
+    End Function
+
     <Fact>
     Public Sub RotateLabels_DrawsTheStylesCircleAtTheCentre()
         Dim style As String = "Rot" & Now.Ticks
@@ -117,24 +122,30 @@ Public Class Part001ManagerJobsTests
                 Ctl(Of Button)(f, "cmdDraw").PerformClick()
                 f.Close()
             End Sub)
-        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
-        Using tr As Transaction = db.TransactionManager.StartTransaction()
-            Dim ms As BlockTableRecord = tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), OpenMode.ForRead)
-            Dim name As DBText = ms.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of DBText)().Single(Function(t) t.TextString = style)
+        Using tr As Transaction = CadApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+            Dim drawn = ModelSpace(tr, OpenMode.ForRead).Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
+            Dim name As DBText = drawn.OfType(Of DBText)().Single(Function(t) t.TextString = style)
             Assert.Equal(500, name.AlignmentPoint.X, 6)
             Assert.Equal(600, name.AlignmentPoint.Y, 6)
+            Dim circle As Polyline = drawn.OfType(Of Polyline)().Single(Function(p) p.XData.AsArray()(1).Value.Equals(name.XData.AsArray()(1).Value))
+            Assert.Equal(510, circle.GetPoint2dAt(6).X, 6)
+            name.Erase() : circle.Erase()   ' the next tests find the drawing as it was
+            tr.Commit()
         End Using
     End Sub
 
     <Fact>
     Public Sub LegacyLabels_SkipThisDrawingWritesTheDrawingsSkipFile()
-        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
-        Using tr As Transaction = db.TransactionManager.StartTransaction()
-            Dim ms As BlockTableRecord = tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
-            Dim old As New DBText With {.TextString = "old label"}
-            old.XData = New ResultBuffer(New TypedValue(1001, "_A_A"), New TypedValue(1000, "XR-S2|1"))
-            ms.AppendEntity(old)
-            tr.AddNewlyCreatedDBObject(old, True)
+        ' An old label, and a label as this version draws them (a text without extra data).
+        Dim labels As New List(Of DBText)
+        Using tr As Transaction = CadApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+            For Each tag As String In {"XT|1", "XR-S2|1"}
+                Dim label As New DBText With {.TextString = tag}
+                label.XData = New ResultBuffer(New TypedValue(1001, "_A_A"), New TypedValue(1000, tag), New TypedValue(1000, Nothing))
+                ModelSpace(tr, OpenMode.ForWrite).AppendEntity(label)
+                tr.AddNewlyCreatedDBObject(label, True)
+                labels.Add(label)
+            Next
             tr.Commit()
         End Using
         returnCurrentDrawing().legacyLabelsWarnedAlready = False
@@ -148,6 +159,10 @@ Public Class Part001ManagerJobsTests
             Assert.Equal("Skipped", File.ReadAllText(skip).Trim())
         Finally
             File.Delete(skip)
+            Using tr As Transaction = CadApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
+                labels.ForEach(Sub(l) tr.GetObject(l.ObjectId, OpenMode.ForWrite).Erase())
+                tr.Commit()
+            End Using
         End Try
     End Sub
 
