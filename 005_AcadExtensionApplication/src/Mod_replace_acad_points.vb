@@ -47,9 +47,9 @@ Friend Module Mod_replace_acad_points
             aecpoint.Rawdescription = myCurrentPoint.Layer
 
             stringer_addpoint(aecpoint)
-            ' delete the point
-            myCurrentPoint.Delete()
         Next
+        ' delete the points
+        app_select.Erase()
         ' After the loop nstartint equals Count, e.g. 3 points give 3 and an empty drawing gives
         ' 0.
         MsgBox("Done. Replaced " & nstartint & " points")

@@ -126,7 +126,7 @@ Module Mod_transformation
                 fields = Split(inline, ",", , vbTextCompare)
                 ' A line needs at least five fields. Shorter lines are skipped without notice.
                 If UBound(fields) > 3 Then
-                    current_control_point.use_for_transformation = True
+                    current_control_point.use_for_transformation = "All"
                     current_control_point.weight = 1
                     ' The letter at position i of coordinate_order reads field i-1. Under Option
                     ' Compare Text, lower-case letters match too. Letters outside PENZD are

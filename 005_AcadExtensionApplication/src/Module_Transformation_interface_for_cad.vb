@@ -148,8 +148,8 @@ Module Module_Transformation_interface_for_cad
                 new_transformed_point = New structure_transformed_point(transformation_parameters, .Number, .Easting, .Northing, .Elevation, .Rawdescription)
 
                 .Easting = new_transformed_point.comp_easting
-                .Northing = new_transformed_point.northing
-                .True_elevation = new_transformed_point.elevation
+                .Northing = new_transformed_point.comp_northing
+                .True_elevation = new_transformed_point.comp_elevation
                 Call UPDATEPOINT(aecpoint)
             End With
 

@@ -14,6 +14,7 @@ Module READ12D_BAS
     Dim STRING2D As Boolean
     Dim CURCODE As String
     Dim BREAKLINE As Boolean
+    Dim BREAKLINE_LINE As Boolean
     Dim pline_pts() As Double
     Dim pline2d_pts() As Double
     Dim NumVerts As Integer
@@ -225,9 +226,11 @@ Module READ12D_BAS
                             BREAKLINE = False
                         Case "LINE"
                             BREAKLINE = True
+                            BREAKLINE_LINE = True
                             STRING2D = True
                         Case Else
                             BREAKLINE = True
+                            BREAKLINE_LINE = False
 
                     End Select
 
@@ -341,8 +344,8 @@ Module READ12D_BAS
                     ReDim pline_pts(0)
                     GETLINE()
                     ' Two values on the first vertex line mark a 2D string. Three or more mark a
-                    ' 3D string.
-                    If UBound(lnarray) = 1 Then
+                    ' 3D string, but for a "breakline line".
+                    If UBound(lnarray) = 1 Or BREAKLINE_LINE Then
                         STRING2D = True
                     Else
                         STRING2D = False
@@ -456,6 +459,8 @@ Module READ12D_BAS
         End While
 
 finished_twelved:
+        ' The last string's points are still pending when the file ends.
+        If numpts > -1 Then Call createnewpoint()
         FileClose(1)
         FileClose(2)
 

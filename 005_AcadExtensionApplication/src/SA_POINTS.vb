@@ -1327,9 +1327,9 @@ errorhandler:
         selset.Item(5).TextString = Format(downstreampipe - upstreampipe, "0.00")
 
         pipelength = Val(selset.Item(6).TextString)
-        ' Grade is the pipe length divided by (item 3 - item 0): a length of 50 with 10.0 and 9.0
-        ' gives "1:50".
-        Dim Grade As Single = pipelength / (upstreampipe - upstreamsurface)
+        ' Grade is the pipe length divided by the pipe's fall (item 3 - item 4): a length of 50
+        ' with 10.0 and 9.0 gives "1:50".
+        Dim Grade As Single = pipelength / (upstreampipe - downstreampipe)
         selset.Item(7).TextString = "1:" & Format(Grade, "0")
 
     End Sub

@@ -1767,8 +1767,6 @@ Public Class Stringer_Function_calls
                 Dim distfromTO As Double = distance(FROMpt, UPOINTpt)
                 Dim bearing_RAD As Double = ANGLEFROMXAXIS(FROMpt, UPOINTpt)
                 Dim bearing As Double = (bearing_RAD * 180) / PI 'Convert into degrees
-                bearing = 90 - bearing
-                If bearing < 0 Then bearing += 360
 
                 App.ActiveDocument.Utility.Prompt(vbCrLf + "From " & pointnumber & " to " & other_point_number & " : " + DECI_to_DMS(Format(bearing, ""), 1) + "  for  " + Format(distfromTO, "0.000"))
 

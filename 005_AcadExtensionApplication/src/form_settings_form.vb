@@ -43,7 +43,7 @@ Partial Friend Class form_settings_form
 		
 		PrintLine(1, "Tol," & tb_tolerance.Text)
 		
-		PrintLine(1, "FL," & forthlinevalue)
+		PrintLine(1, forthlinevalue)
 		
 		PrintLine(1, "Cogo," & blockdirectory)
 		PrintLine(1, "Correlation," & stringerdb)

@@ -553,7 +553,7 @@ Module mod_blockpts
         pointsarray = New ArrayList
         For i = startn To endn
             If all_pointsarray.ContainsKey(i) Then
-                pointsarray.Add(all_pointsarray(i))
+                pointsarray.Add(i)
             End If
         Next
 

@@ -29,15 +29,15 @@ Module mod_geometry_functions
                 'find  x and y on the line
                 On_X = (d - c) / (a - b)
                 On_Y = a * On_X + c
-
-                'find direction of crossing if not equal 1
-                If (y1 - y2) * (y1 - On_Y) < 0 Or (x1 - x2) * (x1 - On_X) < 0 Then
-                    chainage_direction_local = -1
-                Else
-                    chainage_direction_local = 1
-                End If  'not crossing chainages
             End If
         End If  'vertical
+
+        'find direction of crossing if not equal 1
+        If (y1 - y2) * (y1 - On_Y) < 0 Or (x1 - x2) * (x1 - On_X) < 0 Then
+            chainage_direction_local = -1
+        Else
+            chainage_direction_local = 1
+        End If  'not crossing chainages
 
         ' Cross product of p1→p2 with p1→point: positive means the point is left of the line
         ' walking from p1 to p2, giving -1; right or on the line keeps 1.

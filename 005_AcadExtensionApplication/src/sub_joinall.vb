@@ -26,6 +26,7 @@ Module sub_joinall
         Else
             GETnumberC3DPTS()
         End If
+        joinarrayofnumbers()
 
 L0:
     End Sub

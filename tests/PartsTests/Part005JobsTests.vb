@@ -162,6 +162,18 @@ Public Class Part005JobsTests
         Assert.Equal({101L, 102L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
     End Sub
 
+    ' str_replace_acad_points: every plain drawing point becomes a survey point.
+    <Fact>
+    Public Sub Points_PlainPointsReplacedBySurveyPoints()
+        Dim ms As Object = sub_registry.App.ActiveDocument.ModelSpace
+        ms.AddPoint(New Double() {1000, 5000, 10})
+        ms.AddPoint(New Double() {1010, 5000, 11})
+        Answering(Sub() Call New Stringer_Function_calls().call_replace_acad_points())
+        Assert.Equal({"Done. Replaced 2 points"}, shown.ToArray())
+        Assert.Equal(2, Model().OfType(Of BlockReference)().Count())
+        Assert.Empty(Model().OfType(Of DBPoint)())
+    End Sub
+
     ' ccu: the codes of the selected points go to upper case.
     <Fact>
     Public Sub Codes_ChangedToUpperCase()
@@ -193,6 +205,15 @@ Public Class Part005JobsTests
         Assert.Equal(10.2, kerb.EndPoint.Z, 6)
     End Sub
 
+    ' js (behind the licence check): the picked points are joined into their codes' strings.
+    <Fact>
+    Public Sub Join_PickedPointsJoinedByCode()
+        Import(Site)
+        Typed("all")
+        Answering(Sub() joinsomeselect())
+        Assert.Contains("KERB_3D", Model().OfType(Of Curve)().Select(Function(c) c.Layer))
+    End Sub
+
     ' strHandlersOn joins the plug-in to the drawing's events: a point erased by the ERASE command leaves its string,
     ' which is joined again without it.
     <Fact>
@@ -204,6 +225,44 @@ Public Class Part005JobsTests
         Answering(Sub() CadApp.DocumentManager.MdiActiveDocument.RunCommand("ERASE", Sub() sub_registry.App.ActiveDocument.HandleToObject(Handle(point)).Delete()))
         Dim kerb As Polyline = Model().OfType(Of Polyline)().Single(Function(p) p.Layer = "KERB")
         Assert.Equal(2, kerb.NumberOfVertices)
+    End Sub
+
+    ' str_inverse_by_number: the bearing and distance from one point to another.
+    <Fact>
+    Public Sub Geometry_InverseBearingAndDistance()
+        Import(Site)
+        Dim output As New StringWriter()
+        Editor.Output = output
+        Typed("1", "3", "0")
+        Try
+            Call New Stringer_Function_calls().sub_str_inverse()
+        Finally
+            Editor.Output = Console.Out
+        End Try
+        Assert.Contains("From 1 to 3 : 87" & ChrW(176) & "08'15""  for  20.025", output.ToString())
+    End Sub
+
+    ' str_offset_dist: distance along and offset from a base line running east.
+    <Fact>
+    Public Sub Geometry_OffsetFromAnEastWestBaseLine()
+        Typed("0,0", "10,0", "4,3", "")
+        Answering(Sub() Call New Stringer_Function_calls().sub_str_offset_dist())
+        Assert.Equal({"Distance along : 4.000" & vbCrLf & "Distance Offset : -3.000"}, shown.ToArray())
+    End Sub
+
+    ' Str_transform_coordinates: control points read from a file give the shift, which moves the drawing's points
+    ' in easting, northing and level.
+    <Fact>
+    Public Sub Geometry_TransformByControlFile()
+        Import(Site)
+        transformation_results.control_point_data = get_points_from_file(Temp(".csv", "1,3000,8000,60.1,CP", "3,3020,8001,60.2,CP", "6,3005,8010,60.5,CP"), "PENZD")
+        transformation_results.observed_point_data = {1L, 3L, 6L}.Select(Function(n) convert_between_point_styles_observed(all_pointsarray(n))).ToList()
+        Answering(Sub() performtransformation())
+        transformation_parameters = transformation_results.parameter_info
+        transform_drawing_points()
+        Assert.Equal(3010.0, all_pointsarray(2).Easting, 4)
+        Assert.Equal(8000.5, all_pointsarray(2).Northing, 4)
+        Assert.Equal(60.15, all_pointsarray(2).True_elevation, 4)
     End Sub
 
     ' FXR: a nearly square four-sided polyline is squared up.
@@ -309,6 +368,29 @@ Public Class Part005JobsTests
         Assert.Equal({6L}, all_pointsarray.Keys.ToArray())
     End Sub
 
+    ' falls: the surface's and the pipe's falls and the pipe's grade, written into eight texts.
+    <Fact>
+    Public Sub Annotation_FallsAndGradeOfAPipe()
+        For Each t As String In {"100.00", "99.50", "", "98.50", "98.00", "", "45", ""}
+            sub_registry.App.ActiveDocument.ModelSpace.AddText(t, New Double() {0, 0, 0}, 1)
+        Next
+        Typed("all")
+        Call New Stringer_Function_calls().STRcalcfalls()
+        Assert.Equal({"-0.50", "-0.50", "1:90"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).Where(Function(t, i) {2, 5, 7}.Contains(i)).ToArray())
+    End Sub
+
+    ' read12d: the points of every string come in, the last string's too; a "breakline line" is drawn in 2D only.
+    <Fact>
+    Public Sub Import_12dStringsWithBreaklineLine()
+        Dim file12d As String = Path.ChangeExtension(Temp(".tmp"), ".12da")
+        File.WriteAllLines(file12d, {"string super {", "name KERBA", "breakline line", "data {", "1000 5000 10", "1010 5000 11", "}", "}",
+                                     "string super {", "name KERBB", "breakline point", "data {", "1000 5010 12", "1010 5010 13", "}", "}"})
+        Answering(Sub() Call New Stringer_Function_calls().sub_read12d(), file12d)
+        Assert.Equal(4, Model().OfType(Of BlockReference)().Count())
+        Assert.Single(Model().OfType(Of Polyline)())
+        Assert.Empty(Model().OfType(Of Polyline3d)())
+    End Sub
+
     ' remxd: the strings lose the plug-in's extended data.
     <Fact>
     Public Sub Blocks_StringerDataRemovedFromStrings()
@@ -336,6 +418,7 @@ Public Class Part005JobsTests
         Assert.Equal(4, integerlength)
         Assert.Equal(75.0, str_maxstraight)
         Assert.Contains("Int,4", File.ReadAllLines(StringerData & "NUMERIC.dat"))
+        Assert.Contains("FL,0", File.ReadAllLines(StringerData & "NUMERIC.dat"))
     End Sub
 
     ' A command behind the licence check stops there: the licence manager shows and nothing is joined.

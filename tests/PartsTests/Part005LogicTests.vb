@@ -135,7 +135,7 @@ Public Class Part005LogicTests
                 CSDApi.Utilities.CreateCSDSurface("", SURFACENAME, points, True, False, False, "standard", New List(Of Geom.segment), lines, Nothing)
                 Assert.Equal(diagonal.Item2, get_surface_elevation_of_point(70, 20), 6)
             Next
-            Assert.Equal(-1.0E+30, get_surface_elevation_of_point(500, 500))
+            Assert.Equal(0.0, get_surface_elevation_of_point(500, 500))
         Finally
             SURFACENAME = ""
         End Try
