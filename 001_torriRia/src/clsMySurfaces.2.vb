@@ -58,7 +58,7 @@ Partial Public Class clsMySurfaces
         fileList = New List(Of String)
         For Each scanlist In transferList
             numSurfacesThisAddLevel += 1
-            filter = scanlist.scanfolder & "*.sdf"
+            filter = scanlist.scanfolder & "*.SDF"
             Dim entries() As String = New String(0) {}
             Call loadDirectory(filter, entries)
             ' The loop starts at 1, so entries(0) is never read.

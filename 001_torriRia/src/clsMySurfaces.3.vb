@@ -752,7 +752,7 @@ Partial Public Class clsMySurfaces
         SurfaceList(newNumber).name = surfacename
         SurfaceList(newNumber).dataRead = False
         SurfaceList(newNumber).deleted = False
-        SurfaceList(newNumber).baseFilePath = zdat.filePaths.datafolder
+        SurfaceList(newNumber).baseFilePath = setUpBaseFilePath(zdat.filePaths.datafolder)
         SurfaceList(newNumber).GUID = readGUID(SurfaceList(newNumber).baseFilePath, surfacename)
 
         readDTMDefinitionSurface(surfacename, SurfaceList(newNumber).dtmLabels, False)

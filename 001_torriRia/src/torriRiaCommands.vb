@@ -111,6 +111,33 @@ Public Class torriRiaCommands
 
 #End Region
 
+#Region "Surfaces from the survey plug-in"
+
+    ''' <summary>
+    ''' Sent by the survey plug-in before it lists or builds surfaces: the library's start has made
+    ''' its state, so the surface list is made from the drawing's data folder.
+    ''' </summary>
+    <CommandMethod("ARDUV7INITCSD")>
+    Public Sub initCSD()
+        zdat.mysurface.makeSUrfaceList()
+    End Sub
+
+    ''' <summary>
+    ''' Sent by the survey plug-in (editDTM): the surface named in USERS4 becomes a Stringer
+    ''' surface, whose points and breaklines are read from the drawing's dtm\surface\ folder; it is
+    ''' built unless USERS5 holds NOBUILD.
+    ''' </summary>
+    <CommandMethod("arduv7createDTMStringer")>
+    Public Sub createDTMStringer()
+        Dim name As String = Trim(CStr(Application.GetSystemVariable("USERS4")))
+        If name = "" Then Exit Sub
+        zdat.mysurface.setStringer(zdat.mysurface.add(name, "", ""))
+        zdat.mysurface.writeDTMDefinition(name)
+        If CStr(Application.GetSystemVariable("USERS5")) <> "NOBUILD" Then zdat.mysurface.buildDTMmakeContours(name)
+    End Sub
+
+#End Region
+
 #Region "Cross sections"
 
     ''' <summary>

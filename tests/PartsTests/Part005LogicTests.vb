@@ -141,4 +141,45 @@ Public Class Part005LogicTests
         End Try
     End Sub
 
+    ' getsurfacename lists the design library's surfaces (Lists.returnSurfaceList): one just built stays listed and
+    ' keeps giving levels.
+    <Fact>
+    Public Sub Surface_JustBuiltIsListedAndGivesLevels()
+        StartDesignLibrary()
+        ' A data folder of its own (the drawing's stored data location), clear of other runs' folders.
+        Dim job As torriRia.clsDirectories = torriRia.zdat.filePaths
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "AdvRoads-10"))
+        Call New torriRia.clsARDDictionary().saveDataLocation(folder)
+        torriRia.zdat.filePaths = New torriRia.clsDirectories()
+        SURFACENAME = "STR-LISTED"
+        Try
+            Dim points As New List(Of Geom.point) From {New Geom.point(0, 0, 10), New Geom.point(100, 0, 20), New Geom.point(0, 100, 30)}
+            CSDApi.Utilities.CreateCSDSurface("", SURFACENAME, points, True, False, False, "standard", Nothing, Nothing, Nothing)
+            Dim names As New List(Of String)
+            CSDApi.Lists.returnSurfaceList(names, False)
+            Assert.Contains(SURFACENAME, names)
+            Assert.Equal(17.5, get_surface_elevation_of_point(25, 25), 6)
+        Finally
+            SURFACENAME = ""
+            Call New torriRia.clsARDDictionary().saveDataLocation("")
+            torriRia.zdat.filePaths = job
+        End Try
+    End Sub
+
+    ' editDTM hands the surface in users4 to the design library's arduv7createDTMStringer, which builds it from the
+    ' points in the drawing's dtm\surface\ folder (users5 NOBUILD would leave it unbuilt).
+    <Fact>
+    Public Sub Surface_StringerSurfaceMadeByTheDesignLibrary()
+        StartDesignLibrary()
+        Dim doc = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument
+        Dim folder As String = torriRia.pbFixed(torriRia.zdat.filePaths.datafolder) & "dtm\STR-STRINGER\"
+        IO.Directory.CreateDirectory(folder)
+        File.WriteAllLines(folder & "dtmdata_pts.csv", {"0,0,10", "100,0,20", "0,100,30"})
+        doc.SetVariable("users4", "STR-STRINGER")
+        doc.SetVariable("users5", "")
+        Call New torriRia.torriRiaCommands().createDTMStringer()
+        Assert.Equal(17.5, CSDApi.Surfaces.returnElevation("STR-STRINGER", 25, 25), 6)
+    End Sub
+
 End Class
