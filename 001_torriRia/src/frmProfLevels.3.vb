@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class frmProfLevels
     Inherits System.Windows.Forms.Form
 
-    Private formLoading As Boolean
+    Private formLoading As Boolean = True
 
     ''' <summary>
     ''' Fills a VC grid from items in list order, one row per item. Columns 0-7 are item number,

@@ -1,0 +1,75 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+Imports Bricscad.EditorInput
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' The road and driveway profile screens (issue 19), run through their commands as the host runs
+' them: typed answers for the prompts, and a dialog driver acting on each dialog once it is shown.
+Public Class Part001ProfileTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
+
+    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Runs the command with the answers typed; drive acts on each dialog shown, a failure in it is thrown here.</summary>
+    Private Shared Sub RunCommand(command As Action, answers As String, drive As Action(Of Form))
+        Dim failure As Exception = Nothing
+        Editor.InputReader = New StringReader(answers)
+        CadApp.DialogDriver = Sub(f)
+                                  Try
+                                      drive(f)
+                                  Catch ex As Exception
+                                      If failure Is Nothing Then failure = ex
+                                  End Try
+                                  If f.Visible Then f.Close()
+                              End Sub
+        Try
+            command()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_ProfileButtonAddsAProfileBand()
+        Dim added As Integer = -1
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfLevels Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           Dim before As Integer = items.Count
+                           Ctl(Of Button)(f, "cmdVC").PerformClick()
+                           added = items.Count - before
+                       End If
+                   End Sub)
+        Assert.Equal(1, added)
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_ChainagesDialogOpensAndKeepsItsValues()
+        Dim editing As Boolean, reopened As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfSectionLines42 AndAlso editing Then
+                           reopened = Ctl(Of TextBox)(f, "txtsHeading1").Text
+                       ElseIf TypeOf f Is frmProfSectionLines42 Then
+                           Ctl(Of TextBox)(f, "txtsHeading1").Text = "Lines A"
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim grid = Ctl(Of DataGridView)(f, "flexProfilePlotting")
+                           Ctl(Of Button)(f, "cmdChainages").PerformClick()
+                           editing = True
+                           grid.CurrentCell = grid.Rows(CType(f, frmRoadProfilePlotting).plotItems.plotProfiles.Count - 1).Cells(0)
+                           Ctl(Of Button)(f, "cmdEdit").PerformClick()
+                       End If
+                   End Sub)
+        Assert.Equal("Lines A", reopened)
+    End Sub
+
+End Class
