@@ -306,6 +306,7 @@ Public Class clsProfileViewport40
     headingCLearance = profilePlotHeadingClearance
 
     plotobjects = New clsMyObjectCollection
+    viewportData = New clsARDViewport
 
     ' Both flags are set so that lines and text added later are taken into the collection.
     plotobjects.updateLines = True

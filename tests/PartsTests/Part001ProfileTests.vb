@@ -72,4 +72,21 @@ Public Class Part001ProfileTests
         Assert.Equal("Lines A", reopened)
     End Sub
 
+    <Fact>
+    Public Sub RoadProfile_AddPlanViewportPlotsWithTheNewBand()
+        Dim added As Integer = -1
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfPlanViewport Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           Dim before As Integer = items.Count
+                           Ctl(Of ComboBox)(f, "cboOptions").Text = "Add Plan Viewport"
+                           added = items.Count - before
+                       End If
+                   End Sub)
+        Assert.Equal(1, added)
+    End Sub
+
 End Class
