@@ -162,7 +162,7 @@ Public Class clsAutocadEntities
                                 ' tag. An entity holding two such strings is added to two buckets,
                                 ' or to the same bucket twice.
                                 If (td.TypeCode = 1000) Then
-                                    Dim result As String = (td.Value).ToString
+                                    Dim result As String = CStr(td.Value)
                                     ' The tag string holds the bucket key and optional extra data
                                     ' joined by "\G#@". Only the first part picks the bucket, so
                                     ' entities whose tags share that first part land in the same

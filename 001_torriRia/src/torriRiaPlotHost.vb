@@ -22,12 +22,23 @@ Public Class clsPlotScreenHost
     End Sub
 
     ''' <summary>
-    ''' Every band is given the sheet's classes, then draws itself into one plotting list. The
-    ''' writer first scans the drawing, so the set-out entities of an earlier plot are replaced,
+    ''' A band adds to its drawing lists each time it draws, so each plot draws a fresh copy of
+    ''' every band, made from its saved string. Every copy is given the sheet's classes, then
+    ''' draws itself into one plotting list. The writer first scans the drawing, so the set-out
+    ''' entities of an earlier plot are replaced (reused under their keys),
     ''' and writes the list to model space, or to the named layout (made when missing) when
     ''' layoutName is not blank. Returns the number of entity groups written.
     ''' </summary>
     Public Shared Function plot(plotItems As clsMultiPlottingInputData, roadName As String, engine As modEnums.plotEngineType, layoutName As String) As Integer
+        Dim format As String = If(engine = modEnums.plotEngineType.sections, zdat.plotFormatSections, zdat.plotFormatProfiles)
+        Dim bands As New clsMultiPlottingInputData(-1, roadName) With {.mode = plotItems.mode, .pagesetting = plotItems.pagesetting}
+        For Each band As IMultiPlotting In plotItems.plotProfiles
+            Dim copy As IMultiPlotting = profilePlotClassFactory(band.FID, format)
+            If copy Is Nothing Then copy = band Else copy.breakString(band.makeString)
+            copy.CurrentUsage = band.CurrentUsage
+            bands.plotProfiles.Add(copy)
+        Next
+        plotItems = bands
         Dim sheet As New clsxsectplotNewSection0
         sheet.roadname = roadName
         sheet.plotItems = plotItems
@@ -35,7 +46,7 @@ Public Class clsPlotScreenHost
         sheet.section = New clsSection2
         sheet.globalSettings = New clsXsectGlobals1
         sheet.globalSettings.plotType = engine
-        sheet.localSettings = New clsXsectLocal2(If(engine = modEnums.plotEngineType.sections, zdat.plotFormatSections, zdat.plotFormatProfiles))
+        sheet.localSettings = New clsXsectLocal2(format)
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.passInSectionClasses(sheet.basicSetting, sheet.section, sheet.globalSettings, sheet.localSettings, Nothing)
         Next

@@ -3,6 +3,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports torriRia
 Imports Bricscad.EditorInput
+Imports Teigha.DatabaseServices
 Imports CadApp = Bricscad.ApplicationServices.Application
 
 ' The road and driveway profile screens (issue 19), run through their commands as the host runs
@@ -87,6 +88,29 @@ Public Class Part001ProfileTests
                        End If
                    End Sub)
         Assert.Equal(1, added)
+    End Sub
+
+    Private Shared Function ModelSpaceCount() As Integer
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Return CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().Count()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RoadProfile_UpdatesReplaceTheEarlierPlot()
+        Dim opened, updated As Integer
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       opened = ModelSpaceCount()
+                       For i As Integer = 1 To 2
+                           Ctl(Of Button)(f, "cmdDown").PerformClick()
+                           Ctl(Of Button)(f, "cmdUP").PerformClick()
+                       Next
+                       updated = ModelSpaceCount()
+                   End Sub)
+        Assert.Equal(opened, updated)
     End Sub
 
 End Class
