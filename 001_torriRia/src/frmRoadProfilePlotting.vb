@@ -598,8 +598,8 @@ Public Class frmRoadProfilePlotting
         cmdEdit_Click(sender, e)
     End Sub
     ''' <summary>
-    ''' Saves the layout named layoutName as Prof-&lt;roadName&gt;.dwg under the data folder's
-    ''' Profiles subfolder. The page mode is forced to "ALL" for the save, and the host is told
+    ''' Plots to the layout named layoutName, then saves it as Prof-&lt;roadName&gt;.dwg under the
+    ''' data folder's Profiles subfolder. The page mode is forced to "ALL" for the save, and the host is told
     ''' about the change, so the saved drawing holds every page. After the save the previous mode is
     ''' put back.
     ''' </summary>
@@ -623,6 +623,7 @@ Public Class frmRoadProfilePlotting
         ' call on every save.
         My.Computer.FileSystem().CreateDirectory(svubs)
         svubs = zdat.filePaths.datafolder & "Profiles\Prof-" & Me.roadName & ".dwg"
+        RaiseEvent plotToLayout()
         Call clsACW.saveLayout(Me.layoutName, svubs)
         MsgBox("Drawing saved to " & svubs, , "Civil Site Design")
         ' pageMode still holds the upper-cased mode from the start of this handler. The value put

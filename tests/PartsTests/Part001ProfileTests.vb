@@ -113,4 +113,13 @@ Public Class Part001ProfileTests
         Assert.Equal(opened, updated)
     End Sub
 
+    <Fact>
+    Public Sub RoadProfile_PlotToFileWritesTheLayoutsDrawing()
+        Dim file As String = zdat.filePaths.datafolder & "Profiles\Prof-R1.dwg"
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f) If TypeOf f Is frmRoadProfilePlotting Then Ctl(Of Button)(f, "cmdFile").PerformClick())
+        Assert.True(IO.File.Exists(file))
+    End Sub
+
 End Class
