@@ -42,13 +42,18 @@ Public Class torriRiaCommands
         Application.ShowModalDialog(form)
     End Sub
 
-    ''' <summary>Driveway Profile Plotting: the driveway band list (DriveWays\Drive.Plotting.Txt).</summary>
+    ''' <summary>
+    ''' Driveway Profile Plotting: the driveway band list (DriveWays\Drive.Plotting.Txt), plotted
+    ''' on the named driveway's profile.
+    ''' </summary>
     <CommandMethod("CSDDRIVEWAYPROFILE")>
     Public Sub drivewayProfile()
+        Dim driveway As String = ask("Driveway name")
+        If driveway = "" Then Exit Sub
         Dim form As New frmProfMainForm
         form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.driveway, "")
         form.plotType = "Drive"
-        form.roadlist = {""}
+        form.roadlist = {driveway}
         form.codeNameList = {""}
         Dim host As New clsPlotScreenHost(form)
         Application.ShowModalDialog(form)

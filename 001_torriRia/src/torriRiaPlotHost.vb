@@ -51,6 +51,7 @@ Public Class clsPlotScreenHost
             band.passInSectionClasses(sheet.basicSetting, sheet.section, sheet.globalSettings, sheet.localSettings, Nothing)
         Next
         If engine = modEnums.plotEngineType.roadprofile Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName))
+        If engine = modEnums.plotEngineType.driveway Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName, "DriveWays\"))
         Dim plotting As New List(Of clsMyObjectCollection)
         sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, engine, New List(Of String))
         Dim writer As New clsAutocadEntities
@@ -67,10 +68,11 @@ Public Class clsPlotScreenHost
     ''' <summary>
     ''' The road's design profile in the job: the IP string clsVCCopy.makeString writes, kept in
     ''' Roads\road\Design.VC.Txt (the road designs hand the library no profile file of their own
-    ''' here). Nothing when the road has none.
+    ''' here); a driveway's is kept the same way in DriveWays\driveway\Design.VC.Txt. Nothing when
+    ''' the road has none.
     ''' </summary>
-    Public Shared Function roadProfile(roadName As String) As clsVCCopy
-        Dim file As String = pbFixed(zdat.filePaths.datafolder) & "Roads\" & roadName & "\Design.VC.Txt"
+    Public Shared Function roadProfile(roadName As String, Optional folder As String = "Roads\") As clsVCCopy
+        Dim file As String = pbFixed(zdat.filePaths.datafolder) & folder & roadName & "\Design.VC.Txt"
         If Not PBFileExists(file) Then Return Nothing
         Dim vc As New clsVCCopy
         vc.breakString(IO.File.ReadAllText(file).Trim)
@@ -165,7 +167,7 @@ Public Class clsPlotScreenHost
     End Sub
 
     Private Sub driveForm_doThePlotting() Handles driveForm.doThePlotting
-        plot(driveForm.plotItems, "", modEnums.plotEngineType.driveway, "")
+        plot(driveForm.plotItems, driveForm.roadlist(0), modEnums.plotEngineType.driveway, "")
     End Sub
 
     Private Sub xsectForm_doThePlotting() Handles xsectForm.doThePlotting, xsectForm.doAnUpdate, xsectForm.newStyle, xsectForm.plotsettingPageChange,

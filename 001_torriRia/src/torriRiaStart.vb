@@ -83,6 +83,7 @@ Public Class torriRiaStart
         zdat.AutocadIndexColours = New clsAutocadIndexColours
         zdat.sagcresttext = New clsSagCrestText
         zdat.fNumWatchRoad = New List(Of String)
+        zdat.globalVehicleCollection = New clsVehicleShape2
 
         dtmOverrules = New dtmOverRuleLIB.DTMOverruleBag(RXObject.GetClass(GetType(Mline)))
         Overrule.AddOverrule(RXObject.GetClass(GetType(Polyline)), comsPLine.GripVectorOverrule.theOverrule, False)

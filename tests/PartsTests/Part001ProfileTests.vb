@@ -122,4 +122,39 @@ Public Class Part001ProfileTests
         Assert.True(IO.File.Exists(file))
     End Sub
 
+    Private Shared Function ModelSpaceKeys() As List(Of String)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Return ms.Cast(Of ObjectId)().Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), Entity).XData).
+                Where(Function(x) x IsNot Nothing).Select(Function(x) CStr(x.AsArray()(1).Value)).ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DrivewayProfile_PlotsTheBandsOnTheDrivewaysProfile()
+        Dim folder As String = zdat.filePaths.datafolder & "DriveWays\DW19"
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(folder & "\Design.VC.Txt", "0,100,0,0,0,|30,101.5,0,0,0,|")
+        Dim key As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
+                   Sub(f) key = "DRV|0|" & CType(f, frmProfMainForm).plotItems.returnFirstInstance("ProfileCh").drawingID & "|")
+        Assert.Contains(key, ModelSpaceKeys())
+    End Sub
+
+    <Fact>
+    Public Sub DrivewayProfile_DriveClearancesOpens()
+        Dim shown As Boolean
+        RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfVehicleEnvelope Then
+                           shown = True
+                       ElseIf TypeOf f Is frmProfMainForm Then
+                           Ctl(Of Button)(f, "cmdEnvelope").PerformClick()
+                       End If
+                   End Sub)
+        Assert.True(shown)
+    End Sub
+
 End Class
