@@ -8,6 +8,7 @@ Imports Teigha.DatabaseServices
 ''' </summary>
 Public Class torriRiaStart
     Implements IExtensionApplication
+    Private Declare Function symlink Lib "libc" (target As String, link As String) As Integer
 
     Private Shared dtmOverrules As dtmOverRuleLIB.DTMOverruleBag
 
@@ -34,6 +35,8 @@ Public Class torriRiaStart
         If installed <> "" AndAlso IO.Directory.Exists(IO.Path.Combine(installed, "Roads")) Then
             ' The folder is made first for the same reason as in installSettings.
             IO.Directory.CreateDirectory(pbFixed(zdat.filePaths.datafolder) & "Roads")
+            ' The code spells it ROADS and roads too: on a case-sensitive file system these are links to it, so a road's files land in and are read from one folder.
+            If IO.Path.DirectorySeparatorChar = "/"c Then symlink("Roads", Replace(pbFixed(zdat.filePaths.datafolder), "\", "/") & "ROADS") : symlink("Roads", Replace(pbFixed(zdat.filePaths.datafolder), "\", "/") & "roads")
             My.Computer.FileSystem.CopyDirectory(IO.Path.Combine(installed, "Roads"), pbFixed(zdat.filePaths.datafolder) & "Roads", True)
             For Each alignment As String In IO.Directory.GetFiles(installed, "AL-*.xml")
                 IO.File.Copy(alignment, pbFixed(zdat.filePaths.datafolder) & IO.Path.GetFileName(alignment), True)
