@@ -28,6 +28,8 @@ Public Class torriRiaCommands
     Public Sub roadProfile()
         Dim road As String = ask("Road name")
         If road = "" Then Exit Sub
+        ' The code's own message when the road picked is not one of the job's roads.
+        If Not clsPlotScreenHost.roadNames().Exists(Function(name) name = road) Then MsgBox("Error.  Road has to exist", MsgBoxStyle.OkOnly, "Civil Site Design") : Exit Sub
         Dim form As New frmRoadProfilePlotting
         form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.roadprofile, road)
         form.plotItems.read(zdat.plotFormatProfiles)

@@ -157,4 +157,13 @@ Public Class Part001ProfileTests
         Assert.True(shown)
     End Sub
 
+    <Fact>
+    Public Sub RoadProfile_UnknownRoadGetsTheMessageAndNoScreen()
+        Dim shown As New List(Of String)
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "ZZCHK9" & vbLf, Sub(f) shown.Add(CadHost.Dialogs.Prompt(f)))
+        Assert.Single(shown)
+        Assert.Contains("Error.  Road has to exist", shown(0))
+        Assert.False(IO.Directory.Exists(zdat.filePaths.datafolder & "Roads\ZZCHK9"))
+    End Sub
+
 End Class
