@@ -45,6 +45,7 @@ Public Class Part001ProfileTests
                        ElseIf TypeOf f Is frmRoadProfilePlotting Then
                            Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
                            Dim before As Integer = items.Count
+                           Ctl(Of ComboBox)(f, "cboUpdateMethod").Text = "Manual Update"
                            Ctl(Of Button)(f, "cmdVC").PerformClick()
                            added = items.Count - before
                        End If
@@ -64,6 +65,7 @@ Public Class Part001ProfileTests
                            Ctl(Of Button)(f, "cmdOK").PerformClick()
                        ElseIf TypeOf f Is frmRoadProfilePlotting Then
                            Dim grid = Ctl(Of DataGridView)(f, "flexProfilePlotting")
+                           Ctl(Of ComboBox)(f, "cboUpdateMethod").Text = "Manual Update"
                            Ctl(Of Button)(f, "cmdChainages").PerformClick()
                            editing = True
                            grid.CurrentCell = grid.Rows(CType(f, frmRoadProfilePlotting).plotItems.plotProfiles.Count - 1).Cells(0)
