@@ -28,6 +28,8 @@ Public Class torriRiaCommands
     Public Sub roadProfile()
         Dim road As String = ask("Road name")
         If road = "" Then Exit Sub
+        ' The code's own message when the road picked is not one of the job's roads.
+        If Not clsPlotScreenHost.roadNames().Exists(Function(name) name = road) Then MsgBox("Error.  Road has to exist", MsgBoxStyle.OkOnly, "Civil Site Design") : Exit Sub
         Dim form As New frmRoadProfilePlotting
         form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.roadprofile, road)
         form.plotItems.read(zdat.plotFormatProfiles)
@@ -42,13 +44,18 @@ Public Class torriRiaCommands
         Application.ShowModalDialog(form)
     End Sub
 
-    ''' <summary>Driveway Profile Plotting: the driveway band list (DriveWays\Drive.Plotting.Txt).</summary>
+    ''' <summary>
+    ''' Driveway Profile Plotting: the driveway band list (DriveWays\Drive.Plotting.Txt), plotted
+    ''' on the named driveway's profile.
+    ''' </summary>
     <CommandMethod("CSDDRIVEWAYPROFILE")>
     Public Sub drivewayProfile()
+        Dim driveway As String = ask("Driveway name")
+        If driveway = "" Then Exit Sub
         Dim form As New frmProfMainForm
         form.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.driveway, "")
         form.plotType = "Drive"
-        form.roadlist = {""}
+        form.roadlist = {driveway}
         form.codeNameList = {""}
         Dim host As New clsPlotScreenHost(form)
         Application.ShowModalDialog(form)

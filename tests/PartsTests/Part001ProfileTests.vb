@@ -1,0 +1,171 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+Imports Bricscad.EditorInput
+Imports Teigha.DatabaseServices
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' The road and driveway profile screens (issue 19), run through their commands as the host runs
+' them: typed answers for the prompts, and a dialog driver acting on each dialog once it is shown.
+Public Class Part001ProfileTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
+
+    Private Shared Function Ctl(Of T As Control)(frm As Form, name As String) As T
+        Return CType(frm.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Runs the command with the answers typed; drive acts on each dialog shown, a failure in it is thrown here.</summary>
+    Private Shared Sub RunCommand(command As Action, answers As String, drive As Action(Of Form))
+        Dim failure As Exception = Nothing
+        Editor.InputReader = New StringReader(answers)
+        CadApp.DialogDriver = Sub(f)
+                                  Try
+                                      drive(f)
+                                  Catch ex As Exception
+                                      If failure Is Nothing Then failure = ex
+                                  End Try
+                                  If f.Visible Then f.Close()
+                              End Sub
+        Try
+            command()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        If failure IsNot Nothing Then Throw failure
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_ProfileButtonAddsAProfileBand()
+        Dim added As Integer = -1
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfLevels Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           Dim before As Integer = items.Count
+                           Ctl(Of ComboBox)(f, "cboUpdateMethod").Text = "Manual Update"
+                           Ctl(Of Button)(f, "cmdVC").PerformClick()
+                           added = items.Count - before
+                       End If
+                   End Sub)
+        Assert.Equal(1, added)
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_ChainagesDialogOpensAndKeepsItsValues()
+        Dim editing As Boolean, reopened As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfSectionLines42 AndAlso editing Then
+                           reopened = Ctl(Of TextBox)(f, "txtsHeading1").Text
+                       ElseIf TypeOf f Is frmProfSectionLines42 Then
+                           Ctl(Of TextBox)(f, "txtsHeading1").Text = "Lines A"
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim grid = Ctl(Of DataGridView)(f, "flexProfilePlotting")
+                           Ctl(Of ComboBox)(f, "cboUpdateMethod").Text = "Manual Update"
+                           Ctl(Of Button)(f, "cmdChainages").PerformClick()
+                           editing = True
+                           grid.CurrentCell = grid.Rows(CType(f, frmRoadProfilePlotting).plotItems.plotProfiles.Count - 1).Cells(0)
+                           Ctl(Of Button)(f, "cmdEdit").PerformClick()
+                       End If
+                   End Sub)
+        Assert.Equal("Lines A", reopened)
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_AddPlanViewportPlotsWithTheNewBand()
+        Dim added As Integer = -1
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfPlanViewport Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           Dim before As Integer = items.Count
+                           Ctl(Of ComboBox)(f, "cboOptions").Text = "Add Plan Viewport"
+                           added = items.Count - before
+                       End If
+                   End Sub)
+        Assert.Equal(1, added)
+    End Sub
+
+    Private Shared Function ModelSpaceCount() As Integer
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Return CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().Count()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub RoadProfile_UpdatesReplaceTheEarlierPlot()
+        Dim opened, updated As Integer
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       opened = ModelSpaceCount()
+                       For i As Integer = 1 To 2
+                           Ctl(Of Button)(f, "cmdDown").PerformClick()
+                           Ctl(Of Button)(f, "cmdUP").PerformClick()
+                       Next
+                       updated = ModelSpaceCount()
+                   End Sub)
+        Assert.Equal(opened, updated)
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_PlotToFileWritesTheLayoutsDrawing()
+        Dim file As String = zdat.filePaths.datafolder & "Profiles\Prof-R1.dwg"
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f) If TypeOf f Is frmRoadProfilePlotting Then Ctl(Of Button)(f, "cmdFile").PerformClick())
+        Assert.True(IO.File.Exists(file))
+    End Sub
+
+    Private Shared Function ModelSpaceKeys() As List(Of String)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Return ms.Cast(Of ObjectId)().Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), Entity).XData).
+                Where(Function(x) x IsNot Nothing).Select(Function(x) CStr(x.AsArray()(1).Value)).ToList()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub DrivewayProfile_PlotsTheBandsOnTheDrivewaysProfile()
+        Dim folder As String = zdat.filePaths.datafolder & "DriveWays\DW19"
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(folder & "\Design.VC.Txt", "0,100,0,0,0,|30,101.5,0,0,0,|")
+        Dim key As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
+                   Sub(f) key = "DRV|0|" & CType(f, frmProfMainForm).plotItems.returnFirstInstance("ProfileCh").drawingID & "|")
+        Assert.Contains(key, ModelSpaceKeys())
+    End Sub
+
+    <Fact>
+    Public Sub DrivewayProfile_DriveClearancesOpens()
+        Dim shown As Boolean
+        RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfVehicleEnvelope Then
+                           shown = True
+                       ElseIf TypeOf f Is frmProfMainForm Then
+                           Ctl(Of Button)(f, "cmdEnvelope").PerformClick()
+                       End If
+                   End Sub)
+        Assert.True(shown)
+    End Sub
+
+    <Fact>
+    Public Sub RoadProfile_UnknownRoadGetsTheMessageAndNoScreen()
+        Dim shown As New List(Of String)
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "ZZCHK9" & vbLf, Sub(f) shown.Add(CadHost.Dialogs.Prompt(f)))
+        Assert.Single(shown)
+        Assert.Contains("Error.  Road has to exist", shown(0))
+        Assert.False(IO.Directory.Exists(zdat.filePaths.datafolder & "Roads\ZZCHK9"))
+    End Sub
+
+End Class
