@@ -180,6 +180,8 @@ Public Class Part001ManagerJobsTests
                     Ctl(Of Button)(f, "cmdAdd").PerformClick()
                 End If
             End Sub)
+        ' Adding the layout makes it current: model space is made current again for the jobs after.
+        LayoutManager.Current.CurrentLayout = "Model"
         Assert.Contains(layout & " ScDrawUser3 250", written)
         Assert.Contains(layout, clsACW.getlayoutnames())
     End Sub
