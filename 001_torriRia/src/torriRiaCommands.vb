@@ -229,6 +229,7 @@ Public Class torriRiaCommands
         If name = "" Then Exit Sub
         Dim steps() As RoadsDrainsCommunicator.ITrimming = Nothing
         Dim saver As New clsModelSaver
+        saver.fileName = zdat.filePaths.datafolder & "ModelManager.txt"
         saver.returnData(name, steps)
         For i As Integer = 1 To UBound(steps)
             If steps(i) IsNot Nothing Then tell(steps(i).makeStr1Form)

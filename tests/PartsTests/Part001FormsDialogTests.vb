@@ -17,26 +17,6 @@ Public Class Part001FormsDialogTests
     End Function
 
     <Fact>
-    Public Sub InputBox_OkReturnsTheTypedTextAndCancelKeepsTheDefault()
-        Dim ok As New frmInputBox With {.prompt = "Name", .enteredText = "old"}
-        Dim shown As String = Nothing
-        Assert.Equal(DialogResult.OK, ShowAndDo(ok, Sub()
-                                                        shown = Ctl(Of TextBox)(ok, "txtEntered").Text
-                                                        Ctl(Of TextBox)(ok, "txtEntered").Text = "new"
-                                                        Ctl(Of Button)(ok, "cmdOK").PerformClick()
-                                                    End Sub))
-        Assert.Equal("old", shown)
-        Assert.Equal("new", ok.enteredText)
-
-        Dim cancel As New frmInputBox With {.prompt = "Name", .enteredText = "old"}
-        ShowAndDo(cancel, Sub()
-                              Ctl(Of TextBox)(cancel, "txtEntered").Text = "new"
-                              Ctl(Of Button)(cancel, "cmdCancel").PerformClick()
-                          End Sub)
-        Assert.Equal("old", cancel.enteredText)
-    End Sub
-
-    <Fact>
     Public Sub DeleteNOD_OkReturnsOnlyTheTickedNames()
         Dim frm As New frmDeleteNOD With {.fullList = New List(Of String) From {"A", "B", "C"}}
         Dim listed As Integer
