@@ -268,5 +268,6 @@ Public Class clsBatterDat19Calc
 	Public Function surfacesUsed() As System.Collections.Generic.List(Of String) Implements IDataStore.surfacesUsed
 	End Function
 	Public Function makeARDString() As String Implements IDataStore.makeARDString
+		Return makeRALLAVIOString()
 	End Function
 End Class

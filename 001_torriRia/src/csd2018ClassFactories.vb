@@ -44,7 +44,7 @@ Public Module csd2018ClassFactories
     End Function
     ''' <summary>
     ''' Id 2999 returns Nothing without a message. Any other unlisted id shows the message and also
-    ''' returns Nothing. Id 3025 has a form here, but its data object comes from
+    ''' returns Nothing. Ids 3025 and 3045 have a form here, but their data objects come from
     ''' treeviewClassFactory.
     ''' </summary>
     Public Function objectPlanClassFactoryFORM(id As Integer) As IFormDataEntry
@@ -66,6 +66,8 @@ Public Module csd2018ClassFactories
             Case 3025
                 Dim out2 As New clsfrmUSProfileChainage
                 Return out2
+            Case 3045
+                Return New clsfrmProfileManagerSimple
             Case 2999
             Case Else
                 MsgBox("Add to objectPlanClassFactory " & id)

@@ -7,6 +7,7 @@ Public Class frmDrainSelectNetwork
         belvetecTrans.evaluateForm(Me, True)
         lstNetworks.Items.Clear()
         For Each network As clsDrainNetwork1 In ytestRoutineMod1.drawingData.pipenetworks.networks
+            If Val(network.cboNetworkType.text) <> specifiedtype Then Continue For
             lstNetworks.Items.Add(network.txtsNetworkName.text)
         Next
     End Sub

@@ -46,8 +46,8 @@ Public Class frmNestedTree
     End Sub
 
     Private Sub cmdAdd_Click(sender As Object, e As EventArgs) Handles cmdAdd.Click
-        ' The profile plot tree holds chainage bands.
-        addNode("A", DataID.DATfrmUSProfileChainage)
+        ' The road's profile manager keeps (and reads back) profile manager bands.
+        addNode("A", DataID.DATfrmProfileManagerSimple3045)
     End Sub
 
     Private Sub cmdCopy_Click(sender As Object, e As EventArgs) Handles cmdCopy.Click

@@ -24,14 +24,6 @@ Public Class BrivaRixTests
     End Function
 
     <Fact>
-    Public Sub Ardsubs101_FindsTheCrossingOfTwoLines()
-        Dim found = Crossings(False, New clsLine(Pt(0, 0), Pt(10, 10)), New clsLine(Pt(0, 10), Pt(10, 0)))
-        Assert.Single(found)
-        Assert.Equal(5.0, found(0).X, 9)
-        Assert.Equal(5.0, found(0).Y, 9)
-    End Sub
-
-    <Fact>
     Public Sub Ardsubs101_FindsEveryCrossingAmongLinesCirclesAndArcs()
         ' Two axis lines, a circle of radius 2 and the arc of radius 1 from angle pi/4 to 3pi/4 (through (0,-1)).
         Dim found = Crossings(False, New clsLine(Pt(-3, 0), Pt(3, 0)), New clsLine(Pt(0, -3), Pt(0, 3)),

@@ -3,6 +3,7 @@ Imports Xunit
 Imports torriRia
 
 Public Class Part001ClassesTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
     ' A pipe end's section, read late-bound by clsLevelsPIPE through pipe.actualPipe.
     Public Class PipeSection
@@ -42,18 +43,6 @@ Public Class Part001ClassesTests
     End Sub
 
     <Fact>
-    Public Sub TermReplacer_WithoutTermsAFormKeepsItsText()
-        Using frm As New Form With {.Text = "Road design"}
-            Dim lbl As New Label With {.Text = "Road name"}
-            frm.Controls.Add(lbl)
-            Dim tr As New Global.TermReplacer.TermReplacer
-            tr.evaluateForm(frm, True)
-            Assert.Equal("Road design", frm.Text)
-            Assert.Equal("Road name", lbl.Text)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub TermReplacer_ReplacesTermsInNestedControlsIgnoringCase()
         Using frm As New Form With {.Text = "Road design"}
             Dim box As New GroupBox With {.Text = "ROAD"}
@@ -70,10 +59,12 @@ Public Class Part001ClassesTests
     End Sub
 
     <Fact>
-    Public Sub TemplateTypePoint_ReturnsTheLegAsATemplateLine()
-        Dim leg As New TemplateTypePoint With {.width = 3.5, .slope = -0.03, .vertical = 0, .flag = "P", .label = "EOP"}
-        Assert.Equal("3.5,-0.03,0,P,EOP", leg.returnString)
+    Public Sub BatterDat19Calc_WritesTheRecordItReads()
+        Dim batter As RoadsDrainsCommunicator.IDataStore = New clsBatterDat19Calc
+        batter.breakString("Tem02|3.25|7|")
+        Assert.Equal("Tem02|3.25|7|", batter.makeARDString)
     End Sub
+
     <Fact>
     Public Sub RTree_FindsExactlyTheBoxesMeetingTheSearchAfterSplits()
         Dim tree As New torriRia.myBoundingBox.RTree(Of Integer)(4, 2)

@@ -5,19 +5,19 @@ Imports torriRia
 Imports Bricscad.EditorInput
 Imports CadApp = Bricscad.ApplicationServices.Application
 
-' Part 001's commands (torriRiaCommands) run with typed answers and a dialog driver, after the
-' library's own start.
+' Part 001's commands (torriRiaCommands) and the jobs their dialogs open, run with typed answers and
+' a dialog driver after the library's own start.
 Public Class Part001CommandsTests
     Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
-    Private Shared Function Run(answers As String, driver As Action(Of Form), command As Action(Of torriRiaCommands)) As String
+    Private Shared Function Run(answers As String, driver As Action(Of Form), job As Action) As String
         Dim output As New StringWriter
         Dim oldOutput As TextWriter = Editor.Output
         Editor.InputReader = New StringReader(answers)
         Editor.Output = output
         CadApp.DialogDriver = driver
         Try
-            command(New torriRiaCommands())
+            job()
         Finally
             CadApp.DialogDriver = Nothing
             Editor.Output = oldOutput
@@ -32,7 +32,7 @@ Public Class Part001CommandsTests
         saver.fileName = zdat.filePaths.datafolder & "ModelManager.txt"
         saver.passInData(name, {"", "modelMan02|0|100|R1|1|CL|"})
         saver.writeOutData()
-        Dim said As String = Run(name & vbLf, Nothing, Sub(c) c.modelManager())
+        Dim said As String = Run(name & vbLf, Nothing, Sub() Call New torriRiaCommands().modelManager())
         Assert.Contains("0.000|100.000|R1|1|CL|", said)
     End Sub
 
@@ -52,9 +52,53 @@ Public Class Part001CommandsTests
                     Else
                         f.Close()
                     End If
-                End Sub, Sub(c) c.lots())
+                End Sub, Sub() Call New torriRiaCommands().lots())
         Assert.Equal(1, asked)
         Assert.Equal(sites, returnCurrentDrawing().polylots.returnNameList.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SelectNetwork_ListsOnlyNetworksOfTheTypeAsked()
+        fixupdrawingdata()
+        Dim networks = ytestRoutineMod1.drawingData.pipenetworks.networks
+        Dim sewer As New clsDrainNetwork1, drain As New clsDrainNetwork1
+        sewer.txtsNetworkName.text = "S" & Now.Ticks : sewer.cboNetworkType.text = CStr(modEnums.pipesEnumNew.sewer)
+        drain.txtsNetworkName.text = "D" & Now.Ticks : drain.cboNetworkType.text = CStr(modEnums.pipesEnumNew.drainage)
+        networks.AddRange({sewer, drain})
+        Dim listed As New List(Of String)
+        Try
+            Run(vbLf, Sub(f)
+                          listed.AddRange(CType(f.Controls.Find("lstNetworks", True)(0), ListBox).Items.Cast(Of String))
+                          f.Close()
+                      End Sub, Sub() ytestRoutineMod1.drawingData.pipenetworks.getNetwork("Network", modEnums.pipesEnumNew.sewer, 0))
+        Finally
+            networks.Remove(sewer) : networks.Remove(drain)
+        End Try
+        Assert.Contains(sewer.txtsNetworkName.text, listed)
+        Assert.DoesNotContain(drain.txtsNetworkName.text, listed)
+    End Sub
+
+    <Fact>
+    Public Sub ProfileManager_AddMakesABandTheRoadReadsBack()
+        Dim manager As New clsProfileManager With {.selectedRoadName = "Test" & Now.Ticks}
+        Run("", Sub(f)
+                    If TypeOf f Is frmNestedTree Then
+                        Try
+                            CType(f.Controls.Find("cmdAdd", True)(0), Button).PerformClick()
+                        Finally
+                            f.Close()
+                        End Try
+                    ElseIf f.Controls.Find("txtsProfileName", True).Length > 0 Then
+                        f.Controls.Find("txtsProfileName", True)(0).Text = "P1"
+                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() manager.showForm())
+        Dim reread As New clsDummyRoad
+        reread.name.userName = manager.selectedRoadName
+        reread.read("")
+        Assert.Equal(1, reread.profileManager.formBandlist.Count)
     End Sub
 
 End Class
