@@ -894,6 +894,10 @@ Public Class clsDrainPipes
         Me.us2PipeLevels = New clsLevelsPIPE
         Me.dsPlotData = New clsLevelsPIPE
         Me.usPlotData = New clsLevelsPIPE
+        Me.ds1PipeLevels.pipe = Me
+        Me.us2PipeLevels.pipe = Me
+        Me.dsPlotData.pipe = Me
+        Me.usPlotData.pipe = Me
         Me.ch = New clsPipeChainages
         Me.flows = New clsPipeFlows
         Me.flows.parent = Me

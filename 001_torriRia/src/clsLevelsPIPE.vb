@@ -1,8 +1,9 @@
 Option Compare Text
 ''' <summary>
 ''' The levels of one end of a pipe. Only the invert is held; the obvert, top and bottom follow
-''' from the pipe's section (internal diameter and wall thicknesses of pipe.actualPipe), so setting
-''' any one of them moves the invert. With no pipe or section the four levels are equal.
+''' from the pipe's section (internal diameter and wall thicknesses of pipe.actualPipe, or of an old
+''' pipe's libPipe), so setting any one of them moves the invert. With no pipe or section the four
+''' levels are equal.
 ''' </summary>
 Public Class clsLevelsPIPE
     Public pipe As Object
@@ -15,14 +16,17 @@ Public Class clsLevelsPIPE
         Return pipe.actualPipe
     End Function
     Private Function diameter() As Double
+        If TypeOf pipe Is clsOldPipe0 Then Return pipe.libPipe.txtDinternalDiameter
         If section() Is Nothing Then Return 0
         Return section.internalDiameter3
     End Function
     Private Function topWall() As Double
+        If TypeOf pipe Is clsOldPipe0 Then Return pipe.libPipe.txtDwallthickness
         If section() Is Nothing Then Return 0
         Return section.topwallthicknessD
     End Function
     Private Function bottomWall() As Double
+        If TypeOf pipe Is clsOldPipe0 Then Return pipe.libPipe.txtDwallthickness
         If section() Is Nothing Then Return 0
         Return section.bottomwallthicknessD
     End Function

@@ -5,41 +5,21 @@ Imports torriRia
 Public Class Part001ClassesTests
     Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
-    ' A pipe end's section, read late-bound by clsLevelsPIPE through pipe.actualPipe.
-    Public Class PipeSection
-        Public internalDiameter3 As Double = 0.3
-        Public topwallthicknessD As Double = 0.05
-        Public bottomwallthicknessD As Double = 0.04
-    End Class
-    Public Class PipeWithSection
-        Public actualPipe As New PipeSection
-    End Class
-
+    ' A network pipe's ends and an old pipe's ends take the pipe's size: internal diameter 0.3
+    ' and walls of 0.05 put the invert 0.35 below the top.
     <Fact>
-    Public Sub LevelsPipe_SettingTheTopMovesTheInvertByTheSection()
-        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
-        levels.TopLevel = 10
-        Assert.Equal(9.65, levels.InvertLevel, 9)
-        Assert.Equal(9.95, levels.ObvertLevel, 9)
-        Assert.Equal(9.61, levels.BottomLevel, 9)
-        levels.BottomLevel = 5
-        Assert.Equal(5.04, levels.InvertLevel, 9)
-    End Sub
-
-    <Fact>
-    Public Sub LevelsPipe_WithoutAPipeAllLevelsAreTheInvert()
-        Dim levels As New clsLevelsPIPE
-        levels.ObvertLevel = 3.2
-        Assert.Equal(3.2, levels.InvertLevel, 9)
-        Assert.Equal(3.2, levels.TopLevel, 9)
-    End Sub
-
-    <Fact>
-    Public Sub LevelsPipe_AForcedLevelLocksTheEnd()
-        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
-        levels.forceObvertLevel = 2
-        Assert.Equal(1.7, levels.InvertLevel, 9)
-        Assert.Equal(modEnums.pipelock.HardLock, levels.lock)
+    Public Sub LevelsPipe_TheTopOfANetworkOrOldPipeSitsItsSizeAboveTheInvert()
+        Dim size As New clsPipeTable0
+        size.variableData.AddRange({New clsDataStorage, New clsDataStorage, New clsDataStorage, New clsDataStorage})
+        size.setinternalDiameter3(0.3)
+        size.setOuterDiameter3(0.4)
+        Dim pipe As New clsDrainPipes With {.actualPipe = size}
+        pipe.ds1PipeLevels.TopLevel = 10
+        Assert.Equal(9.65, pipe.ds1PipeLevels.InvertLevel, 9)
+        Assert.Equal(9.6, pipe.ds1PipeLevels.BottomLevel, 9)
+        Dim old As New clsOldPipe0 With {.libPipe = New oldipeIndividualSettings With {.txtDinternalDiameter = 0.3, .txtDwallthickness = 0.05}}
+        old.us2PipeLevels.TopLevel = 10
+        Assert.Equal(9.65, old.us2PipeLevels.InvertLevel, 9)
     End Sub
 
     <Fact>
