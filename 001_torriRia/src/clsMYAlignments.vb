@@ -302,17 +302,28 @@ Public Class clsMYAlignments
         curveEntity(GetAlignmentByNo(no), index, radius, ccwFlag, centreEasting, centreNorthing, startEasting, endEasting, startNorthing, endNorthing, length, startStation, endingStation, direction, delta, PiEasting, PiNorthing)
     End Sub
 
-    ''' <summary>A spiral gives its stations, length, the radius it runs to and "I" (in) or "O" (out).</summary>
+    ''' <summary>
+    ''' A spiral gives its stations, length, the radius it runs to, its curve's hand and centre and
+    ''' "I" (in) or "O" (out); startCon and endCon are the radius at each end (0 at the straight),
+    ''' radialDistance the curve's shift and startDirection the bearing at its start.
+    ''' </summary>
     Public Sub spiralEntity(ByVal al As clsMyAlignment, ByVal index As Integer, ByRef radius As Double, ByRef ccwFlag As Boolean, ByRef centreEasting As Double, ByRef centreNorthing As Double,
                             ByRef startEasting As Double, ByRef endEasting As Double, ByRef startNorthing As Double, ByRef endNorthing As Double, ByRef length As Double,
                             ByRef startStation As Double, ByRef endingStation As Double, ByRef direction As Double, ByRef startCon As Double, ByRef endCon As Double,
                             ByRef radialDistance As Double, ByRef startDirection As Double, ByRef spiralDirection As String)
+        Dim delta, piEasting, piNorthing As Double
+        al.returnArc(index + 1, radius, ccwFlag, centreEasting, centreNorthing, startEasting, startNorthing, endEasting, endNorthing, length, startStation, endingStation, delta, piEasting, piNorthing)
         al.returnSPiral(index + 1, startStation, endingStation, spiralDirection)
         al.returnRadius(index + 1, radius)
         length = endingStation - startStation
         al.pointLocation(startStation, 0, startEasting, startNorthing, direction)
+        startDirection = direction
         Dim b As Double
         al.pointLocation(endingStation, 0, endEasting, endNorthing, b)
+        If spiralDirection = "I" Then startCon = 0 : endCon = radius Else startCon = radius : endCon = 0
+        Dim shift As New grassedAreas.clsSpiralParam
+        shift.computeSpiral2(length, Math.Abs(radius))
+        radialDistance = shift.computedShift
     End Sub
     Public Sub spiralEntity(ByVal no As Integer, ByVal index As Integer, ByRef radius As Double, ByRef ccwFlag As Boolean, ByRef centreEasting As Double, ByRef centreNorthing As Double,
                             ByRef startEasting As Double, ByRef endEasting As Double, ByRef startNorthing As Double, ByRef endNorthing As Double, ByRef length As Double,

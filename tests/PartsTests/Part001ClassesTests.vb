@@ -22,6 +22,29 @@ Public Class Part001ClassesTests
         Assert.Equal(9.65, old.us2PipeLevels.InvertLevel, 9)
     End Sub
 
+    ' North, then a left turn of radius 200 with spirals of 50 to the west: the spiral segments
+    ' take their curve's hand, not the one last read.
+    <Fact>
+    Public Sub AlignmentSegments_ASpiralTakesItsCurvesHand()
+        Dim folder As String = IO.Path.GetTempPath() & "spiral" & Now.Ticks & "/"
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(folder & "AL-S.xml", "<AlignmentDefinition><Headers><ID>1</ID><Start>0</Start><Counter>3</Counter><GUID>S</GUID></Headers><IPS>" &
+                             "<IP>1000|1000|0|0|0|1</IP><IP>1000|1300|200|50|50|2</IP><IP>700|1300|0|0|0|3</IP></IPS></AlignmentDefinition>")
+        Dim al As New clsMyAlignment With {.name = "S", .dataFolder = folder}
+        al.readAlignment(False)
+        zdat.ardCurve.ccwFlag = False
+        Dim segs As New clsAlignmentSegments
+        segs.makeAlignmentSegmentList(al)
+        Dim types As New List(Of String), hands As New List(Of Boolean)
+        Dim seg As myAlignmentSegmentTYPE
+        For i As Integer = 1 To segs.NumberOfElements
+            segs.returnElement(i, seg)
+            types.Add(seg.curveType) : hands.Add(seg.ccwFlag)
+        Next
+        Assert.Equal("T S C S T", String.Join(" ", types))
+        Assert.Equal({False, True, True, True, False}, hands)
+    End Sub
+
     <Fact>
     Public Sub TermReplacer_ReplacesTermsInNestedControlsIgnoringCase()
         Using frm As New Form With {.Text = "Road design"}
