@@ -679,7 +679,7 @@ Public Class clsALLData
 
         For Each Dir As String In directoryList
             ' The last path segment is the folder name, which becomes the road's user name.
-            nameBits = Split(Dir, "\")        'get the name of the folder from the path
+            nameBits = Split(Dir, IO.Path.DirectorySeparatorChar)        'get the name of the folder from the path
             ' A folder whose name already matches a road (trimmed, case ignored) is skipped.
             ' refresh empties the dictionary first so that every folder is read again.
             road = findRoadByName(nameBits(UBound(nameBits))) 'is the road already in the list?

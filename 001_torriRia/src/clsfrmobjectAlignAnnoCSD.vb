@@ -32,10 +32,10 @@ Public Class clsfrmobjectAlignAnnoCSD
 
     Public Property setObjPlan As ITreeViewData Implements IFormDataEntry.setObjPlan
         Get
-            Throw New NotImplementedException
+            Return testfrmobjectAlignAnnoCSD
         End Get
         Set(value As ITreeViewData)
-            Throw New NotImplementedException
+            testfrmobjectAlignAnnoCSD = value
 
         End Set
     End Property

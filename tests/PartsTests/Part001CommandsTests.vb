@@ -37,6 +37,34 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub PlanObject_AlignmentAnnotationOkAddsItToThePlanWithItsRoad()
+        Dim plan = returnCurrentDrawing().objectPlan.objectPlanList
+        Dim before As Integer = plan.Count
+        Dim road As String = "Test" & Now.Ticks
+        Run("3060" & vbLf & road & vbLf, Sub(f)
+                                            Try
+                                                CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                            Finally
+                                                If f.Visible Then f.Close()
+                                            End Try
+                                        End Sub, Sub() Call New torriRiaCommands().planObject())
+        Assert.Equal(before + 1, plan.Count)
+        Assert.IsType(Of DATfrmobjectAlignAnnoCSD)(plan.Last())
+        Assert.True(File.Exists(zdat.filePaths.newRoadsfolder & road & "\Settings.Obj"))
+    End Sub
+
+    <Fact>
+    Public Sub PlanObject_RoadPlotListsChainagesUnderTheRoadsOwnFolder()
+        Dim drawing As clsALLData = returnCurrentDrawing()
+        Dim road As String = "Test" & Now.Ticks
+        drawing.addRoad(road)
+        drawing.findRoadByName(road).save("")
+        drawing.refresh()
+        Run("3056" & vbLf, Sub(f) f.Close(), Sub() Call New torriRiaCommands().planObject())
+        Assert.True(File.Exists(zdat.filePaths.datafolder & "roads\" & road & "\Standard.chmanage"))
+    End Sub
+
+    <Fact>
     Public Sub Lots_CancelOnTheNewSiteNameAddsNoSite()
         Dim sites As Integer = returnCurrentDrawing().polylots.returnNameList.Count
         Dim asked As Integer
