@@ -32,6 +32,9 @@ Partial Class frmPlotItemEditList
         Me.lblLstItems = New System.Windows.Forms.Label()
         Me.lstItems = New System.Windows.Forms.ListBox()
         Me.cmdEditItem = New System.Windows.Forms.Button()
+        Me.cmdAddText = New System.Windows.Forms.Button()
+        Me.cmdAddLines = New System.Windows.Forms.Button()
+        Me.cmdAddSymbol = New System.Windows.Forms.Button()
         Me.cmdupdate = New System.Windows.Forms.Button()
         Me.cmdCancel = New System.Windows.Forms.Button()
         Me.cmdOK = New System.Windows.Forms.Button()
@@ -92,6 +95,27 @@ Partial Class frmPlotItemEditList
         Me.lstItems.Size = New System.Drawing.Size(300, 130)
         Me.lstItems.TabIndex = 8
         Me.lstItems.FormattingEnabled = True
+        'cmdAddText
+        Me.cmdAddText.Location = New System.Drawing.Point(12, 176)
+        Me.cmdAddText.Name = "cmdAddText"
+        Me.cmdAddText.Size = New System.Drawing.Size(110, 23)
+        Me.cmdAddText.TabIndex = 13
+        Me.cmdAddText.Text = "Add text"
+        Me.cmdAddText.UseVisualStyleBackColor = True
+        'cmdAddLines
+        Me.cmdAddLines.Location = New System.Drawing.Point(12, 205)
+        Me.cmdAddLines.Name = "cmdAddLines"
+        Me.cmdAddLines.Size = New System.Drawing.Size(110, 23)
+        Me.cmdAddLines.TabIndex = 14
+        Me.cmdAddLines.Text = "Add lines"
+        Me.cmdAddLines.UseVisualStyleBackColor = True
+        'cmdAddSymbol
+        Me.cmdAddSymbol.Location = New System.Drawing.Point(12, 234)
+        Me.cmdAddSymbol.Name = "cmdAddSymbol"
+        Me.cmdAddSymbol.Size = New System.Drawing.Size(110, 23)
+        Me.cmdAddSymbol.TabIndex = 15
+        Me.cmdAddSymbol.Text = "Add symbol"
+        Me.cmdAddSymbol.UseVisualStyleBackColor = True
         'cmdEditItem
         Me.cmdEditItem.Location = New System.Drawing.Point(12, 286)
         Me.cmdEditItem.Name = "cmdEditItem"
@@ -129,6 +153,9 @@ Partial Class frmPlotItemEditList
         Me.Controls.Add(Me.cmdCancel)
         Me.Controls.Add(Me.cmdupdate)
         Me.Controls.Add(Me.cmdEditItem)
+        Me.Controls.Add(Me.cmdAddText)
+        Me.Controls.Add(Me.cmdAddLines)
+        Me.Controls.Add(Me.cmdAddSymbol)
         Me.Controls.Add(Me.lstItems)
         Me.Controls.Add(Me.lblLstItems)
         Me.Controls.Add(Me.cmdDeleteStyle)
@@ -158,6 +185,9 @@ Partial Class frmPlotItemEditList
     Friend WithEvents lblLstItems As System.Windows.Forms.Label
     Friend WithEvents lstItems As System.Windows.Forms.ListBox
     Friend WithEvents cmdEditItem As System.Windows.Forms.Button
+    Friend WithEvents cmdAddText As System.Windows.Forms.Button
+    Friend WithEvents cmdAddLines As System.Windows.Forms.Button
+    Friend WithEvents cmdAddSymbol As System.Windows.Forms.Button
     Friend WithEvents cmdupdate As System.Windows.Forms.Button
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdOK As System.Windows.Forms.Button

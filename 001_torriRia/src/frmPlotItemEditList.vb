@@ -1,7 +1,7 @@
 Public Class frmPlotItemEditList
     ''' <summary>
     ''' Edits the label styles of one kind (plottingtype) in editplotlist: adds and deletes styles and
-    ''' opens the text, line and symbol editors on the items of a style. OK saves the styles; Cancel
+    ''' opens the text, line and symbol editors on new and existing items of a style. OK saves the styles; Cancel
     ''' reloads them from their files. The item editors call updateFromChild from their Update
     ''' buttons.
     ''' </summary>
@@ -14,6 +14,8 @@ Public Class frmPlotItemEditList
     Private Sub frmPlotItemEditList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         belvetecTrans.evaluateForm(Me, True)
         If editplotlist Is Nothing Then editplotlist = zdat.localPlotItems
+        ' the item editors fill their symbol and arrow lists from it, as frmProfLevels sets it up
+        zdat.symbolList = New clsSymbolsSelect
         editplotlist.addToCombo(cboStyle, plottingtype)
         cboStyle.Text = specifiedStyle
     End Sub
@@ -58,7 +60,29 @@ Public Class frmPlotItemEditList
     ''' <summary>Opens the editor that fits the selected item.</summary>
     Private Sub cmdEditItem_Click(sender As Object, e As EventArgs) Handles cmdEditItem.Click
         If currentStyle Is Nothing OrElse lstItems.SelectedIndex < 0 Then Exit Sub
-        Dim item As IPlotItems = currentStyle.FORMeNTRIES(lstItems.SelectedIndex)
+        editItem(currentStyle.FORMeNTRIES(lstItems.SelectedIndex))
+        writeItems()
+    End Sub
+
+    ''' <summary>A new text, line or symbol item joins the style when its editor closes with OK.</summary>
+    Private Sub addItem(item As IPlotItems)
+        If currentStyle Is Nothing Then Exit Sub
+        If Not editItem(item) Then Exit Sub
+        currentStyle.FORMeNTRIES.Add(item)
+        writeItems()
+    End Sub
+    Private Sub cmdAddText_Click(sender As Object, e As EventArgs) Handles cmdAddText.Click
+        addItem(New clsPlotDrawTextItem1)
+    End Sub
+    Private Sub cmdAddLines_Click(sender As Object, e As EventArgs) Handles cmdAddLines.Click
+        addItem(New clsPlotDrawLines4)
+    End Sub
+    Private Sub cmdAddSymbol_Click(sender As Object, e As EventArgs) Handles cmdAddSymbol.Click
+        addItem(New clsPlotDrawBlock3)
+    End Sub
+
+    ''' <summary>Shows the item's editor; on OK the editor's entries are read into the item.</summary>
+    Private Function editItem(item As IPlotItems) As Boolean
         Dim editor As Form
         If TypeOf item Is clsPlotDrawTextItem1 Then
             Dim textForm As New frmPlotItemEditListText
@@ -84,11 +108,12 @@ Public Class frmPlotItemEditList
             symbolForm.mainform = Me
             editor = symbolForm
         Else
-            Exit Sub
+            Return False
         End If
-        editor.ShowDialog(Me)
-        writeItems()
-    End Sub
+        If editor.ShowDialog(Me) <> DialogResult.OK Then Return False
+        CallByName(editor, "readfromform", CallType.Method)
+        Return True
+    End Function
 
     Private Sub lstItems_DoubleClick(sender As Object, e As EventArgs) Handles lstItems.DoubleClick
         cmdEditItem.PerformClick()

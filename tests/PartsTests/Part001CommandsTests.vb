@@ -65,6 +65,35 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub LabelStyle_AnItemAddedToANewStyleIsSavedWithIt()
+        Dim style As String = "T" & Now.Ticks
+        Dim listed As Integer = -1
+        Run("", Sub(f)
+                    If TypeOf f Is frmPlotItemSymbol Then
+                        ' the symbol list is the common folder's drawings: one is taken as listed
+                        Dim symbol = CType(f.Controls.Find("cboSymbol", True)(0), ComboBox)
+                        symbol.Items.Add("S1")
+                        symbol.Text = "S1"
+                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                    ElseIf TypeOf f Is frmPlotItemEditList Then
+                        Try
+                            f.Controls.Find("txtNewStyle", True)(0).Text = style
+                            CType(f.Controls.Find("cmdAddStyle", True)(0), Button).PerformClick()
+                            CType(f.Controls.Find("cmdAddSymbol", True)(0), Button).PerformClick()
+                            listed = CType(f.Controls.Find("lstItems", True)(0), ListBox).Items.Count
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() Call New torriRiaCommands().labelStyle())
+        Assert.Equal(1, listed)
+        Assert.Contains("plotS003|S1|", File.ReadAllText(zdat.localPlotItems.returnFIleName(style)))
+    End Sub
+
+    <Fact>
     Public Sub Lots_CancelOnTheNewSiteNameAddsNoSite()
         Dim sites As Integer = returnCurrentDrawing().polylots.returnNameList.Count
         Dim asked As Integer
