@@ -14,9 +14,10 @@ Public Class clsMYAlignments
         Return aligns.Count
     End Function
 
-    ''' <summary>The alignment numbered no, or Nothing.</summary>
+    ''' <summary>The alignment numbered no, or Nothing (also for a temporary one, ID 0, unless included).</summary>
     Public Function GetAlignmentByNo(ByVal no As Integer, Optional ByVal includeTemporary As Boolean = True) As clsMyAlignment
         If no < 1 OrElse no > aligns.Count Then Return Nothing
+        If Not includeTemporary AndAlso aligns(no - 1).alignid = 0 Then Return Nothing
         Return aligns(no - 1)
     End Function
 
