@@ -238,6 +238,13 @@ Public Class torriRiaCommands
         If entry Is Nothing Then Exit Sub
         Dim drawing As clsALLData = returnCurrentDrawing()
         entry.currentDWGSET = drawing
+        If id = DataID.DATfrmobjectAlignAnnoCSD3060 Then
+            ' the alignment annotation is kept with its road
+            Dim road As String = ask("Road name")
+            If road = "" Then Exit Sub
+            drawing.addRoad(road)
+            entry.currentRoadSet = drawing.findRoadByName(road)
+        End If
         entry.showFormSET()
         If Not entry.formResult Then Exit Sub
         entry.readFromForm()
@@ -263,6 +270,7 @@ Public Class torriRiaCommands
         If name = "" Then Exit Sub
         Dim steps() As RoadsDrainsCommunicator.ITrimming = Nothing
         Dim saver As New clsModelSaver
+        saver.fileName = zdat.filePaths.datafolder & "ModelManager.txt"
         saver.returnData(name, steps)
         For i As Integer = 1 To UBound(steps)
             If steps(i) IsNot Nothing Then tell(steps(i).makeStr1Form)

@@ -3,54 +3,46 @@ Imports Xunit
 Imports torriRia
 
 Public Class Part001ClassesTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
-    ' A pipe end's section, read late-bound by clsLevelsPIPE through pipe.actualPipe.
-    Public Class PipeSection
-        Public internalDiameter3 As Double = 0.3
-        Public topwallthicknessD As Double = 0.05
-        Public bottomwallthicknessD As Double = 0.04
-    End Class
-    Public Class PipeWithSection
-        Public actualPipe As New PipeSection
-    End Class
-
+    ' A network pipe's ends and an old pipe's ends take the pipe's size: internal diameter 0.3
+    ' and walls of 0.05 put the invert 0.35 below the top.
     <Fact>
-    Public Sub LevelsPipe_SettingTheTopMovesTheInvertByTheSection()
-        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
-        levels.TopLevel = 10
-        Assert.Equal(9.65, levels.InvertLevel, 9)
-        Assert.Equal(9.95, levels.ObvertLevel, 9)
-        Assert.Equal(9.61, levels.BottomLevel, 9)
-        levels.BottomLevel = 5
-        Assert.Equal(5.04, levels.InvertLevel, 9)
+    Public Sub LevelsPipe_TheTopOfANetworkOrOldPipeSitsItsSizeAboveTheInvert()
+        Dim size As New clsPipeTable0
+        size.variableData.AddRange({New clsDataStorage, New clsDataStorage, New clsDataStorage, New clsDataStorage})
+        size.setinternalDiameter3(0.3)
+        size.setOuterDiameter3(0.4)
+        Dim pipe As New clsDrainPipes With {.actualPipe = size}
+        pipe.ds1PipeLevels.TopLevel = 10
+        Assert.Equal(9.65, pipe.ds1PipeLevels.InvertLevel, 9)
+        Assert.Equal(9.6, pipe.ds1PipeLevels.BottomLevel, 9)
+        Dim old As New clsOldPipe0 With {.libPipe = New oldipeIndividualSettings With {.txtDinternalDiameter = 0.3, .txtDwallthickness = 0.05}}
+        old.us2PipeLevels.TopLevel = 10
+        Assert.Equal(9.65, old.us2PipeLevels.InvertLevel, 9)
     End Sub
 
+    ' North, then a left turn of radius 200 with spirals of 50 to the west: the spiral segments
+    ' take their curve's hand, not the one last read.
     <Fact>
-    Public Sub LevelsPipe_WithoutAPipeAllLevelsAreTheInvert()
-        Dim levels As New clsLevelsPIPE
-        levels.ObvertLevel = 3.2
-        Assert.Equal(3.2, levels.InvertLevel, 9)
-        Assert.Equal(3.2, levels.TopLevel, 9)
-    End Sub
-
-    <Fact>
-    Public Sub LevelsPipe_AForcedLevelLocksTheEnd()
-        Dim levels As New clsLevelsPIPE With {.pipe = New PipeWithSection}
-        levels.forceObvertLevel = 2
-        Assert.Equal(1.7, levels.InvertLevel, 9)
-        Assert.Equal(modEnums.pipelock.HardLock, levels.lock)
-    End Sub
-
-    <Fact>
-    Public Sub TermReplacer_WithoutTermsAFormKeepsItsText()
-        Using frm As New Form With {.Text = "Road design"}
-            Dim lbl As New Label With {.Text = "Road name"}
-            frm.Controls.Add(lbl)
-            Dim tr As New Global.TermReplacer.TermReplacer
-            tr.evaluateForm(frm, True)
-            Assert.Equal("Road design", frm.Text)
-            Assert.Equal("Road name", lbl.Text)
-        End Using
+    Public Sub AlignmentSegments_ASpiralTakesItsCurvesHand()
+        Dim folder As String = IO.Path.GetTempPath() & "spiral" & Now.Ticks & "/"
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(folder & "AL-S.xml", "<AlignmentDefinition><Headers><ID>1</ID><Start>0</Start><Counter>3</Counter><GUID>S</GUID></Headers><IPS>" &
+                             "<IP>1000|1000|0|0|0|1</IP><IP>1000|1300|200|50|50|2</IP><IP>700|1300|0|0|0|3</IP></IPS></AlignmentDefinition>")
+        Dim al As New clsMyAlignment With {.name = "S", .dataFolder = folder}
+        al.readAlignment(False)
+        zdat.ardCurve.ccwFlag = False
+        Dim segs As New clsAlignmentSegments
+        segs.makeAlignmentSegmentList(al)
+        Dim types As New List(Of String), hands As New List(Of Boolean)
+        Dim seg As myAlignmentSegmentTYPE
+        For i As Integer = 1 To segs.NumberOfElements
+            segs.returnElement(i, seg)
+            types.Add(seg.curveType) : hands.Add(seg.ccwFlag)
+        Next
+        Assert.Equal("T S C S T", String.Join(" ", types))
+        Assert.Equal({False, True, True, True, False}, hands)
     End Sub
 
     <Fact>
@@ -70,10 +62,12 @@ Public Class Part001ClassesTests
     End Sub
 
     <Fact>
-    Public Sub TemplateTypePoint_ReturnsTheLegAsATemplateLine()
-        Dim leg As New TemplateTypePoint With {.width = 3.5, .slope = -0.03, .vertical = 0, .flag = "P", .label = "EOP"}
-        Assert.Equal("3.5,-0.03,0,P,EOP", leg.returnString)
+    Public Sub BatterDat19Calc_WritesTheRecordItReads()
+        Dim batter As RoadsDrainsCommunicator.IDataStore = New clsBatterDat19Calc
+        batter.breakString("Tem02|3.25|7|")
+        Assert.Equal("Tem02|3.25|7|", batter.makeARDString)
     End Sub
+
     <Fact>
     Public Sub RTree_FindsExactlyTheBoxesMeetingTheSearchAfterSplits()
         Dim tree As New torriRia.myBoundingBox.RTree(Of Integer)(4, 2)

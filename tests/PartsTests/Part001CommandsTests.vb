@@ -1,0 +1,161 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+Imports Bricscad.EditorInput
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' Part 001's commands (torriRiaCommands) and the jobs their dialogs open, run with typed answers and
+' a dialog driver after the library's own start.
+Public Class Part001CommandsTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
+
+    Private Shared Function Run(answers As String, driver As Action(Of Form), job As Action) As String
+        Dim output As New StringWriter
+        Dim oldOutput As TextWriter = Editor.Output
+        Editor.InputReader = New StringReader(answers)
+        Editor.Output = output
+        CadApp.DialogDriver = driver
+        Try
+            job()
+        Finally
+            CadApp.DialogDriver = Nothing
+            Editor.Output = oldOutput
+        End Try
+        Return output.ToString
+    End Function
+
+    <Fact>
+    Public Sub ModelManager_ListsTheSavedModelsSteps()
+        Dim name As String = "Test" & Now.Ticks
+        Dim saver As New clsModelSaver
+        saver.fileName = zdat.filePaths.datafolder & "ModelManager.txt"
+        saver.passInData(name, {"", "modelMan02|0|100|R1|1|CL|"})
+        saver.writeOutData()
+        Dim said As String = Run(name & vbLf, Nothing, Sub() Call New torriRiaCommands().modelManager())
+        Assert.Contains("0.000|100.000|R1|1|CL|", said)
+    End Sub
+
+    <Fact>
+    Public Sub PlanObject_AlignmentAnnotationOkAddsItToThePlanWithItsRoad()
+        Dim plan = returnCurrentDrawing().objectPlan.objectPlanList
+        Dim before As Integer = plan.Count
+        Dim road As String = "Test" & Now.Ticks
+        Run("3060" & vbLf & road & vbLf, Sub(f)
+                                            Try
+                                                CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                            Finally
+                                                If f.Visible Then f.Close()
+                                            End Try
+                                        End Sub, Sub() Call New torriRiaCommands().planObject())
+        Assert.Equal(before + 1, plan.Count)
+        Assert.IsType(Of DATfrmobjectAlignAnnoCSD)(plan.Last())
+        Assert.True(File.Exists(zdat.filePaths.newRoadsfolder & road & "\Settings.Obj"))
+    End Sub
+
+    <Fact>
+    Public Sub PlanObject_RoadPlotListsChainagesUnderTheRoadsOwnFolder()
+        Dim drawing As clsALLData = returnCurrentDrawing()
+        Dim road As String = "Test" & Now.Ticks
+        drawing.addRoad(road)
+        drawing.findRoadByName(road).save("")
+        drawing.refresh()
+        Run("3056" & vbLf, Sub(f) f.Close(), Sub() Call New torriRiaCommands().planObject())
+        Assert.True(File.Exists(zdat.filePaths.datafolder & "roads\" & road & "\Standard.chmanage"))
+    End Sub
+
+    <Fact>
+    Public Sub LabelStyle_AnItemAddedToANewStyleIsSavedWithIt()
+        Dim style As String = "T" & Now.Ticks
+        Dim listed As Integer = -1
+        Run("", Sub(f)
+                    If TypeOf f Is frmPlotItemSymbol Then
+                        ' the symbol list is the common folder's drawings: one is taken as listed
+                        Dim symbol = CType(f.Controls.Find("cboSymbol", True)(0), ComboBox)
+                        symbol.Items.Add("S1")
+                        symbol.Text = "S1"
+                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                    ElseIf TypeOf f Is frmPlotItemEditList Then
+                        Try
+                            f.Controls.Find("txtNewStyle", True)(0).Text = style
+                            CType(f.Controls.Find("cmdAddStyle", True)(0), Button).PerformClick()
+                            CType(f.Controls.Find("cmdAddSymbol", True)(0), Button).PerformClick()
+                            listed = CType(f.Controls.Find("lstItems", True)(0), ListBox).Items.Count
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() Call New torriRiaCommands().labelStyle())
+        Assert.Equal(1, listed)
+        Assert.Contains("plotS003|S1|", File.ReadAllText(zdat.localPlotItems.returnFIleName(style)))
+    End Sub
+
+    <Fact>
+    Public Sub Lots_CancelOnTheNewSiteNameAddsNoSite()
+        Dim sites As Integer = returnCurrentDrawing().polylots.returnNameList.Count
+        Dim asked As Integer
+        Run("", Sub(f)
+                    If TypeOf f Is frmInputBox Then
+                        asked += 1
+                        ' a second ask is the loop: break it with a name
+                        If asked > 1 Then f.Controls.Find("txtEntered", True)(0).Text = "Test" & Now.Ticks
+                        CType(f.Controls.Find(If(asked > 1, "cmdOK", "cmdCancel"), True)(0), Button).PerformClick()
+                    ElseIf TypeOf f Is frmPlateManager Then
+                        CType(f.Controls.Find("cmdAdd", True)(0), Button).PerformClick()
+                        f.Close()
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() Call New torriRiaCommands().lots())
+        Assert.Equal(1, asked)
+        Assert.Equal(sites, returnCurrentDrawing().polylots.returnNameList.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SelectNetwork_ListsOnlyNetworksOfTheTypeAsked()
+        fixupdrawingdata()
+        Dim networks = ytestRoutineMod1.drawingData.pipenetworks.networks
+        Dim sewer As New clsDrainNetwork1, drain As New clsDrainNetwork1
+        sewer.txtsNetworkName.text = "S" & Now.Ticks : sewer.cboNetworkType.text = CStr(modEnums.pipesEnumNew.sewer)
+        drain.txtsNetworkName.text = "D" & Now.Ticks : drain.cboNetworkType.text = CStr(modEnums.pipesEnumNew.drainage)
+        networks.AddRange({sewer, drain})
+        Dim listed As New List(Of String)
+        Try
+            Run(vbLf, Sub(f)
+                          listed.AddRange(CType(f.Controls.Find("lstNetworks", True)(0), ListBox).Items.Cast(Of String))
+                          f.Close()
+                      End Sub, Sub() ytestRoutineMod1.drawingData.pipenetworks.getNetwork("Network", modEnums.pipesEnumNew.sewer, 0))
+        Finally
+            networks.Remove(sewer) : networks.Remove(drain)
+        End Try
+        Assert.Contains(sewer.txtsNetworkName.text, listed)
+        Assert.DoesNotContain(drain.txtsNetworkName.text, listed)
+    End Sub
+
+    <Fact>
+    Public Sub ProfileManager_AddMakesABandTheRoadReadsBack()
+        Dim manager As New clsProfileManager With {.selectedRoadName = "Test" & Now.Ticks}
+        Run("", Sub(f)
+                    If TypeOf f Is frmNestedTree Then
+                        Try
+                            CType(f.Controls.Find("cmdAdd", True)(0), Button).PerformClick()
+                        Finally
+                            f.Close()
+                        End Try
+                    ElseIf f.Controls.Find("txtsProfileName", True).Length > 0 Then
+                        f.Controls.Find("txtsProfileName", True)(0).Text = "P1"
+                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() manager.showForm())
+        Dim reread As New clsDummyRoad
+        reread.name.userName = manager.selectedRoadName
+        reread.read("")
+        Assert.Equal(1, reread.profileManager.formBandlist.Count)
+    End Sub
+
+End Class
