@@ -392,6 +392,19 @@ Public Class torriRiaCommands
         zdat.duplicatesurfacenames.addDuplicateNames(names)
     End Sub
 
+    ''' <summary>
+    ''' The network's structure levels from its design surface, picked in frmSelectSurface when the
+    ''' network names none, and the pipe inverts not yet set from them; the network is saved.
+    ''' </summary>
+    <CommandMethod("CSDDRAINSURFACELEVELS")>
+    Public Sub drainSurfaceLevels()
+        Dim network As clsDrainNetwork1 = drainNetwork()
+        If network Is Nothing Then Exit Sub
+        network.interpolateWSLevels()
+        network.save()
+        tell("Network " & network.txtsNetworkName.text & ": levels from surface " & network.cboDesignSurface.text)
+    End Sub
+
 #End Region
 
 #Region "Drainage reports, chainage lists, others"

@@ -162,4 +162,38 @@ Public Class Part001DrainJobsTests
         shown.ForEach(Sub(f) f.Close())
     End Sub
 
+    <Fact>
+    Public Sub DrainSurfaceLevels_TakesTheLevelsFromThePickedSurfaceAndSavesThem()
+        ' A data folder of its own (the drawing's stored data location), so that the surface list
+        ' holds this job's surfaces only.
+        Dim job As clsDirectories = zdat.filePaths
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "AdvRoads-10"))
+        Call New clsARDDictionary().saveDataLocation(folder)
+        zdat.filePaths = New clsDirectories()
+        Try
+            Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+            ' One pipe size in the drawing's pipe tables (300 mm inside, 350 outside, 600 cover)
+            ' and a surface rising 1 per 100 eastwards from level 10.
+            Dim table As New clsPipeTable1 With {.className = "RCP"}
+            Dim size As New clsPipeTable0 With {.parentClass = table}
+            size.breakString("300|RCP|300|350|600")
+            table.pipelist("300") = size
+            drawingData.pipeTables.classes("RCP") = table
+            Dim surface As String = Unique("Ground")
+            CSDApi.Utilities.CreateCSDSurface("", surface, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(0, -100, 10),
+                New BELVETECGeom.point(200, -100, 12), New BELVETECGeom.point(200, 100, 12), New BELVETECGeom.point(0, 100, 10)}, True, False, False, "standard", Nothing, Nothing, Nothing)
+            Run(Sub() Call New torriRiaCommands().drainSurfaceLevels(), "|lstNetworks=" & made.txtsNetworkName.text & "|cmdOK|cboSurface=" & surface & "|cmdOK")
+            ' The network as saved, read back as the drawing's networks are read.
+            Dim saved As New clsDrainNetwork1
+            saved.networkGUID.text = made.networkGUID.text
+            saved.read()
+            Assert.Equal(surface, saved.cboDesignSurface.text)
+            Assert.Equal(11.5, saved.pits.Single(Function(p) p.x = 150).DTMSurfaceLevel, 6)
+        Finally
+            Call New clsARDDictionary().saveDataLocation("")
+            zdat.filePaths = job
+        End Try
+    End Sub
+
 End Class
