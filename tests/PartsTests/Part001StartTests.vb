@@ -44,6 +44,15 @@ Public Class Part001StartTests
     <Fact>
     Public Sub RoadProfile_PlotsTheShippedRoadsBandsIntoTheDrawing()
         Assert.True(Started)
+        ' Model space starts empty, so what the other jobs drew there doesn't count.
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            For Each id As ObjectId In CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().ToList()
+                tr.GetObject(id, OpenMode.ForWrite).Erase()
+            Next
+            tr.Commit()
+        End Using
         Editor.InputReader = New StringReader("R1" & vbLf)
         CadApp.DialogDriver = Sub(f) f.Close()
         Try
@@ -51,7 +60,6 @@ Public Class Part001StartTests
         Finally
             CadApp.DialogDriver = Nothing
         End Try
-        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
             Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
