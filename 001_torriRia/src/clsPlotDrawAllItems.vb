@@ -269,7 +269,7 @@ Public Class clsPlotDrawAllItems
             .cboVertical = "Middle"
             .cboTextLayer = layer
             .cboTextStyle = style
-            .lineItems.Add(New clsPlotTextItem0 With {.itemName = "plExtra"})
+            .lineItems.Add(New clsPlotTextItem0 With {.itemName = "T"})
         End With
     End Function
 #End Region

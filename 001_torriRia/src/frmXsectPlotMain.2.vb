@@ -321,7 +321,7 @@ showit:
         Dim bbb As IMultiPlotting = plotItems.returnFirstInstance("ProfileBaseSettings")
         If bbb IsNot Nothing Then
             Dim ccc As clsfrmProfBasics = bbb
-            newdia.passedInClass.newData.baseSettings.txtdTextDistFromCrank = ccc.basicSetting.data.txtDTextStartEndOffset
+            newdia.passedInClass.newData.baseSettings.txtdTextDistFromCrank = ccc.data.txtDTextStartEndOffset
         End If
 
 
@@ -733,7 +733,7 @@ showit:
         Dim bbb As IMultiPlotting = plotItems.returnFirstInstance("ProfileBaseSettings")
         If bbb IsNot Nothing Then
             Dim ccc As clsfrmProfBasics = bbb
-            newdia.passedInClass.newData.baseSettings.txtdTextDistFromCrank = ccc.basicSetting.data.txtDTextStartEndOffset
+            newdia.passedInClass.newData.baseSettings.txtdTextDistFromCrank = ccc.data.txtDTextStartEndOffset
         End If
 
 

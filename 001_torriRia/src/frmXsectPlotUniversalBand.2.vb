@@ -452,6 +452,8 @@ Partial Public Class frmXsectPlotUniversalBand
         surfaceCodedPlotFlagOptions.addTRX2("ANYY", "Any Flag Y")
         surfaceCodedPlotFlagOptions.fillcombo(cboFlagSetting, True)
 
+        cboStandardSelection.Items.AddRange({"[Existing]", "[Design]"})
+        cboStandardSelection.Items.AddRange(zdat.mysurface.returnSurfaceListCheckOut.ToArray)
         excludelist = New List(Of String) From {"CMDUPDATE", "CMDOK", "CMDCANCEL"}
         getcontrolsTop()
         onoffstuff = New clsFormOff2(pbFixed(zdat.filePaths.commonFolder) & "frmXsectPlotUniversalBand.txt")

@@ -69,27 +69,173 @@ Public Class clsPlotScreenHost
     ''' <summary>
     ''' The road's data the cross-section screen reads (its chainage lists and profile sheets): the
     ''' design profile, and a section at its first and last chainage, with those clsVCCopy.addVCToList
-    ''' adds at each curve, in chainage order, each at the profile's level.
+    ''' adds at each curve, or at the stations of the named chainage list when the road has an
+    ''' alignment, in chainage order, each at the profile's level and placed on the alignment. With a
+    ''' half width each section gets its plot width, a design line at the profile's level across it
+    ''' and its existing ground from the first surface of the job (zdat.mysurface) under the road.
     ''' </summary>
-    Public Shared Function roadData(roadName As String) As clsProfileRoadDataVC
+    Public Shared Function roadData(roadName As String, Optional chainageList As String = "", Optional halfWidth As Double = 0) As clsProfileRoadDataVC
         Dim road As New clsProfileRoadDataVC
         road.roadname = roadName
         Dim vc As clsVCCopy = roadProfile(roadName)
         If vc Is Nothing OrElse vc.getNumIps < 2 Then Return road
         road.vc = vc
+        Dim listed As Boolean = myalign.findAlignment(roadName) > 0 And Trim(chainageList) <> ""
+        Dim chainages As New List(Of Double) From {vc.firstChainageValue, vc.lastChainageValue}
+        If listed Then
+            Dim list As New clsChainageKeyList1(chainageList, pbFixed(pbFixed(zdat.filePaths.datafolder) & "roads\" & roadName) & chainageList & ".chmanage", vc, roadName, Nothing, False)
+            list.read()
+            list.createChainageList()
+            chainages = list.returnChainages()
+        End If
         Dim sections As New List(Of clsSection2)
-        For Each ch As Double In {vc.firstChainageValue, vc.lastChainageValue}
+        For Each ch As Double In chainages
             Dim section As New clsSection2
             section.gch.chainage = ch
             sections.Add(section)
         Next
-        vc.addVCToList(sections)
+        If Not listed Then vc.addVCToList(sections)
         sections.Sort()
+        If myalign.findAlignment(roadName) > 0 Then myalign.addCoords(sections, roadName)
         For Each section As clsSection2 In sections
             vc.getLevel(section.gch.chainage, section.designVCLevel)
+            If halfWidth > 0 Then
+                section.sectionPlotWidth = New clsSectionWidth
+                section.sectionPlotWidth.plotLim(1) = -halfWidth
+                section.sectionPlotWidth.plotLim(3) = halfWidth
+                For Each offset As Double In {-halfWidth, 0, halfWidth}
+                    Dim pt As New sectionTYPEQZ
+                    pt.offsetQZ = offset
+                    pt.levelQZ = section.designVCLevel
+                    pt.Plot = "Y"
+                    section.design.addPoint(pt)
+                Next
+            End If
             road.RD.SL.Add(section)
         Next
+        If halfWidth <= 0 Or myalign.findAlignment(roadName) <= 0 Then Return road
+        Dim widths As New List(Of IComputeRoadCoords) From {Nothing}
+        road.RD.computeCoords(widths, -halfWidth, halfWidth, False)
+        For surface As Integer = 1 To zdat.mysurface.count
+            zdat.chainageData_Sections.computeNSCrossSectionForFromSurface(widths, surface, "", Nothing, False)
+            If CType(widths(1), clsSectionWidth).section.ptCount > 1 Then Exit For
+        Next
+        For i As Integer = 1 To road.RD.UboundSL
+            If CType(widths(i), clsSectionWidth).section IsNot Nothing Then road.RD.SL(i).existing = CType(widths(i), clsSectionWidth).section
+        Next
         Return road
+    End Function
+
+    ''' <summary>
+    ''' The cross-section sheets, as the section classes lay them out: the road's sections at the
+    ''' stations of the page's chainage list (roadData, as wide as the section widths' minimum line
+    ''' widths, at least 10 m each side) go into the chainage cache through addSectionChainages with
+    ''' the bands' collected data; each station gets a sheet (clsxsectplotNewSection0) with its own
+    ''' copy of the bands, each band its chainage's data and surface numbers, stacked from 0 in list
+    ''' order; the sheet computes its offsets, datum and highest value, goes into the column
+    ''' (clsXsectColumn3.addsection) and plots. The list is written as plot writes it.
+    ''' </summary>
+    Public Shared Function plotSections(plotItems As clsMultiPlottingInputData, roadName As String, layoutName As String) As Integer
+        Dim basic As clsfrmProfBasics = TryCast(plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics)
+        Dim widthBand As clsFrmXsectPlotWidths2 = TryCast(plotItems.returnFirstInstance("sectionPlotWidths2"), clsFrmXsectPlotWidths2)
+        Dim halfWidth As Double = 10
+        If widthBand IsNot Nothing Then halfWidth = Math.Max(halfWidth, Math.Max(widthBand.data.txtdminleftlines, widthBand.data.txtdMinRightLines))
+        Dim road As clsProfileRoadDataVC = roadData(roadName, plotItems.pagesetting.cboChainageList, halfWidth)
+        Dim common As New clsFrmProfilePlotCommonData
+        common.passInBasicSettings(basic)
+        common.maximumXValuePlotted = 2 * halfWidth / common.xScale
+        Dim globals As New clsXsectGlobals1
+        globals.plotType = modEnums.plotEngineType.sections
+        globals.scalex = common.xScale
+        globals.scaley = common.yScale
+        globals.dataHolder = New clsDataHolderForPlotting
+        globals.formatData = New clsfrmxsectplotFormat24Data
+        globals.headingsSetting = TryCast(plotItems.returnFirstInstance("sectionPlotHeadings9"), clsfrmxsectplotHeadings9)
+        If globals.headingsSetting Is Nothing Then globals.headingsSetting = New clsfrmxsectplotHeadings9
+        If globals.headingsSetting.formatData Is Nothing Then globals.headingsSetting.formatData = globals.formatData
+        If zdat.editItemCounter Is Nothing Then zdat.editItemCounter = New clsEditItemCounter
+        Dim collected As New List(Of IXsectCollect)
+        Dim surfaces As New Dictionary(Of String, String)
+        For Each band As IMultiPlotting In plotItems.plotProfiles
+            band.addSUrfaceToList(surfaces)
+            Dim generic As clsfrmXsectGeneric50 = TryCast(band, clsfrmXsectGeneric50)
+            If generic IsNot Nothing Then
+                generic.newData.dLayers.bandGUID = generic.GUID
+                generic.newData.dSUrface.bandGUID = generic.GUID
+                generic.newData.dRoadIndex.bandGUID = generic.GUID
+            End If
+            band.addXsectData(collected)
+        Next
+        Dim plotting As New List(Of clsMyObjectCollection)
+        If road.RD.UboundSL > 0 Then zdat.chainageData_Sections.addSectionChainages(roadName, surfaces.Keys.ToList, road.RD, collected)
+        Dim geometry As clsUniversalDataChainage0 = zdat.chainageData_Sections.returnChainageGeometry(roadName)
+        Dim column As New clsXsectColumn3(basic, globals)
+        For i As Integer = 1 To road.RD.UboundSL
+            Dim sheet As New clsxsectplotNewSection0
+            sheet.roadname = roadName
+            sheet.uniqueDrivewayID = i
+            sheet.section = road.RD.SL(i)
+            sheet.chainage = sheet.section.gch.chainage
+            sheet.basicSetting = basic
+            sheet.globalSettings = globals
+            sheet.localSettings = New clsXsectLocal2(zdat.plotFormatSections)
+            With sheet.localSettings
+                .chainage = sheet.chainage
+                .roadName = roadName
+                .rowNum = i
+                .columnNum = 1
+                .xleftDrawText.world = -halfWidth
+                .xrightDrawText.world = halfWidth
+                .xrightDrawText.plotted = common.maximumXValuePlotted
+                .xleftDrawLines.world = -halfWidth
+                .xrightdrawlines.world = halfWidth
+                .xrightdrawlines.plotted = common.maximumXValuePlotted
+            End With
+            sheet.plotItems = New clsMultiPlottingInputData(plotItems.mode, roadName)
+            Dim y As Double = 0
+            For Each band As IMultiPlotting In plotItems.plotProfiles
+                Dim copy As IMultiPlotting = profilePlotClassFactory(band.FID, zdat.plotFormatSections)
+                copy.breakString(band.makeString)
+                copy.passInSectionClasses(basic, sheet.section, globals, sheet.localSettings, Nothing)
+                copy.setCommonSettings(common)
+                Dim generic As clsfrmXsectGeneric50 = TryCast(copy, clsfrmXsectGeneric50)
+                If generic IsNot Nothing Then
+                    generic.roadName = roadName
+                    generic.plotEngineType = modEnums.plotEngineType.sections
+                    generic.profileChainageOffset = -halfWidth
+                    generic.chainageData = geometry.chainageData(clsACW.makeProfileKey(sheet.chainage))
+                    If generic.useGUID Then
+                        generic.surface1No = geometry.findGUID(generic.GUID)
+                    ElseIf generic.isHeightDiff Then
+                        generic.surface1No = geometry.findSurface(generic.newData.htDiff.cboSurface1)
+                        generic.surface2No = geometry.findSurface(generic.newData.htDiff.cboSurface2)
+                    Else
+                        generic.surface1No = geometry.findSurface(generic.newData.baseSettings.cboStandardSelection)
+                    End If
+                    If generic.surface1No < 0 And Not (generic.isOffset Or generic.isBlank) Then Continue For
+                    generic.createDefaultLabelStyles()
+                End If
+                sheet.plotItems.plotProfiles.Add(copy)
+                copy.setdefaultbandheight(basic.data.txtDDefaultBandHeight)
+                copy.RowPositionBottom = y
+                copy.computeRowPositions()
+                y = copy.RowPositionTop
+            Next
+            sheet.computeOffsets()
+            sheet.computeDatumPositionsAndHighestValue(globals.topsettings, basic.data.chkEnableGrid, -1.0E+30)
+            column.addsection(sheet)
+            sheet.plot()
+            sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, modEnums.plotEngineType.sections, New List(Of String))
+        Next
+        Dim writer As New clsAutocadEntities
+        If Trim(layoutName) <> "" Then
+            clsACW.createNetLayout(layoutName)
+            writer.useCurrentPaperSpace = True
+            writer.actualLayoutname = layoutName
+        End If
+        writer.scanDrawing()
+        writer.drawSetOutObjects(plotting)
+        Return plotting.Count
     End Function
 
     ''' <summary>
@@ -159,10 +305,10 @@ Public Class clsPlotScreenHost
 
     Private Sub xsectForm_doThePlotting() Handles xsectForm.doThePlotting, xsectForm.doAnUpdate, xsectForm.newStyle, xsectForm.plotsettingPageChange,
             xsectForm.plotSettingStartChainageChange, xsectForm.plotSettingEndChainageChange, xsectForm.plotsettingModeChange
-        plot(xsectForm.plotItems, xsectForm.roadname, xsectForm.plotEngineType, "")
+        plotSections(xsectForm.plotItems, xsectForm.roadname, "")
     End Sub
     Private Sub xsectForm_plotToLayout() Handles xsectForm.plotToLayout
-        plot(xsectForm.plotItems, xsectForm.roadname, xsectForm.plotEngineType, xsectForm.layoutName)
+        plotSections(xsectForm.plotItems, xsectForm.roadname, xsectForm.layoutName)
     End Sub
 
     ''' <summary>
@@ -170,7 +316,7 @@ Public Class clsPlotScreenHost
     ''' folder's Sections folder, as the profile screen saves its layout.
     ''' </summary>
     Private Sub xsectForm_plotToFile() Handles xsectForm.plotToFile
-        plot(xsectForm.plotItems, xsectForm.roadname, xsectForm.plotEngineType, xsectForm.layoutName)
+        plotSections(xsectForm.plotItems, xsectForm.roadname, xsectForm.layoutName)
         Dim folder As String = zdat.filePaths.datafolder & "Sections"
         My.Computer.FileSystem.CreateDirectory(folder)
         clsACW.saveLayout(xsectForm.layoutName, folder & "\Sect-" & xsectForm.roadname & ".dwg")
@@ -184,7 +330,7 @@ Public Class clsPlotScreenHost
             Dim items As New clsMultiPlottingInputData(xsectForm.plotItems.mode, road)
             If items.dataFileExists Then
                 items.read(zdat.plotFormatSections)
-                plot(items, road, xsectForm.plotEngineType, "")
+                plotSections(items, road, "")
             End If
         Next
     End Sub

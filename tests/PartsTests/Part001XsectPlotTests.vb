@@ -1,0 +1,85 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports torriRia
+Imports Bricscad.EditorInput
+Imports Teigha.DatabaseServices
+Imports CadApp = Bricscad.ApplicationServices.Application
+
+' Cross Section Plotting (CSDXSECTPLOT) run as a user runs it: road R1 over a surface of the job, a
+' new chainage list, the preset Existing and Design Surface bands, then Update.
+Public Class Part001XsectPlotTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
+
+    <Fact>
+    Public Sub CrossSectionPlot_DrawsEachStationsGroundDesignHeadingsAndFigures()
+        ' Ground rising 1 in 20 to the north and to the east around R1 (from 1000,1000, 120 m long).
+        Dim points As New List(Of BELVETECGeom.point)
+        For Each x As Double In {960, 1160}
+            For Each y As Double In {960, 1160}
+                points.Add(New BELVETECGeom.point(x, y, 100 + (x - 1000) / 20 + (y - 1000) / 20))
+            Next
+        Next
+        CSDApi.Utilities.CreateCSDSurface("R1", "R1-GROUND", points, True, False, False, "standard", Nothing, Nothing, Nothing)
+        dropBandList()
+        Dim listName As String = "XS" & Now.Ticks
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Dim before As List(Of ObjectId) = modelSpace(db)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmChainageManagement Then
+                                      f.Controls.Find("txtNewName", True)(0).Text = listName
+                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                                  ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
+                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      Dim main As frmXsectPlotMain = f
+                                      f.Controls.Find("cboUpdateMethod", True)(0).Text = "Manual Update"
+                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                      main.cbochainagelist.Text = listName
+                                      main.addSomething("Existing Surface", "STD")
+                                      main.addSomething("Design Surface", "STD")
+                                      main.cmdUpdate.PerformClick()
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
+            Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
+            ' A ground and a design line at each of the list's 13 stations (0 to 120 every 10 m).
+            Assert.Equal(26, drawn.OfType(Of Polyline)().Count())
+            Assert.Contains("Existing", texts)
+            Assert.Contains("Design", texts)
+            ' Figures at chainage 0's offsets -10, 0 and 10: the ground falls 1 m across it, the design
+            ' stays at the profile's 100.
+            Assert.Equal(New String() {"100.500", "100.000", "99.500"}, texts.SkipWhile(Function(t) t <> "100.500").Take(3))
+            For Each e As DBObject In drawn
+                e.Erase()
+            Next
+            tr.Commit()
+        End Using
+    End Sub
+
+    ' The road's band list goes back to the shipped defaults (the data folder holds Roads and roads).
+    Private Shared Sub dropBandList()
+        For Each roads As String In {"Roads", "roads"}
+            File.Delete(Path.Combine(zdat.filePaths.datafolder, roads, "R1", "Section.Plotting.Txt"))
+        Next
+    End Sub
+
+    Private Shared Function modelSpace(db As Database) As List(Of ObjectId)
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Return CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().ToList()
+        End Using
+    End Function
+
+End Class
