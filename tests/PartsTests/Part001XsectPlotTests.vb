@@ -68,6 +68,41 @@ Public Class Part001XsectPlotTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ConfigureSource_OkKeepsTheHeightDifferenceSurfacesInTheBand()
+        dropBandList()
+        Dim summary As String = ""
+        Dim band As clsfrmXsectGeneric50 = Nothing
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmXsectPlotUniversalBand Then
+                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                      CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
+                                      summary = f.Controls.Find("LblAdvancedSummary", True)(0).Text
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      Dim main As frmXsectPlotMain = f
+                                      main.addSomething("Height Difference", "STD")
+                                      band = main.plotItems.plotProfiles.OfType(Of clsfrmXsectGeneric50)().LastOrDefault()
+                                  ElseIf f.Controls.Find("cboSurface1", True).Length > 0 Then
+                                      f.Controls.Find("cboSurface1", True)(0).Text = "[Existing]"
+                                      f.Controls.Find("cboSurface2", True)(0).Text = "[Design]"
+                                      CType(f.Controls.Find("chkOffsetsFirstSurface", True)(0), CheckBox).Checked = True
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Assert.Equal("Height difference [Existing] - [Design]", summary)
+        Assert.Contains("\G#@[Existing]|[Design]||0|1|0|", band.makeString)
+    End Sub
+
     ' The road's band list goes back to the shipped defaults (the data folder holds Roads and roads).
     Private Shared Sub dropBandList()
         For Each roads As String In {"Roads", "roads"}
