@@ -93,6 +93,8 @@ Partial Public Class frmXsectPlotMain
                 topBands()
             Case "sectionPlotFormat24"
                 setUpFormatting()
+            Case "ProfileBaseSettings", "sectionPlotChainage16", "sectionPlotHeadings9"
+                editSettingsNode(selectedItem)
         End Select
 
         'set the class

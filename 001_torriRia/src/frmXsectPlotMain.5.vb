@@ -316,10 +316,12 @@ Partial Public Class frmXsectPlotMain
         afrmChainageManagement.roadName = roadname
         afrmChainageManagement.vc = roadSurfaceData.vc
         afrmChainageManagement.plotEngineType = plotEngineType
-        ' SL is read from index 1 up to UboundSL, so the range assumes at least one section line
-        ' starting at index 1.
-        afrmChainageManagement.startCh = roadSurfaceData.RD.SL(1).gch.chainage
-        afrmChainageManagement.endCh = roadSurfaceData.RD.SL(roadSurfaceData.RD.UboundSL).gch.chainage
+        ' SL is read from index 1 up to UboundSL; a road with no sections (no profile) keeps the
+        ' dialog's own range.
+        If roadSurfaceData.RD.UboundSL > 0 Then
+            afrmChainageManagement.startCh = roadSurfaceData.RD.SL(1).gch.chainage
+            afrmChainageManagement.endCh = roadSurfaceData.RD.SL(roadSurfaceData.RD.UboundSL).gch.chainage
+        End If
 
         afrmChainageManagement.otherChLists = otherChLists
         afrmChainageManagement.super = super
@@ -641,7 +643,47 @@ Partial Public Class frmXsectPlotMain
             Case "profileViewPort40" : editViewport()
             Case "sectionPlotTop31" : editTopBands()
             Case "sectionPlotFormat24" : editformat()
+            Case "ProfileBaseSettings", "sectionPlotChainage16", "sectionPlotHeadings9" : editSettingsNode(currentNode.dataClass.FID)
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' Basic Settings, Chainage and Headings: the node's settings in their dialog (frmProfBasics,
+    ''' frmxsectplotChainage16, frmxsectplotHeadings9). A node that holds none gets new settings, left
+    ''' in addedClass on OK as the add routines leave theirs; edited settings are redrawn.
+    ''' </summary>
+    Sub editSettingsNode(FID As String)
+        Dim node As clsTreeNodeZ = treeStuff.nodeDict(TreeView1.SelectedNode.Tag)
+        Dim item As IMultiPlotting = If(node.dataClass, profilePlotClassFactory(FID, zdat.plotFormatSections))
+        Dim dia As Form
+        Select Case FID
+            Case "ProfileBaseSettings"
+                dia = New frmProfBasics With {.passedInClass = item, .plotType = plotType}
+            Case "sectionPlotChainage16"
+                dia = New frmxsectplotChainage16 With {.passedInClass = item}
+                CType(dia, frmxsectplotChainage16).userForm_Initialize()
+                CType(dia, frmxsectplotChainage16).writeToForm()
+            Case Else
+                dia = New frmxsectplotHeadings9 With {.passedInClass = item}
+                zdat.symbolList = New clsSymbolsSelect
+                CType(dia, frmxsectplotHeadings9).UserForm_Initialize()
+                CType(dia, frmxsectplotHeadings9).writetoform()
+        End Select
+        If Bricscad.ApplicationServices.Application.ShowModalDialog(Me, dia, False) <> System.Windows.Forms.DialogResult.OK Then
+            editCancelled = True
+            Exit Sub
+        End If
+        If TypeOf dia Is frmProfBasics Then CType(dia, frmProfBasics).ReadFromForm()
+        If TypeOf dia Is frmxsectplotChainage16 Then CType(dia, frmxsectplotChainage16).readFromForm()
+        If TypeOf dia Is frmxsectplotHeadings9 Then CType(dia, frmxsectplotHeadings9).readfromform()
+        If node.dataClass Is Nothing Then
+            item.drawingID = getNextPlotItemID()
+            addedClass = item
+        Else
+            node.writeNodeText()
+            showUpdateButton()
+            update()
+        End If
     End Sub
 
     ' The add routines below follow cmdHatching_Click: a new band in its dialog, and on OK the
