@@ -608,6 +608,7 @@ Partial Public Class frmXsectPlotUniversalBand
                     dia.passedInClass = New clsfrmXsectplotOtherSUrface20
                     dia.passedInClass.data.cboSurfaceName = .dSUrface.cboSUrface
                     dia.passedInClass.data.cboLineLayer = .baseSettings.cboLineLayer
+                    checkIfMegaSurfaceIsNothing()
                     dia.userForm_Initialize()
                     dia.writeToForm()
                     If AcApp.ShowModalDialog(Me, dia, False) <> DialogResult.OK Then Exit Sub
