@@ -58,7 +58,7 @@ Public Class clsPlotScreenHost
         If Trim(layoutName) <> "" Then
             clsACW.createNetLayout(layoutName)
             writer.useCurrentPaperSpace = True
-            writer.actualLayoutname = layoutName
+            writer.layOutName = layoutName
         End If
         writer.scanDrawing()
         writer.drawSetOutObjects(plotting)
@@ -244,7 +244,7 @@ Public Class clsPlotScreenHost
         If Trim(layoutName) <> "" Then
             clsACW.createNetLayout(layoutName)
             writer.useCurrentPaperSpace = True
-            writer.actualLayoutname = layoutName
+            writer.layOutName = layoutName
         End If
         writer.scanDrawing()
         writer.drawSetOutObjects(plotting)
