@@ -131,7 +131,7 @@ Public Class clsPlotScreenHost
         road.RD.computeCoords(widths, -halfWidth, halfWidth, False)
         For surface As Integer = 1 To zdat.mysurface.count
             zdat.chainageData_Sections.computeNSCrossSectionForFromSurface(widths, surface, "", Nothing, False)
-            If CType(widths(1), clsSectionWidth).section.ptCount > 1 Then Exit For
+            If CType(widths(1), clsSectionWidth).section.ptCount > 1 AndAlso CType(widths(1), clsSectionWidth).section.xsectCLS(1).desLabelQZ <> "NoData" Then Exit For
         Next
         For i As Integer = 1 To road.RD.UboundSL
             If CType(widths(i), clsSectionWidth).section IsNot Nothing Then road.RD.SL(i).existing = CType(widths(i), clsSectionWidth).section

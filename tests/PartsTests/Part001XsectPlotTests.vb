@@ -20,6 +20,8 @@ Public Class Part001XsectPlotTests
                 points.Add(New BELVETECGeom.point(x, y, 100 + (x - 1000) / 20 + (y - 1000) / 20))
             Next
         Next
+        ' A surface of the job away from the road, listed first, must not stand for the road's ground.
+        CSDApi.Utilities.CreateCSDSurface("", "XS-AWAY", points.Select(Function(p) New BELVETECGeom.point(p.x - 500, p.y, p.z)).ToList(), True, False, False, "standard", Nothing, Nothing, Nothing)
         CSDApi.Utilities.CreateCSDSurface("R1", "R1-GROUND", points, True, False, False, "standard", Nothing, Nothing, Nothing)
         dropBandList()
         Dim listName As String = "XS" & Now.Ticks
