@@ -231,21 +231,22 @@ Public Class clsPlotDrawAllItems
     ''' Builds the style of a band figure: a crank line up from the band line crankDistance long on
     ''' lineLayer, then the figure (the first extra) turned along the band, textHeight high, its
     ''' foot textDistFromCrank past the crank and aboveBelowOffset off the line. A zero height
-    ''' leaves out the text, a blank line layer the line.
+    ''' leaves out the text, a blank line layer the line. The items keep fixed IDs (line 1, figure
+    ''' 2, addPlotSettingsRight's figure 3), which key what they draw, so each plot replaces the
+    ''' figures of the last.
     ''' </summary>
     Public Sub addPlotSettings(ByVal textHeight As Double, ByVal aboveBelowOffset As Double, ByVal crankDistance As Double,
                                ByVal textDistFromCrank As Double, ByVal bandHeight As Double, ByVal textLayer As String,
                                ByVal textStyle As String, Optional ByVal lineLayer As String = "")
         FORMeNTRIES.Clear()
         If Trim(lineLayer) <> "" Then
-            Dim line As New clsPlotDrawLines4
+            Dim line As New clsPlotDrawLines4 With {.uniqueID = 1}
             line.cboLineLayer = lineLayer
             line.lineItems.Add(New clsPlotTextLine0 With {.x1 = 0, .y1 = 0})
             line.lineItems.Add(New clsPlotTextLine0 With {.x1 = 0, .y1 = crankDistance})
             FORMeNTRIES.Add(line)
         End If
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Right", textLayer, textStyle))
-        renumber()
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Right", textLayer, textStyle))
     End Sub
 
     ''' <summary>As addPlotSettings, a figure with no line, read left to right and ending at the point.</summary>
@@ -253,14 +254,14 @@ Public Class clsPlotDrawAllItems
                                     ByVal textDistFromCrank As Double, ByVal bandHeight As Double, ByVal textLayer As String,
                                     ByVal textStyle As String)
         FORMeNTRIES.Clear()
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(textHeight, -(crankDistance + textDistFromCrank), aboveBelowOffset, 0, "Right", textLayer, textStyle))
-        renumber()
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -(crankDistance + textDistFromCrank), aboveBelowOffset, 0, "Right", textLayer, textStyle))
     End Sub
 
-    Private Function bandText(ByVal height As Double, ByVal dx As Double, ByVal dy As Double, ByVal angle As Double, ByVal horizontal As String,
+    Private Function bandText(ByVal id As Integer, ByVal height As Double, ByVal dx As Double, ByVal dy As Double, ByVal angle As Double, ByVal horizontal As String,
                               ByVal layer As String, ByVal style As String) As clsPlotDrawTextItem1
         bandText = New clsPlotDrawTextItem1
         With bandText
+            .uniqueID = id
             .txtDHeight = height
             .txtDXPosition = dx
             .txtDYposition = dy

@@ -27,6 +27,7 @@ Public Class Part001XsectPlotTests
         Dim listName As String = "XS" & Now.Ticks
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim before As List(Of ObjectId) = modelSpace(db)
+        Dim onLayout As New List(Of Integer)
         Editor.InputReader = New StringReader("R1" & vbLf)
         CadApp.DialogDriver = Sub(f)
                                   If TypeOf f Is frmChainageManagement Then
@@ -44,6 +45,10 @@ Public Class Part001XsectPlotTests
                                       main.addSomething("Existing Surface", "STD")
                                       main.addSomething("Design Surface", "STD")
                                       main.cmdUpdate.PerformClick()
+                                      For Each time As Integer In {1, 2}
+                                          CType(f.Controls.Find("cmdPlotToLayout", True)(0), Button).PerformClick()
+                                          onLayout.Add(layoutEntities(db, main.layoutName))
+                                      Next
                                   End If
                                   f.Close()
                               End Sub
@@ -53,6 +58,8 @@ Public Class Part001XsectPlotTests
             CadApp.DialogDriver = Nothing
             dropBandList()
         End Try
+        ' Plot to Layout again replaces the first plot on the layout.
+        Assert.Equal(onLayout(0), onLayout(1))
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
             Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
@@ -116,6 +123,13 @@ Public Class Part001XsectPlotTests
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
             Return CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().ToList()
+        End Using
+    End Function
+
+    Private Shared Function layoutEntities(db As Database, name As String) As Integer
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim layout As Layout = tr.GetObject(CType(tr.GetObject(db.LayoutDictionaryId, OpenMode.ForRead), DBDictionary).GetAt(name), OpenMode.ForRead)
+            Return CType(tr.GetObject(layout.BlockTableRecordId, OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId)().Count()
         End Using
     End Function
 
