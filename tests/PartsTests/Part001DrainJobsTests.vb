@@ -95,7 +95,8 @@ Public Class Part001DrainJobsTests
 
     ''' <summary>
     ''' A drainage network of the drawing, as the network's own code builds one from the lines on a
-    ''' layer: an outlet pipe from (0,0) to (50,0), a branch up to (50,50) and a run on to (150,0).
+    ''' layer: an outlet pipe from (0,0) to (50,0), a branch up to (50,50) and a run on to (150,0);
+    ''' saved and read back, as the drawing's networks are read.
     ''' </summary>
     Private Shared Function Network(name As String) As clsDrainNetwork1
         fixupdrawingdata()
@@ -117,8 +118,12 @@ Public Class Part001DrainJobsTests
         made.settype("")
         made.createNetworkWATERSUPPLY(name, "")
         made.createnetBranchingNetwork(outlet, New Point3d(10, 0, 0), False, False)
-        drawingData.pipenetworks.networks.Add(made)
-        Return made
+        made.save()
+        Dim saved As New clsDrainNetwork1
+        saved.networkGUID.text = made.networkGUID.text
+        saved.read()
+        drawingData.pipenetworks.networks.Add(saved)
+        Return saved
     End Function
 
     <Fact>
@@ -136,16 +141,25 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
-    Public Sub DrainDeletePipe_AsksAboutTheUpstreamPipesAndKeepsThemOnNo()
-        Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+    Public Sub DrainDeletePipe_AsksAboutTheUpstreamPipesKeepsThemOnNoAndDeletesThemOnYes()
+        Network(Unique("Net"))
         Dim question As String = Nothing
-        Run(Sub() Call New torriRiaCommands().drainDeletePipe(), "75,0",
-            Sub(f)
-                question = f.Controls.Find("Label1", True)(0).Text
-                CType(f.Controls.Find("cmdCancel", True)(0), Button).PerformClick()
-            End Sub)
+        Dim answer As String = "cmdCancel"
+        Dim driver As Action(Of Form) = Sub(f)
+                                            question = f.Controls.Find("Label1", True)(0).Text
+                                            CType(f.Controls.Find(answer, True)(0), Button).PerformClick()
+                                        End Sub
+        Dim told As New StringWriter
+        Editor.Output = told
+        Try
+            Run(Sub() Call New torriRiaCommands().drainDeletePipe(), "75,0", driver)
+            answer = "cmdOK"
+            Run(Sub() Call New torriRiaCommands().drainDeletePipe(), "75,0", driver)
+        Finally
+            Editor.Output = Console.Out
+        End Try
         Assert.Equal("The selected pipe has upstream pipes. Do you want to delete all the pipes?", question)
-        Assert.Equal(4, made.pipes.Count)
+        Assert.Matches("(?s): 4 pipes.*: 2 pipes", told.ToString())
     End Sub
 
     <Fact>
@@ -173,13 +187,7 @@ Public Class Part001DrainJobsTests
         zdat.filePaths = New clsDirectories()
         Try
             Dim made As clsDrainNetwork1 = Network(Unique("Net"))
-            ' One pipe size in the drawing's pipe tables (300 mm inside, 350 outside, 600 cover)
-            ' and a surface rising 1 per 100 eastwards from level 10.
-            Dim table As New clsPipeTable1 With {.className = "RCP"}
-            Dim size As New clsPipeTable0 With {.parentClass = table}
-            size.breakString("300|RCP|300|350|600")
-            table.pipelist("300") = size
-            drawingData.pipeTables.classes("RCP") = table
+            ' A surface rising 1 per 100 eastwards from level 10.
             Dim surface As String = Unique("Ground")
             CSDApi.Utilities.CreateCSDSurface("", surface, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(0, -100, 10),
                 New BELVETECGeom.point(200, -100, 12), New BELVETECGeom.point(200, 100, 12), New BELVETECGeom.point(0, 100, 10)}, True, False, False, "standard", Nothing, Nothing, Nothing)
