@@ -98,6 +98,8 @@ Public Class torriRiaStart
         zdat.sagcresttext = New clsSagCrestText
         zdat.fNumWatchRoad = New List(Of String)
         zdat.globalVehicleCollection = New clsVehicleShape2
+        ' Reads and keeps the last ID given out in the drawing's data folder (EditCounter.txt).
+        zdat.editItemCounter = New clsEditItemCounter
 
         dtmOverrules = New dtmOverRuleLIB.DTMOverruleBag(RXObject.GetClass(GetType(Mline)))
         Overrule.AddOverrule(RXObject.GetClass(GetType(Polyline)), comsPLine.GripVectorOverrule.theOverrule, False)

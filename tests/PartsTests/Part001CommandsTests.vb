@@ -94,6 +94,40 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub LabelStyle_ATextItemsNewLineGetsAnID()
+        Dim style As String = "T" & Now.Ticks
+        Run("", Sub(f)
+                    If TypeOf f Is frmPlotItemEditListText Then
+                        Try
+                            f.Controls.Find("cboHorizontal", True)(0).Text = "Left"
+                            f.Controls.Find("cboVertical", True)(0).Text = "Top"
+                            f.Controls.Find("txtDHeight", True)(0).Text = "2.5"
+                            ' one line of the first listed item, starting a new line
+                            Dim grid = CType(f.Controls.Find("flexSomeData", True)(0), DataGridView)
+                            grid.Rows(0).Cells(0).Value = True
+                            grid.Rows(0).Cells(3).Value = CType(grid.Columns(3), DataGridViewComboBoxColumn).Items.Cast(Of String)().First(Function(item) item <> "")
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
+                    ElseIf TypeOf f Is frmPlotItemEditList Then
+                        Try
+                            f.Controls.Find("txtNewStyle", True)(0).Text = style
+                            CType(f.Controls.Find("cmdAddStyle", True)(0), Button).PerformClick()
+                            CType(f.Controls.Find("cmdAddText", True)(0), Button).PerformClick()
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
+                    Else
+                        f.Close()
+                    End If
+                End Sub, Sub() Call New torriRiaCommands().labelStyle())
+        Dim text = CType(zdat.localPlotItems.getstyle(style).FORMeNTRIES.Single(), clsPlotDrawTextItem1)
+        Assert.True(text.lineItems.Single().lineID > 0)
+    End Sub
+
+    <Fact>
     Public Sub Lots_CancelOnTheNewSiteNameAddsNoSite()
         Dim sites As Integer = returnCurrentDrawing().polylots.returnNameList.Count
         Dim asked As Integer
