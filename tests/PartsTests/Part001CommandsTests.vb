@@ -68,13 +68,18 @@ Public Class Part001CommandsTests
     Public Sub LabelStyle_AnItemAddedToANewStyleIsSavedWithIt()
         Dim style As String = "T" & Now.Ticks
         Dim listed As Integer = -1
+        Dim symbol As String = Nothing
         Run("", Sub(f)
                     If TypeOf f Is frmPlotItemSymbol Then
-                        ' the symbol list is the common folder's drawings: one is taken as listed
-                        Dim symbol = CType(f.Controls.Find("cboSymbol", True)(0), ComboBox)
-                        symbol.Items.Add("S1")
-                        symbol.Text = "S1"
-                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Try
+                            ' the symbol list is the common folder's drawings (after a blank): the first is taken
+                            Dim symbols = CType(f.Controls.Find("cboSymbol", True)(0), ComboBox)
+                            symbols.SelectedIndex = 1
+                            symbol = symbols.Text
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
                     ElseIf TypeOf f Is frmPlotItemEditList Then
                         Try
                             f.Controls.Find("txtNewStyle", True)(0).Text = style
@@ -90,7 +95,7 @@ Public Class Part001CommandsTests
                     End If
                 End Sub, Sub() Call New torriRiaCommands().labelStyle())
         Assert.Equal(1, listed)
-        Assert.Contains("plotS003|S1|", File.ReadAllText(zdat.localPlotItems.returnFIleName(style)))
+        Assert.Contains("plotS003|" & symbol & "|", File.ReadAllText(zdat.localPlotItems.returnFIleName(style)))
     End Sub
 
     <Fact>
