@@ -574,7 +574,7 @@ Partial Public Module modStandardRoutines
     End Sub
 
     Public Sub colComboList(ByRef column As DataGridViewComboBoxColumn, ByVal tstr As List(Of String))
-        If column.DataGridView?.CurrentCell Is Nothing AndAlso column.DataGridView?.EditingControl IsNot Nothing Then column.DataGridView.CurrentCell = column.DataGridView(column.Index, 0) : column.DataGridView.EndEdit()
+        If column.DataGridView?.EditingControl IsNot Nothing Then column.DataGridView.CurrentCell = column.DataGridView(column.Index, 0) : column.DataGridView.EndEdit()
         column.Items.Clear()
         Dim temp As String
         On Error Resume Next
@@ -588,7 +588,7 @@ Partial Public Module modStandardRoutines
         ' Split keeps empty pieces, and whitespace-only pieces go in as "": "A| |B|" gives "A",
         ' "", "B", "". A list built by makePipeListH therefore ends with one blank item.
         t = Split(tstr, "|")
-        If column.DataGridView?.CurrentCell Is Nothing AndAlso column.DataGridView?.EditingControl IsNot Nothing Then column.DataGridView.CurrentCell = column.DataGridView(column.Index, 0) : column.DataGridView.EndEdit()
+        If column.DataGridView?.EditingControl IsNot Nothing Then column.DataGridView.CurrentCell = column.DataGridView(column.Index, 0) : column.DataGridView.EndEdit()
         column.Items.Clear()
         For i = 0 To UBound(t)
             If Trim(t(i)) = "" Then t(i) = ""
