@@ -168,4 +168,18 @@ Public Class Part001ProfileTests
         Assert.False(IO.Directory.Exists(zdat.filePaths.datafolder & "Roads\ZZCHK9"))
     End Sub
 
+    <Fact>
+    Public Sub ProfileScales_SavedInTheRoadsFolderAndShownOnReopen()
+        Dim margin As String = CStr(Now.Ticks Mod 1000), reopened As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().profileScales, "R1" & vbLf,
+                   Sub(f)
+                       Ctl(Of TextBox)(f, "txtDLeftMargin").Text = margin
+                       Ctl(Of Button)(f, "cmdOK").PerformClick()
+                   End Sub)
+        RunCommand(AddressOf New torriRiaCommands().profileScales, "R1" & vbLf, Sub(f) reopened = Ctl(Of TextBox)(f, "txtDLeftMargin").Text)
+        Assert.Equal(margin, reopened)
+        ' The road's folder, beside its design profile, whatever spelling of it the code writes through.
+        Assert.True(File.Exists(pbFixed(zdat.filePaths.datafolder) & "Roads/R1/objectProfile.objProfile"))
+    End Sub
+
 End Class
