@@ -459,8 +459,12 @@ Module READ12D_BAS
         End While
 
 finished_twelved:
-        ' The last string's points are still pending when the file ends.
-        If numpts > -1 Then Call createnewpoint()
+        ' The last string's points are still pending when the file ends. They are written to the
+        ' CSV and drawn like the others before both files are closed.
+        If numpts > -1 Then
+            sendtocsv()
+            Call createnewpoint()
+        End If
         FileClose(1)
         FileClose(2)
 
@@ -604,7 +608,7 @@ finished_twelved:
 
     End Sub
     ''' <summary>
-    ''' At end of file both files are closed and lnarray keeps its previous value. The next EOF(1)
+    ''' At end of file file 1 is closed and lnarray keeps its previous value. The next EOF(1)
     ''' on the closed file number raises an error, and that error is what ends loops waiting for
     ''' "}", through the handler in sub_read12da.
     ''' </summary>
@@ -615,7 +619,6 @@ finished_twelved:
 getanotherline:
         If EOF(1) = True Then
             FileClose(1)
-            FileClose(2)
             Exit Sub
         End If
 
@@ -700,10 +703,9 @@ getanotherline:
         Dim line_, newline_ As String
 
 getanotherline_:
-        ' At end of file the files are closed and the result is Nothing.
+        ' At end of file file 1 is closed and the result is Nothing.
         If EOF(1) Then
             FileClose(1)
-            FileClose(2)
             Exit Function
         End If
 

@@ -379,16 +379,17 @@ Public Class Part005JobsTests
         Assert.Equal({"-0.50", "-0.50", "1:90"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).Where(Function(t, i) {2, 5, 7}.Contains(i)).ToArray())
     End Sub
 
-    ' read12d: the points of every string come in, the last string's too; a "breakline line" is drawn in 2D only.
+    ' read12d: the points of every string come in, the last string's too, and its numbered points reach the side CSV; a "breakline line" is drawn in 2D only.
     <Fact>
     Public Sub Import_12dStringsWithBreaklineLine()
         Dim file12d As String = Path.ChangeExtension(Temp(".tmp"), ".12da")
         File.WriteAllLines(file12d, {"string super {", "name KERBA", "breakline line", "data {", "1000 5000 10", "1010 5000 11", "}", "}",
-                                     "string super {", "name KERBB", "breakline point", "data {", "1000 5010 12", "1010 5010 13", "}", "}"})
+                                     "string super {", "name KERBB", "breakline point", "data {", "1000 5010 12", "1010 5010 13", "}", "point_data {", "1", "2", "}", "}", ""})
         Answering(Sub() Call New Stringer_Function_calls().sub_read12d(), file12d)
         Assert.Equal(4, Model().OfType(Of BlockReference)().Count())
         Assert.Single(Model().OfType(Of Polyline)())
         Assert.Empty(Model().OfType(Of Polyline3d)())
+        Assert.Equal({"1,1000,5010,12,KERBB,", "2,1010,5010,13,KERBB,"}, File.ReadAllLines(Path.ChangeExtension(file12d, ".CSV")))
     End Sub
 
     ' remxd: the strings lose the plug-in's extended data.
