@@ -154,7 +154,7 @@ Public Class clsAlignmentSegments
                     ' Spiral end points and bearings come only from pointLocation. spiralEntity
                     ' does not return start and end coordinates into the segment.
                     Case "S"
-                        alignments.spiralEntity(ardAlignment, loop1 - 1, zdat.ardCurve.radius, zdat.ardCurve.ccwFlag, zdat.ardCurve.CenterEasting, zdat.ardCurve.CenterNorthing, zdat.ardCurve.startEasting, zdat.ardCurve.endEasting, zdat.ardCurve.startNorthing, zdat.ardCurve.endNorthing, zdat.ardCurve.length, zdat.ardCurve.startIngStation, zdat.ardCurve.endingStation, zdat.ardCurve.direction, zdat.ardCurve.startCOn, zdat.ardCurve.endCon, zdat.ardCurve.radialDistance, zdat.ardCurve.startDirection, zdat.ardCurve.spiralDirection)
+                        alignments.spiralEntity(ardAlignment, loop1 - 1, zdat.ardCurve.radius, zdat.ardCurve.ccwFlag, zdat.ardCurve.CenterEasting, zdat.ardCurve.CenterNorthing, zdat.ardCurve.startEasting, zdat.ardCurve.endEasting, zdat.ardCurve.startNorthing, zdat.ardCurve.endNorthing, zdat.ardCurve.length, zdat.ardCurve.startIngStation, zdat.ardCurve.endingStation, zdat.ardCurve.direction, zdat.ardCurve.startCOn, zdat.ardCurve.endCon, zdat.ardCurve.radialDistance, zdat.ardCurve.startDirection, zdat.ardCurve.spiralDirection, zdat.ardCurve.PiEasting, zdat.ardCurve.PiNorthing)
 
                         With alignSeg(nextelement)
                             .radius = zdat.ardCurve.radius
@@ -346,13 +346,11 @@ Public Class clsAlignmentSegments
                         End With
 
                     Case "S"
-                        myalign.spiralEntity(pos, loop1 - 1, zdat.ardCurve.radius, zdat.ardCurve.ccwFlag, zdat.ardCurve.CenterEasting, zdat.ardCurve.CenterNorthing, zdat.ardCurve.startEasting, zdat.ardCurve.endEasting, zdat.ardCurve.startNorthing, zdat.ardCurve.endNorthing, zdat.ardCurve.length, zdat.ardCurve.startIngStation, zdat.ardCurve.endingStation, zdat.ardCurve.direction, zdat.ardCurve.startCOn, zdat.ardCurve.endCon, zdat.ardCurve.radialDistance, zdat.ardCurve.startDirection, zdat.ardCurve.spiralDirection)
+                        myalign.spiralEntity(pos, loop1 - 1, zdat.ardCurve.radius, zdat.ardCurve.ccwFlag, zdat.ardCurve.CenterEasting, zdat.ardCurve.CenterNorthing, zdat.ardCurve.startEasting, zdat.ardCurve.endEasting, zdat.ardCurve.startNorthing, zdat.ardCurve.endNorthing, zdat.ardCurve.length, zdat.ardCurve.startIngStation, zdat.ardCurve.endingStation, zdat.ardCurve.direction, zdat.ardCurve.startCOn, zdat.ardCurve.endCon, zdat.ardCurve.radialDistance, zdat.ardCurve.startDirection, zdat.ardCurve.spiralDirection, zdat.ardCurve.PiEasting, zdat.ardCurve.PiNorthing)
 
                         With alignSeg(nextelement)
                             .radius = zdat.ardCurve.radius
                             .ccwFlag = zdat.ardCurve.ccwFlag
-                            ' spiralEntity does not return PiEasting or PiNorthing, so these hold
-                            ' whatever the shared scratch holds at this point.
                             .IPx = zdat.ardCurve.PiEasting
                             .IPy = zdat.ardCurve.PiNorthing
 

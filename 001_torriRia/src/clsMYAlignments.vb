@@ -304,15 +304,15 @@ Public Class clsMYAlignments
     End Sub
 
     ''' <summary>
-    ''' A spiral gives its stations, length, the radius it runs to, its curve's hand and centre and
+    ''' A spiral gives its stations, length, the radius it runs to, its curve's hand, centre and IP and
     ''' "I" (in) or "O" (out); startCon and endCon are the radius at each end (0 at the straight),
     ''' radialDistance the curve's shift and startDirection the bearing at its start.
     ''' </summary>
     Public Sub spiralEntity(ByVal al As clsMyAlignment, ByVal index As Integer, ByRef radius As Double, ByRef ccwFlag As Boolean, ByRef centreEasting As Double, ByRef centreNorthing As Double,
                             ByRef startEasting As Double, ByRef endEasting As Double, ByRef startNorthing As Double, ByRef endNorthing As Double, ByRef length As Double,
                             ByRef startStation As Double, ByRef endingStation As Double, ByRef direction As Double, ByRef startCon As Double, ByRef endCon As Double,
-                            ByRef radialDistance As Double, ByRef startDirection As Double, ByRef spiralDirection As String)
-        Dim delta, piEasting, piNorthing As Double
+                            ByRef radialDistance As Double, ByRef startDirection As Double, ByRef spiralDirection As String, ByRef piEasting As Double, ByRef piNorthing As Double)
+        Dim delta As Double
         al.returnArc(index + 1, radius, ccwFlag, centreEasting, centreNorthing, startEasting, startNorthing, endEasting, endNorthing, length, startStation, endingStation, delta, piEasting, piNorthing)
         al.returnSPiral(index + 1, startStation, endingStation, spiralDirection)
         al.returnRadius(index + 1, radius)
@@ -329,8 +329,8 @@ Public Class clsMYAlignments
     Public Sub spiralEntity(ByVal no As Integer, ByVal index As Integer, ByRef radius As Double, ByRef ccwFlag As Boolean, ByRef centreEasting As Double, ByRef centreNorthing As Double,
                             ByRef startEasting As Double, ByRef endEasting As Double, ByRef startNorthing As Double, ByRef endNorthing As Double, ByRef length As Double,
                             ByRef startStation As Double, ByRef endingStation As Double, ByRef direction As Double, ByRef startCon As Double, ByRef endCon As Double,
-                            ByRef radialDistance As Double, ByRef startDirection As Double, ByRef spiralDirection As String)
-        spiralEntity(GetAlignmentByNo(no), index, radius, ccwFlag, centreEasting, centreNorthing, startEasting, endEasting, startNorthing, endNorthing, length, startStation, endingStation, direction, startCon, endCon, radialDistance, startDirection, spiralDirection)
+                            ByRef radialDistance As Double, ByRef startDirection As Double, ByRef spiralDirection As String, ByRef piEasting As Double, ByRef piNorthing As Double)
+        spiralEntity(GetAlignmentByNo(no), index, radius, ccwFlag, centreEasting, centreNorthing, startEasting, endEasting, startNorthing, endNorthing, length, startStation, endingStation, direction, startCon, endCon, radialDistance, startDirection, spiralDirection, piEasting, piNorthing)
     End Sub
 
     Public Sub tangentEntity(ByVal al As clsMyAlignment, ByVal index As Integer, ByRef radius As Double, ByRef ccwFlag As Boolean, ByRef centreEasting As Double, ByRef centreNorthing As Double,

@@ -23,26 +23,28 @@ Public Class Part001ClassesTests
     End Sub
 
     ' North, then a left turn of radius 200 with spirals of 50 to the west: the spiral segments
-    ' take their curve's hand, not the one last read.
+    ' take their curve's hand and IP, not the ones last read.
     <Fact>
-    Public Sub AlignmentSegments_ASpiralTakesItsCurvesHand()
+    Public Sub AlignmentSegments_ASpiralTakesItsCurvesHandAndIP()
         Dim folder As String = IO.Path.GetTempPath() & "spiral" & Now.Ticks & "/"
         IO.Directory.CreateDirectory(folder)
         IO.File.WriteAllText(folder & "AL-S.xml", "<AlignmentDefinition><Headers><ID>1</ID><Start>0</Start><Counter>3</Counter><GUID>S</GUID></Headers><IPS>" &
                              "<IP>1000|1000|0|0|0|1</IP><IP>1000|1300|200|50|50|2</IP><IP>700|1300|0|0|0|3</IP></IPS></AlignmentDefinition>")
         Dim al As New clsMyAlignment With {.name = "S", .dataFolder = folder}
         al.readAlignment(False)
-        zdat.ardCurve.ccwFlag = False
+        zdat.ardCurve.ccwFlag = False : zdat.ardCurve.PiEasting = 0 : zdat.ardCurve.PiNorthing = 0
         Dim segs As New clsAlignmentSegments
         segs.makeAlignmentSegmentList(al)
-        Dim types As New List(Of String), hands As New List(Of Boolean)
+        Dim types As New List(Of String), hands As New List(Of Boolean), spiralIPs As New List(Of String)
         Dim seg As myAlignmentSegmentTYPE
         For i As Integer = 1 To segs.NumberOfElements
             segs.returnElement(i, seg)
             types.Add(seg.curveType) : hands.Add(seg.ccwFlag)
+            If seg.curveType = "S" Then spiralIPs.Add(seg.IPx & "," & seg.IPy)
         Next
         Assert.Equal("T S C S T", String.Join(" ", types))
         Assert.Equal({False, True, True, True, False}, hands)
+        Assert.Equal({"1000,1300", "1000,1300"}, spiralIPs)
     End Sub
 
     <Fact>
