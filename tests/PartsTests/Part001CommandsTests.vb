@@ -80,11 +80,22 @@ Public Class Part001CommandsTests
                         Finally
                             If f.DialogResult <> DialogResult.OK Then f.Close()
                         End Try
+                    ElseIf TypeOf f Is frmPlotItemLines Then
+                        Try
+                            ' one point, 5 from the left and 0 from the bottom
+                            Dim grid = CType(f.Controls.Find("flexLines", True)(0), DataGridView)
+                            grid.Rows(0).Cells(0).Value = "Left" : grid.Rows(0).Cells(1).Value = "5"
+                            grid.Rows(0).Cells(2).Value = "Bottom" : grid.Rows(0).Cells(3).Value = "0"
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Finally
+                            If f.DialogResult <> DialogResult.OK Then f.Close()
+                        End Try
                     ElseIf TypeOf f Is frmPlotItemEditList Then
                         Try
                             f.Controls.Find("txtNewStyle", True)(0).Text = style
                             CType(f.Controls.Find("cmdAddStyle", True)(0), Button).PerformClick()
                             CType(f.Controls.Find("cmdAddSymbol", True)(0), Button).PerformClick()
+                            CType(f.Controls.Find("cmdAddLines", True)(0), Button).PerformClick()
                             listed = CType(f.Controls.Find("lstItems", True)(0), ListBox).Items.Count
                             CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
                         Finally
@@ -94,8 +105,10 @@ Public Class Part001CommandsTests
                         f.Close()
                     End If
                 End Sub, Sub() Call New torriRiaCommands().labelStyle())
-        Assert.Equal(1, listed)
-        Assert.Contains("plotS003|" & symbol & "|", File.ReadAllText(zdat.localPlotItems.returnFIleName(style)))
+        Assert.Equal(2, listed)
+        Dim saved As String = File.ReadAllText(zdat.localPlotItems.returnFIleName(style))
+        Assert.Contains("plotS003|" & symbol & "|", saved)
+        Assert.Matches("plotL004\|.*\\G#@Left\|Bottom\|5\|0\|\\#@", saved)
     End Sub
 
     <Fact>
