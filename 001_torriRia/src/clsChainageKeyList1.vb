@@ -1048,7 +1048,7 @@ Public Class clsChainageKeyList1
         If isGlobal = True Then
             startch = 0
             endch = 1000
-        Else
+        ElseIf ialign <> 0 Then
             startch = myalign(ialign)
             endch = myalign.endingStation(ialign)
         End If

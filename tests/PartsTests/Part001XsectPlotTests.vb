@@ -112,6 +112,33 @@ Public Class Part001XsectPlotTests
         Assert.Contains("\G#@[Existing]|[Design]||0|1|0|", band.makeString)
     End Sub
 
+    <Fact>
+    Public Sub ChainageLists_NewListOnARoadWithNoAlignmentListsWhatTheRoadHas()
+        Dim stations As New List(Of String)
+        Editor.InputReader = New StringReader("NOALIGNMENT" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmChainageManagement Then
+                                      f.Controls.Find("txtNewName", True)(0).Text = "XS" & Now.Ticks
+                                      ' The list is selected at once; a throw there leaves the station grid empty.
+                                      Try
+                                          CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                                      Catch ex As NullReferenceException
+                                      End Try
+                                      stations.AddRange(CType(f.Controls.Find("flexChainages", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        ' With no alignment the list's range is 0 to 0: the one station 0.
+        Assert.Equal("0.000", stations.FirstOrDefault())
+    End Sub
+
     ' The road's band list goes back to the shipped defaults (the data folder holds Roads and roads).
     Private Shared Sub dropBandList()
         For Each roads As String In {"Roads", "roads"}
