@@ -198,9 +198,11 @@ Public Class clsPlotScreenHost
                 .rowNum = i
                 .columnNum = 1
                 .xleftDrawText.world = -halfWidth
+                .xleftDrawText.plotted = 0
                 .xrightDrawText.world = halfWidth
                 .xrightDrawText.plotted = common.maximumXValuePlotted
                 .xleftDrawLines.world = -halfWidth
+                .xleftDrawLines.plotted = 0
                 .xrightdrawlines.world = halfWidth
                 .xrightdrawlines.plotted = common.maximumXValuePlotted
             End With

@@ -67,6 +67,8 @@ Public Class Part001XsectPlotTests
             Assert.Equal(26, drawn.OfType(Of Polyline)().Count())
             Assert.Contains("Existing", texts)
             Assert.Contains("Design", texts)
+            ' The heading column and datum text stand at the sheet's left edge (x 0), not 1000 left of it.
+            Assert.InRange(drawn.OfType(Of DBText)().Min(Function(t) t.Position.X), -50, 0)
             ' Figures at chainage 0's offsets -10, 0 and 10: the ground falls 1 m across it, the design
             ' stays at the profile's 100.
             Assert.Equal(New String() {"100.500", "100.000", "99.500"}, texts.SkipWhile(Function(t) t <> "100.500").Take(3))
