@@ -24,10 +24,7 @@ Public Class clsPlotScreenHost
     ''' <summary>
     ''' A band adds to its drawing lists each time it draws, so each plot draws a fresh copy of
     ''' every band, made from its saved string. Every copy is given the sheet's classes, then
-    ''' draws itself into one plotting list. The writer first scans the drawing, so the set-out
-    ''' entities of an earlier plot are replaced (reused under their keys),
-    ''' and writes the list to model space, or to the named layout (made when missing) when
-    ''' layoutName is not blank. Returns the number of entity groups written.
+    ''' draws itself into one plotting list, which write puts into the drawing.
     ''' </summary>
     Public Shared Function plot(plotItems As clsMultiPlottingInputData, roadName As String, engine As modEnums.plotEngineType, layoutName As String) As Integer
         Dim format As String = If(engine = modEnums.plotEngineType.sections, zdat.plotFormatSections, zdat.plotFormatProfiles)
@@ -54,6 +51,15 @@ Public Class clsPlotScreenHost
         If engine = modEnums.plotEngineType.driveway Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName, "DriveWays\"))
         Dim plotting As New List(Of clsMyObjectCollection)
         sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, engine, New List(Of String))
+        Return write(plotting, layoutName)
+    End Function
+
+    ''' <summary>
+    ''' The writer first scans the drawing, so the set-out entities of an earlier plot are replaced
+    ''' (reused under their keys), and writes the list to model space, or to the named layout (made when missing) when
+    ''' layoutName is not blank. Returns the number of entity groups written.
+    ''' </summary>
+    Private Shared Function write(plotting As List(Of clsMyObjectCollection), layoutName As String) As Integer
         Dim writer As New clsAutocadEntities
         If Trim(layoutName) <> "" Then
             clsACW.createNetLayout(layoutName)
@@ -242,15 +248,7 @@ Public Class clsPlotScreenHost
             sheet.plot()
             sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, modEnums.plotEngineType.sections, New List(Of String))
         Next
-        Dim writer As New clsAutocadEntities
-        If Trim(layoutName) <> "" Then
-            clsACW.createNetLayout(layoutName)
-            writer.useCurrentPaperSpace = True
-            writer.layOutName = layoutName
-        End If
-        writer.scanDrawing()
-        writer.drawSetOutObjects(plotting)
-        Return plotting.Count
+        Return write(plotting, layoutName)
     End Function
 
     ''' <summary>
