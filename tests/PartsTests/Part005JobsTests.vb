@@ -88,6 +88,8 @@ Public Class Part005JobsTests
                                         b.PerformClick()
                                     Next
                                 End Sub
+        ' Mono's file dialog opens on the Desktop folder and, where it is missing, stops at a message first.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         AddHandler Application.Idle, h
         Try
             act()
