@@ -5,7 +5,7 @@ Option Compare Text
 ''' string leaves the later fields as they were.
 ''' </summary>
 Public Class clsGenericCSDSurface
-    Implements IXsectCollect
+    Inherits clsGenericCollect
     Public cboSUrface As String = ""
     Public chkTrimInternalDuplicates As String = ""
     Public chkTrimOutsides As String = ""
@@ -13,28 +13,7 @@ Public Class clsGenericCSDSurface
     Public txtDLeftWidth As Double
     Public txtDRightWidth As Double
     Public editTime As String = ""
-    ''' <summary>Set while plotting when the band is a datum; not saved.</summary>
-    Public Property isDatum As Boolean Implements IXsectCollect.isDatum
-    ''' <summary>The band's GUID, by which its collected section data is found; not saved.</summary>
-    Public bandGUID As String = ""
-    Public Property bandLocation As Int32 Implements IXsectCollect.bandLocation
-    Public Property drawingID As Int32 Implements IXsectCollect.drawingID
-    Public Property drawTopDownLeaders As Boolean Implements IXsectCollect.drawTopDownLeaders
-    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData
-        thelist.Add(Me)
-    End Function
-    Public Sub drawVCDetails(xoffset As Double) Implements IXsectCollect.drawVCDetails
-    End Sub
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IXsectCollect.returnDatum
-        Return False
-    End Function
-    Public Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers
-        Return New List(Of String)
-    End Function
-    Public Function GUID() As String Implements IXsectCollect.GUID
-        Return bandGUID
-    End Function
-    Public ReadOnly Property FIDCollect As String Implements IXsectCollect.FIDCollect
+    Public Overrides ReadOnly Property FIDCollect As String
         Get
             Return "genericCSD"
         End Get
@@ -109,7 +88,7 @@ End Class
 ''' it covers and how levels between surfaces are interpolated.
 ''' </summary>
 Public Class clsGenericLayers
-    Implements IXsectCollect
+    Inherits clsGenericCollect
     Public cboInterpolationSurface As String = ""
     Public cboALternateSurface As String = ""
     Public chkInterpolate2D As String = ""
@@ -119,27 +98,7 @@ Public Class clsGenericLayers
     Public editTime As String = ""
     Public selectedItems As New List(Of clsTags)
     Public dwgscan As New clsAutocadEntities
-    ''' <summary>The band's GUID, by which its collected section data is found; not saved.</summary>
-    Public bandGUID As String = ""
-    Public Property bandLocation As Int32 Implements IXsectCollect.bandLocation
-    Public Property drawingID As Int32 Implements IXsectCollect.drawingID
-    Public Property drawTopDownLeaders As Boolean Implements IXsectCollect.drawTopDownLeaders
-    Public Property isDatum As Boolean Implements IXsectCollect.isDatum
-    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData
-        thelist.Add(Me)
-    End Function
-    Public Sub drawVCDetails(xoffset As Double) Implements IXsectCollect.drawVCDetails
-    End Sub
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IXsectCollect.returnDatum
-        Return False
-    End Function
-    Public Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers
-        Return New List(Of String)
-    End Function
-    Public Function GUID() As String Implements IXsectCollect.GUID
-        Return bandGUID
-    End Function
-    Public ReadOnly Property FIDCollect As String Implements IXsectCollect.FIDCollect
+    Public Overrides ReadOnly Property FIDCollect As String
         Get
             Return "genericLayers"
         End Get
@@ -175,29 +134,9 @@ Public Class clsGenericLayers
 End Class
 
 Public Class clsGenericRoadIndex
-    Implements IXsectCollect
+    Inherits clsGenericCollect
     Public editTime As String = ""
-    ''' <summary>The band's GUID, by which its collected section data is found; not saved.</summary>
-    Public bandGUID As String = ""
-    Public Property bandLocation As Int32 Implements IXsectCollect.bandLocation
-    Public Property drawingID As Int32 Implements IXsectCollect.drawingID
-    Public Property drawTopDownLeaders As Boolean Implements IXsectCollect.drawTopDownLeaders
-    Public Property isDatum As Boolean Implements IXsectCollect.isDatum
-    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData
-        thelist.Add(Me)
-    End Function
-    Public Sub drawVCDetails(xoffset As Double) Implements IXsectCollect.drawVCDetails
-    End Sub
-    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IXsectCollect.returnDatum
-        Return False
-    End Function
-    Public Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers
-        Return New List(Of String)
-    End Function
-    Public Function GUID() As String Implements IXsectCollect.GUID
-        Return bandGUID
-    End Function
-    Public ReadOnly Property FIDCollect As String Implements IXsectCollect.FIDCollect
+    Public Overrides ReadOnly Property FIDCollect As String
         Get
             Return "BYLINE"
         End Get
@@ -214,4 +153,34 @@ Public Class clsGenericRoadIndex
     Public Function makeFormString() As String
         Return "Road index"
     End Function
+End Class
+
+''' <summary>
+''' What the surface, layer and road index bands hand the section data collection
+''' (addSectionChainages): themselves, found by their band's GUID; each names its own FIDCollect.
+''' </summary>
+Public MustInherit Class clsGenericCollect
+    Implements IXsectCollect
+    ''' <summary>The band's GUID, by which its collected section data is found; not saved.</summary>
+    Public bandGUID As String = ""
+    ''' <summary>Set while plotting when the band is a datum; not saved.</summary>
+    Public Property isDatum As Boolean Implements IXsectCollect.isDatum
+    Public Property bandLocation As Int32 Implements IXsectCollect.bandLocation
+    Public Property drawingID As Int32 Implements IXsectCollect.drawingID
+    Public Property drawTopDownLeaders As Boolean Implements IXsectCollect.drawTopDownLeaders
+    Public Function addXsectData(thelist As List(Of IXsectCollect)) As Int32 Implements IXsectCollect.addXsectData
+        thelist.Add(Me)
+    End Function
+    Public Sub drawVCDetails(xoffset As Double) Implements IXsectCollect.drawVCDetails
+    End Sub
+    Public Function returnDatum(minx As Double, maxx As Double, ByRef miny As Double, setting As String) As Boolean Implements IXsectCollect.returnDatum
+        Return False
+    End Function
+    Public Function returnLayers() As List(Of String) Implements IXsectCollect.returnLayers
+        Return New List(Of String)
+    End Function
+    Public Function GUID() As String Implements IXsectCollect.GUID
+        Return bandGUID
+    End Function
+    Public MustOverride ReadOnly Property FIDCollect As String Implements IXsectCollect.FIDCollect
 End Class
