@@ -57,6 +57,7 @@ Partial Public Class FORM_COORDINATES
         If Not previous_codes.ContainsKey(searchrow) Then previous_codes.Add(searchrow, surveyrec(6, searchrow))
         surveyrec(6, searchrow) = Replace(surveyrec(6, searchrow), txt_searchfor.Text, txt_replace.Text)
         createlistrecord(searchrow)
+        CMD_UNDO_PREV.Visible = True
     End Sub
 
     Private Sub cmd_yesreplace_Click(sender As Object, e As EventArgs) Handles cmd_yesreplace.Click
@@ -128,6 +129,15 @@ Partial Public Class FORM_COORDINATES
         Else
             deleterecord()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' CSV on the Options page writes the coordinates of the records as they are now: they are
+    ''' reduced first, as the coordinates page does when it is shown.
+    ''' </summary>
+    Private Sub Command3_Click(sender As Object, e As EventArgs) Handles Command3.Click
+        If Not coordinateonly Then REDUCE_RW5(datafilename)
+        COORDS_TO_CSV()
     End Sub
 
     Private Sub FORM_COORDINATES_Click(sender As Object, e As EventArgs) Handles Me.Click

@@ -161,7 +161,7 @@ Coordwriteerror:
 
     End Sub
 
-    Private Sub CMD_PRINT_COORDS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMD_PRINT_COORDS.Click, Command3.Click
+    Private Sub CMD_PRINT_COORDS_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CMD_PRINT_COORDS.Click
 
         COORDS_TO_CSV()
     End Sub

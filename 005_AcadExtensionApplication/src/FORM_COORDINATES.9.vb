@@ -126,7 +126,7 @@ Partial Public Class FORM_COORDINATES
     ''' "00512".
     ''' </summary>
     Private Sub replacenumerics()
-        For SA_POINTS.recordnum = 0 To recordindex
+        For recordnum As Integer = 0 To recordindex
             Select Case surveyrec(0, recordnum)
                 Case "Shot", "Face2", "Coord"
                     Dim fields() As String = Split(surveyrec(6, recordnum), attributeseparator)

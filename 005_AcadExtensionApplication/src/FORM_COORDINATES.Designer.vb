@@ -2683,6 +2683,7 @@ Partial Class FORM_COORDINATES
         Me.Controls.Add(Me.ADDSURVEY)
         Me.Controls.Add(Me.Frame_th)
         Me.Controls.Add(Me.Frame_bs)
+        Me.KeyPreview = True
         Me.MainMenuStrip = Me.MenuStrip1
         Me.MaximizeBox = False
         Me.MinimizeBox = False

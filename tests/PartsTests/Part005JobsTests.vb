@@ -139,6 +139,38 @@ Public Class Part005JobsTests
         Assert.Equal({"LS,HI 1.500,HR 0.000", "SP ,PN 101,E 1000.0000,N 5000.0000,EL 10.5000,--"}, File.ReadAllLines(rw5).Skip(2).ToArray())
     End Sub
 
+    ' STRC on a small RW5 job (two control points, eight shots, point 4 shot twice): EP7 is replaced by ED7 in all
+    ' codes, then the coordinates form is answered from lines as the runner answers it, and closed.
+    Private Shared Sub Strc(ParamArray lines() As String)
+        Dim rw5 As String = Temp(".rw5", "SP,PN100,N 5000.0000,E 1000.0000,EL 100.0000,--STN", "SP,PN101,N 5100.0000,E 1000.0000,EL 100.0000,--STN",
+            "BK,OP100,BP101,BS0.00000,BC0.00000", "LS,HI 1.500,HR 1.500", "SS,OP100,FP1,AR90.00000,ZE90.00000,SD10.0000,--EP7",
+            "SS,OP100,FP2,AR95.00000,ZE90.00000,SD20.0000,--EP7", "SS,OP100,FP3,AR45.00000,ZE90.00000,SD14.1421,--TREE",
+            "SS,OP100,FP4,AR135.00000,ZE90.00000,SD12.0000,--FE12", "SS,OP100,FP5,AR180.00000,ZE90.00000,SD8.0000,--KERB1",
+            "SS,OP100,FP6,AR200.00000,ZE90.00000,SD9.0000,--10201", "SS,OP100,FP7,AR220.00000,ZE90.00000,SD11.0000,--10201",
+            "SS,OP100,FP4,AR135.00100,ZE90.00000,SD12.0010,--FE12")
+        Typed({rw5, "cmd_replace", "txt_searchfor=EP7", "txt_replace=ED7", "cmd_txtrep_proceed", "cmd_automatic"}.Concat(lines).Concat({""}).ToArray())
+        CadApp.DialogDriver = AddressOf CadHost.Dialogs.Drive
+        Try
+            Call New Stringer_Function_calls().STRINGER_CONNECT()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+    End Sub
+
+    ' STRC: after a replace the undo button shows, and it gives the records their codes back.
+    <Fact>
+    Public Sub FieldFile_ReplaceUndone()
+        Strc("CMD_UNDO_PREV")
+        Assert.Equal({"EP7", "EP7"}, {surveyrec(6, 4), surveyrec(6, 5)})
+    End Sub
+
+    ' STRC: CSV on the Options page writes the coordinates of the records as they are, the replaced codes too.
+    <Fact>
+    Public Sub FieldFile_CsvHasTheCurrentCodes()
+        Strc("Command3")
+        Assert.Equal(2, File.ReadAllLines(StringerData & "stringertemp_COORDS.csv").Count(Function(l) l.EndsWith(",ED7")))
+    End Sub
+
     ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
     <Fact>
     Public Sub Import_PointsFileMakesSurveyPointsOnTheirCodeLayers()
