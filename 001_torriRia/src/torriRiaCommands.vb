@@ -556,7 +556,7 @@ Public Class torriRiaCommands
     ''' <summary>Rotate Labels: draws a circle of sample labels of a road label style.</summary>
     <CommandMethod("CSDROTATELABELS")>
     Public Sub rotateLabels()
-        Dim labels As New clsFRMRotateLabels
+        With New clsFRMRotateLabels : End With
     End Sub
 
     ''' <summary>The legacy labels warning, for the drawing's labels found by a scan of the drawing.</summary>

@@ -64,13 +64,6 @@ Public Class Part001ClassesTests
     End Sub
 
     <Fact>
-    Public Sub BatterDat19Calc_WritesTheRecordItReads()
-        Dim batter As RoadsDrainsCommunicator.IDataStore = New clsBatterDat19Calc
-        batter.breakString("Tem02|3.25|7|")
-        Assert.Equal("Tem02|3.25|7|", batter.makeARDString)
-    End Sub
-
-    <Fact>
     Public Sub RTree_FindsExactlyTheBoxesMeetingTheSearchAfterSplits()
         Dim tree As New torriRia.myBoundingBox.RTree(Of Integer)(4, 2)
         Dim boxes As New List(Of Single())

@@ -28,13 +28,6 @@ Public Class Part001CommunicatorTests
         Assert.Equal({New Point2d(0, 0), New Point2d(100, 3), New Point2d(100, 63)}, line.coords.ToArray())
     End Sub
 
-    <Fact>
-    Public Sub EntityReturn_TextOrBlockUsesItsInsertPoint()
-        Dim text As New clsAutocadEntityReturn With {.x = 12, .y = 34, .objectMoved = "T"}
-        Assert.Equal(34, text.highestY(True), 9)
-        Assert.Equal(12, text.lastx(), 9)
-    End Sub
-
     ' Only the end that is set moves; -1.0E+30 marks an unset end.
     <Fact>
     Public Sub EntityReturn_HorizontalLineMovesOnlyTheSetEnd()

@@ -179,7 +179,7 @@ Public Class Part001DrainJobsTests
     <Fact>
     Public Sub DrainSurfaceLevels_TakesTheLevelsFromThePickedSurfaceAndSavesThem()
         ' A data folder of its own (the drawing's stored data location), so that the surface list
-        ' holds this job's surfaces only.
+        ' holds this job's surfaces only; the tests' data folder is stored again after.
         Dim job As clsDirectories = zdat.filePaths
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Path.Combine(folder, "AdvRoads-10"))
@@ -199,7 +199,7 @@ Public Class Part001DrainJobsTests
             Assert.Equal(surface, saved.cboDesignSurface.text)
             Assert.Equal(11.5, saved.pits.Single(Function(p) p.x = 150).DTMSurfaceLevel, 6)
         Finally
-            Call New clsARDDictionary().saveDataLocation("")
+            Call New clsARDDictionary().saveDataLocation(Part001FormsTests.LibraryStarted.DataFolder)
             zdat.filePaths = job
         End Try
     End Sub

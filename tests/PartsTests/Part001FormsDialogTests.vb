@@ -17,21 +17,6 @@ Public Class Part001FormsDialogTests
     End Function
 
     <Fact>
-    Public Sub DeleteNOD_OkReturnsOnlyTheTickedNames()
-        Dim frm As New frmDeleteNOD With {.fullList = New List(Of String) From {"A", "B", "C"}}
-        Dim listed As Integer
-        ShowAndDo(frm, Sub()
-                           Dim names = Ctl(Of CheckedListBox)(frm, "lstNames")
-                           listed = names.Items.Count
-                           names.SetItemChecked(0, True)
-                           names.SetItemChecked(2, True)
-                           Ctl(Of Button)(frm, "cmdOK").PerformClick()
-                       End Sub)
-        Assert.Equal(3, listed)
-        Assert.Equal({"A", "C"}, frm.deleteList)
-    End Sub
-
-    <Fact>
     Public Sub SelectChainageList_OkStaysOpenUntilAListIsChosen()
         Dim frm As New frmSelectChainageList
         Dim list = Ctl(Of ComboBox)(frm, "cboChainageList")

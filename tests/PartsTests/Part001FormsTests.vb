@@ -8,9 +8,21 @@ Imports torriRia
 Public Class Part001FormsTests
     Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
+    ''' <summary>
+    ''' The tests' start of the design library, shared by every test class that starts it or reaches
+    ''' the drawing's data (Implements IClassFixture(Of Part001FormsTests.LibraryStarted)): started as
+    ''' the host starts it, on a data folder of the tests' own, new for each run, that the drawing
+    ''' keeps as its data location (clsARDDictionary.saveDataLocation). No test then reads or writes
+    ''' the unsaved drawing's data folder that the README's commands use.
+    ''' </summary>
     Public Class LibraryStarted
+        Public Shared ReadOnly DataFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "PartsTests" & Guid.NewGuid().ToString("N"))
+
         Public Sub New()
-            If modPublics.zdat Is Nothing Then Call New torriRiaStart().Initialize()
+            If modPublics.zdat IsNot Nothing AndAlso modPublics.zdat.filePaths.baseFolder = DataFolder Then Return
+            IO.Directory.CreateDirectory(IO.Path.Combine(DataFolder, "AdvRoads-10"))
+            Call New clsARDDictionary().saveDataLocation(DataFolder)
+            Call New torriRiaStart().Initialize()
         End Sub
     End Class
 

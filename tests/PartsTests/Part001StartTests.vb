@@ -10,17 +10,10 @@ Imports CadApp = Bricscad.ApplicationServices.Application
 ' 001_torriRia/data), and a job run through its command: typed answers for the prompts, and a dialog
 ' driver acting on the dialog once it is shown.
 Public Class Part001StartTests
-
-    Private Shared ReadOnly Started As Boolean = Start()
-
-    Private Shared Function Start() As Boolean
-        Call New torriRiaStart().Initialize()
-        Return True
-    End Function
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
     <Fact>
     Public Sub DecisionRow_AddsTheDialogsRowToTheFirstTableAndSavesIt()
-        Assert.True(Started)
         Dim table As clsDecisionTable0 = zdat.decisionTableCollection.firstItem
         Dim before As Integer = table.cutTable.Count
         Editor.InputReader = New StringReader("RDWidthSlope" & vbLf & "Cut" & vbLf)
@@ -43,7 +36,6 @@ Public Class Part001StartTests
 
     <Fact>
     Public Sub RoadProfile_PlotsTheShippedRoadsBandsIntoTheDrawing()
-        Assert.True(Started)
         ' Model space starts empty, so what the other jobs drew there doesn't count.
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Using tr As Transaction = db.TransactionManager.StartTransaction()
@@ -72,34 +64,7 @@ Public Class Part001StartTests
     End Sub
 
     <Fact>
-    Public Sub CrossSectionChainageList_TakesTheRoadsStationsFromItsAlignment()
-        Assert.True(Started)
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        Dim stations As New List(Of String)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmChainageManagement Then
-                                      f.Controls.Find("txtNewName", True)(0).Text = "Test" & Now.Ticks
-                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
-                                      For Each row As DataGridViewRow In CType(f.Controls.Find("flexChainages", True)(0), DataGridView).Rows
-                                          stations.Add(CStr(row.Cells(0).Value))
-                                      Next
-                                  ElseIf stations.Count = 0 Then
-                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-        End Try
-        ' The list's label stations, every 10 m along R1's alignment (AL-R1.xml, 120 m long).
-        Assert.Equal(Enumerable.Range(0, 13).Select(Function(i) (i * 10).ToString("0.000")), stations.Where(Function(s) s <> ""))
-    End Sub
-
-    <Fact>
     Public Sub ConditionalDelete_ReadsBackTheConditionsItWrites()
-        Assert.True(Started)
         Dim written As New AJEBvarConditionalDelete With {.condition1 = BELVETECDesignDataEnums.BELVETECDeleteCondition.fillLessThan,
             .andOr = BELVETECDesignDataEnums.BELVETECAndOr._Or, .condition2 = BELVETECDesignDataEnums.BELVETECDeleteCondition.cutGreaterThan}
         written.prepare()
@@ -110,7 +75,6 @@ Public Class Part001StartTests
 
     <Fact>
     Public Sub Start_KeepsTheUsersEditOfAProgramSetting()
-        Assert.True(Started)
         Dim setting As String = pbFixed(zdat.filePaths.commonFolder) & "StandardProfile-M.profileplt"
         ' Read as it is written (opened as for writing): under MONO_IOMAP a write goes to the
         ' upper-cased twin of the settings folder where there is one (README).

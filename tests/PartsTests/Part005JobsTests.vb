@@ -12,6 +12,7 @@ Imports CadApp = Bricscad.ApplicationServices.Application
 ' answers prompts from typed lines and message boxes from a list, and checks what the job leaves behind.
 ' A job behind the licence check is entered where its command goes on after the check.
 Public Class Part005JobsTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
     Private Shared ReadOnly Data As String = CopyData()
     Private ReadOnly shown As New List(Of String)

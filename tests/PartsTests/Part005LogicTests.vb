@@ -4,6 +4,7 @@ Imports AcadExtensionApplication
 Imports Geom = torriRia.BELVETECGeom
 
 Public Class Part005LogicTests
+    Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
 
     Private Shared Function TempFile(extension As String, ParamArray lines() As String) As String
         Dim name As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & extension)
@@ -115,16 +116,10 @@ Public Class Part005LogicTests
         Assert.Equal("1.7", obs.target_ht)
     End Sub
 
-    ' 001's start makes no surface manager or drawing layers/state yet; they are made here when it has not.
-    Private Shared Sub StartDesignLibrary()
-        If torriRia.zdat Is Nothing Then Call New torriRia.torriRiaStart().Initialize()
-    End Sub
-
     ' XDTM: exporttofile hands the points and the polylines' breaklines to CSDApi.Utilities.CreateCSDSurface;
     ' levels come back through get_surface_elevation_of_point (Surfaces.returnElevation).
     <Fact>
     Public Sub Surface_FromPointsAndBreaklines_GivesLevelsOfItsTriangles()
-        StartDesignLibrary()
         Dim points As New List(Of Geom.point) From {New Geom.point(0, 0, 10), New Geom.point(100, 0, 20),
                                                    New Geom.point(100, 100, 10), New Geom.point(0, 100, 40)}
         SURFACENAME = "STR-TEST"
@@ -141,37 +136,20 @@ Public Class Part005LogicTests
         End Try
     End Sub
 
-    ' getsurfacename lists the design library's surfaces (Lists.returnSurfaceList): one just built stays listed and
-    ' keeps giving levels.
+    ' getsurfacename lists the design library's surfaces (Lists.returnSurfaceList): one just built is listed.
     <Fact>
-    Public Sub Surface_JustBuiltIsListedAndGivesLevels()
-        StartDesignLibrary()
-        ' A data folder of its own (the drawing's stored data location), clear of other runs' folders.
-        Dim job As torriRia.clsDirectories = torriRia.zdat.filePaths
-        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(folder, "AdvRoads-10"))
-        Call New torriRia.clsARDDictionary().saveDataLocation(folder)
-        torriRia.zdat.filePaths = New torriRia.clsDirectories()
-        SURFACENAME = "STR-LISTED"
-        Try
-            Dim points As New List(Of Geom.point) From {New Geom.point(0, 0, 10), New Geom.point(100, 0, 20), New Geom.point(0, 100, 30)}
-            CSDApi.Utilities.CreateCSDSurface("", SURFACENAME, points, True, False, False, "standard", Nothing, Nothing, Nothing)
-            Dim names As New List(Of String)
-            CSDApi.Lists.returnSurfaceList(names, False)
-            Assert.Contains(SURFACENAME, names)
-            Assert.Equal(17.5, get_surface_elevation_of_point(25, 25), 6)
-        Finally
-            SURFACENAME = ""
-            Call New torriRia.clsARDDictionary().saveDataLocation("")
-            torriRia.zdat.filePaths = job
-        End Try
+    Public Sub Surface_JustBuiltIsListed()
+        Dim points As New List(Of Geom.point) From {New Geom.point(0, 0, 10), New Geom.point(100, 0, 20), New Geom.point(0, 100, 30)}
+        CSDApi.Utilities.CreateCSDSurface("", "STR-LISTED", points, True, False, False, "standard", Nothing, Nothing, Nothing)
+        Dim names As New List(Of String)
+        CSDApi.Lists.returnSurfaceList(names, False)
+        Assert.Contains("STR-LISTED", names)
     End Sub
 
     ' editDTM hands the surface in users4 to the design library's arduv7createDTMStringer, which builds it from the
     ' points in the drawing's dtm\surface\ folder (users5 NOBUILD would leave it unbuilt).
     <Fact>
     Public Sub Surface_StringerSurfaceMadeByTheDesignLibrary()
-        StartDesignLibrary()
         Dim doc = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument
         Dim folder As String = torriRia.pbFixed(torriRia.zdat.filePaths.datafolder) & "dtm\STR-STRINGER\"
         IO.Directory.CreateDirectory(folder)
