@@ -268,8 +268,9 @@ Public Class clsMYAlignments
     Private Sub setCoords(ByVal g As clssection2Geom, ByVal alName As String)
         Dim b As Double
         pointLocation(GetAlignment(alName), g.chainage, 0, g.x, g.y, b)
-        g.bearingAhead = b
-        g.bearingSquare = b + Math.PI / 2
+        ' pointLocation answers counterclockwise from the x axis; sections take bearings clockwise from north.
+        g.bearingAhead = Math.PI / 2 - b
+        g.bearingSquare = g.bearingAhead + Math.PI / 2
         g.sinSq = Math.Sin(g.bearingSquare)
         g.cosSq = Math.Cos(g.bearingSquare)
     End Sub

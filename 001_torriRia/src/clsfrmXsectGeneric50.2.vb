@@ -321,10 +321,10 @@ Partial Public Class clsfrmXsectGeneric50
             'within clsFrmXsectgeneric50 sub returnoffsets
             For ixIn = 1 To filteredSection.ptCount
 
-                ' For design, code, CSD and coded surfaces, only points whose Plot flag
+                ' For design, code and coded surfaces, only points whose Plot flag
                 ' converts to "1" are labelled. Other sources label every point within the
                 ' extents.
-                If isDesign() Or isCode() Or isCSDSurface() Or UseCodesFromSurface() Then
+                If isDesign() Or isCode() Or UseCodesFromSurface() Then
                     If yesToZeroOne(filteredSection.xsectCLS(ixIn).Plot) <> "1" Then
                         Continue For
                     End If

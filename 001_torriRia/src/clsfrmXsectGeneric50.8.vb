@@ -254,7 +254,7 @@ Partial Public Class clsfrmXsectGeneric50
             .isCodes = isCode()
 
             .isDesign = isDesign()
-            .isCSDSurface = isCSDSurface()
+            .isCSDSurface = isCSDSurface() AndAlso UseCodesFromSurface()
             .isLayer = isLayer()
             If isLayer() Then
                 .layerData = GUIDSurface()

@@ -716,6 +716,8 @@ Partial Public Class clsfrmXsectGeneric50
 
 
     Public Function UseCodesFromSurface() As Boolean
+        ' An advanced surface band takes its codes the same way, from the road models only.
+        If isCSDSurface() Then Return {"DTMROAD", "DTMMODELMANAGER", "DTMAutoModel"}.Contains(zdat.mysurface.returnSource(newData.dSUrface.cboSUrface))
         If newData.baseSettings.optDataSource = 1 Then
             ' Codes come from the surface only for a fixed-from-surface band whose surface number
             ' was resolved. Surfaces built as DTMROAD, DTMMODELMANAGER or DTMAutoModel qualify,
