@@ -549,6 +549,8 @@ Partial Public Class clsfrmXsectGeneric50
 
         With headings
             .headingWidth = headingWidth
+            ' A box length set in Headings is the whole box, its clearances included.
+            If globalSettings.headingsSetting.headingFrameLengthSet Then .headingWidth = globalSettings.headingsSetting.txtDHeadingBoxLength - 2 * headingCLearance
 
             .headingCLearance = headingCLearance
             .cboHeadingLayer = newData.baseSettings.cboHeadingLayer

@@ -517,6 +517,8 @@ Public Class clsfrmXsectPlottingChainage16
         globalSettings = xsectGlobals
         localSettings = xsectlocal
         Me.basicSetting = formBasics
+        ' The label draws only on the sections engine, which the sheet's globals name.
+        plotengine = xsectGlobals.plotType
     End Sub
     Public Property RowPositionTop As Double Implements IMultiPlotting.RowPositionTop
         Get

@@ -155,6 +155,7 @@ Public Class torriRiaCommands
     Public Sub xsectPlot()
         Dim road As String = ask("Road name")
         If road = "" Then Exit Sub
+        If Not clsPlotScreenHost.roadNames().Exists(Function(name) name = road) Then MsgBox("Error.  Road has to exist", MsgBoxStyle.OkOnly, "Civil Site Design") : Exit Sub
         Dim loadUp As New frmxsectPlotLoadUp
         loadUp.Show()
         Dim form As New frmXsectPlotMain

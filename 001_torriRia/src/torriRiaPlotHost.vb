@@ -155,7 +155,9 @@ Public Class clsPlotScreenHost
     ''' (clsXsectColumn3.addsection) and plots. The list is written as plot writes it.
     ''' </summary>
     Public Shared Function plotSections(plotItems As clsMultiPlottingInputData, roadName As String, layoutName As String) As Integer
-        Dim basic As clsfrmProfBasics = TryCast(plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics)
+        ' A copy: the sheets rewrite the settings they are given (a datum of Lowest Value becomes Lowest Point).
+        Dim basic As New clsfrmProfBasics
+        basic.breakString(plotItems.returnFirstInstance("ProfileBaseSettings").makeString)
         Dim widthBand As clsFrmXsectPlotWidths2 = TryCast(plotItems.returnFirstInstance("sectionPlotWidths2"), clsFrmXsectPlotWidths2)
         Dim halfWidth As Double = 10
         If widthBand IsNot Nothing Then halfWidth = Math.Max(halfWidth, Math.Max(widthBand.data.txtdminleftlines, widthBand.data.txtdMinRightLines))

@@ -13,11 +13,12 @@ Public Class Part001XsectPlotTests
 
     <Fact>
     Public Sub CrossSectionPlot_DrawsEachStationsGroundDesignHeadingsAndFigures()
-        ' Ground rising 1 in 20 to the north and to the east around R1 (from 1000,1000, 120 m long).
+        ' Ground around R1 (north from 1000,1000, 120 m long) rising 0.15 across it to the east and
+        ' 0.025 along it to the north.
         Dim points As New List(Of BELVETECGeom.point)
         For Each x As Double In {960, 1160}
             For Each y As Double In {960, 1160}
-                points.Add(New BELVETECGeom.point(x, y, 100 + (x - 1000) / 20 + (y - 1000) / 20))
+                points.Add(New BELVETECGeom.point(x, y, 100 + 0.15 * (x - 1000) + 0.025 * (y - 1000)))
             Next
         Next
         ' A surface of the job away from the road, listed first, must not stand for the road's ground.
@@ -63,20 +64,107 @@ Public Class Part001XsectPlotTests
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
             Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
-            ' A ground and a design line at each of the list's 13 stations (0 to 120 every 10 m).
-            Assert.Equal(26, drawn.OfType(Of Polyline)().Count())
+            ' A ground and a design line at each of the list's 13 stations (0 to 120 every 10 m); the
+            ' figures' leaders are single points.
+            Assert.Equal(26, drawn.OfType(Of Polyline)().Count(Function(p) p.NumberOfVertices > 1))
             Assert.Contains("Existing", texts)
             Assert.Contains("Design", texts)
             ' The heading column and datum text stand at the sheet's left edge (x 0), not 1000 left of it.
             Assert.InRange(drawn.OfType(Of DBText)().Min(Function(t) t.Position.X), -50, 0)
-            ' Figures at chainage 0's offsets -10, 0 and 10: the ground falls 1 m across it, the design
-            ' stays at the profile's 100.
-            Assert.Equal(New String() {"100.500", "100.000", "99.500"}, texts.SkipWhile(Function(t) t <> "100.500").Take(3))
+            ' Figures at chainage 0's offsets -10, 0 and 10 (right of the road is east): the ground
+            ' rises 3 m across it, the design stays at the profile's 100.
+            Assert.Equal(New String() {"98.500", "100.000", "101.500"}, texts.SkipWhile(Function(t) t <> "98.500").Take(3))
             For Each e As DBObject In drawn
                 e.Erase()
             Next
             tr.Commit()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SurfaceSourceBand_LabelsThePointsOfAJobSurface()
+        Dim points As New List(Of BELVETECGeom.point)
+        For Each x As Double In {960, 1160}
+            For Each y As Double In {960, 1160}
+                points.Add(New BELVETECGeom.point(x, y, 100 + 0.15 * (x - 1000)))
+            Next
+        Next
+        CSDApi.Utilities.CreateCSDSurface("R1", "XS-SRC", points, True, False, False, "standard", Nothing, Nothing, Nothing)
+        Dim texts As List(Of String) = plotR1(Sub(f)
+                                                   If TypeOf f Is frmXsectPlotUniversalBand Then
+                                                       CType(f.Controls.Find("optDataSourceAdvanced", True)(0), RadioButton).Checked = True
+                                                       f.Controls.Find("cboAdvancedType", True)(0).Text = "Surface"
+                                                       CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
+                                                   ElseIf TypeOf f Is frmxsectplotJustSurface22 Then
+                                                       f.Controls.Find("cboSurfaceName", True)(0).Text = "XS-SRC"
+                                                       f.Controls.Find("cboLineLayer", True)(0).Text = "0"
+                                                   ElseIf TypeOf f Is frmXsectPlotMain Then
+                                                       CType(f.Controls.Find("cmdAddBand", True)(0), Button).PerformClick()
+                                                   End If
+                                               End Sub)
+        ' The surface is no road model, so each of its points is labelled: at chainage 0, -10, 0 and 10.
+        Assert.Equal(New String() {"98.500", "100.000", "101.500"}, texts.SkipWhile(Function(t) t <> "98.500").Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub ChainageAndHeadings_TheirSettingsReachThePlot()
+        Dim lines As List(Of Line) = Nothing
+        Dim texts As List(Of String) = plotR1(Sub(f)
+                                                   If TypeOf f Is frmxsectplotHeadings9 Then
+                                                       f.Controls.Find("txtDHeadingBoxLength", True)(0).Text = "20"
+                                                   ElseIf TypeOf f Is frmXsectPlotMain Then
+                                                       CType(f, frmXsectPlotMain).addSomething("Design Surface", "STD")
+                                                       edit(f, "Chainage")
+                                                       edit(f, "Headings")
+                                                   End If
+                                               End Sub, lines)
+        ' Each station's chainage label, and a heading box 20 long left of the sheet's edge.
+        Assert.Contains("60.000", texts)
+        Assert.Equal(-20, lines.Min(Function(l) Math.Min(l.StartPoint.X, l.EndPoint.X)), 3)
+    End Sub
+
+    <Fact>
+    Public Sub BasicSettings_EditThenOkOnANewListPassesItsChecks()
+        dropBandList()
+        Dim result As DialogResult
+        Dim shown As New List(Of String)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmProfBasics Then
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                      result = f.DialogResult
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      edit(f, "Basic Settings")
+                                  Else
+                                      shown.Add(CadHost.Dialogs.Prompt(f))
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Assert.Empty(shown)
+        Assert.Equal(DialogResult.OK, result)
+    End Sub
+
+    <Fact>
+    Public Sub XsectPlot_UnknownRoadGetsTheMessageAndNoScreen()
+        Dim shown As New List(Of String)
+        Editor.InputReader = New StringReader("ZZXS9" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  shown.Add(CadHost.Dialogs.Prompt(f))
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Assert.Equal("Message ""Error.  Road has to exist"" [OK]", Assert.Single(shown))
+        Assert.False(Directory.Exists(Path.Combine(zdat.filePaths.datafolder, "Roads", "ZZXS9")))
     End Sub
 
     <Fact>
@@ -117,6 +205,7 @@ Public Class Part001XsectPlotTests
     <Fact>
     Public Sub ChainageLists_NewListOnARoadWithNoAlignmentListsWhatTheRoadHas()
         Dim stations As New List(Of String)
+        Directory.CreateDirectory(Path.Combine(zdat.filePaths.datafolder, "Roads", "NOALIGNMENT"))
         Editor.InputReader = New StringReader("NOALIGNMENT" & vbLf)
         CadApp.DialogDriver = Sub(f)
                                   If TypeOf f Is frmChainageManagement Then
@@ -139,6 +228,62 @@ Public Class Part001XsectPlotTests
         End Try
         ' With no alignment the list's range is 0 to 0: the one station 0.
         Assert.Equal("0.000", stations.FirstOrDefault())
+    End Sub
+
+    ''' <summary>
+    ''' CSDXSECTPLOT R1 on its shipped band list: drive acts on each dialog (a band gets heights 3 and
+    ''' 2.5; every other dialog is then OK'd), then Update; gives the texts drawn, and the lines.
+    ''' </summary>
+    Private Shared Function plotR1(drive As Action(Of Form), Optional ByRef lines As List(Of Line) = Nothing) As List(Of String)
+        dropBandList()
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Dim before As List(Of ObjectId) = modelSpace(db)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmXsectPlotUniversalBand Then
+                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                  End If
+                                  drive(f)
+                                  If TypeOf f Is frmXsectPlotMain Then
+                                      CType(f, frmXsectPlotMain).cmdUpdate.PerformClick()
+                                  ElseIf f.Visible Then
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                  End If
+                                  If f.Visible Then f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
+            Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
+            lines = drawn.OfType(Of Line)().ToList()
+            For Each e As DBObject In drawn
+                e.Erase()
+            Next
+            tr.Commit()
+            Return texts
+        End Using
+    End Function
+
+    ''' <summary>Edit on the node of the screen's tree whose text starts with this.</summary>
+    Private Shared Sub edit(f As Form, nodeText As String)
+        Dim tree As TreeView = f.Controls.Find("TreeView1", True)(0)
+        Dim all As New List(Of TreeNode)
+        Dim add As Action(Of TreeNodeCollection) = Nothing
+        add = Sub(nodes)
+                  For Each n As TreeNode In nodes
+                      all.Add(n)
+                      add(n.Nodes)
+                  Next
+              End Sub
+        add(tree.Nodes)
+        tree.SelectedNode = all.First(Function(n) n.Text.StartsWith(nodeText))
+        CType(f, frmXsectPlotMain).cmdEdit.PerformClick()
     End Sub
 
     ' The road's band list goes back to the shipped defaults (the data folder holds Roads and roads).
