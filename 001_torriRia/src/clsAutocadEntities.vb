@@ -1716,6 +1716,16 @@ Public Class clsAutocadEntities
                 For Each ue In uselessEntities
                     If ue IsNot Nothing Then ue.Dispose()
                 Next
+                ' A collection that describes a viewport (drawViewport) gets it in the layout, its
+                ' corner moved as the collection's entities are; one made there before (its handle)
+                ' is updated.
+                If Trim(layOutName) <> "" Then
+                    For Each artist In objectsToPlot
+                        If Not artist.drawViewport Or artist.isDeleted Then Continue For
+                        artist.ardViewport.LayoutName10 = layOutName
+                        clsACW.createViewport(artist.ardViewport, artist.ardViewport.USERmultiOffsetCornerx + artist.xTrans, artist.ardViewport.USERmultiOffsetCornerY + artist.yTrans, artist.setOutXData, layOutName)
+                    Next
+                End If
             Catch ex As Exception
             End Try
         Catch ex As Exception

@@ -249,7 +249,7 @@ Private headingWidth As Double
             .rightXOffset = basicSettings.maximumXValuePlotted
         End With
 
-        drawHeadingAndFrame(hdngvals, Nothing, 1, 1, globalSettingsSection.topsettings)
+        drawHeadingAndFrame(hdngvals, New clsfrmxsectplotHeadings9 With {.formatData = New clsfrmxsectplotFormat24Data}, 1, 1, globalSettingsSection.topsettings)
 
 
     End Sub

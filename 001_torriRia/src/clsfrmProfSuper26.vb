@@ -206,7 +206,7 @@ Public Class clsfrmProfSuper26
             .cboLineWorkLayer = basicSettings.basicClass.data.cboBasicLineWorkLayer
             .rightXOffset = basicSettings.maximumXValuePlotted
         End With
-        drawHeadingAndFrame(theheadings, Nothing, 1, 1, Nothing)
+        drawHeadingAndFrame(theheadings, New clsfrmxsectplotHeadings9 With {.formatData = New clsfrmxsectplotFormat24Data}, 1, 1, Nothing)
     End Sub
     Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
         plotobjects.updateLines = True

@@ -232,7 +232,7 @@ Public Class clsfrmprofHGeom27
             .cboLineWorkLayer = basicSettings.basicClass.data.cboBasicLineWorkLayer
             .rightXOffset = Me.basicSettings.maximumXValuePlotted
         End With
-        drawHeadingAndFrame(thevals, Nothing, 1, 1, globalSettingsSection.topsettings)
+        drawHeadingAndFrame(thevals, New clsfrmxsectplotHeadings9 With {.formatData = New clsfrmxsectplotFormat24Data}, 1, 1, globalSettingsSection.topsettings)
     End Sub
 
     ''' <summary>

@@ -23,7 +23,8 @@ Public Class clsPlotScreenHost
 
     ''' <summary>
     ''' A band adds to its drawing lists each time it draws, so each plot draws a fresh copy of
-    ''' every band, made from its saved string. Every copy is given the sheet's classes, then
+    ''' every band, made from its saved string (a plan viewport band's copy keeps the band's viewport,
+    ''' so a later plot to the layout updates the viewport it made). Every copy is given the sheet's classes, then
     ''' draws itself into one plotting list, which write puts into the drawing.
     ''' </summary>
     Public Shared Function plot(plotItems As clsMultiPlottingInputData, roadName As String, engine As modEnums.plotEngineType, layoutName As String) As Integer
@@ -33,6 +34,7 @@ Public Class clsPlotScreenHost
             Dim copy As IMultiPlotting = profilePlotClassFactory(band.FID, format)
             If copy Is Nothing Then copy = band Else copy.breakString(band.makeString)
             copy.CurrentUsage = band.CurrentUsage
+            If TypeOf band Is clsProfileViewport40 Then CType(copy, clsProfileViewport40).viewportData = CType(band, clsProfileViewport40).viewportData
             bands.plotProfiles.Add(copy)
         Next
         plotItems = bands
@@ -47,8 +49,8 @@ Public Class clsPlotScreenHost
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.passInSectionClasses(sheet.basicSetting, sheet.section, sheet.globalSettings, sheet.localSettings, Nothing)
         Next
-        If engine = modEnums.plotEngineType.roadprofile Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName))
-        If engine = modEnums.plotEngineType.driveway Then plotProfileBands(plotItems, sheet.basicSetting, roadProfile(roadName, "DriveWays\"))
+        Dim vc As clsVCCopy = roadProfile(roadName, If(engine = modEnums.plotEngineType.driveway, "DriveWays\", "Roads\"))
+        If engine <> modEnums.plotEngineType.sections Then plotProfileBands(plotItems, sheet.basicSetting, vc, sheet.globalSettings, sheet.localSettings, roadName)
         Dim plotting As New List(Of clsMyObjectCollection)
         sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, engine, New List(Of String))
         Return write(plotting, layoutName)
@@ -252,15 +254,40 @@ Public Class clsPlotScreenHost
     End Function
 
     ''' <summary>
+    ''' What the schematic bands draw (clsfrmProfilePlotDataHolder): the road's profile with its
+    ''' tangents and curves listed (createElementList), and the
+    ''' elements of its alignment as clsAlignmentSegments lists them (none when the road has no
+    ''' alignment). The superelevation belongs to the road designer, which the road bridge
+    ''' (clsRoadBridge) reaches; it answers no road here, so the list stays empty.
+    ''' </summary>
+    Public Shared Function profileData(roadName As String, vc As clsVCCopy) As clsfrmProfilePlotDataHolder
+        vc.createElementList()
+        Dim data As New clsfrmProfilePlotDataHolder With {.vcPlot = vc}
+        If myalign.findAlignment(roadName) <= 0 Then Return data
+        Dim segments As New clsAlignmentSegments
+        segments.makeAlignmentSegmentList(roadName)
+        Dim seg As myAlignmentSegmentTYPE
+        For i As Integer = 1 To segments.NumberOfElements
+            If segments.returnElement(i, seg) Then data.theGeom.Add(New GeometryTYPE With {.AlType = seg.curveType, .startCh = seg.startChain,
+                .endCh = seg.endChain, .bearing = seg.bearingIn, .radius = seg.radius, .hand = If(seg.ccwFlag, -1, 1), .spiralDirection = seg.spiralDirection})
+        Next
+        Return data
+    End Function
+
+    ''' <summary>
     ''' The profile sheet, in the order the band classes describe: each band gets the common
-    ''' scales, the default band height and the road's profile; the bands stack upwards from 0 in
+    ''' scales, the default band height and the road's profile, the schematic bands their data;
+    ''' the bands stack upwards from 0 in
     ''' list order to the datum line; the chainage positions of every band are scaled from the
     ''' first chainage and their highest profile level found; then each band draws its headings
     ''' and frame, its profile line and its vertical text. The datum level is a metre below the
-    ''' whole metre under the lowest IP.
+    ''' whole metre under the lowest IP. A plan viewport band gets the viewport onto the plan:
+    ''' the road from the first to the last chainage at the sheet's scale, as wide as the band's
+    ''' left and right widths, turned to run along the sheet and set a gap above the highest IP.
     ''' </summary>
-    Public Shared Sub plotProfileBands(plotItems As clsMultiPlottingInputData, basic As clsfrmProfBasics, vc As clsVCCopy)
+    Public Shared Sub plotProfileBands(plotItems As clsMultiPlottingInputData, basic As clsfrmProfBasics, vc As clsVCCopy, globals As clsXsectGlobals1, local As clsXsectLocal2, roadName As String)
         If vc Is Nothing OrElse vc.getNumIps < 2 Then Exit Sub
+        Dim data As clsfrmProfilePlotDataHolder = profileData(roadName, vc)
         Dim common As New clsFrmProfilePlotCommonData
         common.passInBasicSettings(basic)
         common.vc = vc
@@ -268,12 +295,22 @@ Public Class clsPlotScreenHost
         common.endChainage = vc.lastChainageValue
         common.lowestXValueWorld = common.startChainage
         common.maximumXValuePlotted = plotmm(common.endChainage, 0, common.lowestXValueWorld, common.xScale)
+        globals.scalex = common.xScale
+        globals.scaley = common.yScale
+        local.lowestXValueWorld = common.startChainage
+        local.xleftDrawLines.world = common.startChainage
+        local.xleftDrawLines.plotted = 0
+        local.xrightdrawlines.world = common.endChainage
+        local.xrightdrawlines.plotted = common.maximumXValuePlotted
         common.offsetListPlot = New List(Of clsfrmprofilePlotChainagePosition)
         common.plotOffsetsSearchSortedDict = New SortedDictionary(Of String, clsfrmprofilePlotChainagePosition)
         Dim y As Double = 0
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.setCommonSettings(common)
             band.gatherProfileAndLevelDataDRIVEWAYS(vc, Nothing)
+            If TypeOf band Is clsFrmProfVCSchematic25 Then CType(band, clsFrmProfVCSchematic25).plotvc = data.vcPlot
+            If TypeOf band Is clsfrmprofHGeom27 Then CType(band, clsfrmprofHGeom27).Geom = data.theGeom
+            If TypeOf band Is clsfrmProfSuper26 Then CType(band, clsfrmProfSuper26).superlist = data.superElevation : CType(band, clsfrmProfSuper26).maxSuper = data.maxsuper
             band.setdefaultbandheight(basic.data.txtDDefaultBandHeight)
             band.RowPositionBottom = y
             band.computeRowPositions()
@@ -281,11 +318,12 @@ Public Class clsPlotScreenHost
             band.returnOffsets(common)
         Next
         common.positionOfTopLine = y
-        Dim lowest As Double = 1.0E+30
+        Dim lowest As Double = 1.0E+30, highest As Double = -1.0E+30
         Dim ch, level As Double
         For ip As Integer = 1 To vc.getNumIps
             vc.getIP(ip, ch, level)
             lowest = Math.Min(lowest, level)
+            highest = Math.Max(highest, level)
         Next
         common.datumLevel = Math.Floor(lowest) - 1
         For Each item As clsfrmprofilePlotChainagePosition In common.offsetListPlot
@@ -297,6 +335,24 @@ Public Class clsPlotScreenHost
             Next
             item.maximumScaledYValue = plotmm(item.actualMaxYValue, common.positionOfTopLine, common.datumLevel, common.yScale)
             common.plotOffsetsSearchSortedDict.Add(item.makeKey, item)
+        Next
+        Dim al As Integer = myalign.findAlignment(roadName)
+        For Each band As clsProfileViewport40 In plotItems.plotProfiles.OfType(Of clsProfileViewport40)()
+            If al <= 0 Then Exit For
+            Dim vp As clsARDViewport = band.viewportData
+            Dim length As Double = common.endChainage - common.startChainage, width As Double = band.data.txtdleftwidth + band.data.txtdrightwidth
+            Dim bearing As Double
+            myalign.pointLocation(al, common.startChainage + length / 2, (band.data.txtdrightwidth - band.data.txtdleftwidth) / 2, vp.drawingXModelMiddle, vp.drawingYModelMiddle, bearing)
+            vp.minPt = New Teigha.Geometry.Point3d(vp.drawingXModelMiddle - length / 2, vp.drawingYModelMiddle - width / 2, 0)
+            vp.maxPt = New Teigha.Geometry.Point3d(vp.drawingXModelMiddle + length / 2, vp.drawingYModelMiddle + width / 2, 0)
+            vp.TwistAngle = 2 * Math.PI - bearing
+            vp.WidthDrawingUnits = common.maximumXValuePlotted
+            vp.HeightDrawingUnits = width / common.xScale
+            vp.scaleP = 1 / (common.xScale * zdat.myDefaults.defaultDub(1000, 1))
+            vp.location = band.data.cboLocation
+            vp.USERmultiOffsetCornerx = 0
+            vp.USERmultiOffsetCornerY = plotmm(highest, common.positionOfTopLine, common.datumLevel, common.yScale) + zdat.myU.Value(10, 0.4)
+            data.viewportList.Add(vp)
         Next
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.plotHeadingsAndHorFrame()

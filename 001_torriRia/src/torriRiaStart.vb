@@ -98,6 +98,7 @@ Public Class torriRiaStart
         zdat.sagcresttext = New clsSagCrestText
         zdat.fNumWatchRoad = New List(Of String)
         zdat.globalVehicleCollection = New clsVehicleShape2
+        zdat.globalVehicleCollection.readVehicles()
         ' Reads and keeps the last ID given out in the drawing's data folder (EditCounter.txt).
         zdat.editItemCounter = New clsEditItemCounter
 

@@ -75,9 +75,11 @@ Public Class Part001ProfileTests
         Assert.Equal("Lines A", reopened)
     End Sub
 
+    ' Issue 26: Plot to Layout gives the layout the band's viewport onto R1's plan (its middle, 15 m
+    ' each side), once however often it plots.
     <Fact>
     Public Sub RoadProfile_AddPlanViewportPlotsWithTheNewBand()
-        Dim added As Integer = -1
+        Dim added As Integer = -1, views As List(Of String) = Nothing
         RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
                    Sub(f)
                        If TypeOf f Is frmProfPlanViewport Then
@@ -87,10 +89,25 @@ Public Class Part001ProfileTests
                            Dim before As Integer = items.Count
                            Ctl(Of ComboBox)(f, "cboOptions").Text = "Add Plan Viewport"
                            added = items.Count - before
+                           Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
+                           Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
+                           views = LayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
                        End If
                    End Sub)
         Assert.Equal(1, added)
+        Assert.Equal({"1000,1060 30"}, views)
     End Sub
+
+    ''' <summary>The views of the layout's viewports onto model space (not the layout's own paper viewport).</summary>
+    Private Shared Function LayoutViewports(layout As String) As List(Of String)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim layouts As DBDictionary = tr.GetObject(db.LayoutDictionaryId, OpenMode.ForRead)
+            Dim space As BlockTableRecord = tr.GetObject(CType(tr.GetObject(layouts.GetAt(layout), OpenMode.ForRead), Layout).BlockTableRecordId, OpenMode.ForRead)
+            Return space.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Viewport)().Skip(1).
+                Select(Function(v) v.ViewTarget.X & "," & v.ViewTarget.Y & " " & v.ViewHeight).ToList()
+        End Using
+    End Function
 
     Private Shared Function ModelSpaceCount() As Integer
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
@@ -113,6 +130,36 @@ Public Class Part001ProfileTests
                        updated = ModelSpaceCount()
                    End Sub)
         Assert.Equal(opened, updated)
+    End Sub
+
+    Private Shared Function ModelSpaceTexts() As List(Of String)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Return ms.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
+        End Using
+    End Function
+
+    ' Issue 26: each schematic band added from the screen draws on R1 (a 40 m curve at chainage 60 on
+    ' a 120 m straight; no superelevation here, so that band draws its frame and headings).
+    <Fact>
+    Public Sub RoadProfile_SchematicBandsDrawTheRoadsData()
+        Dim texts As List(Of String) = Nothing
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmRoadProfilePlotting Then
+                           For Each band As String In {"VC Schematic", "Geometry Schematic", "Super Elevation Schematic"}
+                               Ctl(Of ComboBox)(f, "cboOptions").Text = band
+                           Next
+                           texts = ModelSpaceTexts()
+                       Else
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       End If
+                   End Sub)
+        Assert.Contains("Superelevation", texts)
+        Assert.Contains(texts, Function(t) t.Contains("40.000"))
+        Assert.Contains(texts, Function(t) t.Contains("120.000"))
     End Sub
 
     <Fact>
@@ -145,18 +192,19 @@ Public Class Part001ProfileTests
         Assert.Contains(key, ModelSpaceKeys())
     End Sub
 
+    ' Issue 26: the vehicle library of the settings' common folder is read at the start.
     <Fact>
     Public Sub DrivewayProfile_DriveClearancesOpens()
-        Dim shown As Boolean
+        Dim vehicles As List(Of String) = Nothing
         RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
                    Sub(f)
                        If TypeOf f Is frmProfVehicleEnvelope Then
-                           shown = True
+                           vehicles = Ctl(Of ComboBox)(f, "cboVehicle").Items.Cast(Of Object)().Select(Function(v) v.ToString()).ToList()
                        ElseIf TypeOf f Is frmProfMainForm Then
                            Ctl(Of Button)(f, "cmdEnvelope").PerformClick()
                        End If
                    End Sub)
-        Assert.True(shown)
+        Assert.Contains("Car", vehicles)
     End Sub
 
     <Fact>

@@ -420,7 +420,7 @@ namespace Teigha.DatabaseServices
             while (layerIds.MoveNext()) if (!frozen.Contains((ObjectId)layerIds.Current)) frozen.Add((ObjectId)layerIds.Current);
         }
         protected override void DeepCopyParts() { frozen = new List<ObjectId>(frozen); }
-        public override string Describe() => "centre " + F(CenterPoint) + " size " + F(Width) + "x" + F(Height) + " view centre " + F(ViewCenter.X) + "," + F(ViewCenter.Y) + " view height " + F(ViewHeight)
+        public override string Describe() => "centre " + F(CenterPoint) + " size " + F(Width) + "x" + F(Height) + " view centre " + F(ViewCenter.X) + "," + F(ViewCenter.Y) + " view height " + F(ViewHeight) + " target " + F(ViewTarget) + " twist " + F(TwistAngle)
             + (frozen.Count == 0 ? "" : " frozen layers " + string.Join(",", frozen.ConvertAll(id => ((LayerTableRecord)id.GetObject(OpenMode.ForRead)).Name)));
     }
 
