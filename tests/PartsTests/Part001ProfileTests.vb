@@ -92,8 +92,11 @@ Public Class Part001ProfileTests
                            Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
                            Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
                            views = LayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
+                           items.RemoveAt(items.Count - 1) ' R1's list is saved without it: other tests plot R1 to the layout
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
                        End If
                    End Sub)
+        CadApp.SetSystemVariable("TILEMODE", 1) ' making the viewport made paper space current; the other tests draw in model space
         Assert.Equal(1, added)
         Assert.Equal({"1000,1060 30"}, views)
     End Sub
