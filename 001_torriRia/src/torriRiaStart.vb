@@ -131,13 +131,14 @@ Public Class torriRiaStart
                     ' an upper-cased copy of the path, so the folder is made first.
                     IO.Directory.CreateDirectory(settings)
                     copyMissing(shipped, settings)
-                    ' The code looks some settings files up under the upper-cased path (block files):
-                    ' on a case-sensitive file system that is another folder, so it gets a copy too.
+                    ' The code looks some settings files up under the upper-cased path (block files), and a
+                    ' file written where there is none yet can land there: on a case-sensitive file system
+                    ' that is another folder, so each of its folders is a link to the settings folder's own.
                     For Each shippedFolder As String In IO.Directory.GetDirectories(shipped)
                         Dim upper As String = UCase(IO.Path.Combine(settings, IO.Path.GetFileName(shippedFolder)))
                         If Not IO.Directory.Exists(upper) Then
-                            IO.Directory.CreateDirectory(upper)
-                            My.Computer.FileSystem.CopyDirectory(shippedFolder, upper, True)
+                            IO.Directory.CreateDirectory(UCase(settings))
+                            symlink(IO.Path.Combine(settings, IO.Path.GetFileName(shippedFolder)), upper)
                         End If
                     Next
                     My.Computer.Registry.SetValue(key, "IniFilePath", settings)

@@ -35,6 +35,16 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
+    Public Sub PitShape_IsReadBackFromTheSettingsFileItMakes()
+        Dim name As String = Unique("Pit")
+        File.Delete(returnCurrentDrawing().globals.globalsFileName())
+        Run(Sub() Call New torriRiaCommands().pitShape(), "cmdAdd|txtEntered=" & name & "|cmdOK|cmdOK")
+        Dim nextSession As New clsNewGlobals With {.parentClass = returnCurrentDrawing()}
+        nextSession.readBasics("")
+        Assert.NotNull(nextSession.findPitShape(name))
+    End Sub
+
+    <Fact>
     Public Sub SightDistances_SelectsAHeldTableByName()
         Dim first As String = Unique("SightA")
         Run(Sub() Call New torriRiaCommands().sightDistances(),
