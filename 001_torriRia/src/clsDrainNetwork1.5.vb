@@ -342,7 +342,7 @@ Partial Public Class clsDrainNetwork1
             Dim CentreLineToInverTDepth As Double = mypipe.actualPipe.cover5 - mypipe.actualPipe.topwallthicknessD - mypipe.actualPipe.internalDiameter3
 
             ' An invert level larger than 1e8 in size is treated as unset. Levels that were
-            ' already set are kept.
+            ' already set are kept here, and graded again from the surface below.
             If Math.Abs(mypipe.ds1PipeLevels.InvertLevel) > 100000000 Then
                 mypipe.ds1PipeLevels.InvertLevel = mypipe.ds1Pit.DTMSurfaceLevel - CentreLineToInverTDepth
             End If
@@ -351,6 +351,10 @@ Partial Public Class clsDrainNetwork1
             End If
 
         Next
+        ' Reading the network graded its pipes against the ground of a network without a surface:
+        ' their profiles and inverts are made again from the surface, as the next read makes them.
+        createpipeprofiles()
+        gradePipes()
     End Sub
     '====================================================================================
     Public Function addNode(ByVal x As Double, ByVal y As Double, ByVal isTemporary As Boolean) As clsDrainPits

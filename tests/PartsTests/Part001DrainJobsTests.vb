@@ -208,6 +208,10 @@ Public Class Part001DrainJobsTests
             saved.read()
             Assert.Equal(surface, saved.cboDesignSurface.text)
             Assert.Equal(11.5, saved.pits.Single(Function(p) p.x = 150).DTMSurfaceLevel, 6)
+            ' The pipe from (100,0) to (150,0) as saved: its inverts the cover, wall and diameter
+            ' (0.925) below the ground at its ends.
+            Dim pipe() As String = Split(File.ReadAllLines(saved.pipeName()).Single(Function(l) l.StartsWith("5-3/")), "|")
+            Assert.Equal({10.075, 10.575}, {Math.Round(Val(pipe(11)), 3), Math.Round(Val(pipe(12)), 3)})
         Finally
             Call New clsARDDictionary().saveDataLocation("")
             zdat.filePaths = job
