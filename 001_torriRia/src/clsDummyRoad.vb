@@ -44,7 +44,7 @@ Public Class clsDummyRoad
     End Sub
     ''' <summary>
     ''' Writes Settings.Obj in a folder named after the road, as sight distance lines, then profile
-    ''' dictionaries, then profile bands. Any exception is discarded, so a failed save gives the
+    ''' dictionaries, then profile bands, then the station band. Any exception is discarded, so a failed save gives the
     ''' caller no signal.
     ''' </summary>
     Public Sub save(ByVal specFile As String)
@@ -56,6 +56,7 @@ Public Class clsDummyRoad
             testfrmRoadSightDist7.makestring(wstr)
             profilesData.makestring(wstr)
             profileManager.makestring(wstr)
+            wstr.Add(testfrmUSProfileChainage.makestring)
             File.WriteAllLines(fileName, wstr.ToArray)
 
         Catch ex As Exception
@@ -82,6 +83,8 @@ Public Class clsDummyRoad
                     newform.breakstring(items)
                     ' Appended to the existing list, which is not cleared first.
                     profileManager.formBandlist.Add(newform)
+                Case 3025
+                    testfrmUSProfileChainage.breakstring(items)
                 Case 3051
                     profilesData.addDictionary(items)
                 Case 3050

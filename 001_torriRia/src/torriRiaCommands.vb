@@ -527,7 +527,7 @@ Public Class torriRiaCommands
         entry.currentRoad.save("")
     End Sub
 
-    ''' <summary>Add Stations: the road's station band settings, shown as their saved string on OK.</summary>
+    ''' <summary>Add Stations: the road's station band settings, saved with the road and shown as their saved string on OK.</summary>
     <CommandMethod("CSDPROFILESTATIONS")>
     Public Sub profileStations()
         Dim road As String = ask("Road name")
@@ -536,7 +536,9 @@ Public Class torriRiaCommands
         stations.currentDrawing = returnCurrentDrawing()
         stations.currentRoad = drawingRoad(stations.currentDrawing, road)
         stations.showForm()
-        If stations.OKPressed Then tell(stations.currentRoad.testfrmUSProfileChainage.makestring)
+        If Not stations.OKPressed Then Exit Sub
+        stations.currentRoad.save("")
+        tell(stations.currentRoad.testfrmUSProfileChainage.makestring)
     End Sub
 
     ''' <summary>The profiles a road's profile group shows, saved with the road on OK.</summary>

@@ -82,13 +82,18 @@ Public Class Part001ManagerJobsTests
     End Sub
 
     <Fact>
-    Public Sub ProfileStations_TakesTheDialogsBandSettings()
-        Dim written As String = Run(Sub() Call New torriRiaCommands().profileStations(), "T" & Now.Ticks & vbLf,
+    Public Sub ProfileStations_KeepsTheDialogsBandSettingsWithTheRoad()
+        Dim road As String = "T" & Now.Ticks
+        Run(Sub() Call New torriRiaCommands().profileStations(), road & vbLf,
             Sub(f)
                 f.Controls.Find("txtdBandHeight", True)(0).Text = "12.5"
                 Ctl(Of Button)(f, "cmdOK").PerformClick()
             End Sub)
-        Assert.Contains("|12.5|", written)
+        ' The road as its next opening reads it.
+        Dim reopened As New clsDummyRoad
+        reopened.name.userName = road
+        reopened.read("")
+        Assert.Equal("12.5", reopened.testfrmUSProfileChainage.txtdBandHeight.text)
     End Sub
 
     <Fact>
