@@ -290,6 +290,32 @@ Public Class torriRiaCommands
         editLabelStyle(comboSpecial.labelStyleRoads28, "")
     End Sub
 
+    ''' <summary>
+    ''' Default Layer Names (frmDefaultLayerStyleCreate) on the layer name style of this name from
+    ''' the common folder's LayerStyles.lst (a new style when it has none); on OK the style is kept
+    ''' there as its last item, the one the layer names are built from.
+    ''' </summary>
+    <CommandMethod("CSDLAYERSTYLE")>
+    Public Sub layerStyle()
+        Dim name As String = ask("Layer style name")
+        If name = "" Then Exit Sub
+        Dim styles As New clsLayerStyles
+        styles.fileName = zdat.filePaths.commonFolder & "LayerStyles.lst"
+        Dim items() As String = Nothing
+        styles.returnData(name, items)
+        If UBound(items) < 1 Then ReDim items(1)
+        Dim style As New clsDefaultsLayerStyleItem
+        style.breakString(items(UBound(items)))
+        Dim form As New frmDefaultLayerStyleCreate
+        style.writeToForm(form)
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        style.readFromForm(form)
+        items(UBound(items)) = style.makeARDString
+        styles.passInData(name, items)
+        styles.writeOutData()
+        tell("Layer style " & name & ": " & style.makeARDString)
+    End Sub
+
 #End Region
 
 #Region "Drainage, sight distances, section checks and surfaces"

@@ -146,6 +146,17 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub LayerStyle_KeepsTheStyleTheLayerNamesAreBuiltFrom()
+        Dim style As String = "T" & Now.Ticks
+        Run(style & vbLf, Sub(f)
+                              f.Controls.Find("cboDIsplayOrderOne", True)(0).Text = ts(112).t
+                              f.Controls.Find("txtRoadNamePrefix", True)(0).Text = "R_"
+                              CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                          End Sub, Sub() Call New torriRiaCommands().layerStyle())
+        Assert.Equal("R_Main", New clsLayerNameStandardsCreation().returnFullLayerName(style, "Main", "L1", True))
+    End Sub
+
+    <Fact>
     Public Sub Lots_CancelOnTheNewSiteNameAddsNoSite()
         Dim sites As Integer = returnCurrentDrawing().polylots.returnNameList.Count
         Dim asked As Integer
