@@ -186,6 +186,7 @@ Module READ12D_BAS
                         numpts = -1
                     End If
                     currentz = -99
+                    BREAKLINE_LINE = False
                     Select Case UCase(lnarray(1))
 
                         Case "SUPER"

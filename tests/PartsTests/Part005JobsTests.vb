@@ -394,6 +394,16 @@ Public Class Part005JobsTests
         Assert.Equal({"1,1000,5010,12,KERBB,", "2,1010,5010,13,KERBB,"}, File.ReadAllLines(Path.ChangeExtension(file12d, ".CSV")))
     End Sub
 
+    ' read12d: a 3D string after a "breakline line" string is drawn in 3D.
+    <Fact>
+    Public Sub Import_12dStringAfterABreaklineLineIsDrawnIn3D()
+        Dim file12d As String = Path.ChangeExtension(Temp(".tmp"), ".12da")
+        File.WriteAllLines(file12d, {"string super {", "name KERBA", "breakline line", "data {", "1000 5000 10", "1010 5000 11", "}", "}",
+                                     "string super {", "name KERBB", "data {", "1000 5010 12", "1010 5010 13", "}", "}", ""})
+        Answering(Sub() Call New Stringer_Function_calls().sub_read12d(), file12d)
+        Assert.Single(Model().OfType(Of Polyline3d)())
+    End Sub
+
     ' remxd: the strings lose the plug-in's extended data.
     <Fact>
     Public Sub Blocks_StringerDataRemovedFromStrings()
