@@ -291,6 +291,32 @@ Public Class torriRiaCommands
         editLabelStyle(comboSpecial.labelStyleRoads28, "")
     End Sub
 
+    ''' <summary>
+    ''' Default Layer Names (frmDefaultLayerStyleCreate) on the layer name style of this name from
+    ''' the common folder's LayerStyles.lst (a new style when it has none); on OK the style is kept
+    ''' there as its last item, the one the layer names are built from.
+    ''' </summary>
+    <CommandMethod("CSDLAYERSTYLE")>
+    Public Sub layerStyle()
+        Dim name As String = ask("Layer style name")
+        If name = "" Then Exit Sub
+        Dim styles As New clsLayerStyles
+        styles.fileName = zdat.filePaths.commonFolder & "LayerStyles.lst"
+        Dim items() As String = Nothing
+        styles.returnData(name, items)
+        If UBound(items) < 1 Then ReDim items(1)
+        Dim style As New clsDefaultsLayerStyleItem
+        style.breakString(items(UBound(items)))
+        Dim form As New frmDefaultLayerStyleCreate
+        style.writeToForm(form)
+        If Application.ShowModalDialog(form) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        style.readFromForm(form)
+        items(UBound(items)) = style.makeARDString
+        styles.passInData(name, items)
+        styles.writeOutData()
+        tell("Layer style " & name & ": " & style.makeARDString)
+    End Sub
+
 #End Region
 
 #Region "Drainage, sight distances, section checks and surfaces"
@@ -528,7 +554,7 @@ Public Class torriRiaCommands
         entry.currentRoad.save("")
     End Sub
 
-    ''' <summary>Add Stations: the road's station band settings, shown as their saved string on OK.</summary>
+    ''' <summary>Add Stations: the road's station band settings, saved with the road and shown as their saved string on OK.</summary>
     <CommandMethod("CSDPROFILESTATIONS")>
     Public Sub profileStations()
         Dim road As String = ask("Road name")
@@ -537,7 +563,9 @@ Public Class torriRiaCommands
         stations.currentDrawing = returnCurrentDrawing()
         stations.currentRoad = drawingRoad(stations.currentDrawing, road)
         stations.showForm()
-        If stations.OKPressed Then tell(stations.currentRoad.testfrmUSProfileChainage.makestring)
+        If Not stations.OKPressed Then Exit Sub
+        stations.currentRoad.save("")
+        tell(stations.currentRoad.testfrmUSProfileChainage.makestring)
     End Sub
 
     ''' <summary>The profiles a road's profile group shows, saved with the road on OK.</summary>

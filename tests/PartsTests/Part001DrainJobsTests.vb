@@ -35,6 +35,16 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
+    Public Sub PitShape_IsReadBackFromTheSettingsFileItMakes()
+        Dim name As String = Unique("Pit")
+        File.Delete(returnCurrentDrawing().globals.globalsFileName())
+        Run(Sub() Call New torriRiaCommands().pitShape(), "cmdAdd|txtEntered=" & name & "|cmdOK|cmdOK")
+        Dim nextSession As New clsNewGlobals With {.parentClass = returnCurrentDrawing()}
+        nextSession.readBasics("")
+        Assert.NotNull(nextSession.findPitShape(name))
+    End Sub
+
+    <Fact>
     Public Sub SightDistances_SelectsAHeldTableByName()
         Dim first As String = Unique("SightA")
         Run(Sub() Call New torriRiaCommands().sightDistances(),
@@ -198,6 +208,10 @@ Public Class Part001DrainJobsTests
             saved.read()
             Assert.Equal(surface, saved.cboDesignSurface.text)
             Assert.Equal(11.5, saved.pits.Single(Function(p) p.x = 150).DTMSurfaceLevel, 6)
+            ' The pipe from (100,0) to (150,0) as saved: its inverts the cover, wall and diameter
+            ' (0.925) below the ground at its ends.
+            Dim pipe() As String = Split(File.ReadAllLines(saved.pipeName()).Single(Function(l) l.StartsWith("5-3/")), "|")
+            Assert.Equal({10.075, 10.575}, {Math.Round(Val(pipe(11)), 3), Math.Round(Val(pipe(12)), 3)})
         Finally
             Call New clsARDDictionary().saveDataLocation(Part001FormsTests.LibraryStarted.DataFolder)
             zdat.filePaths = job
