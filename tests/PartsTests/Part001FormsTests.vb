@@ -13,16 +13,33 @@ Public Class Part001FormsTests
     ''' the drawing's data (Implements IClassFixture(Of Part001FormsTests.LibraryStarted)): started as
     ''' the host starts it, on a data folder of the tests' own, new for each run, that the drawing
     ''' keeps as its data location (clsARDDictionary.saveDataLocation). No test then reads or writes
-    ''' the unsaved drawing's data folder that the README's commands use.
+    ''' the unsaved drawing's data folder that the README's commands use. The program-settings folder,
+    ''' which the README's commands share, is put back as the class found it once its tests have run.
     ''' </summary>
     Public Class LibraryStarted
+        Implements IDisposable
         Public Shared ReadOnly DataFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "PartsTests" & Guid.NewGuid().ToString("N"))
+        Private ReadOnly settingsFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "DORMELIA", "ARD", "Program Settings")
+        Private ReadOnly settingsFiles As New Dictionary(Of String, Byte())
 
         Public Sub New()
-            If modPublics.zdat IsNot Nothing AndAlso modPublics.zdat.filePaths.baseFolder = DataFolder Then Return
-            IO.Directory.CreateDirectory(IO.Path.Combine(DataFolder, "AdvRoads-10"))
-            Call New clsARDDictionary().saveDataLocation(DataFolder)
-            Call New torriRiaStart().Initialize()
+            If modPublics.zdat Is Nothing OrElse modPublics.zdat.filePaths.baseFolder <> DataFolder Then
+                IO.Directory.CreateDirectory(IO.Path.Combine(DataFolder, "AdvRoads-10"))
+                Call New clsARDDictionary().saveDataLocation(DataFolder)
+                Call New torriRiaStart().Initialize()
+            End If
+            For Each name As String In IO.Directory.GetFiles(settingsFolder, "*", IO.SearchOption.AllDirectories)
+                settingsFiles(name) = IO.File.ReadAllBytes(name)
+            Next
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            For Each name As String In IO.Directory.GetFiles(settingsFolder, "*", IO.SearchOption.AllDirectories)
+                If Not settingsFiles.ContainsKey(name) Then IO.File.Delete(name)
+            Next
+            For Each kept In settingsFiles
+                IO.File.WriteAllBytes(kept.Key, kept.Value)
+            Next
         End Sub
     End Class
 
