@@ -411,6 +411,8 @@ Partial Public Class frmXsectPlotMain
         ' The end is start plus the absolute page range, so the window always runs forward: start
         ' 100 with range -50 gives end 150. Val reads non-numeric text as 0.
         Me.cboEndChain.Text = CStr(Val(Me.cboStartChain.Text) + Math.Abs(Me.pageSetting.range))
+        Me.pageSetting.startCh = Val(temp)
+        Me.pageSetting.endCh = Val(Me.cboEndChain.Text)
         ignoreEvents = False
         cmdUpdate_Click(sender, e)
         Me.cboChainage.Text = temp
@@ -427,6 +429,7 @@ Partial Public Class frmXsectPlotMain
         If cboUpdateMethod.Text = "Manual Update" Then
             cmdUpdate.Visible = True
         End If
+        pageSetting.endCh = Val(cboEndChain.Text)
         cmdUpdate_Click(sender, e)
         readClasses(True)
         RaiseEvent plotSettingStartChainageChange()

@@ -530,10 +530,32 @@ Partial Public Class frmXsectPlotMain
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' A sheet picked stands for itself, not for the sheet of a station picked before.
+    ''' </summary>
     Private Sub cboPage_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPage.SelectedIndexChanged
         If ignoreEvents Then Exit Sub
         pageSetting.pageNo = cboPage.Text
+        pageSetting.chainage = ""
         RaiseEvent plotsettingPageChange()
+    End Sub
+
+    ''' <summary>
+    ''' The host's plot gives each station it plots with its sheet: Sheet lists the sheets and Zoom to
+    ''' Chainage the stations, each showing the page setting's choice.
+    ''' </summary>
+    Public Sub fillPages(pages As Dictionary(Of String, Integer))
+        Dim wasIgnoring As Boolean = ignoreEvents
+        ignoreEvents = True
+        cboPage.Items.Clear()
+        For page As Integer = 1 To pages.Values.DefaultIfEmpty(0).Max()
+            cboPage.Items.Add(CStr(page))
+        Next
+        cboChainage.Items.Clear()
+        cboChainage.Items.AddRange(pages.Keys.ToArray)
+        cboPage.Text = pageSetting.pageNo
+        cboChainage.Text = pageSetting.chainage
+        ignoreEvents = wasIgnoring
     End Sub
 
     ''' <summary>

@@ -57,9 +57,10 @@ Public Class clsPlotScreenHost
     ''' <summary>
     ''' The writer first scans the drawing, so the set-out entities of an earlier plot are replaced
     ''' (reused under their keys), and writes the list to model space, or to the named layout (made when missing) when
-    ''' layoutName is not blank. Returns the number of entity groups written.
+    ''' layoutName is not blank. The groups drawn under the keys erased (but the blank one, which
+    ''' every entity's blank tag joins) are erased first. Returns the number of entity groups written.
     ''' </summary>
-    Private Shared Function write(plotting As List(Of clsMyObjectCollection), layoutName As String) As Integer
+    Private Shared Function write(plotting As List(Of clsMyObjectCollection), layoutName As String, Optional erased As List(Of String) = Nothing) As Integer
         Dim writer As New clsAutocadEntities
         If Trim(layoutName) <> "" Then
             clsACW.createNetLayout(layoutName)
@@ -67,6 +68,7 @@ Public Class clsPlotScreenHost
             writer.layOutName = layoutName
         End If
         writer.scanDrawing()
+        If erased IsNot Nothing Then writer.deleteKey(writer.returnEntitiesDictBucket.Where(Function(b) b.Key <> "" And erased.Contains(b.Key)).ToDictionary(Function(b) b.Key, Function(b) b.Value))
         writer.drawSetOutObjects(plotting)
         Return plotting.Count
     End Function
@@ -153,8 +155,15 @@ Public Class clsPlotScreenHost
     ''' copy of the bands, each band its chainage's data and surface numbers, stacked from 0 in list
     ''' order; the sheet computes its offsets, datum and highest value, goes into the column
     ''' (clsXsectColumn3.addsection) and plots. The list is written as plot writes it.
+    ''' A column holds the sections that fit the sheet's height (Basic Settings' default height less
+    ''' its top and bottom margins); the columns stand a section width and the column spacing apart
+    ''' across the sheet's width, and each further sheet a sheet's width to the right. pages gets each
+    ''' station (as the station lists show it) with its sheet. With the page setting's start and end
+    ''' applied only the stations between them are plotted; in One Page mode only the sheet pageNo, or
+    ''' the sheet holding the chosen station, which then becomes pageNo: what earlier plots drew of
+    ''' the other sheets is erased.
     ''' </summary>
-    Public Shared Function plotSections(plotItems As clsMultiPlottingInputData, roadName As String, layoutName As String) As Integer
+    Public Shared Function plotSections(plotItems As clsMultiPlottingInputData, roadName As String, layoutName As String, Optional pages As Dictionary(Of String, Integer) = Nothing) As Integer
         Dim basic As clsfrmProfBasics = TryCast(plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics)
         Dim widthBand As clsFrmXsectPlotWidths2 = TryCast(plotItems.returnFirstInstance("sectionPlotWidths2"), clsFrmXsectPlotWidths2)
         Dim halfWidth As Double = 10
@@ -189,7 +198,16 @@ Public Class clsPlotScreenHost
         If road.RD.UboundSL > 0 Then zdat.chainageData_Sections.addSectionChainages(roadName, surfaces.Keys.ToList, road.RD, collected)
         Dim geometry As clsUniversalDataChainage0 = zdat.chainageData_Sections.returnChainageGeometry(roadName)
         Dim column As New clsXsectColumn3(basic, globals)
+        If pages Is Nothing Then pages = New Dictionary(Of String, Integer)
+        Dim page As Integer = 1
+        Dim columnNo As Integer = 1
+        Dim columnWidth As Double = common.maximumXValuePlotted + basic.data.txtDColumnSpacing
+        Dim columnsOnSheet As Integer = Math.Max(1, Int((basic.data.txtDDefaultWidth - basic.data.txtDLeftMargin - basic.data.txtDRightMargin + basic.data.txtDColumnSpacing) / columnWidth))
+        globals.highYFromTitleBlock = basic.data.txtDDefaultHeight - basic.data.txtDTopMargin - basic.data.txtDBottomMargin
+        Dim sheets As New List(Of clsxsectplotNewSection0)
         For i As Integer = 1 To road.RD.UboundSL
+            Dim ch As Double = road.RD.SL(i).gch.chainage
+            If plotItems.pagesetting.chkApplyStartEnd = "1" AndAlso (ch < plotItems.pagesetting.startCh - 0.0005 Or ch > plotItems.pagesetting.endCh + 0.0005) Then Continue For
             Dim sheet As New clsxsectplotNewSection0
             sheet.roadname = roadName
             sheet.uniqueDrivewayID = i
@@ -244,11 +262,31 @@ Public Class clsPlotScreenHost
             Next
             sheet.computeOffsets()
             sheet.computeDatumPositionsAndHighestValue(globals.topsettings, basic.data.chkEnableGrid, -1.0E+30)
+            If Not column.doesItFitVertically(sheet.localSettings.onTopHighValue - sheet.localSettings.lowYValuePlot) Then
+                column = New clsXsectColumn3(basic, globals)
+                columnNo += 1
+                If columnNo > columnsOnSheet Then page += 1 : columnNo = 1
+            End If
+            sheet.localSettings.pageNum = page
+            sheet.localSettings.columnNum = columnNo
+            sheet.localSettings.xoffset = (page - 1) * basic.data.txtDDefaultWidth + (columnNo - 1) * columnWidth
             column.addsection(sheet)
-            sheet.plot()
-            sheet.plotToCurrentDrawing(plotting, True, New clsFrmOriginAdjustments, -1, modEnums.plotEngineType.sections, New List(Of String))
+            sheets.Add(sheet)
+            pages(Trim(myUtility.fPbFormat(ch, 12, 3))) = page
         Next
-        Return write(plotting, layoutName)
+        Dim shown As Integer = 0
+        If UCase(plotItems.pagesetting.mode) <> "ALL" Then
+            shown = Math.Max(1, CInt(Val(plotItems.pagesetting.pageNo)))
+            Dim station As String = Trim(myUtility.fPbFormat(Val(plotItems.pagesetting.chainage), 12, 3))
+            If Trim(plotItems.pagesetting.chainage) <> "" AndAlso pages.ContainsKey(station) Then shown = pages(station)
+            plotItems.pagesetting.pageNo = CStr(shown)
+        End If
+        Dim leftOut As New List(Of clsMyObjectCollection)
+        For Each sheet As clsxsectplotNewSection0 In sheets
+            sheet.plot()
+            sheet.plotToCurrentDrawing(If(shown = 0 Or sheet.localSettings.pageNum = shown, plotting, leftOut), True, New clsFrmOriginAdjustments, -1, modEnums.plotEngineType.sections, New List(Of String))
+        Next
+        Return write(plotting, layoutName, leftOut.Select(Function(group) Split(group.setOutXData, "\G#@")(0)).ToList)
     End Function
 
     ''' <summary>
@@ -318,7 +356,9 @@ Public Class clsPlotScreenHost
 
     Private Sub xsectForm_doThePlotting() Handles xsectForm.doThePlotting, xsectForm.doAnUpdate, xsectForm.newStyle, xsectForm.plotsettingPageChange,
             xsectForm.plotSettingStartChainageChange, xsectForm.plotSettingEndChainageChange, xsectForm.plotsettingModeChange
-        plotSections(xsectForm.plotItems, xsectForm.roadname, "")
+        Dim pages As New Dictionary(Of String, Integer)
+        plotSections(xsectForm.plotItems, xsectForm.roadname, "", pages)
+        xsectForm.fillPages(pages)
     End Sub
     Private Sub xsectForm_plotToLayout() Handles xsectForm.plotToLayout
         plotSections(xsectForm.plotItems, xsectForm.roadname, xsectForm.layoutName)
