@@ -343,6 +343,7 @@ Public Class frmXsectPlotBdyByLay7
         fillComboWithLayers(cboLineLayer)
         fillComboWithLayers(cboSymbolLayer)
 
+        zdat.symbolList = New clsSymbolsSelect
         zdat.symbolList.fillCombo(cboSymbolName)
 
         setUpCaptions()
