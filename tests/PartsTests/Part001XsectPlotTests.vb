@@ -162,4 +162,102 @@ Public Class Part001XsectPlotTests
         End Using
     End Function
 
+    <Fact>
+    Public Sub SheetAndStation_OnePageDrawsOnlyTheSectionsOfTheSheetChosen()
+        dropBandList()
+        Dim listName As String = "XS" & Now.Ticks
+        Dim band As Integer
+        Dim onSheet2, withStation0 As List(Of Integer)
+        Dim sheetOfStation0 As String = ""
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Dim before As List(Of ObjectId) = modelSpace(db)
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmChainageManagement Then
+                                      f.Controls.Find("txtNewName", True)(0).Text = listName
+                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                                  ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
+                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      Dim main As frmXsectPlotMain = f
+                                      ' Sheets of one short column: the 13 stations fill several.
+                                      With CType(main.plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics).data
+                                          .txtDDefaultWidth = 100
+                                          .txtDDefaultHeight = 200
+                                      End With
+                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                      main.cbochainagelist.Text = listName
+                                      main.addSomething("Design Surface", "STD")
+                                      band = main.plotItems.plotProfiles.Last.drawingID
+                                      CType(f.Controls.Find("chkploteverything", True)(0), CheckBox).Checked = False
+                                      Dim sheet As ComboBox = f.Controls.Find("cboPage", True)(0)
+                                      sheet.Text = "2"
+                                      onSheet2 = stationsDrawn(db, band)
+                                      f.Controls.Find("cboChainage", True)(0).Text = "0.000"
+                                      withStation0 = stationsDrawn(db, band)
+                                      sheetOfStation0 = sheet.Text
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Assert.NotEmpty(onSheet2)
+        Assert.DoesNotContain(1, onSheet2)
+        Assert.Contains(1, withStation0)
+        Assert.Empty(withStation0.Intersect(onSheet2))
+        Assert.Equal("1", sheetOfStation0)
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            For Each id As ObjectId In modelSpace(db).Except(before)
+                tr.GetObject(id, OpenMode.ForWrite).Erase()
+            Next
+            tr.Commit()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ConfigureSource_LayersOpensOnAFreshStart()
+        dropBandList()
+        zdat.symbolList = Nothing
+        Dim opened As Boolean = False
+        Editor.InputReader = New StringReader("R1" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmXsectPlotUniversalBand Then
+                                      CType(f.Controls.Find("optDataSourceAdvanced", True)(0), RadioButton).Checked = True
+                                      f.Controls.Find("cboAdvancedType", True)(0).Text = "Layers"
+                                      ' A throw there leaves the Layers dialog unopened.
+                                      Try
+                                          CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
+                                      Catch ex As NullReferenceException
+                                      End Try
+                                  ElseIf TypeOf f Is frmXsectPlotBdyByLay7 Then
+                                      opened = True
+                                  ElseIf TypeOf f Is frmXsectPlotMain Then
+                                      CType(f.Controls.Find("cmdAddBand", True)(0), Button).PerformClick()
+                                  End If
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
+        Assert.True(opened)
+    End Sub
+
+    ' The stations (n of the key DRV|n|band|) of the band's section lines in model space.
+    Private Shared Function stationsDrawn(db As Database, band As Integer) As List(Of Integer)
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Return modelSpace(db).Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Polyline)().
+                Where(Function(p) p.XData IsNot Nothing).Select(Function(p) Split(CStr(p.XData.AsArray()(1).Value), "|")).
+                Where(Function(k) k.Length > 2 AndAlso k(0) = "DRV" AndAlso k(2) = CStr(band)).Select(Function(k) CInt(k(1))).ToList()
+        End Using
+    End Function
+
 End Class
