@@ -597,8 +597,7 @@ Partial Public Class frmXsectPlotUniversalBand
     ''' Configure Source: the advanced source's settings of the type chosen. A surface is edited in
     ''' frmxsectplotJustSurface22 through clsfrmXsectplotOtherSUrface20 and layers with their main
     ''' and alternate surfaces in frmXsectPlotBdyByLay7, as the chainage data maps them; the height
-    ''' difference, which no dialog edits, in a plain dialog of its fields. On OK the summary shows
-    ''' the choice; the band string keeps it.
+    ''' difference in frmxsectplotHtDiff. On OK the summary shows the choice; the band string keeps it.
     ''' </summary>
     Private Sub cmdEditAdvanced_Click(sender As Object, e As EventArgs) Handles cmdEditAdvanced.Click
         With passedInClass.newData
@@ -629,39 +628,16 @@ Partial Public Class frmXsectPlotUniversalBand
                     .dLayers.cboALternateSurface = dia.passedInClass.data.cboAlternateSurface
                     LblAdvancedSummary.Text = .dLayers.makeFormString
                 Case "HTDIFF"
-                    If Not editFields(.htDiff) Then Exit Sub
+                    Dim dia As New frmxsectplotHtDiff
+                    dia.passedInClass = .htDiff
+                    dia.userForm_Initialize()
+                    dia.writeToForm()
+                    If AcApp.ShowModalDialog(Me, dia, False) <> DialogResult.OK Then Exit Sub
+                    dia.readFromForm()
                     LblAdvancedSummary.Text = .htDiff.makeFormString
             End Select
         End With
     End Sub
-
-    ''' <summary>
-    ''' A plain dialog of the settings' fields: a surface list (the standard items) for each cbo
-    ''' field, units for cboUnits, a tick box for each chk field. OK writes them back.
-    ''' </summary>
-    Private Function editFields(settings As Object) As Boolean
-        Dim dia As New Form With {.Text = cboAdvancedType.Text, .AutoSize = True}
-        Dim panel As New FlowLayoutPanel With {.FlowDirection = FlowDirection.TopDown, .AutoSize = True, .Dock = DockStyle.Fill}
-        dia.Controls.Add(panel)
-        For Each field As Reflection.FieldInfo In settings.GetType.GetFields()
-            If field.Name.StartsWith("chk") Then
-                panel.Controls.Add(New CheckBox With {.Name = field.Name, .Text = field.Name, .AutoSize = True, .Checked = (field.GetValue(settings) = "1")})
-            Else
-                Dim combo As New ComboBox With {.Name = field.Name}
-                If field.Name = "cboUnits" Then combo.Items.AddRange({"M", "CM", "MM"}) Else combo.Items.AddRange(cboStandardSelection.Items.Cast(Of Object).ToArray)
-                combo.Text = field.GetValue(settings)
-                panel.Controls.AddRange({New Label With {.Text = field.Name, .AutoSize = True}, combo})
-            End If
-        Next
-        panel.Controls.Add(New Button With {.Name = "cmdOK", .Text = "OK", .DialogResult = DialogResult.OK})
-        panel.Controls.Add(New Button With {.Name = "cmdCancel", .Text = "Cancel", .DialogResult = DialogResult.Cancel})
-        If AcApp.ShowModalDialog(Me, dia, False) <> DialogResult.OK Then Return False
-        For Each field As Reflection.FieldInfo In settings.GetType.GetFields()
-            Dim ctl As Control = dia.Controls.Find(field.Name, True)(0)
-            If TypeOf ctl Is CheckBox Then field.SetValue(settings, readCheckBox01(ctl)) Else field.SetValue(settings, ctl.Text)
-        Next
-        Return True
-    End Function
 
     ''' <summary>
     ''' The caller reads the form after OK, so only the checks run here.
