@@ -13,8 +13,8 @@ Public Class clsProfileViewport40
   ''' </summary>
   Public Function makeString() As String Implements IMultiPlotting.makeString
     Dim txt As String
-    ' The trailing "|" after the last field means Split returns one more, empty element after
-    ' cboLocation.
+    ' The band's viewport (its handle, so a later plot updates the viewport it made) follows
+    ' cboLocation, in clsARDViewport's own "|"-terminated fields.
     txt = FID & "|"
     txt = txt & data.txtsHeading1 & "|"
     txt = txt & data.txtsHeading2 & "|"
@@ -33,6 +33,7 @@ Public Class clsProfileViewport40
     txt = txt & data.txtdrightwidth & "|"
     txt = txt & data.chkOutLineOnly & "|"
     txt = txt & data.cboLocation & "|"
+    txt = txt & viewportData.makeString
     Return txt
   End Function
 
@@ -66,6 +67,7 @@ Public Class clsProfileViewport40
     data.txtdrightwidth = Bits(15)
     data.chkOutLineOnly = Bits(16)
     data.cboLocation = Bits(17)
+    viewportData.breakString(Join(Bits.Skip(18).ToArray, "|"))
 
   End Sub
 

@@ -76,10 +76,11 @@ Public Class Part001ProfileTests
     End Sub
 
     ' Issue 26: Plot to Layout gives the layout the band's viewport onto R1's plan (its middle, 15 m
-    ' each side), once however often it plots.
+    ' each side), once however often it plots, also from the band read back from R1's saved list (as
+    ' a new session reads it).
     <Fact>
     Public Sub RoadProfile_AddPlanViewportPlotsWithTheNewBand()
-        Dim added As Integer = -1, views As List(Of String) = Nothing
+        Dim added As Integer = -1, views As List(Of String) = Nothing, reopened As List(Of String) = Nothing
         RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
                    Sub(f)
                        If TypeOf f Is frmProfPlanViewport Then
@@ -92,13 +93,21 @@ Public Class Part001ProfileTests
                            Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
                            Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
                            views = LayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
-                           items.RemoveAt(items.Count - 1) ' R1's list is saved without it: other tests plot R1 to the layout
                            Ctl(Of Button)(f, "cmdOK").PerformClick()
                        End If
+                   End Sub)
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                       Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
+                       reopened = LayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
+                       items.RemoveAt(items.Count - 1) ' R1's list is saved without it: other tests plot R1 to the layout
+                       Ctl(Of Button)(f, "cmdOK").PerformClick()
                    End Sub)
         CadApp.SetSystemVariable("TILEMODE", 1) ' making the viewport made paper space current; the other tests draw in model space
         Assert.Equal(1, added)
         Assert.Equal({"1000,1060 30"}, views)
+        Assert.Equal({"1000,1060 30"}, reopened)
     End Sub
 
     ''' <summary>The views of the layout's viewports onto model space (not the layout's own paper viewport).</summary>
