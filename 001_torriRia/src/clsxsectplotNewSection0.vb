@@ -651,6 +651,8 @@ Public Class clsxsectplotNewSection0
         'variables to store the plottedvalue of the highest and lowest values in the world
         'they are relative to the datum line.
 
+        ' With no band's levels (a height difference band alone) nothing stands above the bands' top line.
+        If MaxMinVals.ymax < MaxMinVals.ymin Then MaxMinVals.ymin = localsettings.datumlevelWorld : MaxMinVals.ymax = MaxMinVals.ymin
         localsettings.highDrawy = plotmm(MaxMinVals.ymax, localsettings.positionOfTopLine, localsettings.datumlevelWorld, globalSettings.scaley)
         localsettings.lowYValuePlot = plotmm(MaxMinVals.ymin, localsettings.positionOfTopLine, localsettings.datumlevelWorld, globalSettings.scaley)
         ' The plotted low value is held at 0 or below.

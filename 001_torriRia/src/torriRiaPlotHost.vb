@@ -159,7 +159,9 @@ Public Class clsPlotScreenHost
     ''' (clsXsectColumn3.addsection) and plots. The list is written as plot writes it.
     ''' A column holds the sections that fit the sheet's height (Basic Settings' default height less
     ''' its top and bottom margins); the columns stand a section width and the column spacing apart
-    ''' across the sheet's width, and each further sheet a sheet's width to the right. pages gets each
+    ''' across the sheet's width, and each further sheet a sheet's width to the right. A section plots
+    ''' its offset 0 at x 0, where the section classes centre a label; its xoffset, half a section
+    ''' width past the column's, puts its left edge at the column's edge. pages gets each
     ''' station (as the station lists show it) with its sheet. With the page setting's start and end
     ''' applied only the stations between them are plotted; in One Page mode only the sheet pageNo, or
     ''' the sheet holding the chosen station, which then becomes pageNo: what earlier plots drew of
@@ -226,13 +228,13 @@ Public Class clsPlotScreenHost
                 .rowNum = i
                 .columnNum = 1
                 .xleftDrawText.world = -halfWidth
-                .xleftDrawText.plotted = 0
+                .xleftDrawText.plotted = -common.maximumXValuePlotted / 2
                 .xrightDrawText.world = halfWidth
-                .xrightDrawText.plotted = common.maximumXValuePlotted
+                .xrightDrawText.plotted = common.maximumXValuePlotted / 2
                 .xleftDrawLines.world = -halfWidth
-                .xleftDrawLines.plotted = 0
+                .xleftDrawLines.plotted = -common.maximumXValuePlotted / 2
                 .xrightdrawlines.world = halfWidth
-                .xrightdrawlines.plotted = common.maximumXValuePlotted
+                .xrightdrawlines.plotted = common.maximumXValuePlotted / 2
             End With
             sheet.plotItems = New clsMultiPlottingInputData(plotItems.mode, roadName)
             Dim y As Double = 0
@@ -245,7 +247,6 @@ Public Class clsPlotScreenHost
                 If generic IsNot Nothing Then
                     generic.roadName = roadName
                     generic.plotEngineType = modEnums.plotEngineType.sections
-                    generic.profileChainageOffset = -halfWidth
                     generic.chainageData = geometry.chainageData(clsACW.makeProfileKey(sheet.chainage))
                     If generic.useGUID Then
                         generic.surface1No = geometry.findGUID(generic.GUID)
@@ -273,7 +274,7 @@ Public Class clsPlotScreenHost
             End If
             sheet.localSettings.pageNum = page
             sheet.localSettings.columnNum = columnNo
-            sheet.localSettings.xoffset = (page - 1) * basic.data.txtDDefaultWidth + (columnNo - 1) * columnWidth
+            sheet.localSettings.xoffset = (page - 1) * basic.data.txtDDefaultWidth + (columnNo - 1) * columnWidth + common.maximumXValuePlotted / 2
             column.addsection(sheet)
             sheets.Add(sheet)
             pages(Trim(myUtility.fPbFormat(ch, 12, 3))) = page

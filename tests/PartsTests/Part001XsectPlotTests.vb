@@ -109,17 +109,22 @@ Public Class Part001XsectPlotTests
     <Fact>
     Public Sub ChainageAndHeadings_TheirSettingsReachThePlot()
         Dim lines As List(Of Line) = Nothing
+        Dim labels As List(Of DBText) = Nothing
         Dim texts As List(Of String) = plotR1(Sub(f)
                                                    If TypeOf f Is frmxsectplotHeadings9 Then
                                                        f.Controls.Find("txtDHeadingBoxLength", True)(0).Text = "20"
+                                                   ElseIf TypeOf f Is frmxsectplotChainage16 Then
+                                                       f.Controls.Find("cboChainagePosition", True)(0).Text = "Middle"
                                                    ElseIf TypeOf f Is frmXsectPlotMain Then
                                                        CType(f, frmXsectPlotMain).addSomething("Design Surface", "STD")
                                                        edit(f, "Chainage")
                                                        edit(f, "Headings")
                                                    End If
-                                               End Sub, lines)
+                                               End Sub, lines, labels)
         ' Each station's chainage label, and a heading box 20 long left of the sheet's edge.
         Assert.Contains("60.000", texts)
+        ' At Middle the label stands on its section's centreline: mid-way across the band's frame (0 to 100).
+        Assert.Equal(50, labels.First(Function(t) t.TextString = "60.000").AlignmentPoint.X, 3)
         Assert.Equal(-20, lines.Min(Function(l) Math.Min(l.StartPoint.X, l.EndPoint.X)), 3)
     End Sub
 
@@ -169,37 +174,30 @@ Public Class Part001XsectPlotTests
 
     <Fact>
     Public Sub ConfigureSource_OkKeepsTheHeightDifferenceSurfacesInTheBand()
-        dropBandList()
         Dim summary As String = ""
         Dim band As clsfrmXsectGeneric50 = Nothing
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmXsectPlotUniversalBand Then
-                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
-                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
-                                      CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
-                                      summary = f.Controls.Find("LblAdvancedSummary", True)(0).Text
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      Dim main As frmXsectPlotMain = f
-                                      main.addSomething("Height Difference", "STD")
-                                      band = main.plotItems.plotProfiles.OfType(Of clsfrmXsectGeneric50)().LastOrDefault()
-                                  ElseIf f.Controls.Find("cboSurface1", True).Length > 0 Then
-                                      f.Controls.Find("cboSurface1", True)(0).Text = "[Existing]"
-                                      f.Controls.Find("cboSurface2", True)(0).Text = "[Design]"
-                                      CType(f.Controls.Find("chkOffsetsFirstSurface", True)(0), CheckBox).Checked = True
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        Dim labels As List(Of DBText) = Nothing
+        ' Ground under R1 rising 0.15 across it to the east.
+        Dim points = {960, 1160}.SelectMany(Function(x) {960, 1160}.Select(Function(y) New BELVETECGeom.point(x, y, 100 + 0.15 * (x - 1000)))).ToList()
+        CSDApi.Utilities.CreateCSDSurface("R1", "XS-HTDIFF", points, True, False, False, "standard", Nothing, Nothing, Nothing)
+        plotR1(Sub(f)
+                   If TypeOf f Is frmXsectPlotUniversalBand Then
+                       CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
+                       summary = f.Controls.Find("LblAdvancedSummary", True)(0).Text
+                   ElseIf TypeOf f Is frmXsectPlotMain Then
+                       Dim main As frmXsectPlotMain = f
+                       main.addSomething("Height Difference", "STD")
+                       band = main.plotItems.plotProfiles.OfType(Of clsfrmXsectGeneric50)().LastOrDefault()
+                   ElseIf f.Controls.Find("cboSurface1", True).Length > 0 Then
+                       f.Controls.Find("cboSurface1", True)(0).Text = "[Existing]"
+                       f.Controls.Find("cboSurface2", True)(0).Text = "[Design]"
+                       CType(f.Controls.Find("chkOffsetsFirstSurface", True)(0), CheckBox).Checked = True
+                   End If
+               End Sub, , labels)
         Assert.Equal("Height difference [Existing] - [Design]", summary)
         Assert.Contains("\G#@[Existing]|[Design]||0|1|0|", band.makeString)
+        ' The band alone on the sheet: each station's figures stack up the sheet from its foot (none at -1E+31).
+        Assert.InRange(labels.Min(Function(t) t.Position.Y), -10, 0)
     End Sub
 
     <Fact>
@@ -232,9 +230,9 @@ Public Class Part001XsectPlotTests
 
     ''' <summary>
     ''' CSDXSECTPLOT R1 on its shipped band list: drive acts on each dialog (a band gets heights 3 and
-    ''' 2.5; every other dialog is then OK'd), then Update; gives the texts drawn, and the lines.
+    ''' 2.5; every other dialog is then OK'd), then Update; gives the texts drawn, the lines and the text entities.
     ''' </summary>
-    Private Shared Function plotR1(drive As Action(Of Form), Optional ByRef lines As List(Of Line) = Nothing) As List(Of String)
+    Private Shared Function plotR1(drive As Action(Of Form), Optional ByRef lines As List(Of Line) = Nothing, Optional ByRef labels As List(Of DBText) = Nothing) As List(Of String)
         dropBandList()
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim before As List(Of ObjectId) = modelSpace(db)
@@ -262,6 +260,7 @@ Public Class Part001XsectPlotTests
             Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
             Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
             lines = drawn.OfType(Of Line)().ToList()
+            labels = drawn.OfType(Of DBText)().ToList()
             For Each e As DBObject In drawn
                 e.Erase()
             Next
