@@ -308,60 +308,41 @@ Public Class Part001XsectPlotTests
 
     <Fact>
     Public Sub SheetAndStation_OnePageDrawsOnlyTheSectionsOfTheSheetChosen()
-        dropBandList()
         Dim listName As String = "XS" & Now.Ticks
         Dim band As Integer
         Dim onSheet2, withStation0 As List(Of Integer)
         Dim sheetOfStation0 As String = ""
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
-        Dim before As List(Of ObjectId) = modelSpace(db)
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmChainageManagement Then
-                                      f.Controls.Find("txtNewName", True)(0).Text = listName
-                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
-                                  ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
-                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
-                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      Dim main As frmXsectPlotMain = f
-                                      ' Sheets of one short column: the 13 stations fill several.
-                                      With CType(main.plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics).data
-                                          .txtDDefaultWidth = 100
-                                          .txtDDefaultHeight = 200
-                                      End With
-                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
-                                      main.cbochainagelist.Text = listName
-                                      main.addSomething("Design Surface", "STD")
-                                      band = main.plotItems.plotProfiles.Last.drawingID
-                                      CType(f.Controls.Find("chkploteverything", True)(0), CheckBox).Checked = False
-                                      Dim sheet As ComboBox = f.Controls.Find("cboPage", True)(0)
-                                      sheet.Text = "2"
-                                      onSheet2 = stationsDrawn(db, band)
-                                      f.Controls.Find("cboChainage", True)(0).Text = "0.000"
-                                      withStation0 = stationsDrawn(db, band)
-                                      sheetOfStation0 = sheet.Text
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        plotR1(Sub(f)
+                 If TypeOf f Is frmChainageManagement Then
+                     f.Controls.Find("txtNewName", True)(0).Text = listName
+                     CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                     f.Close()
+                 ElseIf TypeOf f Is frmXsectPlotMain Then
+                     Dim main As frmXsectPlotMain = f
+                     ' Sheets of one short column: the 13 stations fill several.
+                     With CType(main.plotItems.returnFirstInstance("ProfileBaseSettings"), clsfrmProfBasics).data
+                         .txtDDefaultWidth = 100
+                         .txtDDefaultHeight = 200
+                     End With
+                     CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                     main.cbochainagelist.Text = listName
+                     main.addSomething("Design Surface", "STD")
+                     band = main.plotItems.plotProfiles.Last.drawingID
+                     CType(f.Controls.Find("chkploteverything", True)(0), CheckBox).Checked = False
+                     Dim sheet As ComboBox = f.Controls.Find("cboPage", True)(0)
+                     sheet.Text = "2"
+                     onSheet2 = stationsDrawn(db, band)
+                     f.Controls.Find("cboChainage", True)(0).Text = "0.000"
+                     withStation0 = stationsDrawn(db, band)
+                     sheetOfStation0 = sheet.Text
+                 End If
+             End Sub)
         Assert.NotEmpty(onSheet2)
         Assert.DoesNotContain(1, onSheet2)
         Assert.Contains(1, withStation0)
         Assert.Empty(withStation0.Intersect(onSheet2))
         Assert.Equal("1", sheetOfStation0)
-        Using tr As Transaction = db.TransactionManager.StartTransaction()
-            For Each id As ObjectId In modelSpace(db).Except(before)
-                tr.GetObject(id, OpenMode.ForWrite).Erase()
-            Next
-            tr.Commit()
-        End Using
     End Sub
 
     <Fact>
