@@ -393,7 +393,6 @@ Public Class clsPlotScreenHost
             vp.location = band.data.cboLocation
             vp.USERmultiOffsetCornerx = 0
             vp.USERmultiOffsetCornerY = plotmm(highest, common.positionOfTopLine, common.datumLevel, common.yScale) + zdat.myU.Value(10, 0.4)
-            data.viewportList.Add(vp)
         Next
         For Each band As IMultiPlotting In plotItems.plotProfiles
             band.plotHeadingsAndHorFrame()
