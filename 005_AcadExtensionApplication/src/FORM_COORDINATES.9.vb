@@ -140,6 +140,7 @@ Partial Public Class FORM_COORDINATES
                     End If
             End Select
         Next
+        GET_CELL_COORDS()
     End Sub
 
     ''' <summary>

@@ -143,6 +143,10 @@ Public Class Part005JobsTests
     ' STRC on a small RW5 job (two control points, eight shots, point 4 shot twice): EP7 is replaced by ED7 in all
     ' codes, then the coordinates form is answered from lines as the runner answers it, and closed.
     Private Shared Sub Strc(ParamArray lines() As String)
+        Strc(Nothing, lines)
+    End Sub
+
+    Private Shared Sub Strc(driver As Action(Of Form), ParamArray lines() As String)
         Dim rw5 As String = Temp(".rw5", "SP,PN100,N 5000.0000,E 1000.0000,EL 100.0000,--STN", "SP,PN101,N 5100.0000,E 1000.0000,EL 100.0000,--STN",
             "BK,OP100,BP101,BS0.00000,BC0.00000", "LS,HI 1.500,HR 1.500", "SS,OP100,FP1,AR90.00000,ZE90.00000,SD10.0000,--EP7",
             "SS,OP100,FP2,AR95.00000,ZE90.00000,SD20.0000,--EP7", "SS,OP100,FP3,AR45.00000,ZE90.00000,SD14.1421,--TREE",
@@ -150,7 +154,7 @@ Public Class Part005JobsTests
             "SS,OP100,FP6,AR200.00000,ZE90.00000,SD9.0000,--10201", "SS,OP100,FP7,AR220.00000,ZE90.00000,SD11.0000,--10201",
             "SS,OP100,FP4,AR135.00100,ZE90.00000,SD12.0010,--FE12")
         Typed({rw5, "cmd_replace", "txt_searchfor=EP7", "txt_replace=ED7", "cmd_txtrep_proceed", "cmd_automatic"}.Concat(lines).Concat({""}).ToArray())
-        CadApp.DialogDriver = AddressOf CadHost.Dialogs.Drive
+        CadApp.DialogDriver = If(driver, AddressOf CadHost.Dialogs.Drive)
         Try
             Call New Stringer_Function_calls().STRINGER_CONNECT()
         Finally
@@ -170,6 +174,19 @@ Public Class Part005JobsTests
     Public Sub FieldFile_CsvHasTheCurrentCodes()
         Strc("Command3")
         Assert.Equal(2, File.ReadAllLines(StringerData & "stringertemp_COORDS.csv").Count(Function(l) l.EndsWith(",ED7")))
+    End Sub
+
+    ' STRC: Replace Numeric gives the codes with a number in replcodes.txt that number (FE to 5: FE12 is 00512); To
+    ' Note then comments out the row selected in the grid (row 7), not the setup's control point in row 0.
+    <Fact>
+    Public Sub FieldFile_ReplaceNumericThenToNoteOnTheSelectedRow()
+        Strc(Sub(f)
+                 Dim grid = f.Controls.Find("listrecords", True).OfType(Of DataGridView)().FirstOrDefault()
+                 If grid IsNot Nothing Then grid.CurrentCell = grid.Rows(7).Cells(0)
+                 CadHost.Dialogs.Drive(f)
+             End Sub, "ToolStripMenuItem27", "delete")
+        Assert.Equal({"Note", "Coord"}, {surveyrec(0, 7), surveyrec(0, 0)})
+        Assert.EndsWith(",00512", surveyrec(6, 7))
     End Sub
 
     ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
