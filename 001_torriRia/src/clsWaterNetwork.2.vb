@@ -265,6 +265,7 @@ Public Class clsWaterexporttoepanet
         appendItem(mydoc, folderLocation)
         appendItem(mydoc, filename)
         appendItem(mydoc, optionsfile)
+        appendItem(mydoc, "")
         appendItem(mydoc, chkAutoZoom)
         appendItem(mydoc, txtDWindow.ToString("G17"))
         ' These blank slots keep the fixed positions of the later fields; breakString reads by

@@ -265,11 +265,11 @@ Public Class clsfrmRoadSightDist7
         With form.flexRoadSpeeds
             If form.chkTwoWay.Checked Then
                 ' Columns from index 6 onward are shown only while chkTwoWay is checked.
-                For i As Integer = 6 To .Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+                For i As Integer = 6 To .Columns.Count - 1
                     .Columns(i).Visible = True
                 Next
             Else
-                For i As Integer = 6 To .Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+                For i As Integer = 6 To .Columns.Count - 1
                     .Columns(i).Visible = False
                 Next
             End If

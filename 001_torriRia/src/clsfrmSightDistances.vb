@@ -96,7 +96,7 @@ Public Class clsfrmSightDistances
         Dim data As New datFrmSightDistanceFlex
         Dim match(data.formVar.Count) As Integer
         Dim flexecolumns As Integer
-        flexecolumns = form.flexSpeeds.Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+        flexecolumns = form.flexSpeeds.Columns.Count - 1
         Dim p3 As Integer
         For p3 = 0 To flexecolumns
             match(p3) = -1

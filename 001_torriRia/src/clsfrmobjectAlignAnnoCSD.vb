@@ -135,11 +135,11 @@ Public Class clsfrmobjectAlignAnnoCSD
             'set up a catcher for the column change
             Dim TranslateFColumns(tempObj.formVar.Count) As Integer
 
-            For t = 0 To form.DataGridView1.Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+            For t = 0 To form.DataGridView1.Columns.Count - 1
                 TranslateFColumns(t) = -1
             Next
             'fill the columns bit
-            For t = 0 To form.DataGridView1.Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+            For t = 0 To form.DataGridView1.Columns.Count - 1
                 'run through each column
                 For q = 0 To tempObj.formVar.Count - 1
                     'runthrough each container name
@@ -163,7 +163,7 @@ Public Class clsfrmobjectAlignAnnoCSD
                     ' same object, so the later values appear in gridVar.
                     .gridVar.Add(tempObj)
                     'this reads to each column
-                    For t = 0 To form.DataGridView1.Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+                    For t = 0 To form.DataGridView1.Columns.Count - 1
                         ' Grid columns with no matching formVar are ignored.
                         If Not TranslateFColumns(t) = -1 Then
                             tempObj.formVar(TranslateFColumns(t)).setTextAndCompute(r.Cells(t).Value, 0)

@@ -440,7 +440,7 @@ Public Module modUtilStandard
         flex.Visible = False
         ReDim indexList(list.Item(0).list.Count)
         ' lastused is the index of the last column, not the column count.
-        lastused = flex.Columns.GetColumnCount(DataGridViewElementStates.None) - 1
+        lastused = flex.Columns.Count - 1
         If lastused > UBound(indexList) Then ReDim indexList(lastused)
         For i = 0 To lastused
             indexList(i) = -1

@@ -47,15 +47,35 @@ Public Class Part001DrainJobsTests
     <Fact>
     Public Sub SightDistances_SelectsAHeldTableByName()
         Dim first As String = Unique("SightA")
+        Dim second As String = Unique("SightB")
+        ' Each table added gets a row of its four figures in the grid.
         Run(Sub() Call New torriRiaCommands().sightDistances(),
-            "cmdAdd|txtEntered=" & first & "|cmdOK|cmdAdd|txtEntered=" & Unique("SightB") & "|cmdOK|cboCurrentItem=" & first & "|txtsDescription=Urban|cmdOK")
+            "txtEntered=" & first & "|cmdOK|txtEntered=" & second & "|cmdOK|cboCurrentItem=" & first & "|txtsDescription=Urban|cmdOK",
+            Sub(f)
+                For Each speed As String In If(TypeOf f Is frmSightDistances, {"60", "80"}, {})
+                    CadHost.Dialogs.Answer(f, "cmdAdd")
+                    CType(f.Controls.Find("flexSpeeds", True)(0), DataGridView).Rows.Add(speed, "65", "105", "300")
+                Next
+                CadHost.Dialogs.Drive(f)
+            End Sub)
         Assert.Equal("Urban", returnCurrentDrawing().globals.findSighDistance(first).txtsDescription.text)
+        ' The tables as the next session reads them.
+        Dim nextSession As New clsNewGlobals With {.parentClass = returnCurrentDrawing()}
+        nextSession.readBasics("")
+        Assert.Equal({"60 65 105 300", "80 65 105 300"}, {first, second}.Select(Function(n) String.Join(" ", nextSession.findSighDistance(n).gridVar.Select(Function(r) r.colSpeed.text & " " & r.colStop.text & " " & r.colMan.text & " " & r.colOver.text))))
     End Sub
 
     <Fact>
     Public Sub RoadSight_SavesTheRoadsTwoWaySetting()
-        Run(Sub() Call New torriRiaCommands().roadSight(), "R1|chkTwoWay=1|cmdOK")
+        ' A speed row from chainage 25 is added; the next opening shows it again and saves what it shows.
+        Run(Sub() Call New torriRiaCommands().roadSight(), "R1|chkTwoWay=1|cmdOK",
+            Sub(f)
+                If TypeOf f Is frmRoadSightDist7 Then CType(f.Controls.Find("flexRoadSpeeds", True)(0), DataGridView).Rows.Add("25")
+                CadHost.Dialogs.Drive(f)
+            End Sub)
+        Run(Sub() Call New torriRiaCommands().roadSight(), "R1|cmdOK")
         Assert.Equal("1", returnCurrentDrawing().findRoadByName("R1").testfrmRoadSightDist7.chkTwoWay.text)
+        Assert.Contains("25", returnCurrentDrawing().findRoadByName("R1").testfrmRoadSightDist7.gridVar.Select(Function(r) r.colChain.text))
     End Sub
 
     <Fact>
@@ -197,6 +217,7 @@ Public Class Part001DrainJobsTests
         zdat.filePaths = New clsDirectories()
         Try
             Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+            Dim epanetLine As String = File.ReadAllLines(made.basicNAME()).Single(Function(l) l.StartsWith("2009"))
             ' A surface rising 1 per 100 eastwards from level 10.
             Dim surface As String = Unique("Ground")
             CSDApi.Utilities.CreateCSDSurface("", surface, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(0, -100, 10),
@@ -212,6 +233,8 @@ Public Class Part001DrainJobsTests
             ' (0.925) below the ground at its ends.
             Dim pipe() As String = Split(File.ReadAllLines(saved.pipeName()).Single(Function(l) l.StartsWith("5-3/")), "|")
             Assert.Equal({10.075, 10.575}, {Math.Round(Val(pipe(11)), 3), Math.Round(Val(pipe(12)), 3)})
+            ' Its EPANET export line, saved again, is the line it was read from.
+            Assert.Equal(epanetLine, File.ReadAllLines(saved.basicNAME()).Single(Function(l) l.StartsWith("2009")))
         Finally
             Call New clsARDDictionary().saveDataLocation(Part001FormsTests.LibraryStarted.DataFolder)
             zdat.filePaths = job
