@@ -22,10 +22,11 @@ Public Class clsGeneralCranky5
 
     ''' <summary>
     ''' Adds one label group drawn at x. Its widths left and right of x are those of its vertical
-    ''' texts.
+    ''' texts. Groups at one x (the labels of one offset in several bands) share one item and move together.
     ''' </summary>
     Public Sub addPlotGroup(ByVal x As Double, ByVal plotGroup As List(Of clsMyObjectCollection), ByVal isBandVertical As Boolean, ByVal crankOverRide As Integer)
-        Dim item As New clsGeneralCranky0
+        Dim item As clsGeneralCranky0 = Items.Find(Function(i) i.itemX = x)
+        If item Is Nothing Then item = New clsGeneralCranky0 : Items.Add(item)
         item.itemX = x
         item.plotx = x
         Dim edge As Double
@@ -38,7 +39,6 @@ Public Class clsGeneralCranky5
         container.isBandVertical = isBandVertical
         container.crankOverRide = crankOverRide
         item.plotCollection.Add(container)
-        Items.Add(item)
     End Sub
 
     ''' <summary>
