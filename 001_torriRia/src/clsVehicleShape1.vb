@@ -47,8 +47,8 @@ Public Class clsVehicleShape1
     End Sub
 
     ''' <summary>
-    ''' Copies through the string form and appends to newVehicle.lines without clearing it. Rotated
-    ''' lines and wheels are not copied.
+    ''' Copies through the string form and appends to newVehicle.lines without clearing it, and
+    ''' builds its wheel list, which rotateWheels needs. Rotated lines and wheels are not copied.
     ''' </summary>
     Public Sub cloneOriginalVehicle(ByVal newVehicle As clsVehicleShape1)
         Dim ln As clsVehicleShape0
@@ -61,6 +61,7 @@ Public Class clsVehicleShape1
                 ln.breakString(sln.makeString)
                 .lines.Add(ln)
             Next
+            .createWHeelList()
         End With
     End Sub
     ''' <summary>

@@ -235,22 +235,21 @@ Public Class clsfrmProfVehicleEnvelope
     Public Sub plotProfileLine() Implements IMultiPlotting.plotProfileLine
 
 
-        ' The element list is built whenever line work or VC details are on, but only the line
-        ' work branch below uses it.
-        If chkProfileLineWork = "1" Or chkVCDetails = "1" Then createElementList()
-
-        'plotting the profile line first
-        If chkProfileLineWork = "1" Then
-            ' Elements plot into commonSettings, so polyLine and vc must be set before
-            ' plotElements runs. The polyline is only added to plotobjects once the elements have
-            ' filled it.
+        'plotting the vehicle's envelope first, once for each direction the band draws
+        For Each reverse As Boolean In directionsDrawn()
+            ' The envelope's stations on the sheet plot into a new polyline, the reverse one on
+            ' cboReverseLayer (on cboForwardsLayer when the band names none).
             commonSettings.polyLine = New clsAutocadPolyLine
             commonSettings.polyLine.polyLineLayer = cboForwardsLayer
+            If reverse And Trim(cboReverseLayer) <> "" Then commonSettings.polyLine.polyLineLayer = cboReverseLayer
             commonSettings.vc = plotVC
-            plotElements()
+            Dim envelope As List(Of clsVCChainages) = vehicleEnvelope(reverse).FindAll(Function(pt) pt.chainage >= commonSettings.startChainage And pt.chainage <= commonSettings.endChainage)
+            For Each pt As clsVCChainages In envelope
+                commonSettings.polyLine.addNextPoint(plotmm(pt.chainage, 0, commonSettings.lowestXValueWorld, commonSettings.xScale), plotmm(pt.level, commonSettings.positionOfTopLine, commonSettings.datumLevel, commonSettings.yScale))
+            Next
             plotobjects.updatePolyLines = True
             plotobjects.polylines.Add(commonSettings.polyLine)
-            If plotList.Count > 0 Then
+            If envelope.Count > 0 Then
                 If chkAddText = "1" Then
                     Dim mytext As String = txtSTextPrefix
                     If chkAddVehicleName = "1" Then mytext = mytext & cboVehicle
@@ -258,14 +257,14 @@ Public Class clsfrmProfVehicleEnvelope
                     ' Underscores in the prefix, vehicle name or suffix print as spaces.
                     mytext = Replace(mytext, "_", " ")
                     Dim singletext As New clsAutocadText
-                    ' The label goes at the first tangent's start or the last tangent's end. It is
+                    ' The label goes at the envelope's first or last station. It is
                     ' pushed outward by txtDTextStartEndOffset and justified away from the line.
                     ' Any other location adds no label.
                     Select Case cboLocation
                         Case Is = "Left"
-                            Dim miData As clsFrmVCElementTangent = plotList(0)
-                            singletext.x = plotmm(miData.x1, 0, commonSettings.lowestXValueWorld, commonSettings.xScale)
-                            singletext.y = plotmm(miData.y1, commonSettings.positionOfTopLine, commonSettings.datumLevel, commonSettings.yScale)
+                            Dim miData As clsVCChainages = envelope(0)
+                            singletext.x = plotmm(miData.chainage, 0, commonSettings.lowestXValueWorld, commonSettings.xScale)
+                            singletext.y = plotmm(miData.level, commonSettings.positionOfTopLine, commonSettings.datumLevel, commonSettings.yScale)
                             singletext.x = singletext.x - commonSettings.basicClass.data.txtDTextStartEndOffset
                             singletext.textLayer = cboTextLayer
                             singletext.textStyle = cboTextStyle
@@ -275,9 +274,9 @@ Public Class clsfrmProfVehicleEnvelope
                             singletext.text = mytext
                             plotobjects.text.Add(singletext)
                         Case Is = "Right"
-                            Dim miData As clsFrmVCElementTangent = plotList(plotList.Count - 1)
-                            singletext.x = plotmm(miData.x2, 0, commonSettings.lowestXValueWorld, commonSettings.xScale)
-                            singletext.y = plotmm(miData.y2, commonSettings.positionOfTopLine, commonSettings.datumLevel, commonSettings.yScale)
+                            Dim miData As clsVCChainages = envelope(envelope.Count - 1)
+                            singletext.x = plotmm(miData.chainage, 0, commonSettings.lowestXValueWorld, commonSettings.xScale)
+                            singletext.y = plotmm(miData.level, commonSettings.positionOfTopLine, commonSettings.datumLevel, commonSettings.yScale)
                             singletext.x = singletext.x + commonSettings.basicClass.data.txtDTextStartEndOffset
                             singletext.textLayer = cboTextLayer
                             singletext.textStyle = cboTextStyle
@@ -289,7 +288,7 @@ Public Class clsfrmProfVehicleEnvelope
                     End Select
                 End If
             End If
-        End If
+        Next
 
         'grade lines plotting
         If _verticalDetailsGradeOffsetFromDatum > -1 * 10 ^ 29 Then
@@ -634,6 +633,37 @@ Public Class clsfrmProfVehicleEnvelope
         End If
     End Sub
 
+    ''' <summary>
+    ''' False draws forwards and True reverse: the band's direction, and each direction ticked.
+    ''' None when the band draws no line work.
+    ''' </summary>
+    Private Function directionsDrawn() As List(Of Boolean)
+        Dim directions As New List(Of Boolean)
+        If chkProfileLineWork <> "1" Then Return directions
+        If cboDirection = "Forwards" Or chkFOrwards = "1" Then directions.Add(False)
+        If cboDirection = "Reverse" Or chkReverse = "1" Then directions.Add(True)
+        Return directions
+    End Function
+
+    ''' <summary>
+    ''' The band's vehicle from the library (turned round for reverse) driven along the profile:
+    ''' its back wheel every txtDChainageIncrement and at cboVCSegments steps over each curve, both
+    ''' wheels on the profile and its shape tilted between them, and the lowest level of its
+    ''' outline at each station. Empty when the library has no vehicle of the band's name.
+    ''' </summary>
+    Private Function vehicleEnvelope(ByVal reverse As Boolean) As List(Of clsVCChainages)
+        Dim vehicle As clsVehicleShape1 = Nothing
+        If Not zdat.globalVehicleCollection.findVehicle(cboVehicle, vehicle) Then Return New List(Of clsVCChainages)
+        Dim driven As New clsVehiclePositioning1
+        vehicle.cloneOriginalVehicle(driven.vehicle)
+        If reverse Then driven.vehicle.reverseVehicle()
+        Dim wheelBase As Double = driven.vehicle.txtfrontWheelX - driven.vehicle.txtbackWheelX
+        plotVC.computeVcAsLines(txtDChainageIncrement, Val(cboVCSegments))
+        plotVC.computeVehicleChainages(driven, txtDChainageIncrement, wheelBase, Val(cboVCSegments))
+        plotVC.computeClashes(driven, wheelBase, False, False, True)
+        Return driven.minLevels
+    End Function
+
     Public Sub plotElements()
 
         For Each element As IprofilePlotElements In plotList
@@ -661,8 +691,7 @@ Public Class clsfrmProfVehicleEnvelope
             'tangent 1
             Dim myTangent As New clsFrmVCElementTangent
             ' Every pass adds a tangent first, and the last pass adds no curve. Both the first and
-            ' last entries in plotList are therefore tangents, which the Left and Right labels
-            ' rely on.
+            ' last entries in plotList are therefore tangents.
             plotList.Add(myTangent)
             Dim startTangentCh, endTangentCh As Double
             startTangentCh = currentChainage + currentRadius * 0.5

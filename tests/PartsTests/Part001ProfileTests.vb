@@ -219,6 +219,50 @@ Public Class Part001ProfileTests
         Assert.Contains("Car", vehicles)
     End Sub
 
+    ' Issue 32: a Drive Clearances band draws its vehicle's envelope, the lowest underside as it drives
+    ' the driveway on both wheels. A vehicle whose underside stands 0.1 above its wheels on a 12 %
+    ' straight: the envelope stands 0.1 / cos(atan 0.12) = 0.1007 above the profile band's line.
+    <Fact>
+    Public Sub DrivewayProfile_DriveClearancesDrawTheVehiclesEnvelope()
+        Dim folder As String = zdat.filePaths.datafolder & "DriveWays\DW32"
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(folder & "\Design.VC.Txt", "0,100,0,0,0,|30,103.6,0,0,0,|")
+        zdat.globalVehicleCollection.createNewVehicle("Low32").breakString("1|4|Low32|\G#@0|0.1|5|0.1\#@")
+        Dim keys As List(Of String) = Nothing
+        Try
+            RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW32" & vbLf,
+                       Sub(f)
+                           If TypeOf f Is frmProfVehicleEnvelope Then
+                               Ctl(Of ComboBox)(f, "cboVehicle").Text = "Low32"
+                               Ctl(Of Button)(f, "cmdOK").PerformClick()
+                           ElseIf TypeOf f Is frmProfLevels Then
+                               Ctl(Of Button)(f, "cmdOK").PerformClick()
+                           ElseIf TypeOf f Is frmProfMainForm Then
+                               Ctl(Of Button)(f, "cmdVC").PerformClick()
+                               Ctl(Of Button)(f, "cmdEnvelope").PerformClick()
+                               Dim bands = CType(f, frmProfMainForm).plotItems.plotProfiles
+                               keys = bands.Skip(bands.Count - 2).Select(Function(b) "DRV|0|" & b.drawingID & "|").ToList() ' the profile band, the envelope band
+                           End If
+                       End Sub)
+        Finally
+            zdat.globalVehicleCollection.delete("Low32")
+        End Try
+        Dim profile As Polyline = ModelSpacePolyline(keys(0)), envelope As Polyline = ModelSpacePolyline(keys(1))
+        Dim p0 = profile.GetPoint2dAt(0), p1 = profile.GetPoint2dAt(1), mid = envelope.GetPoint2dAt(envelope.NumberOfVertices \ 2)
+        Dim clearance As Double = (mid.Y - (p0.Y + (p1.Y - p0.Y) * (mid.X - p0.X) / (p1.X - p0.X))) * 3.6 / (p1.Y - p0.Y)
+        Assert.Equal(0.1007, clearance, 4)
+    End Sub
+
+    Private Shared Function ModelSpacePolyline(key As String) As Polyline
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
+            Return ms.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Polyline)().
+                Single(Function(p) p.XData IsNot Nothing AndAlso CStr(p.XData.AsArray()(1).Value) = key)
+        End Using
+    End Function
+
     <Fact>
     Public Sub RoadProfile_UnknownRoadGetsTheMessageAndNoScreen()
         Dim shown As New List(Of String)
