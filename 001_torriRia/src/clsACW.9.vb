@@ -449,9 +449,9 @@ Partial Public Class clsACW
 
                     acPaperspaceViewport = getviewport(MYvportlocation, acTrans)
 
-                    ' All three statements after Else belong to the Else branch. A viewport found
-                    ' by handle is edited in place instead of the new one.
-                    If acPaperspaceViewport Is Nothing Then bExists = False Else : bExists = True : acVp = acPaperspaceViewport
+                    ' Both statements after Else belong to the Else branch: a viewport found by handle
+                    ' is edited in place, a handle not in the drawing gets the new one.
+                    If acPaperspaceViewport Is Nothing Then bExists = False Else bExists = True : acVp = acPaperspaceViewport
 
                 End If
 

@@ -24,7 +24,7 @@ Public Class clsFrmProfVCSchematic25Data
   ''' </summary>
   Public txtDDefaultTextHeight As String = 2.5
   Public cboTextStackTangent As String = "Central Above"
-  Public cboTextSTackCurve As String = "Central Above"
+  Public cboTextSTackCurve As String = "Stack Central"
   Public tangenttext As New List(Of clsFrmProfLevelsVC0)
   Public curvetext As New List(Of clsFrmProfLevelsVC0)
 

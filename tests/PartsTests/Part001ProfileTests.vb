@@ -110,6 +110,41 @@ Public Class Part001ProfileTests
         Assert.Equal({"1000,1060 30"}, reopened)
     End Sub
 
+    ' Issue 32: a viewport the user erased (its saved handle no longer in the drawing) is made anew.
+    <Fact>
+    Public Sub RoadProfile_PlanViewportErasedIsMadeAgain()
+        Dim views As List(Of String) = Nothing
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfPlanViewport Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Ctl(Of ComboBox)(f, "cboOptions").Text = "Add Plan Viewport"
+                           Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
+                           EraseLayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
+                           Ctl(Of Button)(f, "cmdPlotToLayout").PerformClick()
+                           views = LayoutViewports(CType(f, frmRoadProfilePlotting).layoutName)
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           items.RemoveAt(items.Count - 1) ' a plot saved R1's list with it: saved again without it
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       End If
+                   End Sub)
+        CadApp.SetSystemVariable("TILEMODE", 1)
+        Assert.Equal({"1000,1060 30"}, views)
+    End Sub
+
+    Private Shared Sub EraseLayoutViewports(layout As String)
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim layouts As DBDictionary = tr.GetObject(db.LayoutDictionaryId, OpenMode.ForRead)
+            Dim space As BlockTableRecord = tr.GetObject(CType(tr.GetObject(layouts.GetAt(layout), OpenMode.ForRead), Layout).BlockTableRecordId, OpenMode.ForRead)
+            For Each v In space.Cast(Of ObjectId)().Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).OfType(Of Viewport)().Skip(1).ToList()
+                v.Erase()
+            Next
+            tr.Commit()
+        End Using
+    End Sub
+
     ''' <summary>The views of the layout's viewports onto model space (not the layout's own paper viewport).</summary>
     Private Shared Function LayoutViewports(layout As String) As List(Of String)
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
@@ -154,7 +189,8 @@ Public Class Part001ProfileTests
     End Function
 
     ' Issue 26: each schematic band added from the screen draws on R1 (a 40 m curve at chainage 60 on
-    ' a 120 m straight; no superelevation here, so that band draws its frame and headings).
+    ' a 120 m straight; no superelevation here, so that band draws its frame and headings). Issue 32:
+    ' the VC band's defaults label the curve's length as well as the two 40 m tangents.
     <Fact>
     Public Sub RoadProfile_SchematicBandsDrawTheRoadsData()
         Dim texts As List(Of String) = Nothing
@@ -170,7 +206,7 @@ Public Class Part001ProfileTests
                        End If
                    End Sub)
         Assert.Contains("Superelevation", texts)
-        Assert.Contains(texts, Function(t) t.Contains("40.000"))
+        Assert.Equal(3, texts.Where(Function(t) t = "L=40.000(m)").Count())
         Assert.Contains(texts, Function(t) t.Contains("120.000"))
     End Sub
 
@@ -183,25 +219,38 @@ Public Class Part001ProfileTests
         Assert.True(IO.File.Exists(file))
     End Sub
 
+    ''' <summary>The keys of model space's entities (their band's drawing ID), a text's followed by its string.</summary>
     Private Shared Function ModelSpaceKeys() As List(Of String)
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
             Dim ms As BlockTableRecord = tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForRead)
-            Return ms.Cast(Of ObjectId)().Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), Entity).XData).
-                Where(Function(x) x IsNot Nothing).Select(Function(x) CStr(x.AsArray()(1).Value)).ToList()
+            Return ms.Cast(Of ObjectId)().Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), Entity)).Where(Function(e) e.XData IsNot Nothing).
+                Select(Function(e) CStr(e.XData.AsArray()(1).Value) & TryCast(e, DBText)?.TextString).ToList()
         End Using
     End Function
 
+    ' Issue 32: R1 opens on the shipped bands with the levels at its stations: at the IP (60) of its
+    ' 40 m curve between +5 % and -3.333 %, 103 - 0.08333 x 40 / 8 = 102.583.
+    <Fact>
+    Public Sub RoadProfile_OpensWithTheLevelsAtItsStations()
+        Dim key As String = Nothing
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f) key = "DRV|0|" & CType(f, frmRoadProfilePlotting).plotItems.returnFirstInstance("ProfileVC").drawingID & "|")
+        Assert.Contains(key & "102.583", ModelSpaceKeys())
+    End Sub
+
+    ' Issue 34: the driveway's level at a station: at the IP (20) of its 10 m curve between +5 % and
+    ' -5 %, 101 - 0.1 x 10 / 8 = 100.875.
     <Fact>
     Public Sub DrivewayProfile_PlotsTheBandsOnTheDrivewaysProfile()
         Dim folder As String = zdat.filePaths.datafolder & "DriveWays\DW19"
         IO.Directory.CreateDirectory(folder)
-        IO.File.WriteAllText(folder & "\Design.VC.Txt", "0,100,0,0,0,|30,101.5,0,0,0,|")
+        IO.File.WriteAllText(folder & "\Design.VC.Txt", "0,100,0,0,0,|20,101,10,0,0,|30,100.5,0,0,0,|")
         Dim key As String = Nothing
         RunCommand(AddressOf New torriRiaCommands().drivewayProfile, "DW19" & vbLf,
-                   Sub(f) key = "DRV|0|" & CType(f, frmProfMainForm).plotItems.returnFirstInstance("ProfileCh").drawingID & "|")
-        Assert.Contains(key, ModelSpaceKeys())
+                   Sub(f) key = "DRV|0|" & CType(f, frmProfMainForm).plotItems.returnFirstInstance("ProfileVC").drawingID & "|")
+        Assert.Contains(key & "100.875", ModelSpaceKeys())
     End Sub
 
     ' Issue 26: the vehicle library of the settings' common folder is read at the start.
