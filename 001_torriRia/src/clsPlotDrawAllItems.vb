@@ -249,16 +249,16 @@ Public Class clsPlotDrawAllItems
         If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Right", textLayer, textStyle))
     End Sub
 
-    ''' <summary>As addPlotSettings, a figure with no line, read left to right and ending at the point.</summary>
+    ''' <summary>As addPlotSettings, a figure with no line, upright but on the right of the point and hung from its top, so the first figure stays inside the band's left edge.</summary>
     Public Sub addPlotSettingsRight(ByVal textHeight As Double, ByVal aboveBelowOffset As Double, ByVal crankDistance As Double,
                                     ByVal textDistFromCrank As Double, ByVal bandHeight As Double, ByVal textLayer As String,
                                     ByVal textStyle As String)
         FORMeNTRIES.Clear()
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -(crankDistance + textDistFromCrank), aboveBelowOffset, 0, "Right", textLayer, textStyle))
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -aboveBelowOffset, -(crankDistance + textDistFromCrank), 90, "Right", textLayer, textStyle, "Top1"))
     End Sub
 
     Private Function bandText(ByVal id As Integer, ByVal height As Double, ByVal dx As Double, ByVal dy As Double, ByVal angle As Double, ByVal horizontal As String,
-                              ByVal layer As String, ByVal style As String) As clsPlotDrawTextItem1
+                              ByVal layer As String, ByVal style As String, Optional ByVal vertical As String = "Middle") As clsPlotDrawTextItem1
         bandText = New clsPlotDrawTextItem1
         With bandText
             .uniqueID = id
@@ -267,7 +267,7 @@ Public Class clsPlotDrawAllItems
             .txtDYposition = dy
             .cboANgle = CStr(angle)
             .cboHorizontal = horizontal
-            .cboVertical = "Middle"
+            .cboVertical = vertical
             .cboTextLayer = layer
             .cboTextStyle = style
             .lineItems.Add(New clsPlotTextItem0 With {.itemName = "T"})

@@ -75,8 +75,9 @@ Public Class Part001XsectPlotTests
             ' rises 3 m across it, the design stays at the profile's 100.
             Assert.Equal(New String() {"98.500", "100.000", "101.500"}, texts.SkipWhile(Function(t) t <> "98.500").Take(3))
             ' Each offset's upright figures stand at its line in both bands: at chainage 0 (the sheet's first section)
-            ' offset 0's (the line at x 50) at x 49, +10's inside the frame (0 to 100).
-            Assert.Equal(New Double() {49, 49, 99, 99}, drawn.OfType(Of DBText)().Where(Function(t) t.Rotation > 1 AndAlso t.Position.Y < 30 AndAlso t.Position.X < 140).Select(Function(t) Math.Round(t.Position.X, 3)).OrderBy(Function(x) x))
+            ' offset 0's (the line at x 50) at x 49, +10's inside the frame (0 to 100), and -10's, the first, upright
+            ' too but right of its line (the frame's left edge), from x 1 to 3.5.
+            Assert.Equal(New Double() {3.5, 3.5, 49, 49, 99, 99}, drawn.OfType(Of DBText)().Where(Function(t) t.Rotation > 1 AndAlso t.Position.Y < 30 AndAlso t.Position.X < 140).Select(Function(t) Math.Round(t.Position.X, 3)).OrderBy(Function(x) x))
             For Each e As DBObject In drawn
                 e.Erase()
             Next
