@@ -7,8 +7,10 @@ export MONO_IOMAP=all
 dotnet build Parts.sln -nologo -v:q -clp:NoSummary || { echo "build failed"; exit 1; }
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
 rm -f tests/PartsTests/bin/parts-tests.xml
+export TMPDIR=$(mktemp -d) # the test run's own temp folder, removed after it
 timeout 1800 xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml tests/PartsTests/bin/parts-tests.xml
 rc=$?
+rm -rf "$TMPDIR"
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
 a = ET.parse('tests/PartsTests/bin/parts-tests.xml').getroot().find('assembly')

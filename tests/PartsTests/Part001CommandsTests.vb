@@ -218,7 +218,7 @@ Public Class Part001CommandsTests
         Dim reread As New clsDummyRoad
         reread.name.userName = manager.selectedRoadName
         reread.read("")
-        Assert.Equal(1, reread.profileManager.formBandlist.Count)
+        Assert.Equal("P1", CType(reread.profileManager.formBandlist.Single(), DATfrmProfileManagerSimple).txtsProfileName.text)
     End Sub
 
 End Class

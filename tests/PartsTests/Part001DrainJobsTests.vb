@@ -28,20 +28,13 @@ Public Class Part001DrainJobsTests
     End Function
 
     <Fact>
-    Public Sub PitShape_AddsAShapeWithItsSizes()
-        Dim name As String = Unique("Pit")
-        Run(Sub() Call New torriRiaCommands().pitShape(), "cmdAdd|txtEntered=" & name & "|cmdOK|txtdBottomLength=0.6|cmdOK")
-        Assert.Equal("0.6", returnCurrentDrawing().globals.findPitShape(name).txtdBottomLength.text)
-    End Sub
-
-    <Fact>
-    Public Sub PitShape_IsReadBackFromTheSettingsFileItMakes()
+    Public Sub PitShape_IsReadBackWithItsSizesFromTheSettingsFileItMakes()
         Dim name As String = Unique("Pit")
         File.Delete(returnCurrentDrawing().globals.globalsFileName())
-        Run(Sub() Call New torriRiaCommands().pitShape(), "cmdAdd|txtEntered=" & name & "|cmdOK|cmdOK")
+        Run(Sub() Call New torriRiaCommands().pitShape(), "cmdAdd|txtEntered=" & name & "|cmdOK|txtdBottomLength=0.6|cmdOK")
         Dim nextSession As New clsNewGlobals With {.parentClass = returnCurrentDrawing()}
         nextSession.readBasics("")
-        Assert.NotNull(nextSession.findPitShape(name))
+        Assert.Equal("0.6", nextSession.findPitShape(name).txtdBottomLength.text)
     End Sub
 
     <Fact>
@@ -176,13 +169,23 @@ Public Class Part001DrainJobsTests
     Public Sub DrainResults_ShowsTheCatchmentAndPipeFlows()
         Dim made As clsDrainNetwork1 = Network(Unique("Net"))
         made.cboLocation.text = made.txtsNetworkName.text
+        ' 2 ha at C 0.5 draining to the pit at the top of the run, (150,0).
+        Dim top As Integer = made.pits.Single(Function(p) p.x = 150).globalPitID
+        made.rationalCatchments.Add(New clsDrainRationalData With {.globalPitID = top, .area = 2, .cFactor = 0.5, .timeOfCOncentration = 5})
         Dim gauge As New clsRainTable0 With {.txtsLocation = made.cboLocation.text, .tables = New List(Of clsRainTable00)}
         gauge.tables.Add(New clsRainTable00 With {.cboReturnPeriod = "10"})
         gauge.tables(0).intensity.Add(New clsRainTable000 With {.time = 5, .intensity = 100})
+        gauge.tables(0).intensity.Add(New clsRainTable000 With {.time = 10, .intensity = 50})
         drawingData.gauges.raingauges.Add(gauge)
         Run(Sub() Call New torriRiaCommands().drainResults(), "|lstNetworks=" & made.txtsNetworkName.text & "|cmdOK|10")
         Dim shown = Application.OpenForms.OfType(Of frmshowResults)().Where(Function(f) f.Text.Contains(made.txtsNetworkName.text)).ToList()
         Assert.Equal({"Catchment Flow Results " & made.txtsNetworkName.text & " 10", "Pipe Flow Results " & made.txtsNetworkName.text & " 10"}, shown.Select(Function(f) f.Text))
+        Dim flow = Function(f As Form, pit As Integer, column As Integer) CStr(CType(f.Controls.Find("flexResults", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().
+            Single(Function(r) Val(r.Cells(0).Value) = pit).Cells(column).Value).Trim()
+        ' Q = C i A / 360 (m3/s, shown in L/s), i read between 100 mm/h at 5 min and 50 at 10: at the pit, Tc 6 min (the
+        ' least), i 90, 0.5 x 90 x 2 / 360 = 250.00 L/s; in the outlet pipe from (50,0), Tc 6 + 1 + 1 min down two pipes, i 70, 194.44 L/s.
+        Assert.Equal("250.00", flow(shown(0), top, 6))
+        Assert.Equal("194.44", flow(shown(1), made.pits.Single(Function(p) p.x = 50 AndAlso p.y = 0).globalPitID, 11))
         shown.ForEach(Sub(f) f.Close())
     End Sub
 

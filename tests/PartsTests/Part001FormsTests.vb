@@ -14,7 +14,8 @@ Public Class Part001FormsTests
     ''' the host starts it, on a data folder of the tests' own, new for each run, that the drawing
     ''' keeps as its data location (clsARDDictionary.saveDataLocation). No test then reads or writes
     ''' the unsaved drawing's data folder that the README's commands use. The program-settings folder,
-    ''' which the README's commands share, is put back as the class found it once its tests have run.
+    ''' which the README's commands share, is put back as the class found it once its tests have run
+    ''' (only the files they added, changed or removed are touched).
     ''' </summary>
     Public Class LibraryStarted
         Implements IDisposable
@@ -38,7 +39,7 @@ Public Class Part001FormsTests
                 If Not settingsFiles.ContainsKey(name) Then IO.File.Delete(name)
             Next
             For Each kept In settingsFiles
-                IO.File.WriteAllBytes(kept.Key, kept.Value)
+                If Not IO.File.Exists(kept.Key) OrElse Not IO.File.ReadAllBytes(kept.Key).SequenceEqual(kept.Value) Then IO.File.WriteAllBytes(kept.Key, kept.Value)
             Next
         End Sub
     End Class

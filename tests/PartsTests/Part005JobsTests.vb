@@ -442,6 +442,7 @@ Public Class Part005JobsTests
     Public Sub Blocks_StringerDataRemovedFromStrings()
         Import(Site)
         Answering(Sub() joinall())
+        Assert.Equal(7, Model().OfType(Of Curve)().Count(Function(c) c.GetXDataForApplication("STRINGER-PTS") IsNot Nothing)) ' the kerb's 2D and 3D strings (face, top, invert) and the fence
         Call New Stringer_Function_calls().str_removestringerxdata()
         Assert.All(Model().OfType(Of Curve)(), Sub(c) Assert.Null(c.GetXDataForApplication("STRINGER-PTS")))
     End Sub
