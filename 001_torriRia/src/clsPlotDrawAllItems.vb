@@ -246,7 +246,7 @@ Public Class clsPlotDrawAllItems
             line.lineItems.Add(New clsPlotTextLine0 With {.x1 = 0, .y1 = crankDistance})
             FORMeNTRIES.Add(line)
         End If
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Right", textLayer, textStyle))
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Left1", textLayer, textStyle))
     End Sub
 
     ''' <summary>As addPlotSettings, a figure with no line, upright but on the right of the point and hung from its top, so the first figure stays inside the band's left edge.</summary>
@@ -254,11 +254,11 @@ Public Class clsPlotDrawAllItems
                                     ByVal textDistFromCrank As Double, ByVal bandHeight As Double, ByVal textLayer As String,
                                     ByVal textStyle As String)
         FORMeNTRIES.Clear()
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -aboveBelowOffset, -(crankDistance + textDistFromCrank), 90, "Right", textLayer, textStyle, "Top1"))
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -aboveBelowOffset, -(crankDistance + textDistFromCrank), 90, "Left1", textLayer, textStyle, "Top1"))
     End Sub
 
     Private Function bandText(ByVal id As Integer, ByVal height As Double, ByVal dx As Double, ByVal dy As Double, ByVal angle As Double, ByVal horizontal As String,
-                              ByVal layer As String, ByVal style As String, Optional ByVal vertical As String = "Middle") As clsPlotDrawTextItem1
+                              ByVal layer As String, ByVal style As String, Optional ByVal vertical As String = "Bottom3") As clsPlotDrawTextItem1
         bandText = New clsPlotDrawTextItem1
         With bandText
             .uniqueID = id
