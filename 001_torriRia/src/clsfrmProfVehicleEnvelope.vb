@@ -658,7 +658,6 @@ Public Class clsfrmProfVehicleEnvelope
         vehicle.cloneOriginalVehicle(driven.vehicle)
         If reverse Then driven.vehicle.reverseVehicle()
         Dim wheelBase As Double = driven.vehicle.txtfrontWheelX - driven.vehicle.txtbackWheelX
-        plotVC.computeVcAsLines(txtDChainageIncrement, Val(cboVCSegments))
         plotVC.computeVehicleChainages(driven, txtDChainageIncrement, wheelBase, Val(cboVCSegments))
         plotVC.computeClashes(driven, wheelBase, False, False, True)
         Return driven.minLevels
