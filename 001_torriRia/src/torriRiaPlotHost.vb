@@ -103,7 +103,8 @@ Public Class clsPlotScreenHost
         Dim vc As clsVCCopy = roadProfile(roadName)
         If vc Is Nothing OrElse vc.getNumIps < 2 Then Return road
         road.vc = vc
-        Dim listed As Boolean = myalign.findAlignment(roadName) > 0 And Trim(chainageList) <> ""
+        Dim al As Integer = myalign.findAlignment(roadName)
+        Dim listed As Boolean = al > 0 And Trim(chainageList) <> ""
         Dim chainages As New List(Of Double) From {vc.firstChainageValue, vc.lastChainageValue}
         If listed Then
             Dim list As New clsChainageKeyList1(chainageList, pbFixed(pbFixed(zdat.filePaths.datafolder) & "roads\" & roadName) & chainageList & ".chmanage", vc, roadName, Nothing, False)
@@ -119,7 +120,7 @@ Public Class clsPlotScreenHost
         Next
         If Not listed Then vc.addVCToList(sections)
         sections.Sort()
-        If myalign.findAlignment(roadName) > 0 Then myalign.addCoords(sections, roadName)
+        If al > 0 Then myalign.addCoords(sections, roadName)
         For Each section As clsSection2 In sections
             vc.getLevel(section.gch.chainage, section.designVCLevel)
             If halfWidth > 0 Then
@@ -136,7 +137,7 @@ Public Class clsPlotScreenHost
             End If
             road.RD.SL.Add(section)
         Next
-        If halfWidth <= 0 Or myalign.findAlignment(roadName) <= 0 Then Return road
+        If halfWidth <= 0 Or al <= 0 Then Return road
         Dim widths As New List(Of IComputeRoadCoords) From {Nothing}
         road.RD.computeCoords(widths, -halfWidth, halfWidth, False)
         For surface As Integer = 1 To zdat.mysurface.count
