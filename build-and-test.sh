@@ -10,7 +10,7 @@ rm -f tests/PartsTests/bin/parts-tests.xml
 export TMPDIR=$(mktemp -d) # the test run's own temp folder, removed after it
 timeout 1800 xvfb-run -a mono "$runner" tests/PartsTests/bin/Debug/net48/PartsTests.dll -noappdomain -parallel none -xml tests/PartsTests/bin/parts-tests.xml
 rc=$?
-rm -rf "$TMPDIR"
+rm -rf "$TMPDIR" "${TMPDIR^^}" # and the upper-cased copy the lock files are written under (lookupLockFile)
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
 a = ET.parse('tests/PartsTests/bin/parts-tests.xml').getroot().find('assembly')
