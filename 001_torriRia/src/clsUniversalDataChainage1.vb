@@ -163,8 +163,8 @@ Public Class clsUniversalDataChainage1
         Next
         Dim surfaceNumber As Integer
         surfaceNumber = myalign.findAlignment(surfaceNumber)
-        If ADD_LIST.Count > 0 Then
-            ' Only chainages new to the cache are passed on for coordinates.
+        If ADD_LIST.Count > 0 AndAlso myalign.findAlignment(alName) > 0 Then
+            ' Only chainages new to the cache, on a road with an alignment, are passed on for coordinates.
             myalign.addCoords(ADD_LIST, alName)
         End If
         ' These two are registered before any other surface so that, on a new alignment, they take

@@ -232,6 +232,26 @@ Public Class Part001XsectPlotTests
         Assert.Equal("0.000", stations.FirstOrDefault())
     End Sub
 
+    <Fact>
+    Public Sub XsectPlot_ARoadWithAProfileAndNoAlignmentOpensOnStation0()
+        Dim stations As New List(Of String)
+        Dim folder As String = Path.Combine(zdat.filePaths.datafolder, "Roads", "PROFNOALIGN")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(Path.Combine(folder, "Design.VC.Txt"), "0,100,0,0,0,|60,103,40,0,0,|120,101,0,0,0,|" & vbCrLf)
+        Editor.InputReader = New StringReader("PROFNOALIGN" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  If TypeOf f Is frmXsectPlotMain Then stations.AddRange(CType(f.Controls.Find("cboChainage", True)(0), ComboBox).Items.Cast(Of String))
+                                  f.Close()
+                              End Sub
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        ' The screen plots as it opens: the profile's ends and curve points, from station 0.
+        Assert.Equal(New String() {"0.000", "40.000", "60.000", "80.000", "120.000"}, stations)
+    End Sub
+
     ''' <summary>
     ''' CSDXSECTPLOT R1 on its shipped band list: drive acts on each dialog (a band gets heights 3 and
     ''' 2.5; every other dialog is then OK'd), then Update; gives the texts drawn, the lines and the text entities.
