@@ -10,6 +10,8 @@ Public Class clsPlotScreenHost
     Private WithEvents roadForm As frmRoadProfilePlotting
     Private WithEvents driveForm As frmProfMainForm
     Private WithEvents xsectForm As frmXsectPlotMain
+    ' The keys each road's last section plot drew, by the job, the road and the layout (blank for model space).
+    Private Shared ReadOnly sectionKeys As New Dictionary(Of String, List(Of String))
 
     Public Sub New(form As frmRoadProfilePlotting)
         roadForm = form
@@ -166,7 +168,8 @@ Public Class clsPlotScreenHost
     ''' station (as the station lists show it) with its sheet. With the page setting's start and end
     ''' applied only the stations between them are plotted; in One Page mode only the sheet pageNo, or
     ''' the sheet holding the chosen station, which then becomes pageNo: what earlier plots drew of
-    ''' the other sheets is erased.
+    ''' the other sheets is erased. The plot replaces the road's plot before in the same place: what
+    ''' that drew and this one does not is erased too.
     ''' </summary>
     Public Shared Function plotSections(plotItems As clsMultiPlottingInputData, roadName As String, layoutName As String, Optional pages As Dictionary(Of String, Integer) = Nothing) As Integer
         ' A copy: the sheets rewrite the settings they are given (a datum of Lowest Value becomes Lowest Point).
@@ -292,7 +295,12 @@ Public Class clsPlotScreenHost
             sheet.plot()
             sheet.plotToCurrentDrawing(If(shown = 0 Or sheet.localSettings.pageNum = shown, plotting, leftOut), True, New clsFrmOriginAdjustments, -1, modEnums.plotEngineType.sections, New List(Of String))
         Next
-        Return write(plotting, layoutName, leftOut.Select(Function(group) Split(group.setOutXData, "\G#@")(0)).ToList)
+        Dim place As String = pbFixed(zdat.filePaths.datafolder) & roadName & "|" & layoutName
+        Dim drawn As List(Of String) = plotting.Select(Function(group) Split(group.setOutXData, "\G#@")(0)).ToList
+        Dim erased As List(Of String) = leftOut.Select(Function(group) Split(group.setOutXData, "\G#@")(0)).ToList
+        If sectionKeys.ContainsKey(place) Then erased.AddRange(sectionKeys(place).Except(drawn))
+        sectionKeys(place) = drawn
+        Return write(plotting, layoutName, erased)
     End Function
 
     ''' <summary>

@@ -316,9 +316,14 @@ Public Class Part001XsectPlotTests
         Dim band As Integer
         Dim onSheet2, withStation0 As List(Of Integer)
         Dim sheetOfStation0 As String = ""
+        Dim half As String = ""
+        Dim counts As New List(Of Integer)
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         plotR1(Sub(f)
-                 If TypeOf f Is frmChainageManagement Then
+                 If TypeOf f Is frmXsectPlotWidths2 Then
+                     f.Controls.Find("txtdminleftlines", True)(0).Text = half
+                     f.Controls.Find("txtdMinRightLines", True)(0).Text = half
+                 ElseIf TypeOf f Is frmChainageManagement Then
                      f.Controls.Find("txtNewName", True)(0).Text = listName
                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
                      f.Close()
@@ -340,6 +345,13 @@ Public Class Part001XsectPlotTests
                      f.Controls.Find("cboChainage", True)(0).Text = "0.000"
                      withStation0 = stationsDrawn(db, band)
                      sheetOfStation0 = sheet.Text
+                     ' Section Widths to ±14, then back to ±10: each edit plots again.
+                     counts.Add(modelSpace(db).Count)
+                     For Each width As String In {"14", "10"}
+                         half = width
+                         edit(f, "Section Widths")
+                     Next
+                     counts.Add(modelSpace(db).Count)
                  End If
              End Sub)
         Assert.NotEmpty(onSheet2)
@@ -347,6 +359,8 @@ Public Class Part001XsectPlotTests
         Assert.Contains(1, withStation0)
         Assert.Empty(withStation0.Intersect(onSheet2))
         Assert.Equal("1", sheetOfStation0)
+        ' A plot replaces the plot before: nothing of the ±10 or ±14 plot is left beside the next one.
+        Assert.Equal(counts(0), counts(1))
     End Sub
 
     <Fact>
