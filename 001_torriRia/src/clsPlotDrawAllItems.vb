@@ -230,7 +230,8 @@ Public Class clsPlotDrawAllItems
     ''' <summary>
     ''' Builds the style of a band figure: a crank line up from the band line crankDistance long on
     ''' lineLayer, then the figure (the first extra) turned along the band, textHeight high, its
-    ''' foot textDistFromCrank past the crank and aboveBelowOffset off the line. A zero height
+    ''' foot textDistFromCrank past the crank and aboveBelowOffset off the line (the text item turns
+    ''' its dx, dy with the figure: upright, dx runs up and dy to the left). A zero height
     ''' leaves out the text, a blank line layer the line. The items keep fixed IDs (line 1, figure
     ''' 2, addPlotSettingsRight's figure 3), which key what they draw, so each plot replaces the
     ''' figures of the last.
@@ -246,7 +247,7 @@ Public Class clsPlotDrawAllItems
             line.lineItems.Add(New clsPlotTextLine0 With {.x1 = 0, .y1 = crankDistance})
             FORMeNTRIES.Add(line)
         End If
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, -aboveBelowOffset, crankDistance + textDistFromCrank, 90, "Left1", textLayer, textStyle))
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(2, textHeight, crankDistance + textDistFromCrank, aboveBelowOffset, 90, "Left1", textLayer, textStyle))
     End Sub
 
     ''' <summary>As addPlotSettings, a figure with no line, upright but on the right of the point and hung from its top, so the first figure stays inside the band's left edge.</summary>
@@ -254,7 +255,7 @@ Public Class clsPlotDrawAllItems
                                     ByVal textDistFromCrank As Double, ByVal bandHeight As Double, ByVal textLayer As String,
                                     ByVal textStyle As String)
         FORMeNTRIES.Clear()
-        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, -aboveBelowOffset, -(crankDistance + textDistFromCrank), 90, "Left1", textLayer, textStyle, "Top1"))
+        If textHeight > 0 Then FORMeNTRIES.Add(bandText(3, textHeight, crankDistance + textDistFromCrank, -aboveBelowOffset, 90, "Left1", textLayer, textStyle, "Top1"))
     End Sub
 
     Private Function bandText(ByVal id As Integer, ByVal height As Double, ByVal dx As Double, ByVal dy As Double, ByVal angle As Double, ByVal horizontal As String,

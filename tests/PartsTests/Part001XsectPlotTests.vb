@@ -29,6 +29,7 @@ Public Class Part001XsectPlotTests
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim before As List(Of ObjectId) = modelSpace(db)
         Dim onLayout As New List(Of Integer)
+        Dim bands As Integer = 0
         Editor.InputReader = New StringReader("R1" & vbLf)
         CadApp.DialogDriver = Sub(f)
                                   If TypeOf f Is frmChainageManagement Then
@@ -37,6 +38,9 @@ Public Class Part001XsectPlotTests
                                   ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
                                       f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
                                       f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                      ' The second band (Design) raises its leaders 3 from its line.
+                                      bands += 1
+                                      If bands = 2 Then f.Controls.Find("txtDCrankDistance", True)(0).Text = "3"
                                       CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
                                   ElseIf TypeOf f Is frmXsectPlotMain Then
                                       Dim main As frmXsectPlotMain = f
@@ -65,8 +69,8 @@ Public Class Part001XsectPlotTests
             Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
             Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
             ' A ground and a design line at each of the list's 13 stations (0 to 120 every 10 m); the
-            ' figures' leaders are single points.
-            Assert.Equal(26, drawn.OfType(Of Polyline)().Count(Function(p) p.NumberOfVertices > 1))
+            ' figures' leaders are single points (Existing) or two-point uprights (Design).
+            Assert.Equal(26, drawn.OfType(Of Polyline)().Count(Function(p) p.NumberOfVertices > 2))
             Assert.Contains("Existing", texts)
             Assert.Contains("Design", texts)
             ' The heading column and datum text stand at the sheet's left edge (x 0), not 1000 left of it.
@@ -77,7 +81,13 @@ Public Class Part001XsectPlotTests
             ' Each offset's upright figures stand at its line in both bands: at chainage 0 (the sheet's first section)
             ' offset 0's (the line at x 50) at x 49, +10's inside the frame (0 to 100), and -10's, the first, upright
             ' too but right of its line (the frame's left edge), from x 1 to 3.5.
-            Assert.Equal(New Double() {3.5, 3.5, 49, 49, 99, 99}, drawn.OfType(Of DBText)().Where(Function(t) t.Rotation > 1 AndAlso t.Position.Y < 30 AndAlso t.Position.X < 140).Select(Function(t) Math.Round(t.Position.X, 3)).OrderBy(Function(x) x))
+            Dim figures = drawn.OfType(Of DBText)().Where(Function(t) t.Rotation > 1 AndAlso t.Position.Y < 30 AndAlso t.Position.X < 140).ToList()
+            Assert.Equal(New Double() {3.5, 3.5, 49, 49, 99, 99}, figures.Select(Function(t) Math.Round(t.Position.X, 3)).OrderBy(Function(x) x))
+            ' Each figure's foot stands the text distance (1) above its leader's top, none below its
+            ' band's line: Existing's (line y 0, leaders points on it) at y 1; Design's (line y 15,
+            ' leaders up to y 18) at y 19.
+            Assert.Equal(18, drawn.OfType(Of Polyline)().Single(Function(p) p.NumberOfVertices = 2 AndAlso p.StartPoint.X = 50 AndAlso p.StartPoint.Y = 15).EndPoint.Y, 3)
+            Assert.Equal(New Double() {1, 1, 1, 19, 19, 19}, figures.Select(Function(t) Math.Round(t.Position.Y, 3)).OrderBy(Function(y) y))
             For Each e As DBObject In drawn
                 e.Erase()
             Next
@@ -200,8 +210,8 @@ Public Class Part001XsectPlotTests
                End Sub, , labels)
         Assert.Equal("Height difference [Existing] - [Design]", summary)
         Assert.Contains("\G#@[Existing]|[Design]||0|1|0|", band.makeString)
-        ' The band alone on the sheet: each station's figures stack up the sheet from its foot (none at -1E+31).
-        Assert.InRange(labels.Min(Function(t) t.Position.Y), -10, 0)
+        ' The band alone on the sheet: each station's figures stack up the sheet from its foot (none at -1E+31, none below the band's line at 0).
+        Assert.InRange(labels.Min(Function(t) t.Position.Y), 0, 10)
     End Sub
 
     <Fact>
