@@ -225,7 +225,7 @@ Public Class DATfrmobjectAlignAnnoCSD
     End Function
 
     Public Sub breakGrid1(avar() As String) Implements ITreeViewData.breakGrid
-
+        breakGrid(avar)
     End Sub
 
 

@@ -156,7 +156,8 @@ Public Class clsfrmobjectAlignAnnoCSD
 
                 Dim r = form.DataGridView1.Rows(x)
                 'need to be able to trim trailing whitespace
-                If Not Trim(r.Cells(0).Value) = "" Then
+                ' A row is one whose alignment is named: a Select left unticked is empty, not "False".
+                If Not Trim(r.Cells(1).Value) = "" Then
                     ' this reads to the end of the flex
                     tempObj = New DATfrmobjectAlignAnnoCSDFLEX
                     ' The row object is added before its cells are set, and the list keeps the
@@ -166,7 +167,18 @@ Public Class clsfrmobjectAlignAnnoCSD
                     For t = 0 To form.DataGridView1.Columns.Count - 1
                         ' Grid columns with no matching formVar are ignored.
                         If Not TranslateFColumns(t) = -1 Then
-                            tempObj.formVar(TranslateFColumns(t)).setTextAndCompute(r.Cells(t).Value, 0)
+                            ' As genericReadFromFlexDICT reads them (and genericWriteToFlexDICT shows
+                            ' them back): a tick as "1" or "0", a list's entry by its stored value
+                            ' (a chainage list by its name).
+                            Dim data As clsDataStorage = tempObj.formVar(TranslateFColumns(t))
+                            Dim comboOption As clsComboOptions = currentDrawing.comboDict.findcombo(CInt(data.combo))
+                            If data.controltype = controltype.flexCheck Then
+                                data.setTextAndCompute(If(CBool(r.Cells(t).Value), "1", "0"), 0)
+                            ElseIf data.controltype = controltype.flexCombo And Not data.combo = comboSpecial.chainageList11 And Not comboOption Is Nothing Then
+                                data.setTextAndCompute(comboOption.readText(Trim(CStr(r.Cells(t).Value))), 0)
+                            Else
+                                data.setTextAndCompute(r.Cells(t).Value, 0)
+                            End If
                         End If
                     Next
 
@@ -205,22 +217,16 @@ Public Class clsfrmobjectAlignAnnoCSD
     Sub cmdOK_Click()
         Call readfromform()
 
-        ' The road is saved before the dialog result is set, which closes the form.
-        currentRoad.save("")
+        ' The item is kept with the drawing's object plan: the Object Plan tree (or CSDPLANOBJECT)
+        ' that opened the form writes the drawing on OK, as for the other plan items.
 
         form.DialogResult = DialogResult.OK
     End Sub
     Sub cmdApply_Click()
-        ' The entries are read and saved before the compare, so the compare sees them. Apply
-        ' leaves the dialog open.
+        ' The entries are read and the drawing's object plan, which keeps the item, is saved.
+        ' Apply leaves the dialog open.
         Call readfromform()
-        currentRoad.save("")
-        Dim listOfChanges As List(Of clsDataChecker) = Nothing
-        currentDrawing.compare(dataChecker, currentRoad.name.userName, listOfChanges, DataID.DATfrmobjectAlignAnnoCSD3060)
-        dataChecker.refresh()
-        If Not listOfChanges Is Nothing Then
-            Call highlightForm(listOfChanges)
-        End If
+        currentDrawing.writeCommon("")
 
     End Sub
 

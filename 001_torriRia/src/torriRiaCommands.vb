@@ -239,13 +239,6 @@ Public Class torriRiaCommands
         If entry Is Nothing Then Exit Sub
         Dim drawing As clsALLData = returnCurrentDrawing()
         entry.currentDWGSET = drawing
-        If id = DataID.DATfrmobjectAlignAnnoCSD3060 Then
-            ' the alignment annotation is kept with its road
-            Dim road As String = ask("Road name")
-            If road = "" Then Exit Sub
-            drawing.addRoad(road)
-            entry.currentRoadSet = drawing.findRoadByName(road)
-        End If
         entry.showFormSET()
         If Not entry.formResult Then Exit Sub
         entry.readFromForm()

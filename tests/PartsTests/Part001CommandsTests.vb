@@ -37,20 +37,59 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
-    Public Sub PlanObject_AlignmentAnnotationOkAddsItToThePlanWithItsRoad()
+    Public Sub PlanObject_AlignmentAnnotationRowsAreKeptAndEditedFromTheTree()
         Dim plan = returnCurrentDrawing().objectPlan.objectPlanList
         Dim before As Integer = plan.Count
-        Dim road As String = "Test" & Now.Ticks
-        Run("3060" & vbLf & road & vbLf, Sub(f)
-                                            Try
-                                                CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                            Finally
-                                                If f.Visible Then f.Close()
-                                            End Try
-                                        End Sub, Sub() Call New torriRiaCommands().planObject())
+        Dim name As String = "Test" & Now.Ticks
+        Dim labelSet As String = Nothing
+        Dim shown As New List(Of String)
+        ' two rows: the first ticked (Select, Apply ranges) with a label set, the second left unticked
+        Run("3060" & vbLf, Sub(f)
+                               Try
+                                   f.Controls.Find("txtsDescription", True)(0).Text = name
+                                   Dim grid = CType(f.Controls.Find("DataGridView1", True)(0), DataGridView)
+                                   labelSet = CType(grid.Columns("cboAlignAnnoLabelSet"), DataGridViewComboBoxColumn).Items.Cast(Of String)().First(Function(item) item <> "")
+                                   grid.Rows.Add(True, "A1", "", labelSet, Nothing, True)
+                                   grid.Rows.Add(Nothing, "A2", "", "", Nothing, Nothing)
+                                   CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                               Finally
+                                   If f.Visible Then f.Close()
+                               End Try
+                           End Sub, Sub() Call New torriRiaCommands().planObject())
         Assert.Equal(before + 1, plan.Count)
         Assert.IsType(Of DATfrmobjectAlignAnnoCSD)(plan.Last())
-        Assert.True(File.Exists(zdat.filePaths.newRoadsfolder & road & "\Settings.Obj"))
+        ' a new session (the drawing's data read again): Edit from the Object Plan tree shows both
+        ' rows as they were entered, and Apply and OK there keep the edit with the drawing
+        Dim session As New clsALLData(clsACW.drawingNameData())
+        Dim tree As New clsfrmObjectPlanCSD With {.currentDrawing = session}
+        Run("", Sub(f)
+                    Try
+                        If TypeOf f Is frmobjectAlignAnnoCSD Then
+                            For Each row As DataGridViewRow In CType(f.Controls.Find("DataGridView1", True)(0), DataGridView).Rows
+                                If Not row.IsNewRow Then shown.Add(row.Cells("chkSelect").Value & "|" & row.Cells("txtAlignmentName").Value & "|" & row.Cells("cboAlignAnnoLabelSet").Value & "|" & row.Cells("chkApplyRanges").Value)
+                            Next
+                            f.Controls.Find("txtsDescription", True)(0).Text = name & "e"
+                            CType(f.Controls.Find("cmdApply", True)(0), Button).PerformClick()
+                            f.Controls.Find("txtdCreatedScale", True)(0).Text = "500"
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Else
+                            Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
+                            Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = name)
+                            Dim mouse As New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)
+                            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {mouse})
+                            ' the menu's click as a pick in it raises it (PerformClick raises only the item's Click here)
+                            Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
+                            Dim edit = menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text = "Edit Alignment Annotation")
+                            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(edit)})
+                        End If
+                    Finally
+                        If f.Visible Then f.Close()
+                    End Try
+                End Sub, Sub() tree.showFOrm())
+        Assert.Equal({"True|A1|" & labelSet & "|True", "False|A2||False"}, shown)
+        Dim kept = New clsALLData(clsACW.drawingNameData()).objectPlan.objectPlanList.OfType(Of DATfrmobjectAlignAnnoCSD)().Single(Function(item) item.description = name & "e")
+        Assert.Equal("500", kept.txtdCreatedScale.text)
+        Assert.Equal(2, kept.gridVar.Count)
     End Sub
 
     <Fact>
