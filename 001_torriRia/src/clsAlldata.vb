@@ -990,8 +990,9 @@ Public Class clsALLData
             FILEname = dataFileName()                             'build the file name
         End If
         HOLDtestfrmAlignTextSettings.makeString(output)
-        ' Label sets are written first, then each plan item. The file is overwritten, and
-        ' readCommon reads these same record kinds back.
+        ' Label sets are written first, then the plan's item counter (3062) and each plan item. The
+        ' file is overwritten, and readCommon reads these same record kinds back.
+        objectPlan.makestring(output)
         For Each line In objectPlan.objectPlanList
             line.makeString(output)
         Next

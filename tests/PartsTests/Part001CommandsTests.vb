@@ -93,6 +93,31 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub PlanObject_AnItemAddedInALaterSessionTakesANewNumber()
+        Dim name As String = "Test" & Now.Ticks
+        Dim add = Sub(description As String) Run("3060" & vbLf, Sub(f)
+                                                                    Try
+                                                                        f.Controls.Find("txtsDescription", True)(0).Text = description
+                                                                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                                                    Finally
+                                                                        If f.Visible Then f.Close()
+                                                                    End Try
+                                                                End Sub, Sub() Call New torriRiaCommands().planObject())
+        add(name & "a")
+        ' a new session (the drawing's data read again) adds another: the drawing finds it by its number
+        Dim kept = drawingDict
+        drawingDict = Nothing
+        Try
+            add(name & "b")
+            Dim plan = returnCurrentDrawing().objectPlan
+            Dim second = plan.objectPlanList.Single(Function(item) item.description = name & "b")
+            Assert.Same(second, plan.findBucket(CInt(Val(second.objectPlanItemID))))
+        Finally
+            drawingDict = kept
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PlanObject_RoadPlotListsChainagesUnderTheRoadsOwnFolder()
         Dim drawing As clsALLData = returnCurrentDrawing()
         Dim road As String = "Test" & Now.Ticks
