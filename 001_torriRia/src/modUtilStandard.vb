@@ -743,14 +743,21 @@ Public Module modUtilStandard
     End Sub
     ''' <summary>
     ''' Creates the drawing collection on first use. It then passes the active drawing's location to
-    ''' addnew and returns the clsALLData it gives back.
+    ''' addnew and returns the clsALLData it gives back. dataChecker, the drawing's data as last saved
+    ''' (a second clsALLData of the same drawing, which Apply compares with and refreshes), is made
+    ''' when there is none or the current drawing is another one.
     ''' </summary>
     Public Function returnCurrentDrawing() As torriRia.clsALLData
+        Static checkerOf As torriRia.clsALLData
         If drawingDict Is Nothing Then drawingDict = New torriRia.clsDrawingCollection
         Dim currentdraw As torriRia.clsDrawingLocation
         Dim ALLData As torriRia.clsALLData
         currentdraw = clsACW.drawingNameData()
         ALLData = drawingDict.addnew(currentdraw)
+        If dataChecker Is Nothing Or checkerOf IsNot ALLData Then
+            dataChecker = New torriRia.clsALLData(currentdraw)
+            checkerOf = ALLData
+        End If
 
         Return ALLData
     End Function

@@ -71,11 +71,20 @@ Public Class Part001ManagerJobsTests
     <Fact>
     Public Sub ProfileManagerSimple_AddsTheNewProfileToTheRoadAndSavesIt()
         Dim road As String = "T" & Now.Ticks
+        Dim failure As Exception = Nothing
         Run(Sub() Call New torriRiaCommands().profileManagerSimple(), road & vbLf,
             Sub(f)
-                f.Controls.Find("txtsProfileName", True)(0).Text = "Lip left"
-                Ctl(Of Button)(f, "cmdOK").PerformClick()
+                Try
+                    f.Controls.Find("txtsProfileName", True)(0).Text = "Lip left"
+                    ' Apply saves the road and compares the drawing with its data as last saved
+                    Ctl(Of Button)(f, "cmdApply").PerformClick()
+                    Ctl(Of Button)(f, "cmdOK").PerformClick()
+                Catch ex As Exception
+                    failure = ex
+                    f.Close()
+                End Try
             End Sub)
+        If failure IsNot Nothing Then Throw failure
         Dim saved As clsDummyRoad = returnCurrentDrawing().findRoadByName(road)
         Assert.Equal("Lip left", CType(saved.profileManager.formBandlist.Single(), DATfrmProfileManagerSimple).txtsProfileName.text)
         Assert.Contains("|Lip left|", Settings(saved))
