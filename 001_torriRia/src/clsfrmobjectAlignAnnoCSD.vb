@@ -223,10 +223,15 @@ Public Class clsfrmobjectAlignAnnoCSD
         form.DialogResult = DialogResult.OK
     End Sub
     Sub cmdApply_Click()
-        ' The entries are read and the drawing's object plan, which keeps the item, is saved.
-        ' Apply leaves the dialog open.
+        ' The entries are read and the drawing's object plan, which keeps the item, is saved (the
+        ' roads' compare holds no plan item). Apply leaves the dialog open.
         Call readfromform()
         currentDrawing.writeCommon("")
+        Dim listOfChanges As List(Of clsDataChecker) = Nothing
+        dataChecker.refresh()
+        If Not listOfChanges Is Nothing Then
+            Call highlightForm(listOfChanges)
+        End If
 
     End Sub
 
