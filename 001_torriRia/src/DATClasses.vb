@@ -320,7 +320,7 @@ Public Class DATfrmObjectSlopes
     End Function
 
     Public Function deleteDrawEntities(data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.deleteDrawEntities
-        Throw New NotImplementedException()
+        Return False
     End Function
 
     Public Property node As TreeNode Implements ITreeViewData.node

@@ -276,7 +276,7 @@ Public Class DATfrmObjectRoadPlotCSD
     End Function
 
     Public Function deleteDrawEntities(ByVal data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.deleteDrawEntities
-        Throw New NotImplementedException
+        Return False
     End Function
 
     Function zCalculatedFromXY() As Boolean Implements ITreeViewData.zCalculatedFromXY

@@ -118,6 +118,39 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub PlanObject_SlopesAndRoadCodesItemsAreDeletedFromTheTree()
+        Dim name As String = "Test" & Now.Ticks
+        ' a 2 Point Slopes (s), a Road Codes (r) and an Alignment Annotation (a) item
+        For Each kind In {"3054s", "3056r", "3060a"}
+            Run(kind.Substring(0, 4) & vbLf, Sub(f)
+                                                 Try
+                                                     f.Controls.Find("txtsDescription", True)(0).Text = name & kind(4)
+                                                     CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                                 Finally
+                                                     If f.Visible Then f.Close()
+                                                 End Try
+                                             End Sub, Sub() Call New torriRiaCommands().planObject())
+        Next
+        Dim tree As New clsfrmObjectPlanCSD With {.currentDrawing = returnCurrentDrawing()}
+        Run("", Sub(f)
+                    Try
+                        Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
+                        For Each gone In {name & "s", name & "r"}
+                            Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = gone)
+                            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)})
+                            Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
+                            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text = "Delete"))})
+                        Next
+                    Finally
+                        If f.Visible Then f.Close()
+                    End Try
+                End Sub, Sub() tree.showFOrm())
+        Dim left = Function(plan As List(Of ITreeViewData)) plan.Select(Function(item) item.description).Where(Function(d) d.StartsWith(name)).ToArray()
+        Assert.Equal({name & "a"}, left(tree.currentDrawing.objectPlan.objectPlanList))
+        Assert.Equal({name & "a"}, left(New clsALLData(clsACW.drawingNameData()).objectPlan.objectPlanList))
+    End Sub
+
+    <Fact>
     Public Sub PlanObject_RoadPlotListsChainagesUnderTheRoadsOwnFolder()
         Dim drawing As clsALLData = returnCurrentDrawing()
         Dim road As String = "Test" & Now.Ticks
