@@ -688,7 +688,8 @@ Public Class clsALLData
                 road.name.userName = nameBits(UBound(nameBits))            'add the name to the class
                 road.parentClass = Me
                 road.read("")
-                ' Roads are keyed by name.guid as it stands after read. Two folders giving the
+                ' Roads are keyed by name.guid as it stands after read (the one kept in the
+                ' folder's Settings.Obj, which read writes when missing). Two folders giving the
                 ' same guid make Add throw ArgumentException.
                 roads.Add(road.name.guid, road)
             End If
@@ -713,7 +714,8 @@ Public Class clsALLData
         'not found, so add it
         Dim newRoad As New clsDummyRoad
         newRoad.name.userName = newname
-        ' Every added road gets a new GUID, which is also its dictionary key.
+        ' Every added road gets a new GUID, which read keeps in its Settings.Obj (or replaces with
+        ' the one already there); the GUID after read is its dictionary key.
         newRoad.name.guid = Guid.NewGuid.ToString
         newRoad.read("")
         newRoad.parentClass = Me

@@ -14,7 +14,7 @@ Public Class clsDummyRoad
     End Sub
 
     ''' <summary>
-    ''' Each instance gets a fresh GUID.
+    ''' Each instance gets a fresh GUID, which read replaces with the road's own from Settings.Obj.
     ''' </summary>
     Public name As New clsGUIDNameRecord(DataID.ROADName100) With {.guid = System.Guid.NewGuid.ToString}
     Public parentClass As clsALLData
@@ -43,8 +43,9 @@ Public Class clsDummyRoad
 
     End Sub
     ''' <summary>
-    ''' Writes Settings.Obj in a folder named after the road, as sight distance lines, then profile
-    ''' dictionaries, then profile bands, then the station band. Any exception is discarded, so a failed save gives the
+    ''' Writes Settings.Obj in a folder named after the road, as the name record (the road's GUID),
+    ''' then sight distance lines, then profile dictionaries, then profile bands, then the station
+    ''' band. Any exception is discarded, so a failed save gives the
     ''' caller no signal.
     ''' </summary>
     Public Sub save(ByVal specFile As String)
@@ -53,6 +54,7 @@ Public Class clsDummyRoad
             My.Computer.FileSystem.CreateDirectory(fileName)
             fileName &= "Settings.Obj"
             Dim wstr As New List(Of String)
+            wstr.Add(name.makestring)
             testfrmRoadSightDist7.makestring(wstr)
             profilesData.makestring(wstr)
             profileManager.makestring(wstr)
@@ -64,9 +66,10 @@ Public Class clsDummyRoad
         End Try
     End Sub
     Sub read(ByVal specFile As String)
-        Dim fileName As String = pbFixed(zdat.filePaths.newRoadsfolder) & Me.name.userName & "\Settings.Obj"
-        If PBFileExists(fileName) = False Then Exit Sub
-        Dim wstring As String() = File.ReadAllLines(fileName)
+        Dim folder As String = pbFixed(zdat.filePaths.newRoadsfolder) & Me.name.userName
+        Dim fileName As String = folder & "\Settings.Obj"
+        Dim wstring As String() = {}
+        If PBFileExists(fileName) Then wstring = File.ReadAllLines(fileName)
         Dim items() As String
         For Each item In wstring
             If Trim(item) = "" Then Continue For
@@ -74,6 +77,9 @@ Public Class clsDummyRoad
             ' Each line starts with a numeric record ID; unknown IDs and non-numeric prefixes (Val
             ' gives 0) are ignored.
             Select Case CInt(Val(items(0)))
+                Case DataID.ROADName100
+                    ' Only the GUID: the road's name stays its folder's.
+                    name.guid = items(1)
                 Case 2010
                     testfrmRoadSightDist7.breakstring(items)
                 Case 2011
@@ -95,6 +101,12 @@ Public Class clsDummyRoad
                 Case 3033
             End Select
         Next
+        ' A road without a name record (no Settings.Obj yet, or one written before it was kept) has
+        ' it added, so every later session reads the GUID it was given here.
+        If Not wstring.Any(Function(line) Val(line) = DataID.ROADName100) Then
+            My.Computer.FileSystem.CreateDirectory(folder)
+            File.AppendAllLines(fileName, {name.makestring})
+        End If
 
     End Sub
     Sub dataCompare(ByVal lastRoad As clsDummyRoad, ByVal changeList As List(Of clsDataChecker), item As DataID)

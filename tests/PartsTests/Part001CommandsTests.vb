@@ -129,6 +129,56 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub PlanObject_RoadVCAndRoadCodesRowsKeepTheirRoadInALaterSession()
+        Dim road As String = "Test" & Now.Ticks
+        returnCurrentDrawing().addRoad(road)
+        Dim shown As New List(Of String)
+        ' the road's row of a Road VC (3053) or Road Codes (3056) dialog
+        Dim rowOf = Function(f As Form) CType(f.Controls.Find("DataGridView1", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = road)
+        ' each added with the road ticked, the Road Codes one also with the road's chainage list
+        For Each kind In {"3053", "3056"}
+            Run(kind & vbLf, Sub(f)
+                                 Try
+                                     f.Controls.Find("txtsDescription", True)(0).Text = road & kind
+                                     rowOf(f).Cells("chkSelect").Value = True
+                                     If kind = "3056" Then rowOf(f).Cells(5).Value = "Standard"
+                                     CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                 Finally
+                                     If f.Visible Then f.Close()
+                                 End Try
+                             End Sub, Sub() Call New torriRiaCommands().planObject())
+        Next
+        ' a new session: Edit of each from the Object Plan tree shows the row as entered, and OK keeps it
+        Dim tree As New clsfrmObjectPlanCSD With {.currentDrawing = New clsALLData(clsACW.drawingNameData())}
+        Run("", Sub(f)
+                    Try
+                        If f.Controls.Find("TreeView1", True).Length = 0 Then
+                            shown.Add(rowOf(f).Cells("chkSelect").Value & "|" & If(f.Name = "frmObjectRoadPlotCSD", rowOf(f).Cells(5).Value, ""))
+                            CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                        Else
+                            Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
+                            For Each kind In {"3053", "3056"}
+                                Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = road & kind)
+                                Dim mouse As New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)
+                                GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {mouse})
+                                Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
+                                Dim edit = menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text.StartsWith("Edit Road"))
+                                GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(edit)})
+                            Next
+                        End If
+                    Finally
+                        If f.Visible Then f.Close()
+                    End Try
+                End Sub, Sub() tree.showFOrm())
+        Assert.Equal({"True|", "True|Standard"}, shown)
+        Dim kept As New clsALLData(clsACW.drawingNameData())
+        Dim guid As String = kept.findRoadByName(road).name.guid
+        Dim plan = kept.objectPlan.objectPlanList
+        Assert.Equal("1", plan.OfType(Of DATfrmObjectVCPlotCSD)().Single(Function(item) item.description = road & "3053").findENtry(guid).chkSelect.text)
+        Assert.Equal("Standard", plan.OfType(Of DATfrmObjectRoadPlotCSD)().Single(Function(item) item.description = road & "3056").findENtry(guid).cboFlexChainageGroup.text)
+    End Sub
+
+    <Fact>
     Public Sub LabelStyle_AnItemAddedToANewStyleIsSavedWithIt()
         Dim style As String = "T" & Now.Ticks
         Dim listed As Integer = -1
