@@ -25,6 +25,16 @@ Public Class Part001CommandsTests
         Return output.ToString
     End Function
 
+    ' A right-click on the Object Plan tree's node of the item so described, then a pick of the menu
+    ' item whose text starts so (a pick in the menu raises it; PerformClick raises only the item's Click)
+    Private Shared Sub PickFromTreeMenu(view As TreeView, description As String, itemText As String)
+        Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = description)
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)})
+        Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
+        Dim item = menu.Items.Cast(Of ToolStripItem)().First(Function(i) i.Text.StartsWith(itemText))
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(item)})
+    End Sub
+
     <Fact>
     Public Sub ModelManager_ListsTheSavedModelsSteps()
         Dim name As String = "Test" & Now.Ticks
@@ -73,14 +83,7 @@ Public Class Part001CommandsTests
                             f.Controls.Find("txtdCreatedScale", True)(0).Text = "500"
                             CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
                         Else
-                            Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
-                            Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = name)
-                            Dim mouse As New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)
-                            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {mouse})
-                            ' the menu's click as a pick in it raises it (PerformClick raises only the item's Click here)
-                            Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
-                            Dim edit = menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text = "Edit Alignment Annotation")
-                            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(edit)})
+                            PickFromTreeMenu(CType(f.Controls.Find("TreeView1", True)(0), TreeView), name, "Edit Alignment Annotation")
                         End If
                     Finally
                         If f.Visible Then f.Close()
@@ -134,12 +137,8 @@ Public Class Part001CommandsTests
         Dim tree As New clsfrmObjectPlanCSD With {.currentDrawing = returnCurrentDrawing()}
         Run("", Sub(f)
                     Try
-                        Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
                         For Each gone In {name & "s", name & "r"}
-                            Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = gone)
-                            GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)})
-                            Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
-                            GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text = "Delete"))})
+                            PickFromTreeMenu(CType(f.Controls.Find("TreeView1", True)(0), TreeView), gone, "Delete")
                         Next
                     Finally
                         If f.Visible Then f.Close()
@@ -189,14 +188,8 @@ Public Class Part001CommandsTests
                             shown.Add(rowOf(f).Cells("chkSelect").Value & "|" & If(f.Name = "frmObjectRoadPlotCSD", rowOf(f).Cells(5).Value, ""))
                             CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
                         Else
-                            Dim view = CType(f.Controls.Find("TreeView1", True)(0), TreeView)
                             For Each kind In {"3053", "3056"}
-                                Dim node = view.Nodes.Cast(Of TreeNode)().SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Cast(Of clsObjTreeNode)().First(Function(n) n.data.description = road & kind)
-                                Dim mouse As New MouseEventArgs(MouseButtons.Right, 1, node.Bounds.X + 2, node.Bounds.Y + 2, 0)
-                                GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, {mouse})
-                                Dim menu As ContextMenuStrip = view.SelectedNode.ContextMenuStrip
-                                Dim edit = menu.Items.Cast(Of ToolStripItem)().First(Function(item) item.Text.StartsWith("Edit Road"))
-                                GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(edit)})
+                                PickFromTreeMenu(CType(f.Controls.Find("TreeView1", True)(0), TreeView), road & kind, "Edit Road")
                             Next
                         End If
                     Finally
