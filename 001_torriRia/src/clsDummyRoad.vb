@@ -71,6 +71,7 @@ Public Class clsDummyRoad
         Dim wstring As String() = {}
         If PBFileExists(fileName) Then wstring = File.ReadAllLines(fileName)
         Dim items() As String
+        Dim named As Boolean = False
         For Each item In wstring
             If Trim(item) = "" Then Continue For
             items = Split(item, "|")
@@ -80,6 +81,7 @@ Public Class clsDummyRoad
                 Case DataID.ROADName100
                     ' Only the GUID: the road's name stays its folder's.
                     name.guid = items(1)
+                    named = True
                 Case 2010
                     testfrmRoadSightDist7.breakstring(items)
                 Case 2011
@@ -103,7 +105,7 @@ Public Class clsDummyRoad
         Next
         ' A road without a name record (no Settings.Obj yet, or one written before it was kept) has
         ' it added, so every later session reads the GUID it was given here.
-        If Not wstring.Any(Function(line) Val(line) = DataID.ROADName100) Then
+        If Not named Then
             My.Computer.FileSystem.CreateDirectory(folder)
             File.AppendAllLines(fileName, {name.makestring})
         End If
