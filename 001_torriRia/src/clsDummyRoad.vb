@@ -103,10 +103,10 @@ Public Class clsDummyRoad
                 Case 3033
             End Select
         Next
-        ' A road without a name record (no Settings.Obj yet, or one written before it was kept) has
-        ' it added, so every later session reads the GUID it was given here.
-        If Not named Then
-            My.Computer.FileSystem.CreateDirectory(folder)
+        ' A road folder without a name record (no Settings.Obj yet, or one written before it was
+        ' kept) has it added, so every later session reads the GUID it was given here; a road with
+        ' no folder yet gets it from save.
+        If Not named AndAlso My.Computer.FileSystem.DirectoryExists(folder) Then
             File.AppendAllLines(fileName, {name.makestring})
         End If
 

@@ -163,7 +163,8 @@ Public Class Part001CommandsTests
     <Fact>
     Public Sub PlanObject_RoadVCAndRoadCodesRowsKeepTheirRoadInALaterSession()
         Dim road As String = "Test" & Now.Ticks
-        returnCurrentDrawing().addRoad(road)
+        ' the road made and saved by Add Stations' OK
+        Run(road & vbLf, Sub(f) CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick(), Sub() Call New torriRiaCommands().profileStations())
         Dim shown As New List(Of String)
         ' the road's row of a Road VC (3053) or Road Codes (3056) dialog
         Dim rowOf = Function(f As Form) CType(f.Controls.Find("DataGridView1", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = road)

@@ -72,6 +72,13 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
+    Public Sub RoadSight_ANewRoadNameCancelledLeavesNoRoad()
+        Dim road As String = Unique("Typo")
+        Run(Sub() Call New torriRiaCommands().roadSight(), road & "|")
+        Assert.False(Directory.Exists(pbFixed(zdat.filePaths.newRoadsfolder) & road))
+    End Sub
+
+    <Fact>
     Public Sub CheckSections_OpensOneWindowForTheRoad()
         Dim shown As String = Nothing
         Run(Sub() Call New torriRiaCommands().checkSections(), "R1",
