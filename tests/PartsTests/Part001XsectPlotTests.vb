@@ -30,39 +30,32 @@ Public Class Part001XsectPlotTests
         Dim before As List(Of ObjectId) = modelSpace(db)
         Dim onLayout As New List(Of Integer)
         Dim bands As Integer = 0
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmChainageManagement Then
-                                      f.Controls.Find("txtNewName", True)(0).Text = listName
-                                      CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
-                                  ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
-                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
-                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
-                                      ' The second band (Design) raises its leaders 3 from its line.
-                                      bands += 1
-                                      If bands = 2 Then f.Controls.Find("txtDCrankDistance", True)(0).Text = "3"
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      Dim main As frmXsectPlotMain = f
-                                      f.Controls.Find("cboUpdateMethod", True)(0).Text = "Manual Update"
-                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
-                                      main.cbochainagelist.Text = listName
-                                      main.addSomething("Existing Surface", "STD")
-                                      main.addSomething("Design Surface", "STD")
-                                      main.cmdUpdate.PerformClick()
-                                      For Each time As Integer In {1, 2}
-                                          CType(f.Controls.Find("cmdPlotToLayout", True)(0), Button).PerformClick()
-                                          onLayout.Add(layoutEntities(db, main.layoutName))
-                                      Next
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        runXsectPlot("R1", Sub(f)
+                               If TypeOf f Is frmChainageManagement Then
+                                   f.Controls.Find("txtNewName", True)(0).Text = listName
+                                   CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                               ElseIf TypeOf f Is frmXsectPlotUniversalBand Then
+                                   f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                   f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                                   ' The second band (Design) raises its leaders 3 from its line.
+                                   bands += 1
+                                   If bands = 2 Then f.Controls.Find("txtDCrankDistance", True)(0).Text = "3"
+                                   CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                               ElseIf TypeOf f Is frmXsectPlotMain Then
+                                   Dim main As frmXsectPlotMain = f
+                                   f.Controls.Find("cboUpdateMethod", True)(0).Text = "Manual Update"
+                                   CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                   main.cbochainagelist.Text = listName
+                                   main.addSomething("Existing Surface", "STD")
+                                   main.addSomething("Design Surface", "STD")
+                                   main.cmdUpdate.PerformClick()
+                                   For Each time As Integer In {1, 2}
+                                       CType(f.Controls.Find("cmdPlotToLayout", True)(0), Button).PerformClick()
+                                       onLayout.Add(layoutEntities(db, main.layoutName))
+                                   Next
+                               End If
+                               f.Close()
+                           End Sub)
         ' Plot to Layout again replaces the first plot on the layout.
         Assert.Equal(onLayout(0), onLayout(1))
         Using tr As Transaction = db.TransactionManager.StartTransaction()
@@ -147,24 +140,17 @@ Public Class Part001XsectPlotTests
         dropBandList()
         Dim result As DialogResult
         Dim shown As New List(Of String)
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmProfBasics Then
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                      result = f.DialogResult
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      edit(f, "Basic Settings")
-                                  Else
-                                      shown.Add(CadHost.Dialogs.Prompt(f))
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        runXsectPlot("R1", Sub(f)
+                               If TypeOf f Is frmProfBasics Then
+                                   CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                   result = f.DialogResult
+                               ElseIf TypeOf f Is frmXsectPlotMain Then
+                                   edit(f, "Basic Settings")
+                               Else
+                                   shown.Add(CadHost.Dialogs.Prompt(f))
+                               End If
+                               f.Close()
+                           End Sub)
         Assert.Empty(shown)
         Assert.Equal(DialogResult.OK, result)
     End Sub
@@ -172,16 +158,10 @@ Public Class Part001XsectPlotTests
     <Fact>
     Public Sub XsectPlot_UnknownRoadGetsTheMessageAndNoScreen()
         Dim shown As New List(Of String)
-        Editor.InputReader = New StringReader("ZZXS9" & vbLf)
-        CadApp.DialogDriver = Sub(f)
+        runXsectPlot("ZZXS9", Sub(f)
                                   shown.Add(CadHost.Dialogs.Prompt(f))
                                   f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-        End Try
+                              End Sub)
         Assert.Equal("Message ""Error.  Road has to exist"" [OK]", Assert.Single(shown))
         Assert.False(Directory.Exists(Path.Combine(zdat.filePaths.datafolder, "Roads", "ZZXS9")))
     End Sub
@@ -218,26 +198,20 @@ Public Class Part001XsectPlotTests
     Public Sub ChainageLists_NewListOnARoadWithNoAlignmentListsWhatTheRoadHas()
         Dim stations As New List(Of String)
         Directory.CreateDirectory(Path.Combine(zdat.filePaths.datafolder, "Roads", "NOALIGNMENT"))
-        Editor.InputReader = New StringReader("NOALIGNMENT" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmChainageManagement Then
-                                      f.Controls.Find("txtNewName", True)(0).Text = "XS" & Now.Ticks
-                                      ' The list is selected at once; a throw there leaves the station grid empty.
-                                      Try
-                                          CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
-                                      Catch ex As NullReferenceException
-                                      End Try
-                                      stations.AddRange(CType(f.Controls.Find("flexChainages", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-        End Try
+        runXsectPlot("NOALIGNMENT", Sub(f)
+                                        If TypeOf f Is frmChainageManagement Then
+                                            f.Controls.Find("txtNewName", True)(0).Text = "XS" & Now.Ticks
+                                            ' The list is selected at once; a throw there leaves the station grid empty.
+                                            Try
+                                                CType(f.Controls.Find("cmdNew", True)(0), Button).PerformClick()
+                                            Catch ex As NullReferenceException
+                                            End Try
+                                            stations.AddRange(CType(f.Controls.Find("flexChainages", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                                        ElseIf TypeOf f Is frmXsectPlotMain Then
+                                            CType(f.Controls.Find("chainageLists", True)(0), Button).PerformClick()
+                                        End If
+                                        f.Close()
+                                    End Sub)
         ' With no alignment the list's range is 0 to 0: the one station 0.
         Assert.Equal("0.000", stations.FirstOrDefault())
     End Sub
@@ -248,16 +222,10 @@ Public Class Part001XsectPlotTests
         Dim folder As String = Path.Combine(zdat.filePaths.datafolder, "Roads", "PROFNOALIGN")
         Directory.CreateDirectory(folder)
         File.WriteAllText(Path.Combine(folder, "Design.VC.Txt"), "0,100,0,0,0,|60,103,40,0,0,|120,101,0,0,0,|" & vbCrLf)
-        Editor.InputReader = New StringReader("PROFNOALIGN" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmXsectPlotMain Then stations.AddRange(CType(f.Controls.Find("cboChainage", True)(0), ComboBox).Items.Cast(Of String))
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-        End Try
+        runXsectPlot("PROFNOALIGN", Sub(f)
+                                        If TypeOf f Is frmXsectPlotMain Then stations.AddRange(CType(f.Controls.Find("cboChainage", True)(0), ComboBox).Items.Cast(Of String))
+                                        f.Close()
+                                    End Sub)
         ' The screen plots as it opens: the profile's ends and curve points, from station 0.
         Assert.Equal(New String() {"0.000", "40.000", "60.000", "80.000", "120.000"}, stations)
     End Sub
@@ -270,26 +238,19 @@ Public Class Part001XsectPlotTests
         dropBandList()
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim before As List(Of ObjectId) = modelSpace(db)
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmXsectPlotUniversalBand Then
-                                      f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
-                                      f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
-                                  End If
-                                  drive(f)
-                                  If TypeOf f Is frmXsectPlotMain Then
-                                      CType(f, frmXsectPlotMain).cmdUpdate.PerformClick()
-                                  ElseIf f.Visible Then
-                                      CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                                  End If
-                                  If f.Visible Then f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        runXsectPlot("R1", Sub(f)
+                               If TypeOf f Is frmXsectPlotUniversalBand Then
+                                   f.Controls.Find("txtdHeadingHeight", True)(0).Text = "3"
+                                   f.Controls.Find("txtdFiguresHeight", True)(0).Text = "2.5"
+                               End If
+                               drive(f)
+                               If TypeOf f Is frmXsectPlotMain Then
+                                   CType(f, frmXsectPlotMain).cmdUpdate.PerformClick()
+                               ElseIf f.Visible Then
+                                   CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                               End If
+                               If f.Visible Then f.Close()
+                           End Sub)
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim drawn = modelSpace(db).Except(before).Select(Function(id) tr.GetObject(id, OpenMode.ForWrite)).ToList()
             Dim texts = drawn.OfType(Of DBText)().Select(Function(t) t.TextString).ToList()
@@ -317,6 +278,18 @@ Public Class Part001XsectPlotTests
         add(tree.Nodes)
         tree.SelectedNode = all.First(Function(n) n.Text.StartsWith(nodeText))
         CType(f, frmXsectPlotMain).cmdEdit.PerformClick()
+    End Sub
+
+    ''' <summary>CSDXSECTPLOT with the road typed and the driver acting on each dialog; R1's band list goes back to the shipped defaults after.</summary>
+    Private Shared Sub runXsectPlot(road As String, driver As Action(Of Form))
+        Editor.InputReader = New StringReader(road & vbLf)
+        CadApp.DialogDriver = driver
+        Try
+            Call New torriRiaCommands().xsectPlot()
+        Finally
+            CadApp.DialogDriver = Nothing
+            dropBandList()
+        End Try
     End Sub
 
     ' The road's band list goes back to the shipped defaults (the data folder holds Roads and roads).
@@ -398,29 +371,22 @@ Public Class Part001XsectPlotTests
         dropBandList()
         zdat.symbolList = Nothing
         Dim opened As Boolean = False
-        Editor.InputReader = New StringReader("R1" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  If TypeOf f Is frmXsectPlotUniversalBand Then
-                                      CType(f.Controls.Find("optDataSourceAdvanced", True)(0), RadioButton).Checked = True
-                                      f.Controls.Find("cboAdvancedType", True)(0).Text = "Layers"
-                                      ' A throw there leaves the Layers dialog unopened.
-                                      Try
-                                          CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
-                                      Catch ex As NullReferenceException
-                                      End Try
-                                  ElseIf TypeOf f Is frmXsectPlotBdyByLay7 Then
-                                      opened = True
-                                  ElseIf TypeOf f Is frmXsectPlotMain Then
-                                      CType(f.Controls.Find("cmdAddBand", True)(0), Button).PerformClick()
-                                  End If
-                                  f.Close()
-                              End Sub
-        Try
-            Call New torriRiaCommands().xsectPlot()
-        Finally
-            CadApp.DialogDriver = Nothing
-            dropBandList()
-        End Try
+        runXsectPlot("R1", Sub(f)
+                               If TypeOf f Is frmXsectPlotUniversalBand Then
+                                   CType(f.Controls.Find("optDataSourceAdvanced", True)(0), RadioButton).Checked = True
+                                   f.Controls.Find("cboAdvancedType", True)(0).Text = "Layers"
+                                   ' A throw there leaves the Layers dialog unopened.
+                                   Try
+                                       CType(f.Controls.Find("cmdEditAdvanced", True)(0), Button).PerformClick()
+                                   Catch ex As NullReferenceException
+                                   End Try
+                               ElseIf TypeOf f Is frmXsectPlotBdyByLay7 Then
+                                   opened = True
+                               ElseIf TypeOf f Is frmXsectPlotMain Then
+                                   CType(f.Controls.Find("cmdAddBand", True)(0), Button).PerformClick()
+                               End If
+                               f.Close()
+                           End Sub)
         Assert.True(opened)
     End Sub
 
