@@ -138,8 +138,8 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     End Function
     Public Function createPlotVariable(data As DATfrmRandomLabelsOBJECTCSDFLEX, defaultStyle As clsPlotDrawAllItems, scaling As Double, surfno As Integer, surfno2 As Integer) As clsObjectPlotVariables
         Dim plotitem As New clsObjectPlotVariables
-        ' When the form style exists it overrides defaultStyle for every row.
-        Dim userclassstyle As clsPlotDrawAllItems = zdat.localPlotItems.getstyle(cboStyle.text)
+        ' When the row style exists it overrides defaultStyle for that row.
+        Dim userclassstyle As clsPlotDrawAllItems = zdat.localPlotItems.getstyle(data.cboLabelStyle.text)
 
         With plotitem
             Dim item As clsDictDATfrmRandomLabelsOBJECTCSD3049
@@ -196,7 +196,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
         Return plotitem
     End Function
     Function gripEdit(x As Double, y As Double, data As clsDictionaryDraw, myobj As List(Of clsMyObjectCollection), thecache As clsAutocadEntities, vp As clsARDViewport, entity As RoadsDrainsCommunicator.clsAutocadEntityReturn) As Boolean Implements ITreeViewData.gripEdit
-        Dim item As clsDictDATfrmRandomLabelsOBJECTCSD3049 = New clsDictDATfrmRandomLabelsOBJECTCSD3049
+        Dim item As clsDictDATfrmRandomLabelsOBJECTCSD3049 = DirectCast(data, clsDictDATfrmRandomLabelsOBJECTCSD3049)
         Dim flexData As DATfrmRandomLabelsOBJECTCSDFLEX
         flexData = findEntryByNumber(item.xxxPointNumber21)
         If flexData IsNot Nothing Then
