@@ -80,7 +80,7 @@ Public Class BELVETECAlignmentDrawManager
                         Dim acBlkTblRec As BlockTableRecord = TryCast(acTrans.GetObject(acBlkTbl(BlockTableRecord.ModelSpace), OpenMode.ForRead), BlockTableRecord)
                         For Each objID As Teigha.DatabaseServices.ObjectId In acBlkTblRec
                             nCount += 1
-                            Dim entityObject As Teigha.DatabaseServices.DBObject
+                            Dim entityObject As Teigha.DatabaseServices.DBObject = Nothing
                             Try
                                 Try
                                     ' The object is opened for write because this pass may erase
