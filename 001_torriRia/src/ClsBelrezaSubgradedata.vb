@@ -24,8 +24,8 @@ Public Class clsBelrezaSubgradeExtendChainages1
         Dim this As Text.StringBuilder = New Text.StringBuilder
 
         appendItem(this, fid, ",")
-        appendItem(this, startCh.ToString("G17"), ",")
-        appendItem(this, endCh.ToString("G17"), ",")
+        appendItem(this, startCh.ToString("G17", Globalization.CultureInfo.InvariantCulture), ",")
+        appendItem(this, endCh.ToString("G17", Globalization.CultureInfo.InvariantCulture), ",")
 
         appendItem(this, code1, ",")
         appendItem(this, code2, ",")
