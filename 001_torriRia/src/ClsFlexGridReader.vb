@@ -31,7 +31,7 @@ Public Class clsFlexGridReader
         Dim cmds() As String = Split(param, "\#@")
         Dim itms() As String
         With flex
-            If UBound(cmds) > .Rows.Count Then modStandardRoutines.addRows(flex, UBound(cmds) - .Rows.Count + 5)
+            If UBound(cmds) + startrow >= .Rows.Count Then modStandardRoutines.addRows(flex, UBound(cmds) + startrow - .Rows.Count + 5)
             modStandardRoutines.clearFlex(flex, False)
             For i = 0 To UBound(cmds)
                 itms = Split(cmds(i), ",")
