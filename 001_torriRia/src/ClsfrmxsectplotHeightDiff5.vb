@@ -529,11 +529,11 @@ Public Class clsfrmxsectplotHeightDiff5
                                 Try
                                     ' Both mm and cm output use the absolute value, so they never
                                     ' show a sign, whatever chkAbsoluteVALUE holds. For example,
-                                    ' 0.1237 m gives (0.1237 + 0.0005) * 1000 = 124.2, and CInt
+                                    ' 0.1237 m gives 0.1237 * 1000 = 123.7, and CInt
                                     ' turns that into 124. If the scaled value is too large for
                                     ' Integer, CInt throws and the text falls back to metres with
                                     ' the chosen decimals, prefixed by "* ".
-                                    jj = CInt((System.Math.Abs(myheight) + 0.0005) * 1000.0)
+                                    jj = CInt(System.Math.Abs(myheight) * 1000.0)
                                     textval = Trim(myUtility.fPbFormat(jj, 10, -1))
                                 Catch ex As Exception
                                     ' something wrong 
@@ -542,10 +542,10 @@ Public Class clsfrmxsectplotHeightDiff5
 
                             Case "cm"
                                 Try
-                                    ' For example, 0.1237 m gives (0.1237 + 0.005) * 100 = 12.87,
-                                    ' which shows as 13. The same overflow fallback as for mm
+                                    ' For example, 0.1237 m gives 0.1237 * 100 = 12.37,
+                                    ' which shows as 12. The same overflow fallback as for mm
                                     ' applies.
-                                    jj = CInt((System.Math.Abs(myheight) + 0.005) * 100.0)
+                                    jj = CInt(System.Math.Abs(myheight) * 100.0)
                                     textval = Trim(myUtility.fPbFormat(jj, 10, -1))
                                 Catch ex As Exception
                                     ' something wrong 
