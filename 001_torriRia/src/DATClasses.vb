@@ -255,8 +255,6 @@ Public Class DATfrmObjectSlopes
             Dim plotDrawing As New clsPlotDrawAllItems
 
             With plotDrawing
-                .addToPlotVarDouble("plsX1", myvar.x1)
-                .addToPlotVarDouble("plsY2", myvar.y1)
 
                 Dim z As Double = zdat.mysurface.getHeight(surfaceID, data.txtX1.Value, data.txtY1.Value)
                 Dim z2 As Double = zdat.mysurface.getHeight(surfaceID, data.txtX2.Value, data.txtY2.Value)
@@ -283,10 +281,13 @@ Public Class DATfrmObjectSlopes
                     myvar.y1 = data.txtY2.Value
                 End If
 
+                .addToPlotVarDouble("plsX1", myvar.x1)
+                .addToPlotVarDouble("plsY2", myvar.y1)
+
                 ' Slope is the height difference over the horizontal distance, ignoring direction.
                 ' For example, heights 12.0 and 10.5 over 30 units give 0.05, which is 5 percent
                 ' and 1 in 20.
-                Dim slope As Double = Math.Abs(z - z2) / dist
+                Dim slope As Double = If(dist = 0, 0, Math.Abs(z - z2) / dist)
 
                 .addToPlotVarDouble("plsSlope%-8", slope * 100)
 
