@@ -161,8 +161,8 @@ Public Class DATfrmRoadSightDist7Flex
     End Sub
 
     ''' <summary>
-    ''' Orders by chainage, ascending. This never returns 0: equal chainages give 1 in both
-    ''' directions. Any object that is not this type throws InvalidCastException at the DirectCast.
+    ''' Orders by chainage, ascending. Equal chainages give 0.
+    ''' Any object that is not this type throws InvalidCastException at the DirectCast.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then
@@ -172,6 +172,7 @@ Public Class DATfrmRoadSightDist7Flex
 
 
         If Me.colChain.Value < otherTransaction.colChain.Value Then Return (-1)
+        If Me.colChain.Value = otherTransaction.colChain.Value Then Return 0
 
         Return 1
     End Function
