@@ -452,6 +452,8 @@ Public Class DATfrmUSProfileChainage
                         Else
                             alevel = -1.0E+30
                         End If
+                    Else
+                        alevel = -1.0E+30
                     End If
                 End If
                 fillchainage(plotStyle, chaini, x, y, k, 0, alevel)
@@ -848,7 +850,11 @@ Public Class DATfrmUSProfileChainage
         Else
             chainagelist = drawingData.surfaceData.returnchainagelist(globals.roadName, Me.cboChainageList.text)
         End If
-        chlist = chainagelist.returnChainages(True)
+        If chainagelist Is Nothing Then
+            chlist = New List(Of clsCHMSection2)
+        Else
+            chlist = chainagelist.returnChainages(True)
+        End If
 
     End Sub
     Public Function returnPlotListName() As String Implements IMultiPlotting.returnPlotListName
