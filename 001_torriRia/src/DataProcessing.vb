@@ -325,8 +325,8 @@ Public Class clsNRALLRoadSUrfaceData
                 sd.Add(t, tsec)
             End If
         Next
-        ' New sections are already in sd and sl, so they are returned even if the location step
-        ' throws.
+        ' New sections are already in sd and sl. If the location step throws, they are taken out
+        ' of sd again and the error is passed on.
         If sl1.Count > 0 Then
             Dim tignore As New clsIgnoreObjectModify
             Dim alignmentNumber As Integer = myalign.findAlignment(alignment)
@@ -348,10 +348,14 @@ Public Class clsNRALLRoadSUrfaceData
                     tt.Commit()
                 End Using
             Catch ex As Exception
-
+                For Each section1 In sl1
+                    sd.Remove(makeKey(alignment, surface, modEnums.clsNRALLRoadSUrfaceData.chainageentry0, section1.chainage))
+                Next
+                Throw
+            Finally
+                ' This runs whether or not the transaction step succeeded.
+                tignore1.resetIgnoreSetting()
             End Try
-            ' This runs whether or not the transaction step succeeded.
-            tignore1.resetIgnoreSetting()
         End If
         Return sl
 
