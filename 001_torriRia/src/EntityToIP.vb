@@ -12,7 +12,7 @@ Public Class EntityToIP
 			If indexer = index Then
 				Dim numTanss As Integer
 				' numTanss counts the followers, capped at 3. The last element is always unknown,
-				' and three-part patterns need at least three followers.
+				' and three-part patterns need at least two followers.
 				If ele.Count - 1 - indexer >= 3 Then numTanss = 3
 				If ele.Count - 1 - indexer = 2 Then numTanss = 2
 				If ele.Count - 1 - indexer = 1 Then numTanss = 1
@@ -25,7 +25,7 @@ Public Class EntityToIP
 					If first.sequenceCode = "TANGENT" Then Return alignmentEntityType.line
 
 				End If
-				If numTanss = 3 Then
+				If numTanss >= 2 Then
 					second = ele.Item(indexer + 1)
 					third = ele.Item(indexer + 2)
 				End If
@@ -40,7 +40,7 @@ Public Class EntityToIP
 					End If
 				End If
 				If first.sequenceCode = "TANGENT" Then
-					If numTanss = 3 Then
+					If numTanss >= 2 Then
 						If second.sequenceCode = "CURVE" And third.sequenceCode = "TANGENT" Then
 							' index advances by one only for three-part patterns.
 							index = index + 1
@@ -56,7 +56,7 @@ Public Class EntityToIP
 					End If
 				End If
 				If first.sequenceCode.Contains("SPIRAL") Then
-					If numTanss = 3 Then
+					If numTanss >= 2 Then
 						If second.sequenceCode = "CURVE" And third.sequenceCode.Contains("SPIRAL") Then
 							index = index + 1
 							Return alignmentEntityType.spiralCurveSpiral
