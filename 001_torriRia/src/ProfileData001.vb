@@ -374,7 +374,7 @@ Public Class clsProfileTempBands1
             If item Is dataClass Then
                 'do not check this one
             Else
-                If item.fid = 3045 Then
+                If Val(item.fid) = 3045 Then
                     ' Any item whose fid is 3045 must be a DATfrmProfileManagerSimple, or this
                     ' cast fails.
                     Dim man As DATfrmProfileManagerSimple = item
@@ -394,7 +394,7 @@ Public Class clsProfileTempBands1
             If item Is dataClass Then
                 'do not check this one
             Else
-                If item.fid = 3045 Then
+                If Val(item.fid) = 3045 Then
                     Dim man As DATfrmProfileManagerSimple = item
                     If man.cboCode.text.Equals(checkName, StringComparison.CurrentCultureIgnoreCase) = True Then
                         Return True
@@ -408,7 +408,7 @@ Public Class clsProfileTempBands1
     Public Function fillProfileManagerCombo() As clsComboOptions
         Dim rval As New clsComboOptions
         For Each item In formBandlist
-            If item.fid = 3045 Then
+            If Val(item.fid) = 3045 Then
                 Dim man As DATfrmProfileManagerSimple = item
                 rval.addTRX2(man.GUID.text, man.txtsProfileName.text)
             End If
@@ -419,7 +419,7 @@ Public Class clsProfileTempBands1
     Public Function useProfileListsCombo(roadname As String) As clsComboOptions
         Dim rval As New clsComboOptions
         For Each item In formBandlist
-            If item.fid = 3045 Then
+            If Val(item.fid) = 3045 Then
                 Dim man As DATfrmProfileManagerSimple = item
                 Dim key As New clsProfileKeyCode(roadname, man.cboCode.text)
                 rval.addTRX2(key.makestring, man.txtsProfileName.text)
@@ -666,6 +666,7 @@ Public Class clsPlottingID
             ' to disk on every new number.
             lastNum += 1
             findNUM.Add(temp, lastNum)
+            findName.Add(temp)
             Me.saveData()
             Return lastNum
         End If
@@ -691,6 +692,7 @@ Public Class clsPlottingID
         Else
             lastNum += 1
             findNUM.Add(temp, lastNum)
+            findName.Add(temp)
             Me.saveData()
             Return lastNum
         End If
