@@ -9,11 +9,7 @@ Public Class SpeedListing
         If obj Is Nothing Then Return -1
 
         Dim otherThing As SpeedListing = CType(obj, SpeedListing)
-        If Me.speed < otherThing.speed Then
-            Return -1
-        Else
-            Return 1
-        End If
+        Return Me.speed.CompareTo(otherThing.speed)
     End Function
     ''' <summary>
     ''' itemList must be sorted by maxSuper ascending. Values at or past either end clamp to that
