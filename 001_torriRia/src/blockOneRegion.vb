@@ -49,6 +49,7 @@ Public Class blockOneRegion
         x = Microsoft.VisualBasic.Compatibility.VB6.Support.CopyArray(offsets)
         y = Microsoft.VisualBasic.Compatibility.VB6.Support.CopyArray(levels)
         areaCalculated = False
+        centroidCalculated = False
         Dim u As Integer
         u = UBound(x)
         ' With one point or none the region is left open, and the area routines return 0.
