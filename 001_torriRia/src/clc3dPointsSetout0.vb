@@ -17,7 +17,7 @@ Public Class clsC3DPtSetout0
     Public Function makec3dString() As String
 
         Dim theString As String
-        theString = PN.ToString & "," & x.ToString & "," & y.ToString & "," & z.ToString & "," & label
+        theString = PN.ToString & "," & x.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & z.ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & label
         Return theString
 
     End Function
@@ -117,9 +117,9 @@ Public Class clsC3DSuper1OUT
         Next
     End Sub
     Public Sub addChainage(ByVal position As Integer, ByVal chainage As Double)
-        ' Only positions 1 to numCh-1 are written. Position 0, position numCh and anything outside
+        ' Only positions 1 to numCh are written. Position 0 and anything outside
         ' are ignored without error.
-        If position > 0 And position < UBound(super) Then
+        If position > 0 And position <= UBound(super) Then
             super(position).chainage = chainage
             super(position).superSpecified = True
         End If
