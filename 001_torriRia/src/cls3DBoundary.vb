@@ -17,7 +17,7 @@ Public Class cls3DBoundary0
     End Sub
 
     ''' <summary>
-    ''' A point is added only when both x and y differ from the last point by more than 0.001.
+    ''' A point is added only when x or y differs from the last point by more than 0.001.
     ''' Otherwise it is dropped.
     ''' </summary>
     Public Sub addAPoint(pt As clsXYPoint)
@@ -25,11 +25,9 @@ Public Class cls3DBoundary0
             coords.Add(pt)
         Else
             Dim i As Integer = coords.Count - 1
-            If Math.Abs(pt.x - coords(i).x) > 0.001 Then
-                If Math.Abs(pt.y - coords(i).y) > 0.001 Then
-                    coords.Add(pt)
-                    Exit Sub
-                End If
+            If Math.Abs(pt.x - coords(i).x) > 0.001 OrElse Math.Abs(pt.y - coords(i).y) > 0.001 Then
+                coords.Add(pt)
+                Exit Sub
             End If
             i = 0
         End If
@@ -46,8 +44,10 @@ Public Class cls3DBoundary0
         Dim b As cls3DBoundary0 = DirectCast(obj, cls3DBoundary0)
         If Math.Abs(area) < Math.Abs(b.area) Then
             Return -1
-        Else
+        ElseIf Math.Abs(area) > Math.Abs(b.area) Then
             Return 1
+        Else
+            Return 0
         End If
     End Function
 
