@@ -52,6 +52,7 @@ Public Class cls3DCoordinateList
                     line1.Append("  ")
                     line1.Append(adata.z.ToString)
                 End If
+                output.Add(line1.ToString)
             Next
 
         Next
