@@ -35,7 +35,13 @@ Public Class cls3DPointCollectData1
         ' to the same field on both sides.
         For i As Integer = 0 To variabledata.Count - 1
             result.variabledata(i).textProp = variabledata(i).textProp
-            result.variabledata(i).computeVal()
+            Dim srcItem As clsDataStorage = variabledata(i)
+            Dim dstItem As clsDataStorage = result.variabledata(i)
+            If srcItem.useValue = True Then
+                dstItem.Value = srcItem.Value
+            Else
+                result.variabledata(i).computeVal()
+            End If
         Next
         Return result
     End Function
