@@ -57,6 +57,7 @@ Public Class cls3DPointCollectData2
         ' The grid stays hidden while rows are filled and is shown again only at the end.
         flex.Visible = False
         If list.Count = 0 Then
+            flex.Visible = True
             Exit Sub
         End If
 
