@@ -429,8 +429,8 @@ Public Class cls3dpolytoxsect1
             If Not b.outsideAlignmentBox Then
                 ' The bucket is listed in every slot from its start to its end chainage. With
                 ' indexrange 20, start 95 and end 143 give slots 5 to 7.
-                indexb1 = Me.indexchainage(b.startchainage - 0.001)
-                indexb2 = Me.indexchainage(b.endchainage + 0.001)
+                indexb1 = Me.indexchainage(Math.Min(b.startchainage, b.endchainage) - 0.001)
+                indexb2 = Me.indexchainage(Math.Max(b.startchainage, b.endchainage) + 0.001)
                 For i As Integer = indexb1 To indexb2
                     If index.ContainsKey(i) Then
                         tbucketchindex = index(i)
@@ -503,7 +503,7 @@ Public Class cls3dpolytoxsect1
                         ' If one entity fails, it is skipped and the scan carries on with the
                         ' next.
                         Try
-                            Dim tentity As Teigha.DatabaseServices.Entity = myt.GetObject(bid, Teigha.DatabaseServices.OpenMode.ForWrite)
+                            Dim tentity As Teigha.DatabaseServices.Entity = myt.GetObject(bid, Teigha.DatabaseServices.OpenMode.ForRead)
 
                             ' Option Compare Text makes this comparison case-insensitive, so the
                             ' type name Polyline3d matches.
