@@ -138,6 +138,7 @@ Public Class cls3dpointcollectionASK
                 Case Point3dSUrface.pipe
 
                     Me.optFromPipe.text = "1"
+                    Me.cboPipe.text = anitem.sourceData.text
 
 
                 Case Point3dSUrface.snapPoint
