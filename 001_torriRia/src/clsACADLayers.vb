@@ -60,6 +60,7 @@ Public Class clsACADLayers
                 thislayer = ACADDOC.Layers.Add(layerName)
             Catch ex1 As Exception
                 Debug.Print("invalid layer name " & layerName)
+                Exit Function
             End Try
             GoTo enterTheSettings
         End Try
@@ -211,13 +212,16 @@ enterTheSettings:
                         thiscolour.SetRGB(colour.red, colour.green, colour.blue)
                     End If
                     .TrueColor = thiscolour
-                    If Trim(lineType) = "" Then
-                        .Linetype = "Continuous"
-                    Else
-                        ' Unlike makeV5Layers, the line type is used whole, with no "[" suffix
-                        ' removed.
-                        .Linetype = lineType
-                    End If
+                    Try
+                        If Trim(lineType) = "" Then
+                            .Linetype = "Continuous"
+                        Else
+                            ' Unlike makeV5Layers, the line type is used whole, with no "[" suffix
+                            ' removed.
+                            .Linetype = lineType
+                        End If
+                    Catch ex2 As Exception
+                    End Try
                     .Lineweight = LineWeight
                 End If
 
