@@ -275,7 +275,7 @@ Partial Public Class clsACW
                                 output.Add(obtype.Handle.ToString & "  " & txt.TextString)
                             ElseIf InStr(txt.TextString, filter, CompareMethod.Text) > 0 Then
                                 Dim handle As Long = obtype.Handle.Value
-                                output.Add(handle.ToString & "  " & txt.TextString)
+                                output.Add(obtype.Handle.ToString & "  " & txt.TextString)
                             End If
 
                         Else
