@@ -49,7 +49,7 @@ Partial Public Class clsACW
                 ' With no rounding, the exact start value is kept as a line in addition to the
                 ' stepped values.
                 Case majorminRounding.norounding0
-                    holdlist.Add(startvalue)
+                    If Not ismajor(startvalue, minorValue) Then holdlist.Add(startvalue)
                 Case majorminRounding.roundtominor1
                     startvalue = roundDown(startvalue, minorValue)
                 Case majorminRounding.roundtomajor2
@@ -71,7 +71,7 @@ Partial Public Class clsACW
             ' until it passes endvalue.
             currentlevel = roundDown(startvalue, minorValue)
             Dim linecount As Integer = 0
-            Do While currentlevel <= endvalue
+            Do While currentlevel <= endvalue + 0.0001
                 holdlist.Add(currentlevel)
                 currentlevel = currentlevel + minorValue
                 linecount = linecount + 1
