@@ -167,7 +167,7 @@ Partial Public Class clsACW
                 ' inthandle is ByRef both here and in the caller, so whatever getXData writes to
                 ' it reaches the caller. The caller's own value of inthandle is not otherwise
                 ' read.
-                getXData(peresult.ObjectId, sarrayOut, inthandle, fixforlong)
+                getXData(peresult.ObjectId, sarrayOut, inthandle, longfixed)
 
                 tm.Dispose()
                 tr.Dispose()
