@@ -285,6 +285,7 @@ Partial Public Class clsACW
 
                     ' Copies the remaining layout entities into the new database with the origin
                     ' as base point; Ignore keeps records already in the target when names clash.
+                    Try
                     db.Wblock(newDWG, ids, Teigha.Geometry.Point3d.Origin, Teigha.DatabaseServices.DuplicateRecordCloning.Ignore)
                     Try
                         ' Clears any old file first; a failed delete, such as when there is no
@@ -293,6 +294,10 @@ Partial Public Class clsACW
                     Catch ex As Exception
                     End Try
                     newDWG.SaveAs(fileName, Teigha.DatabaseServices.DwgVersion.AC1032)
+                    Catch
+                        newDWG.Dispose()
+                        Throw
+                    End Try
                     layoutManager.Dispose()
                     newDWG.Dispose()
 
@@ -447,6 +452,7 @@ Partial Public Class clsACW
         ' missing, whether or not loading them worked.
         If checkBlocks.Count = 0 Then
             a = False
+            useIgnoreObjectModify.resetIgnoreSetting()
             Exit Function
         End If
 
@@ -480,6 +486,7 @@ Partial Public Class clsACW
             End If
         Next
 
+        useIgnoreObjectModify.resetIgnoreSetting()
         Return a
     End Function
     Public Shared Sub setActiveLayer(layerName As String)
