@@ -727,7 +727,7 @@ Partial Public Class clsACW
 
         If x2 = x1 Then 'Avoiding division by 0
             If y1 > y2 Then
-                angle = (ang * 3) / 4
+                angle = (ang * 3) / 2
             Else
                 angle = ang / 2
             End If
