@@ -632,16 +632,16 @@ Partial Public Class clsACW
                         Using rec As LayerTableRecord = CType(layerId.GetObject(OpenMode.ForWrite), LayerTableRecord)
                             Dim propName1 As String = rec.Name
 
-                            ' The lookup uses ToUpper without Trim. Layers not found, including
-                            ' any added after saving, keep their current settings.
-                            If modelLayerTransp.ContainsKey(propName1.ToUpper) Then
+                            ' The lookup uses the trimmed, upper-cased name. Layers not found,
+                            ' including any added after saving, keep their current settings.
+                            If modelLayerTransp.ContainsKey(Trim(propName1.ToUpper)) Then
                                 Dim strName As String = rec.Name
                                 ' Failures are swallowed per layer, so one layer that cannot be
                                 ' restored does not stop the rest.
                                 Try
 
 
-                                    mylayertransp = modelLayerTransp.Item(strName.ToUpper)
+                                    mylayertransp = modelLayerTransp.Item(Trim(strName.ToUpper))
 
                                     mystransp = mylayertransp.transp
                                     rec.Transparency = New Teigha.Colors.Transparency(mystransp)
