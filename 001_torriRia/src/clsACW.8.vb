@@ -76,7 +76,7 @@ Partial Public Class clsACW
         Catch ex As Exception
             debugPrintException(ex)
         Finally
-            DocumentLock.Dispose()
+            If DocumentLock IsNot Nothing Then DocumentLock.Dispose()
         End Try
         ' This reset runs after the Finally block, so it happens only after the document lock is
         ' released.
@@ -290,12 +290,11 @@ Partial Public Class clsACW
                 docTrans.Commit()
             End Using
         Finally
-            DocumentLock.Dispose()
-
+            If DocumentLock IsNot Nothing Then DocumentLock.Dispose()
+            ' This overload has no outer Catch, so an exception from locking the document
+            ' propagates, but the reset still runs here after the lock is released.
+            ignoreEntities.resetIgnoreSetting()
         End Try
-        ' This overload has no outer Catch, so an exception from locking the document propagates
-        ' and this reset is skipped.
-        ignoreEntities.resetIgnoreSetting()
     End Sub
     Public Shared Sub deleteEntitiesFromLayout(layOutName As String, xDataKey As List(Of String))
         Dim DocumentLock As Bricscad.ApplicationServices.DocumentLock = Nothing
