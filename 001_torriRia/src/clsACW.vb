@@ -121,6 +121,8 @@ Partial Public Class clsACW
             ' Dispose the LayoutManager object
             acLayoutMgr.Dispose()
         Catch ex As System.Exception
+            Ignore.resetIgnoreSetting()
+            Throw
         Finally
             myLock.Dispose()
         End Try
@@ -340,12 +342,13 @@ Partial Public Class clsACW
                 Try
                     Dim entity As Teigha.DatabaseServices.Entity = trans.GetObject(objectID, Teigha.DatabaseServices.OpenMode.ForWrite)
                     ' The xdata holds one application name (code 1001) followed by one string
-                    ' (code 1000). Errors are swallowed and the transaction still commits.
+                    ' (code 1000). Errors are passed to the caller and nothing is committed.
                     entity.XData = New Teigha.DatabaseServices.ResultBuffer(
                         New Teigha.DatabaseServices.TypedValue(1001, appname),
                         New Teigha.DatabaseServices.TypedValue(1000, xdatastring))
                 Catch ex As Exception
-
+                    Ignore.resetIgnoreSetting()
+                    Throw
                 End Try
                 trans.Commit()
             End Using
