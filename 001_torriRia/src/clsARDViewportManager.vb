@@ -136,7 +136,8 @@ Public Class clsARDViewportManager
     ''' <summary>
     ''' Matches each stored viewport, by handle, to the layout that now holds it and records its
     ''' current paper and model geometry. Entries whose handle is found on no layout are dropped
-    ''' from vp. The file is not rewritten here; call write to keep the result.
+    ''' from vp, unless some layout could not be read, in which case they keep their old layout
+    ''' name. The file is not rewritten here; call write to keep the result.
     ''' </summary>
     Public Sub assignLayoutToVP()
 
@@ -151,12 +152,15 @@ Public Class clsARDViewportManager
 
             'clear cloned VP locations and createcalled
             Dim oldVpLoc As New Dictionary(Of Long, clsARDViewport)
+            Dim oldLayoutName As New Dictionary(Of Long, String)
+            Dim layoutReadFailed As Boolean = False
             ' Handles must be unique in vp, because Dictionary.Add throws on a repeat and the
             ' outer Catch then ends the method.
             For Each v As clsARDViewport In vp
                 oldVpLoc.Add(v.viewPortHandle6, v)
-                ' Placeholder layout name. Any entry still carrying it after the layout scan is
-                ' treated as gone.
+                oldLayoutName.Add(v.viewPortHandle6, v.LayoutName10)
+                ' Placeholder layout name. Any entry still carrying it after a complete layout
+                ' scan is treated as gone.
                 v.LayoutName10 = "__DELETE"
                 v.clonedLayoutVPLocation = New clsARDViewport
                 v.cloneThisVP = False
@@ -206,6 +210,7 @@ Public Class clsARDViewportManager
                             Next
                         End If
                     Catch ex As Exception
+                        layoutReadFailed = True
                     End Try
                     Next
                     acTrans.Commit()
@@ -218,6 +223,7 @@ Public Class clsARDViewportManager
             Dim newList As List(Of clsARDViewport) = New List(Of clsARDViewport)    'could just make make list as all vp found on existing layouts. Missing from existing list are ones no longer in use.  But may be hard without handles to maning comparisions over databases
             For Each v As KeyValuePair(Of Long, clsARDViewport) In oldVpLoc
                 temp.Add("")
+                If layoutReadFailed And Trim(v.Value.LayoutName10) = "__DELETE" Then v.Value.LayoutName10 = oldLayoutName(v.Key)
                 If Trim(v.Value.LayoutName10) = "__DELETE" Then
                     temp.Add("Deleted??")
                 Else
@@ -250,7 +256,7 @@ Public Class clsARDViewportManager
                 temp.Add("")
                 v1 = Nothing
             Next
-            ' Only viewports found on a layout remain.
+            ' Only viewports found on a layout remain, unless a layout could not be read.
             vp = newList
             If temp.Count > 0 Then
             End If
