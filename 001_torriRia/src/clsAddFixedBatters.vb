@@ -72,7 +72,7 @@ Public Class clsAddFixedBatters
     End Function
     Public Function interpolateRight(ByRef chainage As Double) As Double
 
-        If constantWidth = True Then interpolateRight = Math.Abs(startRightWidth) : Exit Function
+        If constantWidth = True AndAlso startRightWidth >= -1.0E+29 Then interpolateRight = Math.Abs(startRightWidth) : Exit Function
 
         If startChainage < -1.0E+29 Or startRightWidth < -1.0E+29 Or endChainage < -1.0E+29 Or endRightWidth < -1.0E+29 Then
             interpolateRight = -1.0E+30 : Exit Function
