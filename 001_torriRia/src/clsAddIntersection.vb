@@ -77,15 +77,15 @@ Public Class clsAddIntersection
         ' Numbers are written with three decimals, e.g. 2.5 becomes "2.500". Because the leading
         ' places are "#", a value below 1 has no leading zero, e.g. 0.25 becomes ".250". Val still
         ' reads that back as 0.25.
-        s = s & Trim(VB6.Format(Val(CStr(txtDLineLengthAbove)), "########.000")) & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDLineLengthBelow)), "########.000")) & zdat.cSep
+        s = s & Trim(txtDLineLengthAbove.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        s = s & Trim(txtDLineLengthBelow.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         s = s & cboLineLayer & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDXoffset)), "########.000")) & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDYoffset)), "########.000")) & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDAngle)), "########.000")) & zdat.cSep
+        s = s & Trim(txtDXoffset.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        s = s & Trim(txtDYoffset.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        s = s & Trim(txtDAngle.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         s = s & cboTextStyle & zdat.cSep
         s = s & cboTextLayer & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDTextSize)), "########.000")) & zdat.cSep
+        s = s & Trim(txtDTextSize.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         s = s & cboTextHorizontal & zdat.cSep
         s = s & cboTextVertical & zdat.cSep
         makeARDString = s
@@ -170,7 +170,7 @@ Public Class clsAddIntersection
             data(I) = s
         End If
         If returnString(cboItem2, txtSPrefix2, txtSSuffix2, chkNewLine2, cboDecimals2, sideName, sideChain, mainChain, level, s, tNL) Then
-            If Not tNL Then
+            If Not tNL AndAlso I > 0 Then
                 data(I) = data(I) & " " & s
             Else
                 I = I + 1
@@ -179,7 +179,7 @@ Public Class clsAddIntersection
             End If
         End If
         If returnString(cboItem3, txtSPrefix3, txtSSuffix3, chkNewLine3, cboDecimals3, sideName, sideChain, mainChain, level, s, tNL) Then
-            If Not tNL Then
+            If Not tNL AndAlso I > 0 Then
                 data(I) = data(I) & " " & s
             Else
                 I = I + 1
@@ -188,7 +188,7 @@ Public Class clsAddIntersection
             End If
         End If
         If returnString(cboItem4, txtSPrefix4, txtSSuffix4, chkNewLine4, cboDecimals4, sideName, sideChain, mainChain, level, s, tNL) Then
-            If Not tNL Then
+            If Not tNL AndAlso I > 0 Then
                 data(I) = data(I) & " " & s
             Else
                 I = I + 1
