@@ -65,9 +65,9 @@ Public Class clsAddProfiles
         '--------------------------------------------------------------------------------
         Dim bits() As String
         bits = Split(aString, ",")
-        ' Fields 1 to 6 are read only when at least seven fields exist. Otherwise they keep their
-        ' earlier values.
-        If UBound(bits) >= 6 Then
+        ' Fields 1 to 4 are read only when at least five fields exist. Otherwise they keep their
+        ' earlier values. Missing heading fields 5 and 6 take default headings.
+        If UBound(bits) >= 4 Then
             setting = Trim(bits(1))
             settingValue = Trim(bits(2))
             surface = Trim(bits(3))
