@@ -87,7 +87,7 @@ Public Class clsAdvancedSettings
         If PBFileExists(fName) = True Then
 
             Dim LinesInFile() As String = IO.File.ReadAllLines(advancedFileName)
-            breakString(LinesInFile(0))
+            If LinesInFile.Length > 0 Then breakString(LinesInFile(0))
 
         End If
 
