@@ -386,6 +386,7 @@ Public Class clsAlignAnnotationCollection_cc
     Private alignAnnotate As Dictionary(Of String, clsAlignAnnotation_cc)
     Public isLocal As Boolean
     Private Const dataID As String = "alignAnnotation"
+    Private stylesLoadFailed As Boolean
     ''' <summary>
     ''' writeStyles wraps entries in "Group-A2" but readStyles searches for "A2", so only the
     ''' entries are read and the wrapper is ignored.
@@ -409,6 +410,7 @@ Public Class clsAlignAnnotationCollection_cc
         ' The dictionary is replaced before loading, so a missing or bad file gives an empty set,
         ' plus any styles read before the error.
         alignAnnotate = New Dictionary(Of String, clsAlignAnnotation_cc)
+        stylesLoadFailed = False
         Try
             doc.Load(fName)
 
@@ -416,7 +418,8 @@ Public Class clsAlignAnnotationCollection_cc
             readFromNode(nodeList)
 
         Catch ex As Exception
-            'do nothing
+            ' a file that exists but did not load must not be replaced by the default style
+            stylesLoadFailed = System.IO.File.Exists(fName)
         End Try
     End Sub
     Public Sub readFromNode(nodeList As XmlNodeList)
@@ -493,12 +496,12 @@ Public Class clsAlignAnnotationCollection_cc
                     Return alignAnnotate(styleName)
                 Else
                     ' This adds a "Standard" style and writes the whole collection to disk at
-                    ' once, to the folder chosen by isLocal.
+                    ' once, to the folder chosen by isLocal, unless the saved file failed to load.
                     Dim anno As New clsAlignAnnotation_cc
                     anno.txtsName = "Standard"
                     anno.cboDefaultStyle = "(Omit)"
                     addStyle(anno)
-                    writeStyles()
+                    If Not stylesLoadFailed Then writeStyles()
                     Return anno
                 End If
             End If
