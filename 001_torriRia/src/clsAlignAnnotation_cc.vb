@@ -81,11 +81,11 @@ Public Class clsAlignAnnotation_cc
         arString = arString & cboStartStyle & "|"
         arString = arString & cboEndStyle & "|"
         arString = arString & cboMajorChainageStyle & "|"
-        ' ToString uses the current culture's number format, while breakString reads the value
-        ' back with Val.
-        arString = arString & txtDMajorSpacing.ToString & "|"
+        ' ToString uses the invariant number format, with a period decimal separator, so that
+        ' breakString can read the value back with Val.
+        arString = arString & txtDMajorSpacing.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         arString = arString & cboMinorChainageStyle & "|"
-        arString = arString & txtDMinorSpacing.ToString & "|"
+        arString = arString & txtDMinorSpacing.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         arString = arString & cboGeometryPoints & "|"
         arString = arString & cboArcTangent & "|"
         arString = arString & cboArcArc & "|"
