@@ -155,14 +155,14 @@ Public Class clsAlignElementStyle__aa
         strRet &= cboNumDecimals & "|"
         strRet &= chkRemoveTrailingZero & "|"
         strRet &= chkRemoveTrailingDecimal & "|"
-        strRet &= txtdTextSize.ToString & "|"
+        strRet &= txtdTextSize.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         strRet &= cboPosition & "|"
         ' Placeholders keep indexes 13 and 14 filled so breakString's fixed positions still line
         ' up.
         strRet &= "DEL" & "|"
         strRet &= "DEL" & "|"
 
-        strRet &= txtdTextOffset.ToString & "|"
+        strRet &= txtdTextOffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
 
         ' Placeholders for indexes 16 and 17, which breakString skips for the same reason.
         strRet &= "DEL" & "|"
@@ -176,7 +176,7 @@ Public Class clsAlignElementStyle__aa
 
         strRet &= chkDrawCircle & "|"
 
-        strRet &= txtDCircleRadius.ToString & "|"
+        strRet &= txtDCircleRadius.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         strRet &= cboCircleLayer & "|"
 
         strRet &= chkDrawLine & "|"
@@ -193,16 +193,16 @@ Public Class clsAlignElementStyle__aa
 
         strRet &= cboBorderLayer & "|"
 
-        strRet &= txtDBorderGap.ToString & "|"
+        strRet &= txtDBorderGap.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         ' Fields from here on are appended in breakString's index order 32 to 41, not in
         ' declaration order.
         strRet &= cboLinePosition & "|"
-        strRet &= txtDLineLength.ToString & "|"
+        strRet &= txtDLineLength.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         strRet &= cboAboveBelow & "|"
-        strRet &= txtdClearance.ToString & "|"
+        strRet &= txtdClearance.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         strRet &= chkAddLeader & "|"
         strRet &= cboLeaderLayer & "|"
-        strRet &= txtdHookLength.ToString & "|"
+        strRet &= txtdHookLength.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         strRet &= cboLeaderArrowLayer & "|"
         strRet &= cboLeaderArrowType & "|"
         strRet &= cboDragTextAngle & "|"
@@ -273,9 +273,10 @@ Public Class clsAlignElementStyle__aa
         End With
     End Sub
     ''' <summary>
-    ''' Sets one setting from grid text, chosen by its item name. Only txtdTextSize is checked. Val
+    ''' Sets one setting from grid text, chosen by its item name. txtdTextSize uses Val, which
     ''' turns non-numeric text into 0, so blank or non-numeric input falls below 0.0001 and sets
-    ''' dataError. The value is still stored.
+    ''' dataError, and that value is still stored. Other numeric settings set dataError, and store 0,
+    ''' when the text is not a number.
     ''' </summary>
     Public Sub readBack(itemName As String, data As String, ByRef dataError As Boolean)
         ' Cleared first so the caller sees only the result of this call.
@@ -298,11 +299,11 @@ Public Class clsAlignElementStyle__aa
 
             Case "cboPosition" : cboPosition = data
             Case "cboAboveBelow" : cboAboveBelow = data
-            Case "txtdClearance" : txtdClearance = data
-            Case "txtdTextOffset" : txtdTextOffset = data
+            Case "txtdClearance" : dataError = Not Double.TryParse(data, txtdClearance)
+            Case "txtdTextOffset" : dataError = Not Double.TryParse(data, txtdTextOffset)
             Case "chkAddLeader" : chkAddLeader = data
             Case "cboLeaderLayer" : cboLeaderLayer = data
-            Case "txtdHookLength" : txtdHookLength = data
+            Case "txtdHookLength" : dataError = Not Double.TryParse(data, txtdHookLength)
 
             Case "cboLeaderArrowLayer" : cboLeaderArrowLayer = data
             Case "cboLeaderArrowType" : cboLeaderArrowType = data
@@ -313,12 +314,12 @@ Public Class clsAlignElementStyle__aa
             Case "cboSymbolLayer" : cboSymbolLayer = data
 
             Case "chkDrawCircle" : chkDrawCircle = data
-            Case "txtDCircleRadius" : txtDCircleRadius = data
+            Case "txtDCircleRadius" : dataError = Not Double.TryParse(data, txtDCircleRadius)
             Case "cboCircleLayer" : cboCircleLayer = data
 
             Case "chkDrawLine" : chkDrawLine = data
             Case "cboLinePosition" : cboLinePosition = data
-            Case "txtDLineLength" : txtDLineLength = data
+            Case "txtDLineLength" : dataError = Not Double.TryParse(data, txtDLineLength)
             Case "cboLineLayer" : cboLineLayer = data
 
             Case "chkDrawArrow" : chkDrawArrow = data
@@ -327,7 +328,7 @@ Public Class clsAlignElementStyle__aa
 
             Case "chkDrawBorder" : chkDrawBorder = data
             Case "cboBorderLayer" : cboBorderLayer = data
-            Case "txtDBorderGap" : txtDBorderGap = data
+            Case "txtDBorderGap" : dataError = Not Double.TryParse(data, txtDBorderGap)
 
             ' Unknown names, including heading rows, are ignored and leave dataError False.
             Case Else
