@@ -15,8 +15,9 @@ Public Class clsALignmentAnnotationEdit
         Dim line As String
         ' Field order must match the indexes read in breakString; index 0 holds the "alignEdit"
         ' tag.
-        line = "alignEdit|" + alignmentID.ToString + "|" + chainage.ToString + "|" + _
-            delx.ToString + "|" + dely.ToString + "|" + newAngle.ToString + "|" + leaderOn.ToString + "|" + _
+        line = "alignEdit|" + alignmentID.ToString + "|" + chainage.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + _
+            delx.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + dely.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + _
+            newAngle.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + leaderOn.ToString + "|" + _
             dragged.ToString
         Return line
     End Function
