@@ -247,8 +247,9 @@ Public Class clsALLData
             tx1.gridVar.Add(grid1)
             HOLDtestfrmAlignTextSettings.frmAlignSetDict.Add(tx1.GUID.text, tx1)
             ' With no file given, writeCommon saves to the drawing's Drawing.Data. The common
-            ' AlignAnnoLabelSet.txt is written only by saveGlobalAlignLabelSet.
-            writeCommon()
+            ' AlignAnnoLabelSet.txt is written only by saveGlobalAlignLabelSet. The global instance
+            ' has no drawing, so it keeps the new set in memory only.
+            If useGlobalLocations = False Then writeCommon()
         End If
 
     End Sub
