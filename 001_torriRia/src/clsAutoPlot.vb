@@ -61,7 +61,8 @@ Public Class clsAutoPlot1
         internalRead(fileName)
     End Sub
     Public Sub readList()
-        ' Does not clear defaultList, so an ID already loaded makes Dictionary.Add throw.
+        ' Clears the dictionary first, so the file contents replace any existing settings.
+        defaultList = New Dictionary(Of Integer, clsAutoPlot0)
         internalRead(fname)
     End Sub
 
