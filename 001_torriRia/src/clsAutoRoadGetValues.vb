@@ -28,8 +28,8 @@ Public Class clsAutoRoadGetValues
             Else
                 For i = 1 To UBound(data)
                     holdList = Split(data(i), ",")
-                    ' A line with no comma has no field 1 and throws IndexOutOfRangeException.
-                    If Trim(UCase(holdList(1)) = UCase(roadName)) Then
+                    ' A line with no comma has no field 1 and is skipped.
+                    If UBound(holdList) >= 1 AndAlso Trim(UCase(holdList(1))) = UCase(roadName) Then
                         retLine = data(i)
                         Exit For
                     End If
