@@ -995,6 +995,7 @@ Public Class clsAutocadARDApplication
 
                         newEnt.SetVertexAt(0, New Point3d(timeFace.p1.x, timeFace.p1.y, timeFace.p1.z))
                         newEnt.SetVertexAt(1, New Point3d(timeFace.p2.x, timeFace.p2.y, timeFace.p2.z))
+                        newEnt.SetVertexAt(2, New Point3d(timeFace.p3.x, timeFace.p3.y, timeFace.p3.z))
                         newEnt.SetVertexAt(3, New Point3d(timeFace.p3.x, timeFace.p3.y, timeFace.p3.z))
                         Dim col As myColourRec = timeFace.colour
                         newEnt.Color = Color.FromRgb(col.red, col.green, col.blue)
@@ -1007,6 +1008,10 @@ Public Class clsAutocadARDApplication
                         newEnt.Visible = True
                         facePosition += 1
                     Catch ex As Exception
+                        Try
+                            trans.GetObject(FaceCollection(facePosition).myObjId, OpenMode.ForWrite).Erase()
+                        Catch
+                        End Try
                         Dim anent As New clsTalriLor
                         anent.myObjId = createface(xDataKey, timeFace, trans, btr, highlight, lineweight, xoff, yoff, anent.handle, entitiesToDispose)
                         anent.XEntityData = extendedDataForAdd
@@ -1234,6 +1239,10 @@ Public Class clsAutocadARDApplication
                         ' If the stored slot cannot be opened or updated, a new line replaces it
                         ' at the same index. This keeps slot order and linePosition in step with
                         ' lineList.
+                        Try
+                            trans.GetObject(lineCollection(linePosition).myObjId, OpenMode.ForWrite).Erase()
+                        Catch
+                        End Try
                         Dim anent As New clsTalriLor
                         anent.myObjId = createLine(xDataKey, cline, trans, btr, highlight, lineweight, xoff, yoff, anent.handle, entitiesToDispose)
                         anent.XEntityData = extendedDataForAdd
@@ -1489,6 +1498,10 @@ Public Class clsAutocadARDApplication
 
                         polyLinePosition += 1
                     Catch ex As Exception
+                        Try
+                            trans.GetObject(polyLineCollection(polyLinePosition).myObjId, OpenMode.ForWrite).Erase()
+                        Catch
+                        End Try
                         Dim anent As New clsTalriLor
                         anent.myObjId = createPolyLine(xDataKey, timePoly, trans, btr, highlight, lineweight, xoff, yoff, anent.handle, entitiesToDispose)
                         anent.XEntityData = extendedDataForAdd
@@ -1649,6 +1662,10 @@ Public Class clsAutocadARDApplication
 
                             blockPosition += 1
                         Catch ex As Exception
+                            Try
+                                trans.GetObject(blockCollection(blockPosition).myObjId, OpenMode.ForWrite).Erase()
+                            Catch
+                            End Try
                             Dim anent As New clsTalriLor
                             anent.myObjId = createBlock(xDataKey, cline, trans, btr, highlight, lineWeight, blockIDList, xoff, yoff, blockTable, anent.handle, entitiesToDispose)
                             anent.XEntityData = extendedDataForAdd
@@ -2015,7 +2032,7 @@ Public Class clsAutocadARDApplication
                         newEnt.BackgroundFill = cline.backGroundFill
                         newEnt.Width = cline.textWidth
                         Try
-                            newEnt.Location = New Point3d(cline.x, cline.y, 0)
+                            newEnt.Location = New Point3d(cline.x + xoff, cline.y + yoff, 0)
                         Catch ex As Exception
 
                         End Try
@@ -2251,7 +2268,6 @@ Public Class clsAutocadARDApplication
                         arendpoly.myObjId = createEllipse(xDataKey, cellipse, trans, btr, highlight, lineWeight, xoff, yoff, arendpoly.handle, entitiesToDispose)
                         arendpoly.XEntityData = extendedDataForAdd
                         ellipseCollection(ellipsePosition) = arendpoly
-                        newEnt.Visible = True
 
                         ellipsePosition += 1
                     Catch ex As Exception
