@@ -184,6 +184,10 @@ Public Class clsBatterDat18
                 .txtS018EndLeftFillSlope1_x9.Text = ""
                 .txtS018EndRightCutSlope1_x10.Text = ""
                 .txtS018EndRightFillSlope1_x11.Text = ""
+                .chk018ConstantSlopes_x7.Checked = False
+                .cbo018LeftMaximumOffsetAlignment_x12.Text = ""
+                .cbo018RightMaximumOffsetAlignment_x13.Text = ""
+                .cbo018SidetoApply_x14.Text = ""
 
             End If
         End With
@@ -239,7 +243,7 @@ Public Class clsBatterDat18
 
     ''' <summary>
     ''' Compares start chainage against any IDataStore, so different record types sort together.
-    ''' Never returns 0: an equal start compares as greater.
+    ''' An equal start returns 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then
@@ -249,7 +253,7 @@ Public Class clsBatterDat18
         If startChainage < objectUser.startChainage Then
             Return -1
         ElseIf startChainage = objectUser.startChainage Then
-            Return 1
+            Return 0
         End If
         Return 1
     End Function
