@@ -128,7 +128,8 @@ Public Class clsBatterDat19 : Implements IDataStore, IComparable
                 changeStartCh = txtD019StartChainage_x1
                 changeEndCh = txtD019EndChainage_x2
             Else
-                ' The constant-width checkbox is not cleared in this branch.
+                ' The constant-width checkbox is cleared in this branch.
+                SetCheckBox(.chk019ConstantWidths_x5, "0")
                 .txtD019StartChainage_x1.Text = ""
                 .txtD019EndChainage_x2.Text = ""
                 .txtS019LeftWidth_x3.Text = ""
@@ -180,14 +181,14 @@ Public Class clsBatterDat19 : Implements IDataStore, IComparable
     Public Function CompareTo(ByVal obj As Object) As Integer _
         Implements System.IComparable.CompareTo
         ' Compares against any IDataStore by start chainage. Nothing sorts after this record, and
-        ' equal starts return 1 rather than 0.
+        ' equal starts return 0.
         If obj Is Nothing Then Return -1
         Dim theOtherObject As IDataStore = CType(obj, IDataStore)
         If Me.startChainage < theOtherObject.startChainage Then
             Return -1
         ElseIf Me.startChainage = theOtherObject.startChainage Then
 
-            Return 1
+            Return 0
         Else
 
             Return 1
