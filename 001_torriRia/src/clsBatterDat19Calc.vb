@@ -50,7 +50,7 @@ Public Class clsBatterDat19Calc
 	Public Function makeRALLAVIOString() As String
 		Dim returnString As String
 		returnString = fID & zdat.cSep
-		returnString = returnString & Trim(Format(txtDFixedWidth, "#######0.###")) & zdat.cSep '1
+		returnString = returnString & Trim(txtDFixedWidth.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep '1
 		returnString = returnString & _editNumber.ToString & zdat.cSep
 		makeRALLAVIOString = returnString
 	End Function
