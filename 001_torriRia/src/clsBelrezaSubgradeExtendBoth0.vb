@@ -17,10 +17,10 @@ Public Class clsBelrezaSubgradeExtendBoth0
 
         appendItem(this, fid, ",")
         appendItem(this, CStr(layerNo), ",")
-        appendItem(this, slope.ToString("G17"), ",")
-        appendItem(this, layer)
+        appendItem(this, slope.ToString("G17", Globalization.CultureInfo.InvariantCulture), ",")
+        appendItem(this, layer, ",")
         appendItem(this, cutfillflag, ",")
-        appendItem(this, width.ToString, ",")
+        appendItem(this, width.ToString(Globalization.CultureInfo.InvariantCulture), ",")
 
         Return this.ToString
     End Function
