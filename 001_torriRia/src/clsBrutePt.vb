@@ -34,7 +34,6 @@ Public Class clsBrutePt
 
         Dim Other As clsBrutePt = CType(obj, clsBrutePt)
         ' Orders points by ascending DIST, nearest first.
-        If Me.DIST < Other.DIST Then Return -1
-        Return 1
+        Return Me.DIST.CompareTo(Other.DIST)
     End Function
 End Class
