@@ -213,10 +213,12 @@ Public Class clsSortByOrder
         If Trim(o1.order) = "" Then Return 1
         If Trim(o2.order) = "" Then Return -1
 
-        If Val(o1.order) <= Val(o2.order) Then
+        If Val(o1.order) < Val(o2.order) Then
             Return -1
-        Else
+        ElseIf Val(o1.order) > Val(o2.order) Then
             Return 1
+        Else
+            Return 0
         End If
 
     End Function
@@ -235,10 +237,12 @@ Class clsSortByStartNumber
         If Trim(o1.startNo) = "" Then Return 1
         If Trim(o2.startNo) = "" Then Return -1
 
-        If Val(o1.startNo) <= Val(o2.startNo) Then
+        If Val(o1.startNo) < Val(o2.startNo) Then
             Return -1
-        Else
+        ElseIf Val(o1.startNo) > Val(o2.startNo) Then
             Return 1
+        Else
+            Return 0
         End If
 
     End Function
