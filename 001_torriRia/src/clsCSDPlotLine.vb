@@ -25,7 +25,8 @@ Public Class clsCSDPlotLine
         Dim miny As Double
         ' Only visible segments set the range, and hidden segments keep their original levels.
         maxMinY(miny, maxy)
-        Dim mult As Double = rescale / (maxy - miny)
+        Dim mult As Double = 0
+        If maxy > miny Then mult = rescale / (maxy - miny)
         For Each thisSeg In lineSegs
             With thisSeg
                 If .visible Then
@@ -119,6 +120,7 @@ Public Class clsCSDPlotLine
         ' The extra 10 is only spare list capacity.
         Dim quantity As Integer = endRange - startRange + 10
         Dim ans As New clsCSDPlotLine(quantity)
+        If startRange < 0 Then Return ans
         Dim tmpSeg As clsRoadLineSegment
         For i = startRange To endRange
             If lineSegs(i).overLaps(startCh, endCh) Then
@@ -168,6 +170,8 @@ Public Class clsCSDPlotLine
         End If
         newPt.p2.pegged.chainage = chainage
         newPt.p2.level = level
+        newPt.p2.x = chainage
+        newPt.p2.y = level
         lineSegs.Add(newPt)
 
         newPt = New clsRoadLineSegment
