@@ -132,6 +132,7 @@ Public Class clsCalcVols
             Arr1(NumSections1) = Arr2(NumSections2)
         Else
             FindLevelOnRoad(Arr1, NumSections1, Arr2(NumSections2).offset, NewLevel, TopPosition)
+            Arr1 = CType(Arr1.Clone(), OLType())
             TopPosition = TopPosition + 1
             Arr1(TopPosition).offset = Arr2(NumSections2).offset
             Arr1(TopPosition).level = NewLevel
