@@ -154,7 +154,7 @@ Public Class clsCheckOutInItem2
             Select Case clObj.Value.tagkey
                 ' Items under these tags never make a road shared; a name under any other tag
                 ' does.
-                Case "<OPTIONS>", "<SURFACE>"
+                Case "<OPTION>", "<OPTIONS>", "<SURFACE>"
                 Case "<DRAINAGE>"
                 Case Else
                     If clObj.Value.nameInList(roadname) Then            '- the key will be <AL or <AL-A or <AXL-A
