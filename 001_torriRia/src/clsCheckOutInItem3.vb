@@ -197,7 +197,7 @@ Public Class clsCheckOutInItem3
 
             End If
         Next
-        tp.ImageIndex = figuretopsetting(nl, True)
+        tp.StateImageIndex = figuretopsetting(nl, True)
     End Sub
     ''' <summary>
     ''' Any child at 2 gives 2, otherwise 1 when none is at 0, else 0; an empty list gives 1 and
@@ -208,7 +208,7 @@ Public Class clsCheckOutInItem3
         Dim no0 As Integer = 0
         Dim noX As Integer = 0
         For Each nd In nodelist
-            Select Case nd.ImageIndex
+            Select Case nd.StateImageIndex
                 Case 0
                     no0 += 1
                 Case 1
