@@ -43,11 +43,11 @@ Public Class clsOverRulesRoadSectionPlot
         b.Append("|")
         b.Append(bandID.ToString)
         b.Append("|")
-        b.Append(chainage.ToString)
+        b.Append(chainage.ToString(System.Globalization.CultureInfo.InvariantCulture))
         b.Append("|")
-        b.Append(x.ToString)
+        b.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         b.Append("|")
-        b.Append(y.ToString)
+        b.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return b.ToString
     End Function
 
