@@ -39,7 +39,7 @@ Public Class clsColourDefinitionOneItem
         sb.Append(zdat.cSep)
         sb.Append(lineType)
         sb.Append(zdat.cSep)
-        sb.Append(textHeight.ToString)
+        sb.Append(textHeight.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append(zdat.cSep)
         sb.Append(layer)
         sb.Append(zdat.cSep)
