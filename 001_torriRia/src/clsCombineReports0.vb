@@ -1,7 +1,7 @@
 Option Compare Text
 ''' <summary>
 ''' One output column. lookupcolumnNo is -1 for the &lt;CH&gt; and &lt;CN&gt; entries, and for a
-''' star entry it is the Val of its first field.
+''' star entry it is the Val of its first field, or 2 when that field is blank.
 ''' </summary>
 Public Class clsCombineReports0
     Public command As String
@@ -86,6 +86,7 @@ Public Class clsCombineReports1
                     parts = Split(command, ",")
                     c = New clsCombineReports0
                     c.lookupcolumnNo = Val(parts(0))
+                    If Trim(parts(0)) = "" Then c.lookupcolumnNo = 2
                     If UBound(parts) < 1 OrElse Trim(parts(1)) = "" Then
                         ' Column numbers are 1-based here: "*3" with no heading takes the heading
                         ' of repdesc(2).
