@@ -287,7 +287,7 @@ Public Class clsComboOptions
 
     Public Function findVarItem(item As Integer) As clsVariableTerms0
         For Each i As clsVariableTerms0 In comboitems
-            If i.ARDEnglish = item Then
+            If i.ARDEnglish = CStr(item) Then
                 Return i
             End If
         Next
