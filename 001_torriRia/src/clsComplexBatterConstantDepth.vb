@@ -40,7 +40,7 @@ Public Class clsComplexBatterConstantDepth
         For ii = 9 To 24 Step 2
             ' Pairs whose width is not above zero are dropped and the rest packed. Widths 0, 2,
             ' -1, 3 give legs 1 and 2 with widths 2 and 3.
-            If Val(s(ii)) > 0 Then
+            If ii <= UBound(s) AndAlso Val(s(ii)) > 0 Then
                 j = j + 1
                 shortLegs(j).width = Val(s(ii))
                 shortLegs(j).height = Val(s(ii + 1))
