@@ -80,11 +80,29 @@ Public Class clsComplexBatterDrawSection
         SetUpPicture(aspect, eyeShotWr, pic, actualVE)
         pic.Entities.Clear()
         uac = System.Drawing.Color.Green
-        ' The ground is drawn as one straight line between its levels at the two plot edges. The
-        ' return value is ignored, and uai is only scratch.
-        exist.FindLevelOnSection(picExtents.xmin, uag, uai)
-        exist.FindLevelOnSection(picExtents.xmax, uah, uai)
-        eyeShotWr.drawLine(picExtents.xmin, uag, picExtents.xmax, uah, 0, uac, 3)
+        ' The ground is drawn through its own points, with segments that cross a plot edge cut
+        ' at that edge and parts beyond the edges left out.
+        For i = 1 To exist.ptCount - 1
+            x1 = exist.xsectCLS(i).offsetQZ
+            y1 = exist.xsectCLS(i).levelQZ
+            x2 = exist.xsectCLS(i + 1).offsetQZ
+            y2 = exist.xsectCLS(i + 1).levelQZ
+            If x2 >= picExtents.xmin And x1 <= picExtents.xmax Then
+                tx = x1
+                uag = y1
+                uaj = x2
+                uah = y2
+                If x1 < picExtents.xmin Then
+                    tx = picExtents.xmin
+                    myUtility.RoadPtsInterpolate(x1, y1, x2, y2, tx, uag)
+                End If
+                If x2 > picExtents.xmax Then
+                    uaj = picExtents.xmax
+                    myUtility.RoadPtsInterpolate(x1, y1, x2, y2, uaj, uah)
+                End If
+                eyeShotWr.drawLine(tx, uag, uaj, uah, 0, uac, 3)
+            End If
+        Next i
         'plot existing sections here
         uac = System.Drawing.Color.Yellow
         uak = New clsHorizontalText
@@ -309,7 +327,7 @@ Public Class clsComplexBatterDrawSection
         For i = 1 To UBound(drawitems) - 1
             If inBetweenWithTolerance(x, drawitems(i).offsetQZ, drawitems(i + 1).offsetQZ, 0.001) = True Then
                 dist = 0
-                qDistAlong(drawitems(i).offsetQZ, drawitems(i).levelQZ, drawitems(i + 1).offsetQZ, drawitems(i).levelQZ, x, y, dist, x2, y2)
+                qDistAlong(drawitems(i).offsetQZ, drawitems(i).levelQZ, drawitems(i + 1).offsetQZ, drawitems(i + 1).levelQZ, x, y, dist, x2, y2)
                 ' The absolute value of y2 is taken as the distance from the click to the segment.
                 ' The smallest one wins, and a tie keeps the earlier segment.
                 If Math.Abs(y2) < nearestDist Then
