@@ -42,13 +42,13 @@ Public Class clsComplexBattersDrain
         End If
         ' The format gives three decimals with no leading zero below 1. For example, 1.5 becomes
         ' "1.500" and 0.25 becomes ".250", and Val reads both back.
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDMaximumExtraWidth)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDBatterHeight)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDBatterWidth)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDBenchHeight)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDBenchWidth)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDStartPointExtension)), "########.000")) & ","
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDEndPointExtension)), "########.000")) & ","
+        makeARDString = makeARDString & Trim(txtDMaximumExtraWidth.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDBatterHeight.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDBatterWidth.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDBenchHeight.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDBenchWidth.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDStartPointExtension.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        makeARDString = makeARDString & Trim(txtDEndPointExtension.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
         makeARDString = makeARDString & Trim(Str(txtIMaximumLegs)) & ","
         ' The profile name is written as is. A comma inside it would shift every later field when
         ' read back.
