@@ -96,8 +96,8 @@ Public Class clsComplexBattersMultiLine
         Dim j As Integer
         Dim i As Integer = 0
 
-        ' Room for ten rows; ReDim Preserve below trims to the count actually read.
-        ReDim multi(10)
+        ' Room for every row the fields can hold; ReDim Preserve below trims to the count actually read.
+        ReDim multi(UBound(tempParam) \ 12 + 1)
 
         ' Each row starts 12 fields after the last. Example: one row gives 20 fields and UBound
         ' 19, so j is only 8 (reading 8 to 19). Two rows give UBound 31 and j = 8, 20.
