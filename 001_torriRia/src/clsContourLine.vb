@@ -106,6 +106,7 @@ Public Class clsContourLine2
         newLine.triangleNumber = triangle
         newLine.startPt = point1
         newLine.endpt = point2
+        lineList.Add(newLine)
     End Sub
 End Class
 ''' <summary>
