@@ -64,7 +64,7 @@ Public Class clsCountry
             Exit Sub
         End If
 defaultcountry:
-        country = "AUSTRALIA"
+        If Trim(country) = "" Then country = "AUSTRALIA"
     End Sub
 
     Public Sub New()
