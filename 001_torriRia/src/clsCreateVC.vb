@@ -156,6 +156,7 @@ Public Class clsCreateVC
         ReDim chain(0)
         ReDim levels(0)
         ReDim length(0)
+        IPList = New clsStack()
 
 
         counter = 0
@@ -208,6 +209,7 @@ Public Class clsCreateVC
         Next
         'sort on ypoint
         'on length calculate volumes
+        createVC = True
     End Function
 
     Private Sub swap(ByRef t1 As Integer, ByRef t2 As Integer)
