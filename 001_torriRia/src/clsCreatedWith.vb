@@ -40,7 +40,7 @@ Public Class clsCreatedWith
             '= the string, feature
             If InStr(itm, "<Feature =") <> 0 Then
                 s = Split(itm, "=")
-                If Trim(UCase(s(1))) = Trim(UCase(feature)) Then
+                If Trim(UCase(Split(s(1), ">")(0))) = Trim(UCase(feature)) Then
                     Return True
                 End If
             End If
