@@ -143,6 +143,7 @@ Public Class clsDirectories
                     zdat.ardDictionary.saveDataLocation("")
                 End If
                 adlg.Close()
+                adlg.Dispose()
 
             End If
 
