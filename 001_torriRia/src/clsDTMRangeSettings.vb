@@ -84,6 +84,7 @@ Public Class clsDTMRangeSettings
                         Exit For
                     End If
                 Next
+                Return True
             Case 2
                 Dim range As Double = txtDMaxValue - txtDMinValue
                 If range <= 0 Then
@@ -145,6 +146,7 @@ Public Class clsDTMRangeSettings
                     colourArray(count) = aa.colour
                     dataList.Add(aa.makeString)
                 Next
+                Return True
         End Select
     End Function
 End Class
