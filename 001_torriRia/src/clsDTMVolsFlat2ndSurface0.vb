@@ -128,12 +128,12 @@ Public Class clsDTMVolsFlat2ndSurface0
     Public Function makeString() As String Implements IDTMVolumes.makeString
         Dim aString As String = FID() & "|"
         aString = aString & cboSurface1Name & "|" & cboSurface1TopOrBottom & "|"
-        aString = aString & optFlatSUrfaceType.ToString & "|" & txtDConstantLevel.ToString & "|" & txtdSurfaceX.ToString & "|"
-        aString = aString & txtDSurfaceY.ToString & "|" & txtdSurfaceBearing.ToString & "|"
-        aString = aString & txtdSlopePercent.ToString & "|" & chkUseBoundaries & "|"
-        aString = aString & txtdStartLevel.ToString & "|" & txtdLevelIncrement.ToString & "|" & txtDStartDepth.ToString & "|"
-        aString = aString & txtDDepthIncrement.ToString & "|"
-        aString = aString & txtdheightAdjustment.ToString & "|"
+        aString = aString & optFlatSUrfaceType.ToString & "|" & txtDConstantLevel.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtdSurfaceX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtDSurfaceY.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtdSurfaceBearing.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtdSlopePercent.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & chkUseBoundaries & "|"
+        aString = aString & txtdStartLevel.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtdLevelIncrement.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtDStartDepth.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtDDepthIncrement.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtdheightAdjustment.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         aString = aString + "\G#@"
         For Each item As clsDTMVolsBdy In bdyList
             aString = aString + item.makeString & "\#@"
@@ -330,7 +330,7 @@ Public Class clsDTMVolsDoubleItem
     Public active As String
     Public Function makestring() As String
         ' No trailing "|", unlike clsDTMVolsBdy. breakString reads exactly fields 0 and 1.
-        makestring = value.ToString & "|" & active
+        makestring = value.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & active
     End Function
     Public Sub breakString(data As String)
         Dim tempArray() As String
@@ -452,12 +452,12 @@ Public Class clsDTMVolsTwoSurfaces
     ''' </summary>
     Public Function makeString() As String Implements IDTMVolumes.makeString
         Dim aString As String = FID() & "|"
-        aString = aString & cboSurface1Name & "|" & txtdheightAdjustment1.ToString & "|" & cboSurface2Name & "|"
-        aString = aString & txtdheightAdjustment2.ToString & "|" & cboSurface1TopOrBottom & "|"
+        aString = aString & cboSurface1Name & "|" & txtdheightAdjustment1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & cboSurface2Name & "|"
+        aString = aString & txtdheightAdjustment2.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & cboSurface1TopOrBottom & "|"
         aString = aString & chkUseBoundaries & "|"
-        aString = aString & txtDStartLevel.ToString & "|" & txtdLevelIncrement.ToString & "|"
-        aString = aString & txtDStartDepth.ToString & "|" & txtDDepthIncrement.ToString & "|"
-        aString = aString & txtDCutFactor.ToString & "|" & txtDFillFactor.ToString & "|"
+        aString = aString & txtDStartLevel.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtdLevelIncrement.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtDStartDepth.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtDDepthIncrement.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        aString = aString & txtDCutFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtDFillFactor.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         aString = aString + "\G#@"
         For Each item As clsDTMVolsBdy In bdyList
             aString = aString + item.makeString & "\#@"
