@@ -122,9 +122,9 @@ Public Class clsDTMVolsOneSurface
     ''' </summary>
     Function makeString() As String Implements IDTMVolumes.makeString
         makeString = FID() & "|"
-        makeString &= cboSurface1Name & "|" & txtdheightAdjustment1.ToString & "|"
+        makeString &= cboSurface1Name & "|" & txtdheightAdjustment1.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         makeString &= optBoundary.ToString & "|" & cboSurface1TopOrBottom & "|"
-        makeString &= txtDSurface2Adjustment.ToString & "|"
+        makeString &= txtDSurface2Adjustment.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         makeString &= "\G#@" 'list terminator
         For Each item In bdyList
             makeString &= item.makeString & "\#@"
