@@ -301,6 +301,7 @@ findFirstCrossing4R:
 						maxCode = zdat.mysurface.getHeight(surfaceNo, northE, easting)
 						If Err.Number <> 0 Then Exit Sub
 
+						missedSurfaceBoundary = True
 						'and now calc the actual end
 						If (missedSurfaceBoundary) Then
 							foundPt = calcAlignOffset(Batalignment, alignmentNo, station, offAlign, "R", calcs(rightCounter).offsetQZ + 1000)
@@ -326,6 +327,7 @@ findFirstCrossing4R:
 						maxCode = zdat.mysurface.getHeight(surfaceNo, northE, easting)
 						If Err.Number <> 0 Then Exit Sub
 
+						missedSurfaceBoundary = True
 						'and now calc the actual end
 						If (missedSurfaceBoundary) Then
 							foundPt = calcAlignOffset(Batalignment, alignmentNo, station, offAlign, "L", calcs(leftCounter).offsetQZ - 1000)
