@@ -26,7 +26,7 @@ Public Class clsDecTableDefaults
         ' "\G#@" separates the header and the three groups. VB Split treats the whole string as
         ' one separator, not as single characters.
         arr = Split(param, "\G#@")
-        _itemID = Val(arr(1))
+        _itemID = Val(Split(arr(0), "|")(1))
 
         ' Each group ends with "\#@", so splitting gives six parts, and the sixth, which is empty,
         ' is not read.
