@@ -50,12 +50,12 @@ Public Class clsDecTableUnDoTo
         ' Fields are read in the order makeString writes them. Nothing here catches errors, so a
         ' line with too few fields throws.
         arr = Split(param, "|")
-        _itemID = Val(arr(2))
+        _itemID = Val(arr(1))
 
-        txtSComment = arr(3)
-        txtIDeletePoints = Val(arr(4))
-        cboMarker = arr(5)
-        optDelete = Val(arr(6))
+        txtSComment = arr(2)
+        txtIDeletePoints = Val(arr(3))
+        cboMarker = arr(4)
+        optDelete = Val(arr(5))
 
     End Sub
 

@@ -35,6 +35,26 @@ Public Class Part001StartTests
     End Sub
 
     <Fact>
+    Public Sub DecisionRow_AnUndoToRowReadsBackAsItWasSaved()
+        Editor.InputReader = New StringReader("RDUnDoTo" & vbLf & "Cut" & vbLf)
+        CadApp.DialogDriver = Sub(f)
+                                  f.Controls.Find("txtSComment", True)(0).Text = "Back to kerb"
+                                  f.Controls.Find("txtIDeletePoints", True)(0).Text = "2"
+                                  CType(f.Controls.Find("optDeleteToLastMarker", True)(0), RadioButton).Checked = True
+                                  CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                              End Sub
+        Try
+            Call New torriRiaCommands().decisionRow()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Dim row As String = zdat.decisionTableCollection.firstItem.cutTable.Last().makeString
+        Assert.StartsWith("RDUnDoTo|", row)
+        ' The tables as the next start reads them: the row's fields in their places.
+        Assert.Equal(row, New clsDecisionTables().firstItem.cutTable.Last().makeString)
+    End Sub
+
+    <Fact>
     Public Sub RoadProfile_PlotsTheShippedRoadsBandsIntoTheDrawing()
         ' Model space starts empty, so what the other jobs drew there doesn't count.
         Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
