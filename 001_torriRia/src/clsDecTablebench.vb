@@ -475,7 +475,7 @@ Public Class clsDecTablebench
                         .level = sLevel
 
                         If alg.intersect(c1, x0, y0, .offset, .level, x1, y1, bs.IntersectOffset, bs.IntersectStrip) Then
-                           point1 = New clsBenchPoint1
+                           point1.pts.Clear()
                            point1.pts.Add(facePt)
                            .offset = x1
                            .level = y1
