@@ -113,7 +113,6 @@ Public Class clsDecisionTable0
     ''' </summary>
     Sub makeGOTOdictionary()
         If dictionaryOK Then Exit Sub
-        dictionaryOK = True
         cutGoTo = New Dictionary(Of String, Integer)
         fillGoTo = New Dictionary(Of String, Integer)
         For i = 0 To cutTable.Count - 1
@@ -131,6 +130,7 @@ Public Class clsDecisionTable0
                 fillGoTo.Add(Trim(UCase(lb.txtsLabel)), i)
             End If
         Next
+        dictionaryOK = True
     End Sub
     Sub clearGoToDictionary()
         dictionaryOK = False
@@ -435,6 +435,7 @@ Public Class clsDecisionTable0
     ''' rownum is the last row or beyond, the block goes to the end.
     ''' </summary>
     Sub moverange(ByVal rownum As Integer, ByVal rowstomove As List(Of Integer), ByVal iscut As Boolean)
+        dictionaryOK = False
         If iscut Then
             movecut(rownum, rowstomove, cutTable)
         Else
@@ -456,7 +457,11 @@ Public Class clsDecisionTable0
         If rownum >= aTable.Count - 1 Then
             goingToEnd = True
         Else
-            movingItem = aTable(rownum)
+            ' An anchor that is itself moving is replaced by the nearest unmoved row above it.
+            Do While rownum >= 0 AndAlso rowstomove.Contains(rownum)
+                rownum -= 1
+            Loop
+            If rownum >= 0 Then movingItem = aTable(rownum)
         End If
         rowstomove.Reverse()
         For Each aRow In rowstomove
@@ -627,6 +632,9 @@ Public Class clsDecisionTable0
                         If IsNumeric(acounterS) Then
                             alabel.code = UCase(Mid(calcs(i).desLabelQZ, 1, dashpos - 1))
                             acounter = Val(acounterS)
+                        Else
+                            alabel.code = UCase(calcs(i).desLabelQZ)
+                            acounter = 0
                         End If
                     Else
                         alabel.code = UCase(calcs(i).desLabelQZ)
@@ -675,6 +683,9 @@ Public Class clsDecisionTable0
                         If IsNumeric(acounterS) Then
                             alabel.code = UCase(Mid(calcs(i).desLabelQZ, 1, dashpos - 1))
                             acounter = Val(acounterS)
+                        Else
+                            alabel.code = UCase(calcs(i).desLabelQZ)
+                            acounter = 0
                         End If
                     Else
                         alabel.code = UCase(calcs(i).desLabelQZ)
