@@ -763,7 +763,7 @@ exitsecondCut:
     ''' they are corners of, or lie on the sides of, the other triangle holding this one's inner
     ''' point. Any corner off the other surface gives False.
     ''' </summary>
-    Public Function triangleInsideOtherTriangle(otherSurf2 As clsDelaunay, thisTriangle1 As Integer, otherTriangle2 As Integer) As Boolean
+    Public Function triangleInsideOtherTriangle(otherSurf2 As clsDelaunay, thisTriangle1 As Integer, ByRef otherTriangle2 As Integer) As Boolean
 
         Dim p() As clsTrianglePoint, cx As Double, cy As Double, otherStart As Integer, vNum2 As Integer, vNum3 As Integer, vNum4 As Integer
 
