@@ -94,8 +94,8 @@ Partial Public Class clsDelaunay
                             ptt.y = ay
                             pL.Add(ptt)
                             ptt = New clsTrianglePoint
-                            ptt.x = ax
-                            ptt.y = ay
+                            ptt.x = bx
+                            ptt.y = by
                             pL.Add(ptt)
                             checklls = False
                         Else
