@@ -98,6 +98,7 @@ Partial Public Class clsDelaunay
 
         Next
         lastPtInBreakline.Add(nPoints)
+        Return True
 
     End Function
 
@@ -830,9 +831,9 @@ Partial Public Class clsDelaunay
                                 direction = -1
                                 currentTri = startTri
                             Loop
-                            ' Coming back to startTri while turning backwards means every triangle
+                            ' Coming back to startTri in either direction means every triangle
                             ' round point1 has been tried.
-                            If nextTri = startTri And direction = -1 Then
+                            If nextTri = startTri Then
                                 triNum = 0
                                 result = 5
                                 Exit Do
