@@ -858,9 +858,9 @@ Partial Public Class clsDelaunay
         'endPoint = startPoint in the array. 
         'remember to keep the contourCounter up to date with the number of points in the array
 
-        If contourCounter > 0 Then
-            If Math.Abs(xv - xy(contourCounter - 1).X) < 0.001 Then
-                If Math.Abs(yv - xy(contourCounter - 1).Y) < 0.001 Then
+        If contourCounter >= 0 Then
+            If Math.Abs(xv - xy(contourCounter).X) < 0.001 Then
+                If Math.Abs(yv - xy(contourCounter).Y) < 0.001 Then
                     Exit Sub
                 End If
             End If
@@ -882,7 +882,7 @@ Partial Public Class clsDelaunay
         For i = 1 To 3
             newV = v(i, triNum)
             contourCounter += 1
-            If contourCounter > UBound(xy) + 5 Then
+            If contourCounter + 3 > UBound(xy) Then
                 ReDim Preserve xy(contourCounter + 100)
             End If
 
