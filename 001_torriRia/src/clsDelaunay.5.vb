@@ -324,6 +324,7 @@ Partial Public Class clsDelaunay
 
             counter += 1
             If counter > 200 Then
+                Exit While
             End If
             If exitOnFirstIntercept And tempSect.sects.Count > 0 Then
                 Dim dist As Double = myUtility.distance(tempSect.sects(0).x1, tempSect.sects(0).y1, tempSect.sects(0).x2, tempSect.sects(0).y2)
@@ -684,6 +685,7 @@ Partial Public Class clsDelaunay
         If point = 0 Then
             swapDouble(x, x3)
             swapDouble(y, y3)
+            bearing = calcbearing(x, y, x3, y3)
             point = triLoc(x, y, Me.x, Me.y, v, E, triangle)
             If point = 0 Then Exit Sub
         End If
@@ -766,7 +768,7 @@ Partial Public Class clsDelaunay
                 pCode = Mid(pCode, 2)
                 Exit While
             End If
-            Exit While
+            i = i - 1
 
         End While
     End Sub
