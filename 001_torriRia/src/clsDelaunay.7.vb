@@ -891,14 +891,11 @@ Partial Public Class clsDelaunay
                                 p1 = p3
                                 doubledUp = False
                             End If
-                        End If
-                        If c1 And c1v > 0.001 Then
+                        ElseIf c1 And c1v > 0.001 Then
                             boundary.actualPoints.Add(p1)
                             p1 = p3
                             doubledUp = False
-                        End If
-
-                        If c2 And c2v > 0.001 Then
+                        ElseIf c2 And c2v > 0.001 Then
                             boundary.actualPoints.Add(p1)
                             p1 = p4
                             doubledUp = False
