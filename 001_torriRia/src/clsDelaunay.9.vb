@@ -1225,6 +1225,7 @@ Partial Public Class clsDelaunay
 
                 If startTri = 0 Then
                     hitStart = True
+                    Exit Do
                 End If
 
                 If startTri = startTriKEEP Then
