@@ -798,8 +798,8 @@ Partial Public Class clsDelaunay
             Dim t1 As Integer = v(2, NumTri)
             v(2, NumTri) = v(3, NumTri)
             v(3, NumTri) = t1
-            t1 = E(2, NumTri)
-            E(2, NumTri) = E(3, NumTri)
+            t1 = E(1, NumTri)
+            E(1, NumTri) = E(3, NumTri)
             E(3, NumTri) = t1
         End If
 
