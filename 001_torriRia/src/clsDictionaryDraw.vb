@@ -759,9 +759,9 @@ Public Class clsDictionaryDraw
     Function polytostring() As String
         Dim strb As New Text.StringBuilder
         For Each xy In _polyline60
-            strb.Append(xy.x.ToString("G17"))
+            strb.Append(xy.x.ToString("G17", System.Globalization.CultureInfo.InvariantCulture))
             strb.Append("|")
-            strb.Append(xy.y.ToString("G17"))
+            strb.Append(xy.y.ToString("G17", System.Globalization.CultureInfo.InvariantCulture))
             strb.Append("|")
         Next
         Return strb.ToString
@@ -968,7 +968,7 @@ Public Class clsDictionaryDraw
             Return _Chainage15.Value - (10000000.0)
         End Get
         Set(ByVal value As Double)
-            _Chainage15.Value = value
+            _Chainage15.Value = value + (10000000.0)
             ' The offset keeps the stored text positive for any chainage above -10000000. Four
             ' decimals and no grouping give, for example, 12.5 -> "10000012.5000" and -25.5 ->
             ' "9999974.5000".
