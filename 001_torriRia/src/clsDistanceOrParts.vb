@@ -1,5 +1,6 @@
 Option Compare Text
 Imports torriRia.modStandardRoutines
+Imports System.Globalization
 ''' <summary>
 ''' One row of a curve-length lookup, used for curve lengths below curvelength.
 ''' </summary>
@@ -94,6 +95,7 @@ Public Class clsDistanceOrParts1
             newclass.value = 4
             Return newclass
         Else
+            lookuplist(count).value = Math.Abs(lookuplist(count).value)
             Return lookuplist(count)
         End If
     End Function
@@ -118,8 +120,8 @@ Public Class clsDistanceOrParts1
         For i = 0 To flex.Rows.Count - 1
             If Trim(flex.Rows(i).Cells(0).Value) <> "" Then
                 Dim newcurve As New clsDistanceOrParts0
-                newcurve.curvelength = Val(flex.Rows(i).Cells(0).Value)
-                newcurve.value = Val(flex.Rows(i).Cells(2).Value)
+                newcurve.curvelength = parseCell(flex.Rows(i).Cells(0).Value)
+                newcurve.value = parseCell(flex.Rows(i).Cells(2).Value)
                 newcurve.setting = options.readText(flex.Rows(i).Cells(1).Value)
                 addclass(newcurve)
             End If
@@ -127,6 +129,14 @@ Public Class clsDistanceOrParts1
 
         lookuplist.Sort()
     End Sub
+
+    Private Function parseCell(ByVal cellValue As Object) As Double
+        Dim d As Double
+        If Double.TryParse(CStr(cellValue), NumberStyles.Float, CultureInfo.CurrentCulture, d) Then
+            Return d
+        End If
+        Return Val(cellValue)
+    End Function
     ''' <summary>
     ''' Length is written rounded to a whole number and value to three decimals, so reading the grid
     ''' back drops finer digits.
