@@ -1,5 +1,6 @@
 Option Explicit On
 Imports System.Math
+Imports System.Globalization
 Imports Microsoft.VisualBasic.Compatibility
 
 Public Class clsDrain
@@ -23,9 +24,9 @@ Public Class clsDrain
         astr = astr & Trim(Str(optSurface)) & ","
         astr = astr & cboInsideSurface & ","
         astr = astr & cboExistingInsideSUrface & ","
-        astr = astr & Trim(VB6.Format(Val(CStr(txtDNearestOffset)), "########.000")) & ","
-        astr = astr & Trim(VB6.Format(Val(CStr(txtDSpecifiedOffset)), "########.000")) & ","
-        astr = astr & Trim(VB6.Format(Val(CStr(txtDChainage)), "########.000")) & ","
+        astr = astr & Trim(txtDNearestOffset.ToString("########.000", CultureInfo.InvariantCulture)) & ","
+        astr = astr & Trim(txtDSpecifiedOffset.ToString("########.000", CultureInfo.InvariantCulture)) & ","
+        astr = astr & Trim(txtDChainage.ToString("########.000", CultureInfo.InvariantCulture)) & ","
         astr = astr & side & ","
         makeARDString = astr
     End Function
