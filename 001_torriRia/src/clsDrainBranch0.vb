@@ -151,7 +151,7 @@ Public Class clsDrainBranch0
         pipeIndexD = pipeindex(pipe)
 
         If pipeIndexD >= 0 Then
-            pipes.Insert(pipeIndexD, newPipe)
+            pipes.Insert(pipeIndexD + 1, newPipe)
         End If
 
         assignChainagesToPits()
@@ -163,7 +163,7 @@ Public Class clsDrainBranch0
 
         'interpolate invert
         If startingLevel = False Then
-            usInvert = myUtility.RoadPtsInterpolate(pipe.dsChainageOnBranch1, pipe.pipeObject.dsInvertLevel1, pipe.usChainageOnBranch2, pipe.pipeObject.usInvertLevel2, chainage)
+            usInvert = myUtility.RoadPtsInterpolate(pipe.dsChainageOnBranch1, pipe.pipeObject.dsInvertLevel1, newPipe.usChainageOnBranch2, pipe.pipeObject.usInvertLevel2, chainage)
         End If
         'now set new invert. First set US invert of the original pipe to the newly interpolated value
         If startingLevel = False Then
@@ -656,7 +656,8 @@ nextstep:
 
             'next pvi-s between d/s and u/s chainages
             For pvicount = lastPVILocation To profilePVIsDStoUS.Count - 1
-                If profilePVIsDStoUS(pvicount).station <= pipe.usChainageOnBranch2 Then
+                If profilePVIsDStoUS(pvicount).station <= pipe.dsChainageOnBranch1 Then
+                ElseIf profilePVIsDStoUS(pvicount).station <= pipe.usChainageOnBranch2 Then
                     checkAdd(pipe.profilePVIsDStoUS, profilePVIsDStoUS(pvicount))
                     lastPVILocation = pvicount
                 Else
@@ -909,7 +910,7 @@ nextstep:
 
                 End If
 
-                If Math.Abs(oldx - newx) < 0.0001 And Math.Abs(oldy - newy) < 0.0001 Then
+                If Math.Abs(oldx - newx) >= 0.0001 Or Math.Abs(oldy - newy) >= 0.0001 Then
                     'the two rows are no longer the same. Most probably oldrow has been deleted
                     'hence,
                     'delete this iprow
@@ -955,7 +956,7 @@ nextstep:
             '#################################################################
             Dim ipCounterVisual As Integer
 
-            If oldalignment.getNumIps > branchAlignment.getNumIps Then
+            If oldalignment.getNumIps < branchAlignment.getNumIps Then
                 'added IPs
 
 
@@ -983,7 +984,7 @@ nextstep:
 
                     End If
 
-                    If Math.Abs(oldx - newx) < 0.0001 And Math.Abs(oldy - newy) < 0.0001 Then
+                    If Math.Abs(oldx - newx) >= 0.0001 Or Math.Abs(oldy - newy) >= 0.0001 Then
                         If IPCounterD = 1 Then
                             'the two rows are no longer the same. So new start pit added
                             oldalignment.insertIP(IPCounterD, oldx, oldy, 0.0#, 0.0#, 0.0#, ipCounterVisual)
@@ -1010,10 +1011,10 @@ nextstep:
 
                             'old us point is IP + 1 of new alignment
                             oldalignment.returnIP(IPCounterD, dstiph)
-                            oldalignment.returnIP(IPCounterD + 1, dstiph)
+                            oldalignment.returnIP(IPCounterD + 1, ustiph)
 
                             'find pipe using d/s and u/s Alignment Ips
-                            oldbranch.findPipe(dstiph, ustiph)
+                            pipeOnBranch = oldbranch.findPipe(dstiph, ustiph)
 
                             'split function
                             oldbranch.splitpipe(pipeOnBranch, newChainage, oldx, oldy)
@@ -1062,6 +1063,9 @@ nextstep:
         newpipe.dsChainageOnBranch1 = chainage
         newpipe.usChainageOnBranch2 = firstPit.chainage
         newpipe.pipeLength = firstPit.chainage - chainage
+        newpipe.dsglobalPitNumber1 = aPit.globalPitNumber
+        newpipe.USglobalPitNumber2 = firstPit.globalPitNumber
+        pipes.Insert(0, newpipe)
 
         'occurs in network.
         ParentNetwork.save()
@@ -1103,6 +1107,9 @@ nextstep:
         newpipe.dsChainageOnBranch1 = lastPit.chainage
         newpipe.usChainageOnBranch2 = chainage
         newpipe.pipeLength = chainage - lastPit.chainage
+        newpipe.dsglobalPitNumber1 = lastPit.globalPitNumber
+        newpipe.USglobalPitNumber2 = aPit.globalPitNumber
+        pipes.Add(newpipe)
 
         'occurs in network.
         ParentNetwork.save()
@@ -1173,7 +1180,8 @@ nextstep:
         'row 10 , pipe  starts a 1
         'so remove 10th row of pipe but change the u/s pit row to 9th row of pits
 
-        d1(0).usPitObject2 = d1(1).dsPitObject1
+        d1(0).usPitObject2 = d1(1).usPitObject2
+        d1(0).USglobalPitNumber2 = d1(1).USglobalPitNumber2
         pipes.Remove(d1(1))
     End Sub
 
