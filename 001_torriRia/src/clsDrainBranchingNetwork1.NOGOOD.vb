@@ -1292,7 +1292,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         Next
 
         upstreampipe = allpipes.Item(endpipe)
-        s = "J" & upstreampipe.dsglobalPitNumber1 & "    "
+        s = "OUT-" & upstreampipe.dsglobalPitNumber1 & "    "
         s = s & myUtility.fPbFormat(upstreampipe.dsPitObject1.x, 12, 3) & " "
         s = s & myUtility.fPbFormat(upstreampipe.dsPitObject1.y, 12, 3)
         output.Add(s)
@@ -1383,9 +1383,9 @@ Public Class clsDrainBranchingNetwork1NOGOOD
             s = "C" & upstreampipe.globalPipeNumber & "         "
             s = s & "J" & upstreampipe.USglobalPitNumber2 & "    "
 
-            ' Only the last pipe in allpipes runs into the outfall node, and its name must match
-            ' the one in writeoutoutfallSWMM.
-            If i = endpipe Then
+            ' Every pipe ending at the last pipe's downstream pit runs into the outfall node, and
+            ' its name must match the one in writeoutoutfallSWMM.
+            If upstreampipe.dsglobalPitNumber1 = allpipes.Item(endpipe).dsglobalPitNumber1 Then
                 s = s & "OUT-" & upstreampipe.dsglobalPitNumber1 & "    "
             Else
                 s = s & "J" & upstreampipe.dsglobalPitNumber1 & "    "
@@ -1715,7 +1715,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
                 pbFixed(Me.exportToEPANET.folderLocation) & outFile & qt
         System.IO.File.WriteAllText(batFile, bat)
         ' Shell returns without waiting for EPANET to finish.
-        Shell(batFile, AppWinStyle.MinimizedFocus)
+        Shell(qt & batFile & qt, AppWinStyle.MinimizedFocus)
     End Sub
     ''' <summary>
     ''' Claims the lowest free number from 1 to 999: {1,2,4} gives 3. When all are taken, 999 is
@@ -1742,9 +1742,9 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         Dim rationalData As New Dictionary(Of Integer, clsDrainCatchmentRATIONALScreenData)
         For Each cat In catlist
             ' dictionary is for entry by PitNumber.
-            ' catchment id is being searched... 
-            If Not rationalData.ContainsKey(cat.catchmentID) Then
-                rationalData.Add(cat.catchmentID, CType(cat, clsDrainCatchmentRATIONALScreenData))
+            ' pit id is the key... 
+            If Not rationalData.ContainsKey(cat.PitID) Then
+                rationalData.Add(cat.PitID, CType(cat, clsDrainCatchmentRATIONALScreenData))
             End If
         Next
 
@@ -2318,7 +2318,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
 
     End Sub
     Sub createDictionaries()
-        makeDictionaryPipesByUSPit()
+        pipeListByUSPit = makeDictionaryPipesByUSPit()
         assignPitsToPipes()
 
         createPitsByCoords()
@@ -2797,7 +2797,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
         Dim dist As Double
         For Each branch In branches
             If branch.findPitByXY(x, y, pit) Then
-
+                dist = myUtility.distance(x, y, pit.x, pit.y)
                 If Math.Abs(dist) < tolerance Then
                     attachedPit = pit
                     Return True
