@@ -105,12 +105,12 @@ Partial Public Class clsDrainNetwork1
             End If
         Next
         For Each apipe In oldpipes
-            ' Rewiring comes after renumbering, so only ends still carrying oldpit's number are
-            ' moved onto attachpit.
-            If apipe.ds1Pit.globalPitID = oldpit.globalPitID Then
+            ' Rewiring comes after renumbering, so only ends still carrying oldpit's number that
+            ' were not renumbered into this network are moved onto attachpit.
+            If apipe.ds1Pit.globalPitID = oldpit.globalPitID AndAlso Not Me.pits.Contains(apipe.ds1Pit) Then
                 apipe.ds1Pit = attachpit
             End If
-            If apipe.us2Pit.globalPitID = oldpit.globalPitID Then
+            If apipe.us2Pit.globalPitID = oldpit.globalPitID AndAlso Not Me.pits.Contains(apipe.us2Pit) Then
                 apipe.us2Pit = attachpit
             End If
             ' Endpoints may have changed, so each pipe gets a new number and its alignment and
@@ -139,10 +139,10 @@ Partial Public Class clsDrainNetwork1
 
         Next
         For Each apipe In oldnetwork.pipes
-            If apipe.ds1Pit.globalPitID = oldpit.globalPitID Then
+            If apipe.ds1Pit.globalPitID = oldpit.globalPitID AndAlso Not Me.pits.Contains(apipe.ds1Pit) Then
                 apipe.ds1Pit = attachpit
             End If
-            If apipe.us2Pit.globalPitID = oldpit.globalPitID Then
+            If apipe.us2Pit.globalPitID = oldpit.globalPitID AndAlso Not Me.pits.Contains(apipe.us2Pit) Then
                 apipe.us2Pit = attachpit
             End If
             apipe.globalPipeID = getnextpipe()
