@@ -487,13 +487,14 @@ Partial Public Class clsDrainNetwork1
 		'next build up the pipes going into the nodes for this start pit
 
 		checkUSPipeList()
-		' Throws if no pipe has this pit as its upstream pit, for example when the text has no
+		' Stays Nothing if no pipe has this pit as its upstream pit, for example when the text has no
 		' colon and the number parses to 0.
-		Dim currentpipe As clsDrainPipes = pipeListByUSPit(startPitNumber)
+		Dim currentpipe As clsDrainPipes = Nothing
+		If pipeListByUSPit.ContainsKey(startPitNumber) Then currentpipe = pipeListByUSPit(startPitNumber)
 
 		'we need to check the upstream and downstream nods of Pitnumber to catch the first pipe
 
-		profilePipes.Add(currentpipe)
+		If currentpipe IsNot Nothing Then profilePipes.Add(currentpipe)
 
 		Dim finished As Boolean = False
 
