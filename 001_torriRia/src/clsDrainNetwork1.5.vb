@@ -309,8 +309,8 @@ Partial Public Class clsDrainNetwork1
         'a design surface has to be selected.
         Dim degsurfNum As Integer = zdat.mysurface.findSurface(cboDesignSurface.text)
 500:
-        ' A result of 0 means no surface was found. The dialog is shown again until the chosen
-        ' name matches a surface.
+        ' A result of 0 means no surface was found. If the chosen name still matches no surface,
+        ' the command ends.
         If degsurfNum = 0 Then
             Dim frm As New frmSelectSurface
             frm.UserForm_Initialize()
@@ -318,6 +318,7 @@ Partial Public Class clsDrainNetwork1
             Bricscad.ApplicationServices.Application.ShowModalDialog(frm)
             cboDesignSurface.text = gPb.surfaceName
             degsurfNum = zdat.mysurface.findSurface(cboDesignSurface.text)
+            If degsurfNum = 0 Then Exit Sub
             GoTo 500
         End If
         For Each myPit As clsDrainPits In pits
@@ -336,10 +337,10 @@ Partial Public Class clsDrainNetwork1
             If Trim(mypipe.pipeFamily) = "" Or mypipe.pipeSize = "" Then
                 drawingData.pipeTables.getAnyPipe(mypipe)
             End If
-            ' The depth from the surface to the invert is cover minus top wall minus internal
-            ' diameter. For example, 1.20 - 0.05 - 0.30 = 0.85, so a surface level of 50.00 gives
-            ' an invert of 49.15.
-            Dim CentreLineToInverTDepth As Double = mypipe.actualPipe.cover5 - mypipe.actualPipe.topwallthicknessD - mypipe.actualPipe.internalDiameter3
+            ' The depth from the surface to the invert is cover plus top wall plus internal
+            ' diameter. For example, 1.20 + 0.05 + 0.30 = 1.55, so a surface level of 50.00 gives
+            ' an invert of 48.45.
+            Dim CentreLineToInverTDepth As Double = mypipe.actualPipe.cover5 + mypipe.actualPipe.topwallthicknessD + mypipe.actualPipe.internalDiameter3
 
             ' An invert level larger than 1e8 in size is treated as unset. Levels that were
             ' already set are kept here, and graded again from the surface below.
