@@ -238,7 +238,10 @@ Partial Public Class clsDrainNetwork1
 
                     txt.Add("Elevations         Invert      Top    Bottom  ")
                     txt.Add("Check         " & myUtility.fPbFormat(checkPipeData.ds1PipeLevels.InvertLevel, 10, 3) & myUtility.fPbFormat(checkPipeData.ds1PipeLevels.TopLevel, 10, 3) & myUtility.fPbFormat(checkPipeData.ds1PipeLevels.BottomLevel, 10, 3))
-                    txt.Add("Crossing      " & myUtility.fPbFormat(dsPit.ds1PipeLevels.InvertLevel, 10, 3) & myUtility.fPbFormat(dsPit.ds1PipeLevels.TopLevel, 10, 3) & myUtility.fPbFormat(dsPit.ds1PipeLevels.BottomLevel, 10, 3))
+                    Dim crossPipeData As New clsDrainPipes
+                    crossPipeData.copyForeignStuff(dsPit)
+                    crossPipeData.ds1PipeLevels.InvertLevel = dsPit.interpolateInvertLevelFromDS(d1Foreign)
+                    txt.Add("Crossing      " & myUtility.fPbFormat(crossPipeData.ds1PipeLevels.InvertLevel, 10, 3) & myUtility.fPbFormat(crossPipeData.ds1PipeLevels.TopLevel, 10, 3) & myUtility.fPbFormat(crossPipeData.ds1PipeLevels.BottomLevel, 10, 3))
 
                 Else
                     ' display projections as ends of overlaps
