@@ -68,9 +68,9 @@ Public Class clsDrainPipeComputeInitialLevels
         ' ends are then lowered by the shortfall, but locked ends do not move. For example, a gap
         ' of 0.45 with cover 0.6 lowers both ends by 0.15.
         Dim distance As Double = Me.pipeToProfileDistance - cover5
-        If distance < 0 Then
-            Me.setDSInvert1 = Me.setDSInvert1 - distance
-            Me.setUSInvert2 = Me.setUSInvert2 - distance
+        If distance < 0 AndAlso Me.basePipe.profilePVIsDStoUS IsNot Nothing Then
+            Me.setDSInvert1 = Me.setDSInvert1 + distance
+            Me.setUSInvert2 = Me.setUSInvert2 + distance
         End If
         Return True
 
