@@ -70,7 +70,7 @@ Public Class clsDrainPipeOnBranch
         Me.pipeObject.computeSlope(pipeLength)
     End Sub
     ''' <summary>
-    ''' clearSettings resets only the saved copy. The live lock is left as it is.
+    ''' clearSettings resets only the live lock. The saved copy is left as it is.
     ''' </summary>
     Public Sub saveAndClearSettings(ByVal location As pipelock)
         Me.saveSettings(location)
@@ -80,11 +80,11 @@ Public Class clsDrainPipeOnBranch
         ' Any location other than the three select values is ignored.
         Select Case location
             Case pipelock.selectUS
-                Me.USLock2SAVED = pipelock.NoLock
+                Me.USLock2 = pipelock.NoLock
             Case pipelock.selectDS
-                Me.DSLock1SAVED = pipelock.NoLock
+                Me.DSLock1 = pipelock.NoLock
             Case pipelock.selectPipe
-                Me.sizeLockSAVED = pipelock.NoLock
+                Me.sizeLock = pipelock.NoLock
         End Select
     End Sub
     Public Sub restoreSettings(ByVal location As pipelock)
@@ -254,7 +254,7 @@ Public Class clsDrainPipeOnBranch
         Dim dsshift As Double = firstchainage - fromChainage + Me.profilePVIsDStoUS(0).station
         Dim dsshiftsecond As Double = secondchainage - fromChainage + Me.profilePVIsDStoUS(0).station
 
-        For n = 0 To Me.lastProfileEntry - 1
+        For n = 0 To Me.lastProfileEntry
 
             If inBetweenWithTolerance(Me.profilePVIsDStoUS(n).station, dsshift, dsshiftsecond, 0.001) Then
                 maxmin.checkPt(fromChainage, Me.profilePVIsDStoUS(n).elevation)
