@@ -26,7 +26,10 @@ Public Class clsVGEIncPipe
         If chainage < obj2.chainage Then
             Return -1
         End If
-        Return 1
+        If chainage > obj2.chainage Then
+            Return 1
+        End If
+        Return 0
     End Function
 End Class
 
@@ -47,7 +50,10 @@ Public Class clsVGEForeigns
         If dsChainage < obj2.dsChainage Then
             Return -1
         End If
-        Return 1
+        If dsChainage > obj2.dsChainage Then
+            Return 1
+        End If
+        Return 0
     End Function
 End Class
 Public Class clsPipeRun
