@@ -399,7 +399,8 @@ Public Class clsDrainPipes
         Return mymax
     End Function
     ''' <summary>
-    ''' The box holds the four points offset by width on each side, square to the pipe at each pit.
+    ''' The box holds the four points offset by width on each side, square to the pipe at each end,
+    ''' with the ends extended by extendlength beyond the pits.
     ''' </summary>
     Public Function createBoundingBox(ByVal width As Double, ByVal extendlength As Double) As clsMaxMinXY
         Dim xymaxmin As New clsMaxMinXY
@@ -415,17 +416,17 @@ Public Class clsDrainPipes
         myUtility.sPBBandD(Me.us2Pit.x, Me.us2Pit.y, currentBearing, extendlength, ustempx, ustempy)
 
         currentBearing = currentBearing + 1.570796326794895
-        myUtility.sPBBandD(Me.ds1Pit.x, Me.ds1Pit.y, currentBearing, width, dx, dy)
+        myUtility.sPBBandD(dstempx, dstempy, currentBearing, width, dx, dy)
 
         xymaxmin.checkPt(dx, dy)
 
-        myUtility.sPBBandD(Me.ds1Pit.x, Me.ds1Pit.y, currentBearing, -width, dx, dy)
+        myUtility.sPBBandD(dstempx, dstempy, currentBearing, -width, dx, dy)
         xymaxmin.checkPt(dx, dy)
 
-        myUtility.sPBBandD(Me.us2Pit.x, Me.us2Pit.y, currentBearing, width, dx, dy)
+        myUtility.sPBBandD(ustempx, ustempy, currentBearing, width, dx, dy)
         xymaxmin.checkPt(dx, dy)
 
-        myUtility.sPBBandD(Me.us2Pit.x, Me.us2Pit.y, currentBearing, -width, dx, dy)
+        myUtility.sPBBandD(ustempx, ustempy, currentBearing, -width, dx, dy)
 
         xymaxmin.checkPt(dx, dy)
 
@@ -680,7 +681,7 @@ Public Class clsDrainPipes
             incominglevel = incoming.minimumlevel()
         End If
         Dim cover As Double = Me.network.txtdMinDropm.Value
-        Dim pipediameter As Double = Me.actualPipe.cover5 - Me.actualPipe.topwallthicknessD - Me.actualPipe.internalDiameter3
+        Dim pipediameter As Double = Me.actualPipe.cover5 + Me.actualPipe.topwallthicknessD + Me.actualPipe.internalDiameter3
         Dim pipeinvert As Double
 
         pipeinvert = Math.Min(incominglevel, Me.usProfileLevel - pipediameter)
@@ -904,6 +905,7 @@ Public Class clsDrainPipes
         Me.PitsReversed = False
 
         Me.profilePVIsDStoUS = New List(Of clsMYPVI)
+        Me.otherpipes = New List(Of clsDrainPipes)
         Me.autocadData = New clsLinePipe
 
         Me.epaNETPump = New clsEPAPump0
@@ -922,7 +924,7 @@ Public Class clsDrainPipes
     Public Sub highlowProfile(ByVal fromChainage As Double, ByVal firstchainage As Double, ByVal secondchainage As Double, ByVal maxmin As clsMaxMinXY)
         Dim oneMainT As Double = firstchainage - fromChainage + profilePVIsDStoUS(0).station
         Dim twoMainT As Double = secondchainage - fromChainage + profilePVIsDStoUS(0).station
-        For i As Integer = 0 To Me.lastProfileEntry() - 1
+        For i As Integer = 0 To Me.lastProfileEntry()
             If inBetweenWithTolerance(profilePVIsDStoUS(i).station, oneMainT, twoMainT, 0.001) Then
 
                 maxmin.checkPt(fromChainage, profilePVIsDStoUS(i).elevation)
