@@ -227,6 +227,7 @@ Public Class clsDrainReportLists2
         tempHOlder = New clsDrainReportLists2(False, False)
         ' Only the first report in the chosen file is taken; any others are dropped.
         tempHOlder.readStructureData(SFile)
+        If tempHOlder.fullList.Count = 0 Then Return False
         Do
             status = -9999 : title = "Enter new structure name"
             title = GETTEXT(status, title)
@@ -291,6 +292,7 @@ Public Class clsDrainReportLists2
         End If
         Me.delete(name)
         writeStructureData("")
+        Return True
     End Function
 
 
