@@ -268,7 +268,11 @@ Public Class clsDrawPipes
 
         ' insertPoint and lastScale are the reference that computeTranslationAndScaling measures
         ' the next move and scale change against.
-        If plotlist.Count > 0 Then insertPoint = plotlist(0)
+        If plotlist.Count > 0 Then
+            temppt.x = dataToDraw(0).dsChainage
+            temppt.y = dataToDraw(0).getLevel(pipelevellocations.dsInvert)
+            insertPoint = scaling.scaleToControl(temppt)
+        End If
         lastScale.x = scaling.xscaling
         lastScale.y = scaling.yscaling
 
@@ -374,7 +378,7 @@ Public Class clsDrawPipes
 
     ''' <summary>
     ''' The move is the distance between where the first pipe's downstream invert now plots and
-    ''' insertPoint from the last draw. Scale factors are ratios to the last scale, e.g. xscaling 2
+    ''' insertPoint from the last draw or move. Scale factors are ratios to the last scale, e.g. xscaling 2
     ''' then 3 gives sx = 1.5. Throws if dataToDraw is empty.
     ''' </summary>
     Public Sub computeTranslationAndScaling(scaling As clsVGEScaling, ByRef transx As Double, _
@@ -388,6 +392,7 @@ Public Class clsDrawPipes
         plotpt = scaling.scaleToControl(temppt)
         transx = plotpt.X - insertPoint.X
         transy = plotpt.Y - insertPoint.Y
+        insertPoint = plotpt
         ' we do scaling on first data point if more than 1.
         sx = scaling.xscaling / lastScale.x
         sy = scaling.yscaling / lastScale.y
@@ -459,6 +464,7 @@ Public Class clsDrawPipes
         dataToDraw = newpipes
 
         ' we have to append data to add in any missing bits
+        If dataToDraw.Count = 0 Then Exit Sub
         dataToDraw(0).adjustChainages(startChainage)
         ' Each pipe is chained from the previous pipe's upstream chainage, so the pipes run end to
         ' end.
