@@ -325,15 +325,16 @@ Public Class clsDrawingDataHolder
     Public usTextDict As Dictionary(Of String, String)
 
     ''' <summary>
-    ''' Builds "ROAD|LIST" and returns the first entry whose key contains it, ignoring case. This is
-    ''' a substring match, not an exact one. Road "Main" with list "A" searches for "MAIN|A", which
-    ''' can also hit "MAIN|AB". Returns Nothing when no key matches.
+    ''' Builds "ROAD|LIST" and returns the first entry whose key holds it as whole "|"-separated
+    ''' parts, ignoring case. Road "Main" with list "A" searches for "MAIN|A", which does not hit
+    ''' "MAIN|AB". Returns Nothing when no key matches.
     ''' </summary>
     Function findChainageListProfile(ByVal roadname As String, ByVal chainageListName As String) As clsChainageKeyList1
 
         Dim searchName As String = Trim(UCase(roadname)) & "|" & Trim(UCase(chainageListName))
         For Each kvp As KeyValuePair(Of String, clsChainageKeyList1) In profilechainagelists
-            If InStr(kvp.Key, searchName, CompareMethod.Text) > 0 Then
+            Dim keyText As String = UCase(kvp.Key)
+            If keyText = searchName OrElse keyText.StartsWith(searchName & "|") OrElse keyText.EndsWith("|" & searchName) OrElse InStr(keyText, "|" & searchName & "|", CompareMethod.Text) > 0 Then
                 Return kvp.Value
             End If
         Next
