@@ -14,7 +14,7 @@ Public Class clsDriveStyle0
 
         ' The line ends with a trailing "|", so splitting it gives an empty eighth element that
         ' breakString ignores.
-        Dim outStr As String = fID() & "|" & code & "|" & width.ToString & "|" & minSlope.ToString & "|" & maxSlope.ToString & "|"
+        Dim outStr As String = fID() & "|" & code & "|" & width.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & minSlope.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & maxSlope.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         outStr = outStr & variable & "|" & endOfSection & "|"
 
         Return outStr
