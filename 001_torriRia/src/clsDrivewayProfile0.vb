@@ -22,7 +22,7 @@ Public Class clsDrivewayProfile0
 
         ' Field 0 is the record ID, which breakString skips; the order of the fields here must
         ' match the indexes read there.
-        Dim outStr As String = fID() & "|" & polyLine & "|" & startCh.ToString & "|" & endCh.ToString & "|" & width.ToString & "|"
+        Dim outStr As String = fID() & "|" & polyLine & "|" & startCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & endCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & width.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         outStr = outStr & shape & "|" & profileStyle & "|" & side & "|" & bdyPoly & "|" & interiorPoly & "|" & description
 
         Return outStr
