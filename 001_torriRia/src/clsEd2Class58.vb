@@ -115,9 +115,9 @@ Public Class clsEd2Class58
         datastring153.Append(",")
         datastring153.Append(cbo058Code_x1)
         datastring153.Append(",")
-        datastring153.Append(txtD058StartChainage_x2)
+        datastring153.Append(txtD058StartChainage_x2.ToString(System.Globalization.CultureInfo.InvariantCulture))
         datastring153.Append(",")
-        datastring153.Append(txtD058EndChainage_x3)
+        datastring153.Append(txtD058EndChainage_x3.ToString(System.Globalization.CultureInfo.InvariantCulture))
         datastring153.Append(",")
         datastring153.Append(cbo058WidenMethod_x4)
         datastring153.Append(",")
@@ -223,7 +223,7 @@ Public Class clsEd2Class58
         End If
     End Sub
     ''' <summary>
-    ''' Orders by start chainage only. Equal starts return 1, never 0. Nothing sorts after this
+    ''' Orders by start chainage only. Equal starts return 0. Nothing sorts after this
     ''' entry. A non-IDataStore argument throws from CType.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
@@ -235,7 +235,7 @@ Public Class clsEd2Class58
         If Me.startChainage < other.startChainage Then
             CompareTo = -1
         ElseIf Me.startChainage = other.startChainage Then
-            CompareTo = 1
+            CompareTo = 0
 
         Else
             CompareTo = 1
