@@ -120,9 +120,9 @@ Public Class clsEd2Class68 : Implements IDataStore
         finalAnswer.Append(",")
         finalAnswer.Append(_editNumber.ToString)
         finalAnswer.Append(",")
-        finalAnswer.Append(txtD068StartChainage_x1)
+        finalAnswer.Append(txtD068StartChainage_x1.ToString(System.Globalization.CultureInfo.InvariantCulture))
         finalAnswer.Append(",")
-        finalAnswer.Append(txtD068EndChainage_x2)
+        finalAnswer.Append(txtD068EndChainage_x2.ToString(System.Globalization.CultureInfo.InvariantCulture))
         finalAnswer.Append(",")
         finalAnswer.Append(cbo068MultiRule1)
         finalAnswer.Append(",")
@@ -242,7 +242,7 @@ Public Class clsEd2Class68 : Implements IDataStore
         If startChainage < a.startChainage Then
             Return -1
         ElseIf startChainage = a.startChainage Then
-            Return 1
+            Return 0
         Else : Return 1
         End If
     End Function
@@ -299,6 +299,10 @@ Public Class clsEd2Class68 : Implements IDataStore
         Dim uaa, uab, uac As Boolean
 
         If Trim(UCase(cbo068Alignment1_x5)) = alignmentName.ToUpper Then Return True
+        If Trim(UCase(cbo068Alignment2_x6)) = alignmentName.ToUpper Then Return True
+        If Trim(UCase(cbo068Alignment3_x7)) = alignmentName.ToUpper Then Return True
+        If Trim(UCase(cbo068Alignment4_x8)) = alignmentName.ToUpper Then Return True
+        If Trim(UCase(cbo068Alignment5_x9)) = alignmentName.ToUpper Then Return True
 
         Return False
     End Function
@@ -307,6 +311,10 @@ Public Class clsEd2Class68 : Implements IDataStore
         Dim uaa, uab, uac As Boolean
 
         If Trim(UCase(cbo068Surface1)) = surfaceName.ToUpper Then Return True
+        If Trim(UCase(cbo068Surface2)) = surfaceName.ToUpper Then Return True
+        If Trim(UCase(cbo068Surface3)) = surfaceName.ToUpper Then Return True
+        If Trim(UCase(cbo068Surface4)) = surfaceName.ToUpper Then Return True
+        If Trim(UCase(cbo068Surface5)) = surfaceName.ToUpper Then Return True
 
         Return False
     End Function
