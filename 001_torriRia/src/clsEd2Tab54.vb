@@ -34,8 +34,9 @@ Public Class clsEd2Tab54
     Public WithEvents Label8 As System.Windows.Forms.Label
 
     Public Sub buttonInsert()
-        ' If the grid has no current cell, CurrentCell is Nothing, so this line depends on a cell
-        ' having been selected.
+        ' If the grid has no current cell, CurrentCell is Nothing and there is no row to insert
+        ' before, so nothing is inserted.
+        If flex53Drains.CurrentCell Is Nothing Then Exit Sub
         Dim rowIndex As Integer = flex53Drains.CurrentCell.RowIndex
         ' Inserts a blank row above the current row. With row 2 current, the new row takes index 2
         ' and the old row 2 moves to index 3.
