@@ -665,7 +665,7 @@ Public Class clsEd2Tab58
         End Try
         ' RowIndex is never negative for a current cell. The check keeps RemoveAt from receiving
         ' -1.
-        If rownum >= 0 Then
+        If rownum >= 0 AndAlso Not flex059.Rows(rownum).IsNewRow Then
             flex059.Rows.RemoveAt(rownum)
         End If
 
@@ -710,6 +710,7 @@ Public Class clsEd2Tab58
     ''' this pairing.
     ''' </summary>
     Private Sub flex059_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles flex059.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim ed As String = flex059.Rows(e.RowIndex).Cells(0).Value
 
         If e.ColumnIndex = 1 Then
