@@ -403,7 +403,7 @@ Public Class clsEd2Tab59
         Me.cmd008EndChainage_x3.BackgroundImage = My.Resources.Resources.pointer
 
     End Sub
-    Private Sub flex53Drains_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs)
+    Private Sub flex53Drains_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles flex059.DataError
         e.ThrowException = False
     End Sub
 
