@@ -290,7 +290,7 @@ Public Class clsEd2Tab61
         Me.cmd061EndChainage_x2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
         Me.cmd061EndChainage_x2.BackgroundImage = My.Resources.Resources.pointer
         Me.cmd061StartChainage_x1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
-        Me.cmd061StartChainage_x1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
+        Me.cmd061StartChainage_x1.BackgroundImage = My.Resources.Resources.pointer
         ' Handlers are attached only after every Text, Checked and selection value has been set.
         ' This means building the page never raises dataEditE. If they were attached before the
         ' textbox Text assignments, construction would report edits.
@@ -311,6 +311,7 @@ Public Class clsEd2Tab61
         ' A change of from-code selection is also reported as an edit. SelectedIndexChanged fires
         ' on a programmatic change of index as well.
         AddHandler cbo058Code_x1.SelectedIndexChanged, AddressOf dataEdit
+        AddHandler ComboBox1.SelectedIndexChanged, AddressOf dataEdit
     End Sub
 
 
