@@ -489,7 +489,7 @@ Public Class clsEd2Tab62
         ' Center layout draws the image unscaled inside the 21 by 21 button.
         Me.cmd018EndChainage_x2.BackgroundImage = My.Resources.pointer
         Me.cmd018StartChainage_x1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
-        Me.cmd018StartChainage_x1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
+        Me.cmd018StartChainage_x1.BackgroundImage = My.Resources.pointer
 
         ' Handlers are attached only after every control has its starting value. Setting Checked =
         ' True on the three check boxes earlier in this constructor therefore raises no dataEditE.
@@ -509,6 +509,7 @@ Public Class clsEd2Tab62
         ' This constructor only routes the Delete click into dataEditE. It removes no grid rows
         ' itself.
         AddHandler cmd058Delete.Click, AddressOf dataEdit
+        AddHandler flex059.DataError, AddressOf flex53Drains_DataError
 
     End Sub
 
