@@ -504,6 +504,9 @@ Public Class clsEd2Tab63 : Implements IEditor2
         AddHandler chk058End.CheckedChanged, Sub() dataEdit()
         AddHandler chk058Start.CheckedChanged, Sub() dataEdit()
         AddHandler cbo058SelectBy.SelectedIndexChanged, Sub() dataEdit()
+        AddHandler ComboBox1.SelectedIndexChanged, Sub() dataEdit()
+        AddHandler flex059.CellValueChanged, Sub() dataEdit()
+        AddHandler flex059.DataError, AddressOf flex53Drains_DataError
 
     End Sub
 
