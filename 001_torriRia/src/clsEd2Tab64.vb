@@ -169,7 +169,7 @@ Public Class clsEd2Tab64
     ''' Setting ThrowException to False stops the grid from throwing for a bad cell value, such as
     ''' an End Condition not in the list.
     ''' </summary>
-    Private Sub flex53Drains_DataError(sender As Object, e As DataGridViewDataErrorEventArgs)
+    Private Sub flex53Drains_DataError(sender As Object, e As DataGridViewDataErrorEventArgs) Handles flex060.DataError
         e.ThrowException = False
     End Sub
 
