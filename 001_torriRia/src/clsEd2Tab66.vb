@@ -164,6 +164,7 @@ Public Class clsEd2Tab66
         'add the event procedures as required
         AddHandler chk057CreateChainageatStart_x5.CheckedChanged, AddressOf dataEdit
         AddHandler chk057CreateChainageatEnd_x6.CheckedChanged, AddressOf dataEdit
+        AddHandler flex066.DataError, AddressOf flex53Drains_DataError
     End Sub
     Private Sub flex53Drains_DataError(sender As System.Object, e As System.Windows.Forms.DataGridViewDataErrorEventArgs)
         ' Stops the grid from throwing when a cell value cannot be parsed or formatted.
