@@ -268,8 +268,8 @@ Public Class clsEnquireALLResults
 
                 btcell = flex.Rows(lineCounter).Cells(5)
                 btcell.Value = "Diff"
-                ' Measured against the downstream obvert, not the obvert at the enquiry point.
-                flex.Rows(lineCounter).Cells(6).Value = Format(eicha.roadLevel - eicha.pipeData.dsObvert2, "####0.000")
+                ' Measured against the obvert at the enquiry point.
+                flex.Rows(lineCounter).Cells(6).Value = Format(eicha.roadLevel - eicha.obvertLevel, "####0.000")
 
                 lineCounter += 1
 
