@@ -24,6 +24,7 @@ Public Class clsEntitiesManager
             ' The dictionary name is the text before the first dot in the file name.
             Dim tpart() As String = Split(fil, ".", -1, CompareMethod.Text)
             Dim dictionaryName As String = tpart(0)
+            If layouts.ContainsKey(Trim(UCase(dictionaryName))) Then Continue For
             Dim fwall As New clsAutocadEntities
             fwall.dictionaryName = dictionaryName
             If isGUID(dictionaryName) Then
@@ -51,8 +52,8 @@ Public Class clsEntitiesManager
             fwall.scanForEntitiesDict()
             fwall.checkEntitiesAtStartUp()
             fwall.indexBucketsForEntities()
-            ' Dictionary.Add throws on a duplicate key, e.g. two files whose names differ only in
-            ' case or surrounding spaces.
+            ' Files whose dictionary names differ only in case or surrounding spaces share one key;
+            ' only the first such file is loaded.
             layouts.Add(Trim(UCase(fwall.dictionaryName)), fwall)
         Next
         ' When no files were loaded, an empty model-space cache is registered.
