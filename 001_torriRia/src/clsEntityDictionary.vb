@@ -220,9 +220,9 @@ Public Class clsEntityDictionary
                     ta.AddNewlyCreatedDBObject(gmDict, True)
                 End Try
                 Try
-                    Dim myObj As Xrecord = ta.GetObject(gmDict.GetAt(myKey), OpenMode.ForWrite)
-                    gmDict.UpgradeOpen()
-                    gmDict.Remove(myObj.ObjectId)
+                    NOD.Remove(gmDict.ObjectId)
+                    Dim myObj As DBObject = ta.GetObject(gmDict.ObjectId, OpenMode.ForWrite)
+                    myObj.Erase()
                 Catch
                     '...just do nothing, as it probably didn't exist
                 End Try
@@ -319,6 +319,7 @@ Public Class clsEntityDictionary
                 End Try
                 Dim valueList As List(Of String)
                 For Each entry As DBDictionaryEntry In gmDict
+                    valueList = New List(Of String)
                     Try
                         myKey = entry.Key
                         ' An entry that is not an Xrecord fails the cast and is handled by the
@@ -445,6 +446,7 @@ Public Class clsEntityDictionary
                 ta.Commit()
             End Using
         Catch ex As System.Exception
+            debugPrintException(ex)
         Finally
             myDocLock.Dispose()
         End Try
