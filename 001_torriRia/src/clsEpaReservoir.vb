@@ -27,12 +27,13 @@ Public Class clsEPAReservoir0
     ''' line with fewer parts throws.
     ''' </summary>
     Public Sub breakstring(data As String)
+        If data.StartsWith("2004/*\", StringComparison.Ordinal) Then data = data.Substring(7)
         Dim ss() As String = Split(data, "|")
         reservoirID = Val(ss(0))
         Head = myUVal(ss(1))
         txtsHeadPattern = ss(2)
-        ' pit must already refer to an object before this runs.
-        pit.jType = epaNetJunctionType.reservoir
+        ' pit is marked only when it already refers to an object.
+        If pit IsNot Nothing Then pit.jType = epaNetJunctionType.reservoir
     End Sub
 End Class
 ''' <summary>
@@ -132,9 +133,10 @@ Public Class clsEPATANK0
     End Function
     ''' <summary>
     ''' Eight fields are read by position in the makeString order. A shorter line throws, and pit
-    ''' must already refer to an object.
+    ''' is marked only when it already refers to an object.
     ''' </summary>
     Public Sub breakstring(data As String)
+        If data.StartsWith("2003/*\", StringComparison.Ordinal) Then data = data.Substring(7)
         Dim ss() As String = Split(data, "|")
         tankID = Val(ss(0))
         elevation = myUVal(ss(1))
@@ -144,7 +146,7 @@ Public Class clsEPATANK0
         txtdTankDiameter = myUVal(ss(5))
         txtdTankMinimum = myUVal(ss(6))
         txtsVolumeCurve = ss(7)
-        pit.jType = epaNetJunctionType.tank
+        If pit IsNot Nothing Then pit.jType = epaNetJunctionType.tank
     End Sub
 End Class
 ''' <summary>
@@ -331,6 +333,7 @@ Public Class clsEPAPump0
     ''' description. This order must match makeString.
     ''' </summary>
     Public Sub breakstring(data As String)
+        If data.StartsWith("2005/*\", StringComparison.Ordinal) Then data = data.Substring(7)
         Dim ss() As String = Split(data, "|")
         pumpID = Val(ss(0))
         txtdDesignFlow = myUVal(ss(1))
@@ -341,7 +344,7 @@ Public Class clsEPAPump0
         txtsPumpSTatus = ss(6)
         txtsPumpTag = ss(7)
         txtsPumpDesc = ss(8)
-        pipe.ptype = pipesEnumNew.epaNETPump
+        If pipe IsNot Nothing Then pipe.ptype = pipesEnumNew.epaNETPump
     End Sub
 End Class
 ''' <summary>
