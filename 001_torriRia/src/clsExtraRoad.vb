@@ -31,7 +31,7 @@ Public Class clsExtraRoad
     End Function
     ''' <summary>
     ''' Appends to roadNames without clearing it. The combo value is added first, then fields 3
-    ''' onward. The trailing separator gives an empty last field, which is added too.
+    ''' onward. Empty fields and names already in the list are skipped.
     ''' </summary>
     Sub breakString(param As String) Implements IFormReader.breakString
         Dim bits As String()
@@ -45,9 +45,9 @@ Public Class clsExtraRoad
 
         End Try
         Try
-            If cboExtraRoad <> "" Then roadNames.Add(cboExtraRoad)
+            If cboExtraRoad <> "" AndAlso Not roadNames.Contains(cboExtraRoad) Then roadNames.Add(cboExtraRoad)
             For I = 3 To UBound(bits)
-                roadNames.Add(bits(I))
+                If bits(I) <> "" AndAlso Not roadNames.Contains(bits(I)) Then roadNames.Add(bits(I))
             Next
         Catch ex As Exception
 
