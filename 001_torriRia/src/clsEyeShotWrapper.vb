@@ -404,7 +404,7 @@ Public Class clsEyeShotWrapper
             Dim point As New devDept.Eyeshot.Entities.Point(x, y, 0, pointSize)
             point.ColorMethod = colorMethodType.byEntity ' text can be byEntity, byLayer or byBlock
             point.Color = colour
-            eyeShotVP.Entities.Add(point, 0)
+            eyeShotVP.Entities.Add(point, layerIndex)
             pointCollection.Add(point)
         Else
             'reuse the same point
@@ -722,7 +722,7 @@ Public Class clsEyeShotWrapper
             arc.LineWeightMethod = colorMethodType.byEntity
             arc.LineWeight = lineWeight
 
-            eyeShotVP.Entities.Add(arc)
+            eyeShotVP.Entities.Add(arc, layerIndex)
             ellipseCollection.Add(arc)
         Else
             'reuse the same arc
@@ -808,12 +808,12 @@ Public Class clsEyeShotWrapper
         'Assume the start coordinate is the bottom left of a rectangle
         x1 = startx
         y1 = starty
-        ' Example: start (0,0), xDist 2, yDist 3 give vertices (0,0), (2,3), (0,3), (-2,3).
+        ' Example: start (0,0), xDist 2, yDist 3 give vertices (0,0), (2,0), (2,3), (0,3).
         x2 = x1 + xDist
-        y2 = y1 + yDist
-        x3 = startx
-        y3 = y2
-        x4 = startx - xDist
+        y2 = y1
+        x3 = x2
+        y3 = y1 + yDist
+        x4 = startx
         y4 = y3
 
     End Sub
