@@ -49,10 +49,14 @@ Public Class clsFilterOffset
         Next
 
         ' Unlike the height filter, the final point replaces the last kept point instead of being
-        ' appended. Example with a setting of 1.0: offsets 0, 0.4, 1.2 and 1.5 keep 0 and 1.2,
-        ' then 1.5 takes the place of 1.2.
+        ' appended, unless only the first point was kept. Example with a setting of 1.0: offsets
+        ' 0, 0.4, 1.2 and 1.5 keep 0 and 1.2, then 1.5 takes the place of 1.2.
         If Not lastptAdded Then
-            newlist(currentpt) = currentlist(currentlist.Count - 1)
+            If currentpt = 0 Then
+                newlist.Add(currentlist(currentlist.Count - 1))
+            Else
+                newlist(currentpt) = currentlist(currentlist.Count - 1)
+            End If
         End If
         currentlist = newlist
     End Sub
