@@ -49,6 +49,7 @@ Public Class clsFonts
             i = i + 1
             ReDim Preserve FontList(i)
             FontList(i) = "ISOCP.shx"
+            standardFont = True
             GoTo AfterReadingFonts
         End If
 
