@@ -16,7 +16,11 @@ Public Class clsFrmInUse
     Sub showForm()
         form = New frmInUseDisplay
         writetoform()
-        form.ShowDialog()
+        Try
+            form.ShowDialog()
+        Finally
+            form.Dispose()
+        End Try
     End Sub
 
     Sub writetoform()
