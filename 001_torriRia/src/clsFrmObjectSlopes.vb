@@ -576,13 +576,14 @@ Public Class clsfrmObjectSlopes
 
         Dim cr As Integer = form.DataGridView1.CurrentCell.RowIndex
         Dim cell As Integer = Val(form.DataGridView1.Rows(cr).Cells(0).Value)
-        Dim data As DATfrmRandomLabelsOBJECTCSDFLEX
+        Dim data As DATfrmObjectSlopesFLEX
 
         data = dataClass.deletePointByNumber(cell, True)
 
         If Not data Is Nothing Then
             Dim collection As New clsObjectPlanDataCollection
             collection.singleItemDraw = True
+            collection.singleDataItem = data
             collection.updateFromForm = True
             dataClass.deleteDrawEntities(collection)
         End If
