@@ -220,7 +220,7 @@ Public Class clsFrmProfBasicsData
             cboDatumPosition = "Lowest Value"
             cboDatumTextLayer = "0"
             cboDatumTextStyle = "Standard"
-            txtDDatumTextHeight = 2.5
+            txtDDatumTextHeight = 0.1
             cboBasicLineWorkLayer = "0"
         End If
 
