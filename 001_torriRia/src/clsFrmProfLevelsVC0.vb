@@ -18,7 +18,7 @@ Public Class clsFrmProfLevelsVC0
         s = s & suffix & "|"
         s = s & decimals.ToString.ToString & "|"
         s = s & overRideLayer & "|"
-        s = s & textHt.ToString & "|"
+        s = s & textHt.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         s = s & chkActive & "|"
         s = s & chkMerge & "|"
         Return s
