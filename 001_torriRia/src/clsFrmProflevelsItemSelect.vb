@@ -20,7 +20,7 @@ Public Class clsFrmProflevelsItemSelect
         s = s & Me.decimals.ToString & "|"
         s = s & Me.Layer & "|"
         s = s & Me.Style & "|"
-        s = s & Me.textHt.ToString & "|"
+        s = s & Me.textHt.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         s = s & Me.show & "|"
         Return s
     End Function
