@@ -81,6 +81,7 @@ Public Class clsFrmVCElementTangent
                         at.text &= atext
                     Else
                         at = New clsAutocadText
+                        at.text = atext
                         text.Add(at)
                         If Trim(itm.overRideLayer) = "" Then
                             at.textLayer = layer
