@@ -200,7 +200,7 @@ Public Class clsFrmXsectPlotAnnotate19
             res = res & .data.cboLineLayer & "|"
             res = res & .data.cboHeadingLayer & "|"
             res = res & .data.cboHeadingStyle & "|"
-            res = res & .data.txtDHeadingHeight.ToString & "|"
+            res = res & .data.txtDHeadingHeight.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
             res = res & .data.txtIDrawingID & "|"
         End With
         Return res
@@ -305,6 +305,7 @@ Public Class clsFrmXsectPlotAnnotate19
         End With
 
         layer = data.cboLineLayer
+        fontStyle = data.cboHeadingStyle
         headlayer = data.cboHeadingLayer
         arrow.setlimits(-100000, 100000)
         setting = data.cboSelPlotAnnotatePosition
@@ -482,7 +483,7 @@ Public Class clsFrmXsectPlotAnnotate19
                                             Call globalSettings.xfallAdjustment.returnTextSettings(length, textWidth, textHeight, textJust, adjustMarginX, adjustMarginY, textAngle, frameAdjustmentNeeded, adjustAlign, adjustRot)
                                             If frameAdjustmentNeeded = True Then
                                             Else
-                                                Call VdToACText(plotobjects, fontStyle, newtex, (plottedLeftX + plottedRightX) / 2 + adjustMarginX, nextLine + plot0_5mm + adjustMarginY, textHeight, adjustAlign, adjustRot, 7, fDegToRadians(textAngle), textJust)
+                                                Call VdToACText(plotobjects, fontStyle, newtex, (plottedLeftX + plottedRightX) / 2 + adjustMarginX, nextLine - plot0_5mm - adjustMarginY, textHeight, adjustAlign, adjustRot, 7, fDegToRadians(textAngle), textJust)
                                             End If
                                         Else
                                         End If
