@@ -29,7 +29,7 @@ Public Class clsGUIDListInDict
             If lookupByData.ContainsKey(X.data) = False Then lookupByData.Add(X.data, X)
         Next
 
-        ' Must run after both dictionaries are filled, because it scans lookupByGUID.
+        ' Must run after both dictionaries are filled, because it scans lookupByData.
         lastNumber()
 
 
@@ -61,7 +61,7 @@ Public Class clsGUIDListInDict
     ''' </summary>
     Function lastNumber() As Integer
         lastNum = 0
-        For Each c1 In lookupByGUID
+        For Each c1 In lookupByData
             lastNum = Math.Max(lastNum, Val(c1.Value.data))
         Next
     End Function
