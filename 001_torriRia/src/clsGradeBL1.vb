@@ -80,7 +80,7 @@ Public Class clsGradeBLFixFloat
 
     Public Function makeFormString() As String Implements IDataStore.makeFormString
         Dim retval As String
-        retval = "Fixed/Float " & Trim(myUtility.fPbFormat(chain1, 10, 3)) & " " & Trim(myUtility.fPbFormat(x2, 10, 3)) & Trim(myUtility.fPbFormat(y2, 10, 3))
+        retval = "Fixed/Float " & Trim(myUtility.fPbFormat(chain1, 10, 3)) & " " & Trim(myUtility.fPbFormat(x2, 10, 3)) & " " & Trim(myUtility.fPbFormat(y2, 10, 3))
         If ignore = "1" Then retval = retval & "  IGNORE"
         makeFormString = retval
     End Function
