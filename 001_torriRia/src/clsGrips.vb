@@ -104,7 +104,7 @@ Public Class clsGrips
         End If
         If Math.Abs(sx - 1) < 0.0001 And Math.Abs(sy - 1) < 0.0001 Then Exit Sub
 
-        ' Scales about insertPoint, the grip position at the last draw.
+        ' Scales about insertPoint, the grip position at the last draw or computeTranslationAndScaling.
         grips.triangle.Scale(grips.insertPoint, sx, sy, 1)
     End Sub
 
@@ -115,6 +115,7 @@ Public Class clsGrips
 
         transx = current.X - grips.insertPoint.X
         transy = current.Y - grips.insertPoint.Y
+        grips.insertPoint = current
         ' Ratio of current to last scaling, so a last x scaling of 2 and a current one of 3 give
         ' sx 1.5. Updating lastScale makes an immediate second call return 1.
         sx = scaling.xscaling / grips.lastScale.x
@@ -176,6 +177,15 @@ Public Class clsTestData
                     minpt.y = Math.Min(minpt.y, dataToDraw(i + 1).y)
                     maxpt.y = Math.Max(maxpt.y, dataToDraw(i + 1).y)
                 Else
+                    ' An end inside the x range adds its own y.
+                    If inRange(dataToDraw(i).x, minpt.x, maxpt.x) = True Then
+                        minpt.y = Math.Min(minpt.y, dataToDraw(i).y)
+                        maxpt.y = Math.Max(maxpt.y, dataToDraw(i).y)
+                    End If
+                    If inRange(dataToDraw(i + 1).x, minpt.x, maxpt.x) = True Then
+                        minpt.y = Math.Min(minpt.y, dataToDraw(i + 1).y)
+                        maxpt.y = Math.Max(maxpt.y, dataToDraw(i + 1).y)
+                    End If
                     ' A segment with an end outside the x range adds the y interpolated at minpt.x
                     ' if it spans it, otherwise the y at maxpt.x, never both.
                     If inRange(minpt.x, dataToDraw(i).x, dataToDraw(i + 1).x) = True Then
@@ -256,7 +266,7 @@ Public Class clsTestData
         End If
         If Math.Abs(sx - 1) < 0.0001 And Math.Abs(sy - 1) < 0.0001 Then Exit Sub
 
-        ' Scales about insertPoint, the first vertex at the last draw.
+        ' Scales about insertPoint, the first vertex at the last draw or computeTranslationAndScaling.
         linear.Scale(insertPoint, sx, sy, 1)
     End Sub
 
@@ -272,6 +282,7 @@ Public Class clsTestData
 
         transx = current.X - insertPoint.X
         transy = current.Y - insertPoint.Y
+        insertPoint = current
         ' Ratio of current to last scaling. lastScale is then updated, so an immediate repeat
         ' returns 1.
         sx = scaling.xscaling / lastScale.x
