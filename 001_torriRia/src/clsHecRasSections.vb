@@ -36,8 +36,10 @@ Public Class clsHecRasSections
         Dim setObj As clsHecRasSections = CType(obj, clsHecRasSections)
         If chainage < setObj.chainage Then
             Return -1
-        Else
+        ElseIf chainage > setObj.chainage Then
             Return 1
+        Else
+            Return 0
         End If
     End Function
 
