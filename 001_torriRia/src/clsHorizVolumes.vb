@@ -98,7 +98,7 @@ Public Class clsHorizVolumes
         zvallist.Add(zval)
         'compute tht starting level zval
         curZval = Fix(zval / interval) * interval
-        If Math.Abs(curZval - zval) > 0.0001 Then zvallist.Add(curZval)
+        If curZval - zval > 0.0001 Then zvallist.Add(curZval)
 
         '13-09-2018
 
@@ -114,7 +114,7 @@ Public Class clsHorizVolumes
         ubnd = zvallist.Count - 1
 
         zval = zvallist(ubnd)
-        If Math.Abs(zval - highval) > 0.0001 Then zvallist.Add(curZval)
+        If Math.Abs(zval - highval) > 0.0001 Then zvallist.Add(highval)
         '13-09-2018
 
         Dim k As Integer
@@ -141,8 +141,9 @@ Public Class clsHorizVolumes
 
         For Each zval In zvallist
 
-            ' A level at the middle vertex's height, within 0.00001, is cut on the lower part.
-            If inBetweenWithTolerance(zval, ptlist(0).z, ptlist(1).z, 0.00001) Then
+            ' A level at the middle vertex's height, within 0.00001, is cut on the lower part
+            ' unless that part is flat.
+            If delPlist.delz <> 0 AndAlso inBetweenWithTolerance(zval, ptlist(0).z, ptlist(1).z, 0.00001) Then
 
                 line = New clsVolLineSeg
                 line.r1.z = zval
