@@ -40,7 +40,7 @@ Public Class clsHorizontalBar
     End Sub
     ''' <summary>
     ''' The quad and triangles are only created and added while geometryMade is False. Otherwise the
-    ''' existing entities are only repositioned.
+    ''' existing entities are re-added and repositioned.
     ''' </summary>
     Sub drawBar(ByVal eyeShot As ViewportLayout, ByVal fraction1 As Double, ByVal fraction2 As Double)
         'to simplify lets clear all from model and reinstate
@@ -86,6 +86,10 @@ Public Class clsHorizontalBar
 
             eyeShot.Entities.Add(rightTri, clsEyeshotLayersV6.entityLayers.horizontalBar, Color.Red)
             geometryMade = True
+        Else
+            eyeShot.Entities.Add(quad, clsEyeshotLayersV6.entityLayers.horizontalBar, Color.LightSlateGray)
+            eyeShot.Entities.Add(leftTri, clsEyeshotLayersV6.entityLayers.horizontalBar, Color.Red)
+            eyeShot.Entities.Add(rightTri, clsEyeshotLayersV6.entityLayers.horizontalBar, Color.Red)
         End If
         ' screen position of the horizontal vertices
         Dim screenLeftX As Double = bottomLeft.X + (topRight.X - bottomLeft.X) * (fraction1)
@@ -279,8 +283,8 @@ Public Class clsHorizontalBar
             lastFraction1 = lastFraction1 - adjustment
             lastFraction2 = lastFraction2 + adjustment
             adjustFractionsWithMouseWheel = True
-            If (lastFraction1 - adjustment < 0) Then lastFraction1 = 0
-            If (lastFraction2 + adjustment > 1) Then lastFraction2 = 1
+            If (lastFraction1 < 0) Then lastFraction1 = 0
+            If (lastFraction2 > 1) Then lastFraction2 = 1
             screenLeftFractX = lastFraction1
             screenRightFractX = lastFraction2
         End If
