@@ -87,6 +87,9 @@ Public Class clsHorizontalSlider
         p2.rightPos = pictureBox2.Left + pictureBox2.Width
         p2.computeFraction(groupBox1.Width)
 
+        label1.Left = pictureBox1.Left + pictureBox1.Width
+        label1.Width = pictureBox2.Left - pictureBox1.Left - pictureBox1.Width
+
         ' -100 means no pan drag is in progress. mouseMove tests for it before moving a handle.
         panDownPosition = -100
 
