@@ -63,11 +63,11 @@ Public Class clsINI
             ' fixed header in its place, so entries live at index 1 and up.
             ReDim iniData(UBound(lines))
 
-            ' A value that itself contains "=" keeps only the text up to its first "=".
+            ' A value that itself contains "=" is kept whole; only the first "=" separates identifier and value.
             For indx = 1 To UBound(lines)
                 Dim holdLine As String = lines(indx)
 
-                splitLine = Split(lines(indx), "=")
+                splitLine = Split(lines(indx), "=", 2)
                 ' A line with no "=" keeps its identifier but gets no value, because the index
                 ' error is swallowed.
                 Try
