@@ -28,8 +28,9 @@ Public Class clsInsertChainagesOLD
         Dim k As String = key(chainage.gch.chainage)
 
         If chainList.ContainsKey(k) Then
-            ' On a duplicate key the stored object stays in the list. The passed object is only
-            ' flagged, not stored.
+            ' On a duplicate key the stored object stays in the list and is flagged. The passed
+            ' object is also flagged, not stored.
+            chainList(k).isInUse = True
             chainage.isInUse = True
             Return chainageListAddDelete.noChanges
         End If
