@@ -90,7 +90,7 @@ Public Class clsInterpolateVolumes2
                 Catch ex As Exception
 
                 End Try
-            Else
+            ElseIf UBound(as1) > 0 Then
                 chlis = New clsInterpolateVolumes1
                 With chlis
                     .ch1 = Val(as1(0))
