@@ -6,7 +6,7 @@ Public Class clsIntersectionChainages
     Public chainage As Double
     Public alignmentNum As Integer
     ''' <summary>
-    ''' Orders by chainage alone. Never returns 0: equal chainages give 1, and Nothing sorts after
+    ''' Orders by chainage alone. Equal chainages give 0, and Nothing sorts after
     ''' this.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
@@ -15,8 +15,10 @@ Public Class clsIntersectionChainages
         Dim otherdataPt As clsIntersectionChainages = CType(obj, clsIntersectionChainages)
         If Me.chainage < otherdataPt.chainage Then
             Return -1
-        Else
+        ElseIf Me.chainage > otherdataPt.chainage Then
             Return 1
+        Else
+            Return 0
         End If
     End Function
 
