@@ -227,9 +227,9 @@ Public Class clsLabelObjects1
             Dim ans As String
             Dim passme As Integer = -9999
             ans = GETTEXT(passme, dellist.Count & "  entities found for deletion.  Continue?")
-            If yesNoMessage(ans) <> MsgBoxResult.Yes Then Exit Sub
-
-            clsACW.deleteEntity(dellist)
+            If yesNoMessage(ans) = MsgBoxResult.Yes Then
+                clsACW.deleteEntity(dellist)
+            End If
         End If
         clsACW.lockedStatusRestore(dictLayers)
         cdmIgnore.resetIgnoreSetting()
