@@ -66,8 +66,8 @@ Public Class clsBatterDat18Calc
         myStr = fID & zdat.cSep
         ' Slopes are rounded to three decimals when saved, e.g. 1.23456 is stored as "1.235", so a
         ' reload may differ slightly from the value in memory.
-        myStr = myStr & Trim(Format(txtDFillSlope, "#######0.###")) & zdat.cSep
-        myStr = myStr & Trim(Format(txtDCutSlope, "#######0.###")) & zdat.cSep
+        myStr = myStr & Trim(txtDFillSlope.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        myStr = myStr & Trim(txtDCutSlope.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
 
 
         myStr = myStr & _editNumber.ToString & zdat.cSep
