@@ -12,7 +12,7 @@ Public Class ORclsDTM
     Public y As Double
     Public name As String
     Public Function makeString() As String
-        Return "DTM|" & x.ToString & "|" & y.ToString & "|" & name
+        Return "DTM|" & x.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & name
 
     End Function
     Public Sub breakString(ByVal data As String)
@@ -198,9 +198,9 @@ Public Class clsOverRulesDTM
         sb.Append("|")
         sb.Append(surfaceName.ToUpper)
         sb.Append("|")
-        sb.Append(x.ToString)
+        sb.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y.ToString)
+        sb.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return sb.ToString
     End Function
     Public Function objectKey() As String Implements ORIOverRuleXData.objectKey
@@ -261,11 +261,11 @@ Public Class clsOverRulesRoads
         sb.Append("|")
         sb.Append(roadName.ToUpper)
         sb.Append("|")
-        sb.Append(chainage.ToString)
+        sb.Append(chainage.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(x.ToString)
+        sb.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y.ToString)
+        sb.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return sb.ToString
     End Function
     Public Function objectKey() As String Implements ORIOverRuleXData.objectKey
@@ -330,9 +330,9 @@ Public Class clsOverRulesDrawStrings
         sb.Append("|")
         sb.Append(stringNumber.ToString)
         sb.Append("|")
-        sb.Append(x.ToString)
+        sb.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y.ToString)
+        sb.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return sb.ToString
     End Function
     Public Function objectKey() As String Implements ORIOverRuleXData.objectKey
@@ -404,9 +404,9 @@ Public Class clsOverRulesRoadModel
         sb.Append("|")
         sb.Append(modelName.ToString)
         sb.Append("|")
-        sb.Append(x.ToString)
+        sb.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y.ToString)
+        sb.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return sb.ToString
     End Function
     Public Function objectKey() As String Implements ORIOverRuleXData.objectKey
@@ -469,9 +469,9 @@ Public Class clsOverRulesRoadTramTracks
         sb.Append("|")
         sb.Append(roadNumber.ToString)
         sb.Append("|")
-        sb.Append(x.ToString)
+        sb.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y.ToString)
+        sb.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         Return sb.ToString
     End Function
     Public Function objectKey() As String Implements ORIOverRuleXData.objectKey
