@@ -750,9 +750,13 @@ Public Class clsSectionFilter
         If Not crunchedlast Then
             ' When the last point was not kept, it takes the place of the last kept point rather
             ' than being appended. Example with offsetdist 1.0 and x of 0, 0.3, 1.2, 1.5: 0 and
-            ' 1.2 are kept, then 1.2 is replaced by 1.5. If only the first point was kept, it is
-            ' the one replaced, leaving a single point.
-            newlist(currentlistub) = currentlist(currentlist.Count - 1)
+            ' 1.2 are kept, then 1.2 is replaced by 1.5. If only the first point was kept, the
+            ' last point is appended, so the first is not lost.
+            If currentlistub = 0 Then
+                newlist.Add(currentlist(currentlist.Count - 1))
+            Else
+                newlist(currentlistub) = currentlist(currentlist.Count - 1)
+            End If
         End If
 
         currentlist = newlist
