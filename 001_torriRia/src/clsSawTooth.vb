@@ -62,11 +62,12 @@ Public Class clsSawTooth
         ' Translation is where the first data point now lands minus where it was last drawn. Scale
         ' is the new factor over the previous one, e.g. previous xscaling 2 and current 3 give sx
         ' 1.5. The current factors are then stored, so a second call with the same scaling gives
-        ' 1. insertPoint is not updated here.
+        ' 1. insertPoint moves to the new position, so translate scales about it.
         Dim center1 As devDept.Geometry.Point3D = scaling.scaleToControl(dataToDraw(0))
 
         transx = center1.X - insertPoint.X
         transy = center1.Y - insertPoint.Y
+        insertPoint = center1
         sx = scaling.xscaling / lastScale.x
         sy = scaling.yscaling / lastScale.y
 
