@@ -72,6 +72,10 @@ Public Class clsVerticalBar
             botTri = New Triangle(topRight.X, midY + triWidth / 2, triZ, topRight.X, midY - triWidth / 2, triZ, topRight.X - triWidth * 0.866F, midY, triZ)
             eyeShot.Entities.Add(botTri, 0, Color.Red)
             geometryMade = True
+        Else
+            eyeShot.Entities.Add(quad, 0, Color.LightSlateGray)
+            eyeShot.Entities.Add(topTri, 0, Color.Red)
+            eyeShot.Entities.Add(botTri, 0, Color.Red)
         End If
 
 
