@@ -39,30 +39,30 @@ Public Class clsComplexBatCheckStartEnd
         End If
         ' Three decimals are always written, e.g. 2.5 becomes "2.500"; Val reads it back in
         ' breakString.
-        result = result & Trim(VB6.Format(Val(CStr(txtDWidth)), "########.000")) & zdat.cSep
+        result = result & Trim(txtDWidth.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         result = result & cboAlignment & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDSlope)), "########.000")) & zdat.cSep
+        result = result & Trim(txtDSlope.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         result = result & cboLegDefaultCondition & zdat.cSep
         result = result & cboLegDefaultAction & zdat.cSep
         result = result & txtSLegDefaultGOTO & zdat.cSep
         result = result & cboInterceptDefaultAction & zdat.cSep
         result = result & txtSInterceptDefaultLabel & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartFrom1)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartTo1)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartFrom2)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartTo2)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartFrom3)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartTo3)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartFrom4)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDStartTo4)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndFrom1)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndTo1)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndFrom2)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndTo2)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndFrom3)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndTo3)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndFrom4)), "########.000")) & zdat.cSep
-        result = result & Trim(VB6.Format(Val(CStr(txtDEndTo4)), "########.000")) & zdat.cSep
+        result = result & Trim(txtDStartFrom1.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartTo1.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartFrom2.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartTo2.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartFrom3.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartTo3.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartFrom4.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDStartTo4.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndFrom1.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndTo1.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndFrom2.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndTo2.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndFrom3.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndTo3.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndFrom4.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        result = result & Trim(txtDEndTo4.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         ' Str gives a leading space for values that are not negative, e.g. " 1", which Trim
         ' removes.
         result = result & Trim(Str(optWidthOrAlign)) & zdat.cSep
