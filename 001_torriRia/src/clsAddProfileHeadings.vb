@@ -26,11 +26,11 @@ Public Class clsAddProfileHeadings
             s = ts(50).t & zdat.cSep
         End If
 
-        s = s & Trim(VB6.Format(Val(CStr(txtDHeadingBoxLength)), "########.000")) & zdat.cSep
+        s = s & Trim(txtDHeadingBoxLength.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         ' Str puts a leading space before positive numbers, e.g. Str(2) gives " 2". Trim removes
         ' it.
         s = s & Trim(Str(optJustification)) & zdat.cSep
-        s = s & Trim(VB6.Format(Val(CStr(txtDOffsetFromBorder)), "########.000")) & zdat.cSep
+        s = s & Trim(txtDOffsetFromBorder.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         s = s & chkSHowSample & zdat.cSep
         ' The gap is written with G17 so it reads back at full precision, unlike the three-decimal
         ' fields.
