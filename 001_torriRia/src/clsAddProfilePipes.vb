@@ -29,14 +29,14 @@ Public Class clsAddProfilePipes
         rString = "ProfileAddPipes" & zdat.cSep
         ' The "########.000" format gives three decimals with no padding once trimmed. Values
         ' below 1 lose the leading zero, so 0.5 writes ".500", which Val still reads back as 0.5.
-        rString = rString & Trim(VB6.Format(Val(CStr(txtDMaximumOffsetLeft)), "########.000")) & zdat.cSep
-        rString = rString & Trim(VB6.Format(Val(CStr(txtDMaximumOffsetRight)), "########.000")) & zdat.cSep
+        rString = rString & Trim(txtDMaximumOffsetLeft.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        rString = rString & Trim(txtDMaximumOffsetRight.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         rString = rString & cboPipeLayer & zdat.cSep
         rString = rString & cboCrossingOptions & zdat.cSep
         rString = rString & chkDiameter & zdat.cSep
         rString = rString & chkPlotInvert & zdat.cSep
         rString = rString & chkDescription & zdat.cSep
-        rString = rString & txtTextSize.ToString & zdat.cSep
+        rString = rString & txtTextSize.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
         rString = rString & cboTextStyle & zdat.cSep
         rString = rString & cboTextLayer & zdat.cSep
         ' The record ends with a separator, so Split yields one extra empty element after
