@@ -72,17 +72,17 @@ Public Class clsProfileExtendPlotting
         par = par & s & ","
 
         ' Distances keep three decimals, so 12.5 is written as 12.500.
-        s = Trim(VB6.Format(Val(CStr(txtDStartDistance)), "########.000"))
+        s = Trim(txtDStartDistance.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture))
         par = par & s & ","
 
         par = par & cboStartAlignment & ","
 
-        s = Trim(VB6.Format(Val(CStr(txtDEndDistance)), "########.000"))
+        s = Trim(txtDEndDistance.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture))
         par = par & s & ","
 
         par = par & cboEndAlignment & ","
 
-        s = Trim(VB6.Format(Val(CStr(txtDSectionSpacings)), "########.000"))
+        s = Trim(txtDSectionSpacings.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture))
         par = par & s & ","
 
         Return par
