@@ -42,13 +42,13 @@ Public Class clsRoadRange
 
         Dim ansstr As String
         ansstr = "SwatheWidths" & zdat.cSep
-        ansstr = ansstr & Trim(VB6.Format(Val(CStr(txtDSTartChainage)), "########.000")) & zdat.cSep
-        ansstr = ansstr & Trim(VB6.Format(Val(CStr(txtDEndChainage)), "########.000")) & zdat.cSep
+        ansstr = ansstr & Trim(txtDSTartChainage.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        ansstr = ansstr & Trim(txtDEndChainage.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         ansstr = ansstr & chkUseStringsContinuously & zdat.cSep
         ansstr = ansstr & chkExtractSectionsForPlotting & zdat.cSep
         ansstr = ansstr & chkPromptForRangeBeforePlotting & zdat.cSep
-        ansstr = ansstr & Trim(VB6.Format(Val(CStr(textBox1)), "########.000")) & zdat.cSep
-        ansstr = ansstr & Trim(VB6.Format(Val(CStr(textBox2)), "########.000")) & zdat.cSep
+        ansstr = ansstr & Trim(textBox1.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        ansstr = ansstr & Trim(textBox2.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         makeARDString = ansstr
     End Function
 
