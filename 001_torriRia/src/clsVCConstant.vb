@@ -15,9 +15,9 @@ Public Class clsVCConstant
         retString = "VCConstant" & zdat.cSep
         ' Three decimals with no leading zero: 12.5 gives "12.500", 0.5 gives ".500", which Val
         ' reads back as 0.5.
-        retString = retString & Trim(VB6.Format(Val(CStr(txtDSTartChainage)), "########.000")) & zdat.cSep
-        retString = retString & Trim(VB6.Format(Val(CStr(txtDEndChainage)), "########.000")) & zdat.cSep
-        retString = retString & Trim(VB6.Format(Val(CStr(txtDConstantLevel)), "########.000")) & zdat.cSep
+        retString = retString & Trim(txtDSTartChainage.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        retString = retString & Trim(txtDEndChainage.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        retString = retString & Trim(txtDConstantLevel.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         retString = retString & chkActive & zdat.cSep
         Return retString
     End Function
