@@ -46,7 +46,7 @@ Public Class clsXsectCutFill
         makeARDString = makeARDString & cboSurface2 & zdat.cSep
         ' Three decimals with no forced leading digit. For example, 0.5 is written ".500", which
         ' Val reads back as 0.5.
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDHeight)), "########.000")) & zdat.cSep
+        makeARDString = makeARDString & Trim(txtDHeight.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         makeARDString = makeARDString & cboTextFont & zdat.cSep
         makeARDString = makeARDString & cboTextLayer & zdat.cSep
         makeARDString = makeARDString & chkOffsetsFirstSurface & zdat.cSep
@@ -54,7 +54,7 @@ Public Class clsXsectCutFill
         makeARDString = makeARDString & chkDesignOffsets & zdat.cSep
         makeARDString = makeARDString & chkAbsoluteVALUE & zdat.cSep
         makeARDString = makeARDString & txtHeading1 & zdat.cSep
-        makeARDString = makeARDString & Trim(VB6.Format(Val(CStr(txtDHeadingTextHeight)), "########.000")) & zdat.cSep
+        makeARDString = makeARDString & Trim(txtDHeadingTextHeight.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         makeARDString = makeARDString & cboHeadingTextFont & zdat.cSep
         makeARDString = makeARDString & cboHeadingTextLayer & zdat.cSep
         makeARDString = makeARDString & Trim(Str(optLeaders)) & zdat.cSep
