@@ -23,9 +23,9 @@ Public Class clsXsectOverRide
         s = s & Trim(Str(optSurface)) & ","
         s = s & cboInsideSurface & ","
         s = s & cboExistingInsideSUrface & ","
-        s = s & Trim(VB6.Format(Val(CStr(txtDNearestOffset)), "########.000")) & ","
-        s = s & Trim(VB6.Format(Val(CStr(txtDSpecifiedOffset)), "########.000")) & ","
-        s = s & Trim(VB6.Format(Val(CStr(txtDChainage)), "########.000")) & ","
+        s = s & Trim(txtDNearestOffset.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        s = s & Trim(txtDSpecifiedOffset.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
+        s = s & Trim(txtDChainage.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & ","
         s = s & side & ","
 
         Return s
