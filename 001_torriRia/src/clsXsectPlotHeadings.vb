@@ -21,9 +21,9 @@ Public Class clsXsectPlotHeadings
         Else
             outstring = ts(185).t & zdat.cSep
         End If
-        outstring = outstring & Trim$(VB6.Format(Val(CStr(Me.txtDHeadingBoxLength)), "########.000")) & zdat.cSep
+        outstring = outstring & Trim$(Me.txtDHeadingBoxLength.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         outstring = outstring & Trim$(Str$(Me.optJustification)) & zdat.cSep
-        outstring = outstring & Trim$(VB6.Format(Val(CStr(Me.txtDOffsetFromBorder)), "########.000"))
+        outstring = outstring & Trim$(Me.txtDOffsetFromBorder.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture))
         makeARDString = outstring
     End Function
 
