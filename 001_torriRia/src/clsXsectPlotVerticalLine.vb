@@ -15,8 +15,8 @@ Public Class clsXsectPlotVerticalLine
     Public Function makeARDString() As String Implements IFormReader.makeARDString
         Dim outstring As String
         outstring = "XsectVertical" & zdat.cSep
-        outstring = outstring & Trim$(VB6.Format(Val(CStr(Me.txtDTop)), "########.000")) & zdat.cSep
-        outstring = outstring & Trim$(VB6.Format(Val(CStr(Me.txtDBottom)), "########.000")) & zdat.cSep
+        outstring = outstring & Trim$(Me.txtDTop.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
+        outstring = outstring & Trim$(Me.txtDBottom.ToString("########.000", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         outstring = outstring & Me.cboLayer & zdat.cSep
         makeARDString = outstring
     End Function
