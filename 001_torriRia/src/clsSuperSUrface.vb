@@ -16,7 +16,7 @@ Public Class clsSuperSUrfaceMerge0
     End Sub
 
     ''' <summary>
-    ''' Orders by ascending startOffset and never returns 0.
+    ''' Orders by ascending startOffset; equal offsets return 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
            Implements IComparable.CompareTo
@@ -29,6 +29,8 @@ Public Class clsSuperSUrfaceMerge0
 
         If Me.startOffset < otherTemperature.startOffset Then
             Return -1
+        ElseIf Me.startOffset = otherTemperature.startOffset Then
+            Return 0
         Else
             Return 1
         End If
