@@ -5,7 +5,7 @@ Public Class clsGridLType
     Public gType As gridLines
 
     ''' <summary>
-    ''' Never returns 0. Equal values compare as greater, and Nothing compares as greater than this
+    ''' Equal values return 0, and Nothing compares as greater than this
     ''' instance.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
@@ -13,6 +13,7 @@ Public Class clsGridLType
         If obj Is Nothing Then Return -1
         Dim otherGrid As clsGridLType = CType(obj, clsGridLType)
         If Me.value < otherGrid.value Then Return -1
+        If Me.value = otherGrid.value Then Return 0
         Return 1
     End Function
     ''' <summary>
