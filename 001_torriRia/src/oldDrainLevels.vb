@@ -451,6 +451,8 @@ Public Class oldPitRoadData
         Dim other As oldPitRoadData = DirectCast(obj, oldPitRoadData)
         If Me.sortOrder < other.sortOrder Then
             Return -1
+        ElseIf Me.sortOrder = other.sortOrder Then
+            Return 0
         Else
             Return 1
         End If
