@@ -478,7 +478,7 @@ Public Class clsGeneralCranky0
     Public plotCollection As New List(Of clsGeneralCrankyPlotContainer)
 
     ''' <summary>
-    ''' Items are ordered by itemX. Equal itemX never gives 0, so the order of ties is not fixed.
+    ''' Items are ordered by itemX. Equal itemX gives 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
        Implements System.IComparable.CompareTo
@@ -492,6 +492,7 @@ Public Class clsGeneralCranky0
         If itemX < otherClsGeneralCranky0.itemX Then
             Return -1
         End If
+        If itemX = otherClsGeneralCranky0.itemX Then Return 0
 
         Return 1
     End Function
