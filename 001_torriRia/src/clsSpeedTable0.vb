@@ -10,13 +10,15 @@ Public Class clsSpeedTable0
     Public minRadius As Integer
     Public maxRadius As Integer
     ''' <summary>
-    ''' Orders by maxSuper, smallest first. It never returns 0.
+    ''' Orders by maxSuper, smallest first. Equal values return 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim otherThing As clsSpeedTable0 = CType(obj, clsSpeedTable0)
         If Me.maxSuper < otherThing.maxSuper Then
             Return -1
+        ElseIf Me.maxSuper = otherThing.maxSuper Then
+            Return 0
         Else
             Return 1
         End If
