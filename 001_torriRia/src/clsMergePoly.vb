@@ -19,6 +19,7 @@ Public Class clsMerge0
         If offset < bo.offset Then
             Return -1
         End If
+        If offset = bo.offset Then Return 0
         Return 1
     End Function
 
