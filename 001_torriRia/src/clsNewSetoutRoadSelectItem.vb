@@ -83,7 +83,7 @@ Public Class clsNewSetoutRoadSelectItem
         chkFullExtents = xx(11)
     End Sub
     ''' <summary>
-    ''' Never returns 0: equal orders compare as greater. Any item sorts before Nothing.
+    ''' Equal orders return 0. Any item sorts before Nothing.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then
@@ -93,6 +93,7 @@ Public Class clsNewSetoutRoadSelectItem
         If order < objectUser.order Then
             Return -1
         End If
+        If order = objectUser.order Then Return 0
         Return 1
     End Function
 End Class
