@@ -42,6 +42,8 @@ Public Class clsTriLineInter0
         other = CType(obj, clsTriLineInter0)
         If (distance < other.distance) Then
             Return -1
+        ElseIf (distance = other.distance) Then
+            Return 0
         Else
             Return 1
         End If
