@@ -33,9 +33,11 @@ Public Class clsNationalCh0 : Implements IComparable
     Public Function CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim theOtherObject As clsNationalCh0 = CType(obj, clsNationalCh0)
-        ' Equal chainages return 1 rather than 0, so the order of ties is not defined.
+        ' Equal chainages return 0.
         If Me.AlignmentChainage < theOtherObject.AlignmentChainage Then
             Return -1
+        ElseIf Me.AlignmentChainage = theOtherObject.AlignmentChainage Then
+            Return 0
         Else
 
             Return 1
