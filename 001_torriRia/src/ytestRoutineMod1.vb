@@ -30,8 +30,7 @@ Public Module ytestRoutineMod1
         End Sub
 
         ''' <summary>
-        ''' Orders by x only and ignores y. It never returns 0: equal x gives 1, so two points with
-        ''' the same x each report themselves as the larger. A Nothing argument sorts after this
+        ''' Orders by x only and ignores y; equal x gives 0. A Nothing argument sorts after this
         ''' point.
         ''' </summary>
         Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
@@ -43,6 +42,8 @@ Public Module ytestRoutineMod1
 
             If x < compareme.x Then
                 Return -1
+            ElseIf x = compareme.x Then
+                Return 0
             Else
                 Return 1
             End If
