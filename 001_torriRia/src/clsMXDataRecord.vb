@@ -15,7 +15,7 @@ Public Class clsMXDataRecord
     Public vNum As String
 
     ''' <summary>
-    ''' Orders by chainage only. Equal chainages return 1, so their order after a sort is not fixed.
+    ''' Orders by chainage only. Equal chainages return 0.
     ''' An argument that is not a record throws on the cast.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
@@ -26,6 +26,8 @@ Public Class clsMXDataRecord
             Dim other As clsMXDataRecord = CType(obj, clsMXDataRecord)
             If chainage < other.chainage Then
                 Return -1
+            ElseIf chainage = other.chainage Then
+                Return 0
             Else
                 Return 1
             End If
