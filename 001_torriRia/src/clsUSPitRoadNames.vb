@@ -80,6 +80,7 @@ Public Class clsUSPitRoadNames
         If Me.pitNo < otherT.pitNo Then
             Return -1
         End If
+        If Me.pitNo = otherT.pitNo Then Return 0
         Return 1
     End Function
 
