@@ -369,12 +369,13 @@ Public Class clsPolylineLotsPoint0
 
     ''' <summary>
     ''' Orders points by ascending chainage. A Nothing argument sorts after this point, and equal
-    ''' chainages return 1, never 0.
+    ''' chainages return 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim p1 As clsPolylineLotsPoint0 = DirectCast(obj, clsPolylineLotsPoint0)
         If Me.chainage < p1.chainage Then Return -1
+        If Me.chainage = p1.chainage Then Return 0
         Return 1
     End Function
 End Class
