@@ -23,7 +23,7 @@ Public Class clschoffsetbearetc0
     Public oldy As Double
     Public alternatesurface As clsSection1
     ''' <summary>
-    ''' Sorts by offset, ascending. Equal offsets return 1 and never 0, and Nothing sorts after any
+    ''' Sorts by offset, ascending. Equal offsets return 0, and Nothing sorts after any
     ''' entry.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements System.IComparable.CompareTo
@@ -34,8 +34,10 @@ Public Class clschoffsetbearetc0
 
             If offset < comparechoff1.offset Then
                 Return -1
+            ElseIf offset = comparechoff1.offset Then
+                Return 0
             Else
-                Return 1 'which greater no duplicates
+                Return 1
             End If
         End If
     End Function
