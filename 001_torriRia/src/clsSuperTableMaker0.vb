@@ -18,7 +18,7 @@ Public Class clsSuperTableMaker0
         eVal = Trim(temp(2))
     End Sub
     ''' <summary>
-    ''' Orders by descending radius and never returns 0.
+    ''' Orders by descending radius; equal radii return 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
       Implements IComparable.CompareTo
@@ -31,6 +31,8 @@ Public Class clsSuperTableMaker0
 
         If Me.radius < otherTemperature.radius Then
             Return 1
+        ElseIf Me.radius = otherTemperature.radius Then
+            Return 0
         Else
             Return -1
         End If
