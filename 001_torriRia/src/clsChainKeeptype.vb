@@ -10,6 +10,8 @@ Public Class clsChainKeeptype
         Dim other As clsChainKeeptype = CType(obj, clsChainKeeptype)
         If chainage < other.chainage Then
             Return -1
+        ElseIf chainage = other.chainage Then
+            Return 0
         Else
             Return 1
         End If
