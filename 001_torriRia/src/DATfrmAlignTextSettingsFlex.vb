@@ -107,10 +107,11 @@ Public Class DATfrmAlignTextSettingsFlex
         If obj Is Nothing Then Return -1
         ' Passing an object of any other type raises InvalidCastException.
         Dim compare As DATfrmAlignTextSettingsFlex = DirectCast(obj, DATfrmAlignTextSettingsFlex)
-        ' The comparison is case-insensitive under Option Compare Text. Equal keys return 1, never
-        ' 0, so rows with the same display text have no defined order.
+        ' The comparison is case-insensitive under Option Compare Text. Equal keys return 0.
         If cboPointDisplay.text < compare.cboPointDisplay.text Then
             Return -1
+        ElseIf cboPointDisplay.text = compare.cboPointDisplay.text Then
+            Return 0
         Else
             Return 1
         End If
