@@ -133,7 +133,7 @@ Public Class DATfrmAlignAnnoChainagesFLEXRange
 
     ''' <summary>
     ''' Orders rows by start chainage, ascending. A Nothing argument sorts after this row. Equal
-    ''' starts return 1, never 0. An argument of another type fails the conversion.
+    ''' starts return 0. An argument of another type fails the conversion.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then
@@ -142,6 +142,8 @@ Public Class DATfrmAlignAnnoChainagesFLEXRange
         Dim item As DATfrmAlignAnnoChainagesFLEXRange = obj
         If Me.txtFlexStart.Value < item.txtFlexStart.Value Then
             Return -1
+        ElseIf Me.txtFlexStart.Value = item.txtFlexStart.Value Then
+            Return 0
         Else
             Return 1
         End If
