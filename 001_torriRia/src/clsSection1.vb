@@ -1868,14 +1868,16 @@ Public Class clsSection1
     End Function
 
     ''' <summary>
-    ''' Orders sections by leftmost offset. It never returns 0, so equal offsets give 1 either way
-    ''' round. Nothing sorts after this section.
+    ''' Orders sections by leftmost offset; equal offsets give 0.
+    ''' Nothing sorts after this section.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim otherSection As clsSection1 = DirectCast(obj, clsSection1)
         If leftMostOffset() < otherSection.leftMostOffset() Then
             Return -1
+        ElseIf leftMostOffset() = otherSection.leftMostOffset() Then
+            Return 0
         Else
             Return 1
         End If
