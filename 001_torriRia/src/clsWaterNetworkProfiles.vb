@@ -337,7 +337,7 @@ Public Class clsProfileSort
     Public profile As clsWaterNetworkProfiles0
     Public sortValue As Double
     ''' <summary>
-    ''' Sorts ascending by sortValue and never returns 0, so equal values compare as greater.
+    ''' Sorts ascending by sortValue; equal values return 0.
     ''' List.Sort is not stable, so the order of equal entries is not kept.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
@@ -346,6 +346,8 @@ Public Class clsProfileSort
         Dim otherSect As clsProfileSort = CType(obj, clsProfileSort)
         If Me.sortValue < otherSect.sortValue Then
             Return -1
+        ElseIf Me.sortValue = otherSect.sortValue Then
+            Return 0
         Else
             Return 1
         End If
