@@ -884,10 +884,12 @@ Public Class clsNearCodeLine
         Dim other As clsNearCodeLine = CType(obj, clsNearCodeLine)
 
         ' Orders by absolute offset, so nearest lines sort first whatever their side. Ties
-        ' return 1, never 0, so the order of equally near lines is not fixed. Any object that
+        ' return 0. Any object that
         ' is not a clsNearCodeLine makes CType throw.
         If Math.Abs(Me.offsetDistToPoint) < Math.Abs(other.offsetDistToPoint) Then
             Return -1
+        ElseIf Math.Abs(Me.offsetDistToPoint) = Math.Abs(other.offsetDistToPoint) Then
+            Return 0
         Else
             Return 1
         End If
