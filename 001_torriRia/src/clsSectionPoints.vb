@@ -62,13 +62,14 @@ Public Class clsSectionPoint1
         sf.filterIt(convertToOffsetAndLevel)
     End Sub
     ''' <summary>
-    ''' Orders by the x of the first point. It never returns 0, and both sections need at least one
+    ''' Orders by the x of the first point; equal x returns 0. Both sections need at least one
     ''' point.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim other As clsSectionPoint1 = DirectCast(obj, clsSectionPoint1)
         If cutPts(0).x < other.cutPts(0).x Then Return -1
+        If cutPts(0).x = other.cutPts(0).x Then Return 0
         Return 1
     End Function
     Public Sub endLimits(ByRef startPt As Double, ByRef endPt As Double)
