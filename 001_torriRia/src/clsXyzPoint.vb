@@ -38,14 +38,15 @@ Public Class clsXyzPoint
         z = z1
     End Sub
     ''' <summary>
-    ''' Ascending by z only. It never returns 0, so equal heights always report this point as the
-    ''' greater.
+    ''' Ascending by z only. Equal heights return 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim otherPoint As clsXyzPoint = CType(obj, clsXyzPoint)
         If z < otherPoint.z Then
             Return -1
+        ElseIf z = otherPoint.z Then
+            Return 0
         Else
             Return 1
         End If
