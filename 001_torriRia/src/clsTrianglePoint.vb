@@ -24,7 +24,7 @@ Public Class clsTrianglePoint
     End Sub
 
     ''' <summary>
-    ''' Sorts ascending by angle. Nothing sorts after any point. This never returns 0.
+    ''' Sorts ascending by angle. Nothing sorts after any point. Equal angles return 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
 
@@ -34,6 +34,8 @@ Public Class clsTrianglePoint
         other = CType(obj, clsTrianglePoint)
         If (angle < other.angle) Then
             Return -1
+        ElseIf (angle = other.angle) Then
+            Return 0
         Else
             Return 1
         End If
