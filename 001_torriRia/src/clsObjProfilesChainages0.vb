@@ -69,7 +69,7 @@ Public Class clsObjProfilesChainages0
 
 
     ''' <summary>
-    ''' Sorts by startCh only. Equal starts return 1, never 0, and an object of another type throws
+    ''' Sorts by startCh only. Equal starts return 0, and an object of another type throws
     ''' InvalidCastException.
     ''' </summary>
     Function CompareTo(ByVal obj As Object) As Integer _
@@ -84,6 +84,8 @@ Public Class clsObjProfilesChainages0
 
         If pt2.startCh > startCh Then
             Return -1
+        ElseIf pt2.startCh = startCh Then
+            Return 0
         Else
             Return 1
         End If
