@@ -300,8 +300,8 @@ Public Class USTableTYPE
     Public lengths As List(Of Integer) = New List(Of Integer)
 
     ''' <summary>
-    ''' Sorts by radius, lowest first. Equal radii return 1, never 0, so the order of entries with
-    ''' the same radius is not fixed. A Nothing argument returns -1, and an object of another type
+    ''' Sorts by radius, lowest first. Equal radii return 0.
+    ''' A Nothing argument returns -1, and an object of another type
     ''' makes the CType cast throw.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
@@ -313,6 +313,8 @@ Public Class USTableTYPE
 
         If radius < that.radius Then
             Return -1
+        ElseIf radius = that.radius Then
+            Return 0
         Else
             Return 1
         End If
