@@ -90,6 +90,7 @@ Public Class clsRoadLayerDisplay0
         Dim param As clsRoadLayerDisplay0
         param = obj
         If UCase(code) < UCase(param.code) Then Return -1
+        If UCase(code) = UCase(param.code) Then Return 0
         Return 1
     End Function
 End Class
