@@ -41,13 +41,14 @@ Public Class clsCodePairZone2
 
     End Sub
     ''' <summary>
-    ''' Never returns 0, so equal zones sort as greater. Under Option Compare Text the comparison
+    ''' Equal zones return 0. Under Option Compare Text the comparison
     ''' ignores case.
     ''' </summary>
     Function CompareTo(obj As Object) As Integer Implements System.IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim otherZone = CType(obj, clsCodePairZone2)
         If Me.zone < otherZone.zone Then Return -1
+        If Me.zone = otherZone.zone Then Return 0
         Return 1
     End Function
 
@@ -178,6 +179,7 @@ Public Class clsCodePlotItem0
         If obj Is Nothing Then Return -1
         Dim otherClass = CType(obj, clsCodePlotItem0)
         If Me.code < otherClass.code Then Return -1
+        If Me.code = otherClass.code Then Return 0
         Return 1
     End Function
 
