@@ -106,6 +106,8 @@ Public Class clsVehicleShape0
         Dim otherVS As clsVehicleShape0 = obj
         If Me.x1 < otherVS.x1 Then
             Return -1
+        ElseIf Me.x1 = otherVS.x1 Then
+            Return 0
         Else
             Return 1
         End If
