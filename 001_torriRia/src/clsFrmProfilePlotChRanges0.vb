@@ -30,12 +30,13 @@ Public Class clsFrmProfilePlotChRanges0
     End Function
 
     ''' <summary>
-    ''' Never returns 0, so equal start chainages have no fixed order.
+    ''' Equal start chainages return 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return (-1)
         Dim rhs As clsFrmProfilePlotChRanges0 = obj
         If Me.startCh < rhs.startCh Then Return (-1)
+        If Me.startCh = rhs.startCh Then Return (0)
         Return (1)
     End Function
 
