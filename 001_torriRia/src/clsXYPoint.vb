@@ -30,7 +30,7 @@ Public Class clsXYPoint
     End Sub
 
     ''' <summary>
-    ''' Orders by x only and never returns 0: an equal x gives 1. A Nothing argument gives -1, and
+    ''' Orders by x only; an equal x gives 0. A Nothing argument gives -1, and
     ''' any other type fails the cast.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
@@ -41,6 +41,8 @@ Public Class clsXYPoint
             Dim other As clsXYPoint = CType(obj, clsXYPoint)
             If x < other.x Then
                 CompareTo = -1
+            ElseIf x = other.x Then
+                CompareTo = 0
             Else
                 CompareTo = 1
             End If
