@@ -152,10 +152,12 @@ Public Class clsSection2
             Return -1
         Else
             Dim other As clsSection2 = CType(obj, clsSection2)
-            ' Never returns 0, so equal chainages compare as greater. Nothing sorts after this
+            ' Equal chainages return 0. Nothing sorts after this
             ' one.
             If gch.chainage < other.gch.chainage Then
                 Return -1
+            ElseIf gch.chainage = other.gch.chainage Then
+                Return 0
             Else
                 Return 1
             End If
