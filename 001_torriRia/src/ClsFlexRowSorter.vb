@@ -4,7 +4,7 @@ Public Class clsFlexRowSorter
     Public acell As DataGridViewCell
 
     ''' <summary>
-    ''' Orders by the row index of acell and never returns 0. Nothing sorts after any instance.
+    ''' Orders by the row index of acell; equal rows return 0. Nothing sorts after any instance.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
        Implements IComparable.CompareTo
@@ -14,6 +14,8 @@ Public Class clsFlexRowSorter
         Dim otherTemperature As clsFlexRowSorter = CType(obj, clsFlexRowSorter)
         If Me.acell.RowIndex < otherTemperature.acell.RowIndex Then
             Return -1
+        ElseIf Me.acell.RowIndex = otherTemperature.acell.RowIndex Then
+            Return 0
         Else
             Return 1
         End If
