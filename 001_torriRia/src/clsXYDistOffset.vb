@@ -12,8 +12,7 @@ Public Class clsXYDistOffset
     Public flagNumber As Integer  ' 10000 offset not matched  - 10001 - offset matched
 
     ''' <summary>
-    ''' Sorts by distAlong ascending. Equal distances return 1 and never 0, so their order after a
-    ''' sort is not fixed.
+    ''' Sorts by distAlong ascending. Equal distances return 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
@@ -22,6 +21,7 @@ Public Class clsXYDistOffset
         If Me.distAlong < other.distAlong Then
             Return -1
         End If
+        If Me.distAlong = other.distAlong Then Return 0
         Return 1
 
     End Function
