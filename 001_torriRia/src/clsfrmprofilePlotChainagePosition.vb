@@ -40,13 +40,14 @@ Public Class clsfrmprofilePlotChainagePosition
     Public profileData As clsProfilePlotChainagePointData
 
     ''' <summary>
-    ''' Never returns 0, so two equal chainages each compare as greater than the other. Nothing
+    ''' Equal chainages return 0. Nothing
     ''' counts as greater than any instance.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return (-1)
         Dim rhs As clsfrmprofilePlotChainagePosition = obj
         If Me.actualChainage < rhs.actualChainage Then Return (-1)
+        If Me.actualChainage = rhs.actualChainage Then Return (0)
         Return (1)
     End Function
     Public Function makeKey() As String
