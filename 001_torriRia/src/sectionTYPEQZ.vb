@@ -20,8 +20,7 @@ Public Structure sectionTYPEQZ
     Public profileStuff As clsProfilePlotOnePt0
 
     ''' <summary>
-    ''' Sorts by offset alone. Equal offsets return 1, not 0, so the order of points sharing an
-    ''' offset is not fixed by this comparison. A Nothing argument returns -1, so this point sorts
+    ''' Sorts by offset alone. Equal offsets return 0. A Nothing argument returns -1, so this point sorts
     ''' before it.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
@@ -34,6 +33,8 @@ Public Structure sectionTYPEQZ
 
             Return (-1)
 
+        ElseIf Me.offsetQZ = otherSecty.offsetQZ Then
+            Return (0)
         Else
 
             Return (1)
