@@ -12,6 +12,8 @@ Public Class clsVehicleSegmentPoint
         Dim otherVSP As clsVehicleSegmentPoint = obj
         If Me.chainage < otherVSP.chainage Then
             Return -1
+        ElseIf Me.chainage = otherVSP.chainage Then
+            Return 0
         Else
             Return 1
         End If
