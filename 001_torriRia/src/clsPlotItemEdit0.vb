@@ -63,7 +63,7 @@ Public Class clsPlotItemEdit0
 
 
     ''' <summary>
-    ''' Equal lineNo and itemNo return 1, so this never reports two items as equal.
+    ''' Equal lineNo and itemNo return 0.
     ''' </summary>
     Public Function CompareTo(obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
@@ -73,6 +73,8 @@ Public Class clsPlotItemEdit0
         ElseIf Me.lineNo = otherItem.lineNo Then
             If Me.itemNo < otherItem.itemNo Then
                 Return -1
+            ElseIf Me.itemNo = otherItem.itemNo Then
+                Return 0
             Else
                 Return 1
             End If
