@@ -23,6 +23,8 @@ Public Class clsNearestEntities : Implements IComparable
         Dim theOtherObject As clsNearestEntities = CType(obj, clsNearestEntities)
         If Me.distance < theOtherObject.distance Then
             Return -1
+        ElseIf Me.distance = theOtherObject.distance Then
+            Return 0
         Else
 
             Return 1
