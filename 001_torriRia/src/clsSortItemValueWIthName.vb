@@ -7,13 +7,15 @@ Public Class clsSortItemValueWIthName
     Public GUID As String
 
     ''' <summary>
-    ''' Orders by absValue, smallest first. It never returns 0, so equal values have no fixed order.
+    ''' Orders by absValue, smallest first. Equal values return 0.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
         If obj Is Nothing Then Return -1
         Dim otherThing As clsSortItemValueWIthName = CType(obj, clsSortItemValueWIthName)
         If Me.absValue < otherThing.absValue Then
             Return -1
+        ElseIf Me.absValue = otherThing.absValue Then
+            Return 0
         Else
             Return 1
         End If
