@@ -14,8 +14,7 @@ Public Class clsSuperList2011_0
     Public RightOutLaneCrossSlope As Double = -1.0E+30
     Public RightOutShoulderCrossSlope As Double = -1.0E+30
     ''' <summary>
-    ''' Orders by ascending chainage. Equal chainages return 1, never 0, so after a sort rows with
-    ''' the same chainage have no fixed order. A Nothing argument is ordered after this row.
+    ''' Orders by ascending chainage. Equal chainages return 0. A Nothing argument is ordered after this row.
     ''' </summary>
     Public Function CompareTo(ByVal obj As Object) As Integer _
            Implements IComparable.CompareTo
@@ -29,6 +28,8 @@ Public Class clsSuperList2011_0
 
         If Me.chainage < otherTemperature.chainage Then
             Return -1
+        ElseIf Me.chainage = otherTemperature.chainage Then
+            Return 0
         Else
             Return 1
         End If
