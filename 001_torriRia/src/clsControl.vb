@@ -14,7 +14,7 @@ Public Class clsControl
 
 
     ''' <summary>
-    ''' Orders by xLoc, then yLoc. Equal locations return 1, never 0, and Nothing sorts after any
+    ''' Orders by xLoc, then yLoc. Equal locations return 0, and Nothing sorts after any
     ''' control.
     ''' </summary>
     Public Overloads Function CompareTo(ByVal obj As Object) As Integer _
@@ -29,6 +29,8 @@ Public Class clsControl
         ElseIf xLoc = otherControl.xLoc Then
             If yLoc < otherControl.yLoc Then
                 Return -1
+            ElseIf yLoc = otherControl.yLoc Then
+                Return 0
             Else
                 Return 1
             End If
