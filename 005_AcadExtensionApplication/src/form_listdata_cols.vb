@@ -175,9 +175,8 @@ Friend Class form_listdata_cols
             Select Case col
                 Case 0, 1, 2, 3, 4
                     ' Columns 0 to 4 compare as numbers through Val, so text that isn't numeric
-                    ' sorts as 0. Equal values return -1, never 0, which leaves their order to the
-                    ' sort.
-                    returnVal = If(Val(DirectCast(x, ListViewItem).SubItems(col).Text) > Val(DirectCast(y, ListViewItem).SubItems(col).Text), 1, -1)
+                    ' sorts as 0. Equal values return 0.
+                    returnVal = Val(DirectCast(x, ListViewItem).SubItems(col).Text).CompareTo(Val(DirectCast(y, ListViewItem).SubItems(col).Text))
                     Return returnVal
 
                 Case Else
