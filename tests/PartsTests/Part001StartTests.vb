@@ -16,18 +16,12 @@ Public Class Part001StartTests
     Public Sub DecisionRow_AddsTheDialogsRowToTheFirstTableAndSavesIt()
         Dim table As clsDecisionTable0 = zdat.decisionTableCollection.firstItem
         Dim before As Integer = table.cutTable.Count
-        Editor.InputReader = New StringReader("RDWidthSlope" & vbLf & "Cut" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  f.Controls.Find("txtDWidth", True)(0).Text = "3.5"
-                                  f.Controls.Find("txtdSlope", True)(0).Text = "4"
-                                  f.Controls.Find("txtSCode", True)(0).Text = "EDGE"
-                                  CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                              End Sub
-        Try
-            Call New torriRiaCommands().decisionRow()
-        Finally
-            CadApp.DialogDriver = Nothing
-        End Try
+        DecisionRow("RDWidthSlope", Sub(f)
+                                        f.Controls.Find("txtDWidth", True)(0).Text = "3.5"
+                                        f.Controls.Find("txtdSlope", True)(0).Text = "4"
+                                        f.Controls.Find("txtSCode", True)(0).Text = "EDGE"
+                                        CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                    End Sub)
         Assert.Equal(before + 1, table.cutTable.Count)
         Dim row As String = table.cutTable.Last().makeString
         Assert.StartsWith("RDWidthSlope||EDGE|4|", row)
@@ -36,22 +30,27 @@ Public Class Part001StartTests
 
     <Fact>
     Public Sub DecisionRow_AnUndoToRowReadsBackAsItWasSaved()
-        Editor.InputReader = New StringReader("RDUnDoTo" & vbLf & "Cut" & vbLf)
-        CadApp.DialogDriver = Sub(f)
-                                  f.Controls.Find("txtSComment", True)(0).Text = "Back to kerb"
-                                  f.Controls.Find("txtIDeletePoints", True)(0).Text = "2"
-                                  CType(f.Controls.Find("optDeleteToLastMarker", True)(0), RadioButton).Checked = True
-                                  CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
-                              End Sub
+        DecisionRow("RDUnDoTo", Sub(f)
+                                    f.Controls.Find("txtSComment", True)(0).Text = "Back to kerb"
+                                    f.Controls.Find("txtIDeletePoints", True)(0).Text = "2"
+                                    CType(f.Controls.Find("optDeleteToLastMarker", True)(0), RadioButton).Checked = True
+                                    CType(f.Controls.Find("cmdOK", True)(0), Button).PerformClick()
+                                End Sub)
+        Dim row As String = zdat.decisionTableCollection.firstItem.cutTable.Last().makeString
+        Assert.StartsWith("RDUnDoTo|", row)
+        ' The tables as the next start reads them: the row's fields in their places.
+        Assert.Equal(row, New clsDecisionTables().firstItem.cutTable.Last().makeString)
+    End Sub
+
+    ' CSDDECISIONROW with the row type typed, the cut side, and the driver acting on its dialog.
+    Private Shared Sub DecisionRow(rowType As String, driver As Action(Of Form))
+        Editor.InputReader = New StringReader(rowType & vbLf & "Cut" & vbLf)
+        CadApp.DialogDriver = driver
         Try
             Call New torriRiaCommands().decisionRow()
         Finally
             CadApp.DialogDriver = Nothing
         End Try
-        Dim row As String = zdat.decisionTableCollection.firstItem.cutTable.Last().makeString
-        Assert.StartsWith("RDUnDoTo|", row)
-        ' The tables as the next start reads them: the row's fields in their places.
-        Assert.Equal(row, New clsDecisionTables().firstItem.cutTable.Last().makeString)
     End Sub
 
     <Fact>
