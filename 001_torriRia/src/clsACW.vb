@@ -120,13 +120,10 @@ Partial Public Class clsACW
 
             ' Dispose the LayoutManager object
             acLayoutMgr.Dispose()
-        Catch ex As System.Exception
-            Ignore.resetIgnoreSetting()
-            Throw
         Finally
+            Ignore.resetIgnoreSetting()
             myLock.Dispose()
         End Try
-        Ignore.resetIgnoreSetting()
     End Sub
 
 

@@ -333,8 +333,7 @@ Public Class clsDrawingDataHolder
 
         Dim searchName As String = Trim(UCase(roadname)) & "|" & Trim(UCase(chainageListName))
         For Each kvp As KeyValuePair(Of String, clsChainageKeyList1) In profilechainagelists
-            Dim keyText As String = UCase(kvp.Key)
-            If keyText = searchName OrElse keyText.StartsWith(searchName & "|") OrElse keyText.EndsWith("|" & searchName) OrElse InStr(keyText, "|" & searchName & "|", CompareMethod.Text) > 0 Then
+            If InStr("|" & kvp.Key & "|", "|" & searchName & "|", CompareMethod.Text) > 0 Then
                 Return kvp.Value
             End If
         Next
