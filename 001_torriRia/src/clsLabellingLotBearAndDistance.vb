@@ -608,12 +608,15 @@ Public Class clsLabellingLotBearAndDistance
                     Select Case labels.computeExisting(valueStore, x, y)
                         Case 90
                             MsgBox("Error. Alignment deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 91
                             MsgBox("Error. Polyline deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 92
                             MsgBox("Error. Need to pick a tangent", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
 
                     End Select
@@ -626,12 +629,15 @@ Public Class clsLabellingLotBearAndDistance
                     Select Case labels.computeInsert(valueStore, nowDraggingEntity.x, nowDraggingEntity.y, x, y)
                         Case 90
                             MsgBox("Error. Alignment deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 91
                             MsgBox("Error. Polyline deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 92
                             MsgBox("Error. Need to pick a tangent", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
 
                     End Select
@@ -643,12 +649,15 @@ Public Class clsLabellingLotBearAndDistance
                     Select Case labels.computeExisting(valueStore, x, y)
                         Case 90
                             MsgBox("Error. Alignment deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 91
                             MsgBox("Error. Polyline deleted", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
                         Case 92
                             MsgBox("Error. Need to pick a tangent", vbOKOnly, "Civil Site Design")
+                            ignoreModify.resetIgnoreSetting()
                             Exit Sub
 
                     End Select
