@@ -21,7 +21,7 @@ Public Class clsLabellingLotChainage0
         sb.Append("|")
         sb.Append(roadname)
         sb.Append("|")
-        sb.Append(distance)
+        sb.Append(distance.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
         sb.Append(offset)
         sb.Append("|")
@@ -98,8 +98,8 @@ Public Class clsLabellingLotChainage0
         Try
             myalign.stationOffset(alignment, ppt.x1, ppt.y1, ppt.roadchainage, ppt.roadoffset, dist)
         Catch
-            ' A failed projection gives chainage -999 and offset 0, and offset 0 wins the
-            ' comparison below over any non-zero offset.
+            ' A failed projection gives chainage -999 and offset 0, and is passed over in the
+            ' comparison below when the other point succeeds.
             ppt.roadchainage = -999
             ppt.roadoffset = 0
         End Try
@@ -118,7 +118,7 @@ Public Class clsLabellingLotChainage0
         End Try
 
         Dim stuff As clsLotChainage
-        If Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset) Then stuff = pts(0) Else stuff = pts(1)
+        If pts(1).roadchainage = -999 OrElse (pts(0).roadchainage <> -999 AndAlso Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset)) Then stuff = pts(0) Else stuff = pts(1)
 
         linedata = stuff
         Return 0
@@ -185,7 +185,7 @@ Public Class clsLabellingLotChainage0
         End Try
 
         Dim stuff As clsLotChainage
-        If Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset) Then stuff = pts(0) Else stuff = pts(1)
+        If pts(1).roadchainage = -999 OrElse (pts(0).roadchainage <> -999 AndAlso Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset)) Then stuff = pts(0) Else stuff = pts(1)
 
         ' offset becomes -1, 0 or 1 for the side of the polyline, and is set only on success.
         offset = Math.Sign(sign)
