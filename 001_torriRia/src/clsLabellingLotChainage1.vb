@@ -714,13 +714,23 @@ nextq:
                 np.Add(p)
                 p.x1 = apt.InTanX : p.y1 = apt.InTanY
                 p.x2 = apt.OutTanX : p.y2 = apt.OutTanY
-                myalign.stationOffset(lnidx, p.x1, p.y1, p.roadchainage, p.roadoffset, z)
+                Try
+                    myalign.stationOffset(lnidx, p.x1, p.y1, p.roadchainage, p.roadoffset, z)
+                Catch ex As Exception
+                    p.roadchainage = -999
+                    p.roadoffset = 0
+                End Try
                 '
                 p = New clsLotChainage    ' find start closest to the alignment
                 np.Add(p)
                 p.x1 = apt.InTanX : p.y1 = apt.InTanY
                 p.x2 = apt.OutTanX : p.y2 = apt.OutTanY
-                myalign.stationOffset(lnidx, p.x2, p.y2, p.roadchainage, p.roadoffset, z)
+                Try
+                    myalign.stationOffset(lnidx, p.x2, p.y2, p.roadchainage, p.roadoffset, z)
+                Catch ex As Exception
+                    p.roadchainage = -999
+                    p.roadoffset = 0
+                End Try
 
                 Dim lp As clsLotChainage
                 If Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset) Then
