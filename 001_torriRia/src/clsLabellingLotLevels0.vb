@@ -25,7 +25,7 @@ Public Class clsLabellingLotLevels0
         ardstring.Append("|")
         ardstring.Append(vertex)
         ardstring.Append("|")
-        ardstring.Append(distance)
+        ardstring.Append(distance.ToString(System.Globalization.CultureInfo.InvariantCulture))
         ardstring.Append("|")
         ardstring.Append(offset)
         ardstring.Append("|")
