@@ -641,6 +641,7 @@ Public Class clsLabellingLotLevels1
             Dim z As Double
             Dim chainage As Double
             Call tempAlignment.pointLocation(otherstuff.distance, 0, x, y, z)
+            Dim oldSegment = tempAlignment.returnSegment()
             Call tempAlignment.checkOffsetSeg(xnew, ynew, chainage, offset)
             Call tempAlignment.pointLocation(chainage, 0, x, y, z)
 
@@ -651,6 +652,11 @@ Public Class clsLabellingLotLevels1
                 Return 99
             End If
             '
+            If oldSegment.InTanX <> segment.InTanX Or oldSegment.InTanY <> segment.InTanY Then
+                Dim nearestVertex As Integer
+                Call tempAlignment.findNearestIP(x, y, nearestVertex)
+                otherstuff.vertex = nearestVertex
+            End If
             Dim plotPt As clsLotChainage = getlinetouse(tempAlignment, chainage, otherstuff.vertex)
             Call getlevels(plotPt.x1, plotPt.y1)
             Dim rotation As Double = gcdbPI / 2 - plotPt.bearing
@@ -837,9 +843,9 @@ Public Class clsLabellingLotLevels1
             fill = 0
             depth = 0
         Else
-            ' Cut, fill and depth each take design minus existing. For example, existing 10.25 and
-            ' design 10.75 give 0.50.
-            cut = designlevel - existingLevel
+            ' Fill and depth take design minus existing, and cut takes existing minus design. For
+            ' example, existing 10.25 and design 10.75 give fill 0.50 and cut -0.50.
+            cut = existingLevel - designlevel
             fill = designlevel - existingLevel
             depth = designlevel - existingLevel
         End If
