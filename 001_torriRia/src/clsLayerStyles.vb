@@ -186,6 +186,7 @@ Public Class clsLayerStyles
         Call filePutASC(outData, UBound(savedData))
         For i = 1 To UBound(savedData)
             temp = savedData(i)
+            temp.data = CType(VB6.CopyArray(savedData(i).data), String())
             Call subsNumber(temp)
             Call filePutASC(outData, temp.name)
             Call filePutASC(outData, UBound(temp.data))
@@ -245,7 +246,7 @@ Public Class clsLayerStyles
         ' checkForName loads the file if needed before savedData is read here.
         Dim ind As Integer = Me.checkForName(listName)
         Dim i As Integer
-        Dim tempData() As String = CType(VB6.CopyArray(savedData(ind).data), String())
+        Dim tempData() As String = If(ind = 0, New String(0) {}, CType(VB6.CopyArray(savedData(ind).data), String()))
         Call PBSortStringArray(tempData, UBound(tempData), 1)
 
         combo.Items.Clear()
@@ -261,7 +262,7 @@ Public Class clsLayerStyles
 
         Dim ind As Integer = Me.checkForName(listName)
         Dim i As Integer
-        Dim tempData() As String = CType(VB6.CopyArray(savedData(ind).data), String())
+        Dim tempData() As String = If(ind = 0, New String(0) {}, CType(VB6.CopyArray(savedData(ind).data), String()))
         Call PBSortStringArray(tempData, UBound(tempData), 1)
 
         ' The leading "|    |" is the first entry, ahead of the sorted items. For items B and A
