@@ -65,8 +65,12 @@ Public Class clsLotRoadChainageAndCode
             ' The code and additionalCodeOffset select the level, and lv.offset is left unset.
             lv.code = cboCode.text
             lv.additionalCodeOffset = txtdRoadOffsetOffset.Value
-            lv.chainage = txtdChainage.Value
-            lv.chainage = -1
+            If txtdChainage.text = "" Then
+                lv.chainage = -1
+            Else
+                lv.chainage = txtdChainage.Value
+                lv.chainageSpecified = True
+            End If
             roadBridge.returnRoadLevels(lv)
             ' A failed lookup on a found road is reported only through zerror.
             ' zValueCalculateError stays False and zv keeps the sentinel.

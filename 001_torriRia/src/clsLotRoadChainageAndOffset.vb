@@ -61,8 +61,7 @@ Public Class clsLotRoadChainageAndOffset
             lv.x = x
             lv.y = y
             lv.chainage = txtdChainage.Value
-            ' Both the chainage and its flag are set here. None of the other road rules in these
-            ' files sets either one.
+            ' Both the chainage and its flag are set here, as in clsLotRoadChainageAndCode.
             lv.chainageSpecified = True
             ' An empty code means the level comes from the offset rather than from a road code.
             lv.code = ""
