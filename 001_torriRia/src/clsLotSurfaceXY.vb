@@ -107,7 +107,7 @@ Public Class clsLotSurfaceXY
     Public Function formString() As String Implements IPolyLotRelate.formString
         Dim rc As String
         rc = GETTEXT(-9999, "Surface XY")
-        rc = rc & " " & cboSurfaceXY.text & " " & cboSurfaceXY.text
+        rc = rc & " " & cboSurfaceXY.text & " " & txtsurfacexydeltaz.text & " " & txtsurfacexySlope.text
         Return rc
     End Function
 
