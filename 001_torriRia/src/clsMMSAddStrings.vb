@@ -27,6 +27,8 @@ Public Class clsMMSAddStrings
         Dim glist() As String = Split(dArrayMain(1), "\#@")
         gridData = New List(Of String)
         gridData.AddRange(glist)
+        ' Every row is written with a trailing "\#@", so the last split element is not a row.
+        If gridData.Count > 0 AndAlso gridData(gridData.Count - 1) = "" Then gridData.RemoveAt(gridData.Count - 1)
     End Sub
     Public Function makeString() As String
         Dim s As String = _fID & "|" & roadName & "|" & startChain.ToString & "|" & endChain.ToString & "|" & optOnOff
