@@ -53,7 +53,7 @@ Public Class clsMXCodePair1
             f = File.ReadAllLines(filename) 'Found in datafiles - that is looked after first..
         End If
 
-        breakstring(f(0))
+        If PBFileExists(mainfile) Then breakstring(f(0))
 
         For i As Integer = 1 To UBound(f)
             Dim item As New clsMXCodePair0
