@@ -60,6 +60,7 @@ Public Class clsMXPoint2
         lookup.readTable()
         Dim rawpoints As New List(Of clsMXPoint0)
         For Each xline In x
+            If Trim(xline) = "" Then Continue For
             ' Each line needs at least five comma fields: line number, x, y, z, code.
             Dim spl() As String = Split(xline, ",")
             Dim item As New clsMXPoint0
