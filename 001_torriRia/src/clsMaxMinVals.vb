@@ -157,12 +157,12 @@ Public Class clsMaxMinVals
         Dim ix As Double, iy As Double
         If myUtility.LineIntersectPts(x1, y1, x2, y2,
             xmin, ymin, xmin, ymax, ix, iy, False, 0.001) Then Return True
-        If Not myUtility.LineIntersectPts(x1, y1, x2, y2,
+        If myUtility.LineIntersectPts(x1, y1, x2, y2,
             xmin, ymax, xMax, ymax, ix, iy, False, 0.001) Then Return True
-        If Not myUtility.LineIntersectPts(x1, y1, x2, y2,
-            xMax, ymax, xmin, ymax, ix, iy, False, 0.001) Then Return True
-        If Not myUtility.LineIntersectPts(x1, y1, x2, y2,
-            xmin, ymax, xmin, ymin, ix, iy, False, 0.001) Then Return True
+        If myUtility.LineIntersectPts(x1, y1, x2, y2,
+            xMax, ymax, xMax, ymin, ix, iy, False, 0.001) Then Return True
+        If myUtility.LineIntersectPts(x1, y1, x2, y2,
+            xMax, ymin, xmin, ymin, ix, iy, False, 0.001) Then Return True
 
         Return False
     End Function
