@@ -45,7 +45,6 @@ Public Class clsMessages
         ' instance. The lines above still run on every call.
         If dataRead Then Exit Sub
         dataRead = True
-        bname = "abc"
         If PBFileExists(bname) Then showNumber = True Else showNumber = False
         ReDim theText(0)
 
