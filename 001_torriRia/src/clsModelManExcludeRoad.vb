@@ -21,7 +21,7 @@ Public Class clsModelManExcludeRoad
             tString = ts(44).t & zdat.cSep
         End If
         tString = tString & cboRoadNameToExclude & zdat.cSep
-        ' There is no trailing separator, so the active flag is read back from DS(2).
+        ' There is no trailing separator, so the active flag is read back from the last field.
         tString = tString & chkCommandIsActive
 
         Return tString
@@ -29,8 +29,10 @@ Public Class clsModelManExcludeRoad
     Public Sub breakString(ByRef param As String)
         Dim DS() As String
         DS = Split(param, zdat.cSep)
-        cboRoadNameToExclude = Trim(DS(1))
-        chkCommandIsActive = Trim(DS(2))
+        Dim nameParts(UBound(DS) - 2) As String
+        Array.Copy(DS, 1, nameParts, 0, UBound(DS) - 1)
+        cboRoadNameToExclude = Trim(Join(nameParts, zdat.cSep))
+        chkCommandIsActive = Trim(DS(UBound(DS)))
         If stringIsYes(chkCommandIsActive) Then chkCommandIsActive = "1"
     End Sub
 
