@@ -40,9 +40,9 @@ Public Class clsModelManOneNewVC
         out = fidTrim() & zdat.cSep
         out = out & cboRoadName & zdat.cSep
         ' Written with ToString and read back with Val, which accepts only a '.' decimal point.
-        out = out & startCh.ToString & zdat.cSep
-        out = out & endCh.ToString & zdat.cSep
-        out = out & spacing.ToString & zdat.cSep
+        out = out & startCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        out = out & endCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        out = out & spacing.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
 
         out = out & chkActive & zdat.cSep
 
