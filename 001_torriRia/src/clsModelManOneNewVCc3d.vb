@@ -40,9 +40,9 @@ Public Class clsModelManOneNewVCc3d
         RetStr = fidTrim() & zdat.cSep
 
         RetStr = RetStr & cboRoadName & zdat.cSep
-        RetStr = RetStr & Me.startCh.ToString & zdat.cSep
-        RetStr = RetStr & Me.endCh.ToString & zdat.cSep
-        RetStr = RetStr & Me.spacing.ToString & zdat.cSep
+        RetStr = RetStr & Me.startCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        RetStr = RetStr & Me.endCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        RetStr = RetStr & Me.spacing.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
         RetStr = RetStr & Me.chkActive & zdat.cSep
         makeARDString = RetStr
     End Function
