@@ -48,12 +48,12 @@ Public Class clsModelManOneRoadPartialModel
 
         ' The field order here must match the indices that breakString reads.
         RetStr = RetStr & cboRoadName & zdat.cSep
-        RetStr = RetStr & Me.startCh.ToString & zdat.cSep
-        RetStr = RetStr & Me.endCh & zdat.cSep
+        RetStr = RetStr & Me.startCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        RetStr = RetStr & Me.endCh.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
         RetStr = RetStr & Me.leftCode & zdat.cSep
         RetStr = RetStr & Me.rightCode & zdat.cSep
-        RetStr = RetStr & Me.leftExtend.ToString & zdat.cSep
-        RetStr = RetStr & Me.rightExtend.ToString & zdat.cSep
+        RetStr = RetStr & Me.leftExtend.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
+        RetStr = RetStr & Me.rightExtend.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
         RetStr = RetStr & Me.chkActive & zdat.cSep
         makeArdString = RetStr
     End Function
