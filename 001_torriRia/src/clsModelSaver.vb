@@ -87,8 +87,8 @@ Public Class clsModelSaver
 
 
     ''' <summary>
-    ''' Returns the 1-based list index, or 0 when the name is absent. Only the requested name is
-    ''' trimmed here.
+    ''' Returns the 1-based list index, or 0 when the name is absent. Both names are trimmed
+    ''' here.
     ''' </summary>
     Public Function checkForName(ByRef name As String) As Integer
         Dim count As Integer
@@ -96,7 +96,7 @@ Public Class clsModelSaver
         If dataRead = False Then Call readInData()
 
         For count = 1 To UBound(savedData)
-            If Trim(UCase(name)) = UCase(savedData(count).name) Then
+            If Trim(UCase(name)) = Trim(UCase(savedData(count).name)) Then
                 Return count
             End If
         Next count
@@ -277,6 +277,10 @@ Public Class clsModelSaver
         Dim sortedData() As String
 
         index = checkForName(listName)
+        If index = 0 Then
+            combo.Items.Clear()
+            Exit Sub
+        End If
 
         ' Sorts a copy so the stored list keeps its saved order.
         sortedData = VB6.CopyArray(savedData(index).data)
@@ -300,6 +304,10 @@ Public Class clsModelSaver
         Dim sortedData() As String
 
         index = checkForName(listName)
+        If index = 0 Then
+            listT = "|    |"
+            Exit Sub
+        End If
 
         sortedData = VB6.CopyArray(savedData(index).data)
         Call PBSortStringArray(sortedData, UBound(sortedData), 1)
@@ -335,6 +343,8 @@ Public Class clsModelSaver
     Public Function delete(ByRef name As String) As Boolean
         Dim count, newCount As Integer
         Dim tArray() As saveTYPE
+
+        If dataRead = False Then Call readInData()
 
         If UBound(savedData) <= 1 Then Return False
         ReDim tArray(UBound(savedData))
