@@ -275,7 +275,7 @@ Public Class clsMultiLegDrain
 
     ''' <summary>
     ''' An end at or below -1e29 counts as unset and becomes 1e30, which leaves the range open
-    ''' above. Only New calls this, so later changes to the end chainage do not reach
+    ''' above. findDrain calls this before each test, so later changes to the end chainage reach
     ''' testEndChainage.
     ''' </summary>
     Private Sub setTestEnd()
@@ -298,6 +298,7 @@ Public Class clsMultiLegDrain
             Exit Function
         End If
 
+        Call setTestEnd()
         If inBetweenWithTolerance(chainage, Me.txtD053StartChainage, Me.testEndChainage, 0.001) = True Then
             multiDrain = Me.drainData
             findDrain = True
