@@ -47,6 +47,7 @@ Public Class clsMultiLegDrainCalc
     ''' </summary>
     Public Function findDrain(chainage As Double, side As modEnums.sItems, ByRef multiDrain As clsMultiDrainGrid) As Boolean
         Dim returnVal As Boolean = False
+        setTestEnd()
         If cbo053Side = modEnums.sItems.Both Then
         ElseIf cbo053Side <> side Then
             Return returnVal
@@ -105,7 +106,7 @@ Public Class clsMultiLegDrainCalc
             If drainData.drainGrid(i).plot = "1" Then
                 calcs(leftCounter).Plot = "Y"
             Else
-                calcs(leftCounter).Plot = "Y"
+                calcs(leftCounter).Plot = "N"
             End If
             ' The ID number is looked up with the side prefix already in the label.
             calcs(leftCounter).desLabelQZ = "L" & Trim(drainData.drainGrid(i).Label)
@@ -149,7 +150,7 @@ Public Class clsMultiLegDrainCalc
             If drainData.drainGrid(i).plot = "1" Then
                 calcs(rightCounter).Plot = "Y"
             Else
-                calcs(rightCounter).Plot = "Y"
+                calcs(rightCounter).Plot = "N"
             End If
             calcs(rightCounter).desLabelQZ = "R" & Trim(drainData.drainGrid(i).Label)
             calcs(rightCounter).stringNumQZ = zdat.templateIDS.IDNumber(calcs(rightCounter).desLabelQZ)
