@@ -264,6 +264,7 @@ Public Class clsMultiPlottingInputData
             If mode = 0 Then
                 Dim roadPar1 = "drvplt"
                 Dim roadPar2 = pbFixed(zdat.filePaths.commonFolder) & "DriveWayPlot.drvplt"
+                If fName = roadPar2 Then Exit Sub
 
                 If Not (PBFileExists(roadPar2)) Then
                     MsgBox("Error.  Default plot settings not found " & roadPar2, MsgBoxStyle.OkOnly, "Civil Site Design")
@@ -287,6 +288,7 @@ Public Class clsMultiPlottingInputData
                 Else
                     roadPar2 = pbFixed(zdat.filePaths.commonFolder) & "StandardXsect-I.xsectplt"
                 End If
+                If fName = roadPar2 Then Exit Sub
 
                 If Not (PBFileExists(roadPar2)) Then
                     MsgBox("Error.  Default plot settings not found " & roadPar2, MsgBoxStyle.OkOnly, "Civil Site Design")
@@ -306,6 +308,7 @@ Public Class clsMultiPlottingInputData
                 Else
                     roadPar2 = pbFixed(zdat.filePaths.commonFolder) & "StandardProfile-I.profileplt"
                 End If
+                If fName = roadPar2 Then Exit Sub
 
                 If Not (PBFileExists(roadPar2)) Then
                     MsgBox("Error.  Default plot settings not found " & roadPar2, MsgBoxStyle.OkOnly, "Civil Site Design")
