@@ -436,6 +436,7 @@ Partial Public Class clsMyAlignment
                 makeLayerList(.cboArcSpiral, layOut)
                 makeLayerList(.cboSpiralArc, layOut)
                 makeLayerList(.cboTangentTangent, layOut)
+                makeLayerList(.cboSpiralSpiral, layOut)
 
             End With
         Next
