@@ -315,6 +315,9 @@ Partial Public Class clsMyAlignment
             If DIFF < 0 Then
                 DIFF = DIFF + cPI + cPI
             End If
+            If DIFF > cPI + cPI Then
+                DIFF = DIFF - cPI - cPI
+            End If
 
             DIFF = Abs(DIFF - cPI)
             Sa = ""
