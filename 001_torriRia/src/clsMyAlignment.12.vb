@@ -68,6 +68,7 @@ Partial Public Class clsMyAlignment
             End If
             If editable Then
                 Dim inSpiral As Boolean = False 'true if between inspiral ang outspiral
+                Dim hasAfterSpiral As Boolean = False 'true if an element follows the current outspiral
                 If useIPS Then
                     For Each ipPoint In IPS
                         If ipPoint.code <> "" Then
@@ -89,12 +90,13 @@ Partial Public Class clsMyAlignment
                             ' Expects an element before the in-spiral and the out-spiral two
                             ' places after it. An in-spiral at index 0 throws, and the exception
                             ' is reported at the Catch below. aa is only refreshed when a fourth
-                            ' element exists, otherwise it keeps the value from an earlier spiral.
+                            ' element exists, otherwise the tangent intersection is not used.
                             Case "INSPIRAL"
                                 If fromXML Then
                                     ip = ele(atplan)
                                     op = ele(atplan + 2)
                                     pt = ele(atplan - 1)
+                                    hasAfterSpiral = atplan + 3 <= ele.Count - 1
                                     If atplan + 3 <= ele.Count - 1 Then
                                         aa = ele(atplan + 3)
                                     End If
@@ -137,7 +139,7 @@ Partial Public Class clsMyAlignment
                                     ' recomputed as the intersection of the tangent lines instead
                                     ' of using the stored IpX/IpY. Spiral lengths come from the
                                     ' in-spiral and out-spiral elements.
-                                    If pt.sequenceCode = "TANGENT" And aa.sequenceCode = "TANGENT" Then
+                                    If hasAfterSpiral AndAlso (pt.sequenceCode = "TANGENT" And aa.sequenceCode = "TANGENT") Then
                                         Dim s1 As New Segment2D(New Point2D(pt.InTanX, pt.InTanY), New Point2D(pt.OutTanX, pt.OutTanY))
 
                                         Dim s2 As New Segment2D(New Point2D(aa.InTanX, aa.InTanY), New Point2D(aa.OutTanX, aa.OutTanY))
