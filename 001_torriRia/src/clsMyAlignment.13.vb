@@ -40,6 +40,21 @@ Partial Public Class clsMyAlignment
         ' A chainage on a curve or spiral, or off the alignment, leaves everything unchanged and
         ' saves nothing.
         If intoseg > 0 Then
+            ' Find the IP leg that holds the point, so intoseg becomes an IP index.
+            Dim bestExcess As Double = Double.MaxValue
+            Dim tangentSeg As Integer = intoseg
+            For k = 1 To UBound(HorizAlignIntPt) - 1
+                Dim excess As Double = myUtility.distance(HorizAlignIntPt(k).IntPtX, HorizAlignIntPt(k).IntPtY, iX, iY) _
+                    + myUtility.distance(iX, iY, HorizAlignIntPt(k + 1).IntPtX, HorizAlignIntPt(k + 1).IntPtY) _
+                    - myUtility.distance(HorizAlignIntPt(k).IntPtX, HorizAlignIntPt(k).IntPtY, HorizAlignIntPt(k + 1).IntPtX, HorizAlignIntPt(k + 1).IntPtY)
+                If excess < bestExcess Then
+                    bestExcess = excess
+                    intoseg = k
+                End If
+            Next
+            If intoseg = tangentSeg AndAlso bestExcess = Double.MaxValue Then intoseg = 0
+        End If
+        If intoseg > 0 Then
             Dim leng As Integer
             ' insert the point within the horizontal alignment
             Dim newList As New List(Of HorizAlignIntPtTYP)
