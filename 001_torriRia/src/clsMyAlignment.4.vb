@@ -345,6 +345,7 @@ Partial Public Class clsMyAlignment
         dateTime.dateTime = Now
 
         'Check min distance from last one (assume point good if more than 0.01 m from last one)
+        n = UBound(HorizAlignIntPt) + 1
 
         If n > 1 Then
             dX = X - HorizAlignIntPt(n - 1).IntPtX
