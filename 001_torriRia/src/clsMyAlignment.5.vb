@@ -420,6 +420,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "S"
                         End If
                     End If
                 Case Is = "OUTSPIRAL"
@@ -429,6 +431,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "S"
                         End If
                     End If
                 Case Is = "CURVE"
@@ -438,6 +442,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "C"
                         End If
                     End If
             End Select
@@ -488,6 +494,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "S"
                         End If
                     End If
                 Case Is = "OUTSPIRAL"
@@ -497,6 +505,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "S"
                         End If
                     End If
                 Case Is = "CURVE"
@@ -506,6 +516,8 @@ Partial Public Class clsMyAlignment
                             LonLine = True
                             tmpDist = theChain
                             tmpOffset = theOffset
+                            pointLocEntityNumber = cnt
+                            pointLocType = "C"
                         End If
                     End If
             End Select
