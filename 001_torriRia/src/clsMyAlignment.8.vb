@@ -589,7 +589,7 @@ Partial Public Class clsMyAlignment
         End If
     End Function
 
-    Public Function getChainageForIPCounterTP(ipcounter As Integer, ByRef x As Double, y As Double, chainage As Double, position As String) As Boolean
+    Public Function getChainageForIPCounterTP(ipcounter As Integer, ByRef x As Double, ByRef y As Double, ByRef chainage As Double, position As String) As Boolean
         Dim i As Integer
         For i = 1 To UBound(expandPt)
             If ipcounter = expandPt(i).ipCounter Then
@@ -611,7 +611,7 @@ Partial Public Class clsMyAlignment
         Return False
     End Function
 
-    Public Function getChainageForIPCounterForPitOnIP(ipcounter As Integer, ByRef x As Double, y As Double, chainage As Double) As Boolean
+    Public Function getChainageForIPCounterForPitOnIP(ipcounter As Integer, ByRef x As Double, ByRef y As Double, ByRef chainage As Double) As Boolean
         Dim i As Integer
         Dim offset As Double
         For i = 1 To UBound(HorizAlignIntPt)
