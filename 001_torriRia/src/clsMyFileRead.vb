@@ -31,8 +31,8 @@ Public Class clsMyFileRead
             tHandle = ""
         End Try
         If Trim(tHandle) <> "" Then
-            ' Loops until LockAcquire succeeds. Exit Do runs after the read attempt whether or not
-            ' it succeeded.
+            ' Loops until LockAcquire succeeds. Exit Do runs after a successful read; a failed
+            ' read throws out of the loop.
             Do
                 Using utility As New clsLockFileHelper(tHandle)
                     If utility.LockAcquire(16) Then
@@ -45,10 +45,11 @@ Public Class clsMyFileRead
                                 data = System.IO.File.ReadAllLines(fName)
                             End If
                         Catch ex As Exception
-                            ' In the locked path a read error is shown but not rethrown, and data
-                            ' keeps its previous contents.
+                            ' In the locked path a read error is shown and then passed on to the
+                            ' caller.
                             MsgBox("File read error " & fName, MsgBoxStyle.OkOnly, "Civil Site Design")
                             debugPrintException(ex)
+                            Throw
                         End Try
                         Exit Do
 
