@@ -337,6 +337,8 @@ Public Class clsMyObjectCollection
         updateMtext = True
         update3DPoly = True
         updatePoints = True
+        updateSolids = True
+        updateEllipse = True
         updateface = True
         updatehatching = True
     End Sub
