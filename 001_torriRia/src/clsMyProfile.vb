@@ -54,7 +54,7 @@ Public Class clsMyProfile
             megasurface = New clsSuperSurfaceMerge1
         Else
             If triangleIndex = 0 Then
-                MsgBox("Unable to open surface " & surfaceName, vbOKOnly, "Civil Site Design")
+                MsgBox("Unable to open surface " & surfaceNum.ToString, vbOKOnly, "Civil Site Design")
                 Exit Sub
             End If
         End If
