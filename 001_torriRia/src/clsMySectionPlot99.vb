@@ -84,8 +84,8 @@ Public Class clsMySectionPlot99
 
         Dim cp1, cp2 As Teigha.Geometry.Point3d
 
-        Dim xx1p As Double = param.scales.xplot(xleftPlot, 0, 0)
-        Dim xx2p As Double = param.scales.xplot(xRightPlot, 0, 0)
+        Dim xx1p As Double = param.scales.xplot(xleftPlot, xPlotOffset, xOrigin)
+        Dim xx2p As Double = param.scales.xplot(xRightPlot, xPlotOffset, xOrigin)
         Dim yy1p As Double = yOrigin
 
         ' Draws one line per band at its top edge. It starts at yOrigin and steps down by each
