@@ -454,8 +454,10 @@ Partial Public Class clsMySurfaces
             IO.File.WriteAllLines(pbFixed(zdat.filePaths.xmlFolder) & fileName, outData.ToArray)
 
         Catch ex As Exception
-            ' A failure is only logged. The open-folder prompt below still appears.
+            ' A failure is logged and reported, and the open-folder prompt below is skipped.
             debugPrintException(ex)
+            MsgBox("Error writing XML file " & fileName, MsgBoxStyle.OkOnly, "Civil Site Design")
+            Exit Sub
 
         End Try
 
@@ -665,7 +667,7 @@ Partial Public Class clsMySurfaces
                                     Call setUpNewName(newName)
                                     surfNo = findSurface(newName)
                                     Call readDTMDefinitionSurface(attr.Value, defTemp, False)
-                                    Call saveDTMSettingsDefinition(attr.Value, defTemp)
+                                    Call saveDTMSettingsDefinition(newName, defTemp)
                                     newNames.Add(newName)
                                     Exit For
 
