@@ -102,7 +102,7 @@ Partial Public Class clsMySurfaces
             DTMPointFiles = New clsDTMPointFiles
             DTMPointFiles.breakString(flx)
             DTMPointFiles.searchFor(colx, coly, colz, colCode, colType)
-            If colx < 0 And coly < 0 Then
+            If colx < 0 Or coly < 0 Then
                 MsgBox("Unable to add " & DTMPointFiles.fileName & " X and Y positions are not specified", vbOKOnly, "Civil Site Design")
                 h = True
             ElseIf DTMPointFiles.separator = "" Then
@@ -195,7 +195,8 @@ Partial Public Class clsMySurfaces
 
                     Next pnts
                 Catch ex As Exception
-
+                    header.Add(DTMPointFiles.fileName & "  Unable to read file: " & ex.Message)
+                    h = True
                 End Try
             End If
             ' The range summary is appended for every file, including rejected ones.
