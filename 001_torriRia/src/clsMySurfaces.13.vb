@@ -255,12 +255,14 @@ Partial Public Class clsMySurfaces
 
             If boundary.elementID <> "" Then
                 Dim justOuter As New clsDTMLabelling
+                Dim keepBdyType = boundary.bdyType
                 'here we set up the boundary from the test for the volumes
                 boundary.bdyType = "Outer"
                 justOuter.INPUTbdyPoly.bdyList.Add(boundary)
                 ' Treating this one boundary as an outer boundary makes testBoundary fill
                 ' processlist with only the top triangles inside it.
                 testBoundary(topSur, justOuter, False, True, processlist, False, False)
+                boundary.bdyType = keepBdyType
             Else
                 topSur.returnTriangleList(processlist)
             End If
@@ -316,6 +318,7 @@ Partial Public Class clsMySurfaces
 
         For Each boundary In showPoly
             'need to add sampling form dtm, ensure xy nodes on boundary dtmand convert to break lines
+            bdylist = New List(Of sectionTYPEQZ)
 
             boundary.readPolyLine(spacer)
             ' Boundary coordinates are read from index 1, and each step samples the segment from
@@ -334,10 +337,9 @@ Partial Public Class clsMySurfaces
                     Next n
                 End If
             Next
+            ' Each boundary is sent in its own addPoly call, so separate boundaries are not joined.
+            makeupsurfacefromboundary.addPoly(bdylist, "BDY")
         Next
-        ' All boundaries are gathered into one list and sent in one addPoly call, so their points
-        ' are joined in the order they were read.
-        makeupsurfacefromboundary.addPoly(bdylist, "BDY")
 
     End Sub
 
