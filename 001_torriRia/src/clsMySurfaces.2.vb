@@ -462,13 +462,13 @@ nextsfile:
                     zdat.mysurface.revisedContourLabelDrawing(x, False, False) 'delete the labels
                 End If
 
-                SurfaceList(i).deleted = True 'VB6 record
-                SurfaceList(i).dataRead = False 'VB6 record
+                SurfaceList(j).deleted = True 'VB6 record
+                SurfaceList(j).dataRead = False 'VB6 record
                 ' The slot is kept but marked and renamed instead of being removed. This keeps the
                 ' indices other code holds for later surfaces valid.
-                SurfaceList(i).name = "aza_qzazq" 'VB6 record
+                SurfaceList(j).name = "aza_qzazq" 'VB6 record
 
-                SurfaceList(i).surface = Nothing
+                SurfaceList(j).surface = Nothing
                 'delete data file
                 'aren't we deleting just the points and not the contours here?
                 filespec = pbFixed(dataLocation) & x
@@ -658,8 +658,8 @@ nextsfile:
     Public Function extents(name As String, ByRef x1 As Double, ByRef y1 As Double, ByRef z1 As Double, ByRef x2 As Double, ByRef y21 As Double, ByRef z2 As Double) As Boolean
 
         Dim theNo = findSurface(name)
-        ' Only 0 is treated as not found here.
-        If theNo = 0 Then Return False
+        ' Only a positive index into SurfaceList is used here.
+        If theNo <= 0 Then Return False
         Call setupsurface(theNo)
         SurfaceList(theNo).surface.computeTriangleMaxMin(False)
 
