@@ -205,15 +205,16 @@ Partial Public Class clsMySurfaces
         ' Distances are measured from (clx, cly), so the filter below assumes points arrive in
         ' increasing distance along the cut.
         For Each line In rList
+            Dim forceFirst As Boolean = False
             If line.interPoints.Count < 2 Then
                 Debug.Print("what is the count")
             Else
-                If line.interPoints(1).isVisible Then line.interPoints(0).isVisible = True
+                If line.interPoints(1).isVisible Then forceFirst = True
             End If
 
             For Each int1 In line.interPoints
                 int1.distance = myUtility.distance(clx, cly, int1.x, int1.y)
-                int1.isVisible = SurfaceList(surfaceNo).surface.triangleVisibleNotDeleted(int1.triNum)
+                int1.isVisible = SurfaceList(surfaceNo).surface.triangleVisibleNotDeleted(int1.triNum) OrElse (forceFirst AndAlso int1 Is line.interPoints(0))
                 If int1.isVisible Then
                     ' Duplicate and backward points are dropped: a visible point is kept only if
                     ' it lies more than 0.0005 from the last kept distance and not more than
@@ -733,6 +734,7 @@ Partial Public Class clsMySurfaces
 
 
         Dim surfn = Me.add(surfaceName)
+        add = surfn
 
     End Function
 
