@@ -62,7 +62,7 @@ Partial Public Class clsMySurfaces
                     .TextAlignmentPoint = VB6.CopyArray(pnt)
                 End With
 
-                pnt(0) = x1 : pnt(1) = y1
+                pnt(0) = x2 : pnt(1) = y2
                 lyrPnt1 = AcadApp.ModelSpace.AddMText(pnt, 0.0#, label)
                 With lyrPnt1
                     .StyleName = dtmLab.cboLabelFont
@@ -376,7 +376,7 @@ Partial Public Class clsMySurfaces
                 .txtLabelScale = 1000.0#
                 .txtLabelSpacing = 50.0#
                 .txtMajorInt = 1.0#
-                .txtMajorInt = 0.5#
+                .txtMinorInt = 0.5#
                 .chkDrawContoursOLD = True
                 .chkImportTriangles = True
             End With
