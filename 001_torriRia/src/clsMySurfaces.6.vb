@@ -44,9 +44,9 @@ Partial Public Class clsMySurfaces
             Loop
         Catch ex As Exception
             ' Any failure here, such as a missing file or malformed XML, hands back an empty
-            ' labelling object. This happens even when skipInputs is set, so the caller's existing
-            ' settings are dropped.
-            dtmLab = New clsDTMLabelling
+            ' labelling object. When skipInputs is set, the caller's existing settings are left as
+            ' they were.
+            If Not skipInputs Then dtmLab = New clsDTMLabelling
             Exit Sub
         End Try
 
