@@ -590,6 +590,7 @@ Partial Public Class clsMySurfaces
         Dim delaunayBoundary As New clsDTMBOundary1
         Dim ourLabelling As clsDTMLabelling
         surf = findSurface(surfaceName)
+        If invalidSurfaceNo(surf) Then Exit Sub
         ourLabelling = SurfaceList(surf).dtmLabels
 
         ' This runs before any exit below. Even a build that fails leaves the surface removed from
