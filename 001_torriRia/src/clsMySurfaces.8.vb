@@ -270,10 +270,10 @@ Partial Public Class clsMySurfaces
             If dtmlabelling.contourLabelling(labelType).chkSTart = "1" Then
                 textAngle = myUtility.calcbearing(line.coords(0).x, line.coords(0).y, line.coords(1).x, line.coords(1).y)
                 Dim lab As New clsAutocadMText
-                myMtext.Add(lab)
-                If myMtext.Count > 4000 Then
+                If myMtext.Count >= 4000 Then
                     Exit Sub
                 End If
+                myMtext.Add(lab)
                 With lab
                     .x = line.coords(0).X
                     .y = line.coords(0).y
@@ -307,10 +307,10 @@ Partial Public Class clsMySurfaces
                 ' beyond 440 are cut. maxSpotDist is set before this test.
                 If closed AndAlso currentDistance - spot.distance < 1.2 * spacing Then Exit For
                 Dim lab As New clsAutocadMText
-                myMtext.Add(lab)
-                If myMtext.Count > 4000 Then
+                If myMtext.Count >= 4000 Then
                     Exit Sub
                 End If
+                myMtext.Add(lab)
                 With lab
                     .x = spot.x
                     .y = spot.y
@@ -348,10 +348,10 @@ Partial Public Class clsMySurfaces
                     ' label points back along the line as the start label does.
                     textAngle = myUtility.calcbearing(line.coords(e).x, line.coords(e).y, line.coords(e - 1).x, line.coords(e - 1).y)
                     Dim lab As New clsAutocadMText
-                    myMtext.Add(lab)
-                    If myMtext.Count > 4000 Then
+                    If myMtext.Count >= 4000 Then
                         Exit Sub
                     End If
+                    myMtext.Add(lab)
                     With lab
                         .x = line.coords(e).x
                         .y = line.coords(e).y
@@ -706,11 +706,10 @@ Partial Public Class clsMySurfaces
                 nextNum = nextArea(myBdy, nextNum)
                 number += 1
             End While
-            ' True is -1 in VB, so this gives 1 for odd depth and 0 for even. Worked through both
-            ' settings, depth 0 comes out visible and depth 1 hidden whichever value
-            ' outSideVisibility has.
+            ' True is -1 in VB, so this gives 1 for odd depth and 0 for even. Even depths take the
+            ' opposite of the outside visibility and odd depths match it.
             number = -CInt(number Mod 2 = 1)
-            If number = intOutAreaNo Then
+            If number = 0 Then
                 bList(i).isVisible = Not outsideArea.isVisible
             Else
                 bList(i).isVisible = outsideArea.isVisible
