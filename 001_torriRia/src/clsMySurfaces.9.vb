@@ -818,6 +818,7 @@ Partial Public Class clsMySurfaces
         ' Layer states changed here are put back by lockedStatusRestore at the end, so every exit
         ' path must reach that call.
         clsACW.fixLayerStates(values)
+        Try
 
         If dtmLab.INPUTfacesLayer.Count > 0 Then
 
@@ -872,7 +873,9 @@ Partial Public Class clsMySurfaces
 
         Call getPointsFromFiles(dtmLab, surfaceNo, mergeStatusSecond, nbrPoints, nbrLines)
 
-        clsACW.lockedStatusRestore(values)
+        Finally
+            clsACW.lockedStatusRestore(values)
+        End Try
 
     End Sub
 
@@ -972,9 +975,9 @@ Partial Public Class clsMySurfaces
 
                     ptFile.searchFor(xVal, yVal, zVal, prefix, descVal)
 
-                    ' Column positions are zero-based field indexes. A file where both X and Y
-                    ' positions are negative is rejected.
-                    If xVal < 0 And yVal < 0 Then
+                    ' Column positions are zero-based field indexes. A file where either the X or
+                    ' the Y position is negative is rejected.
+                    If xVal < 0 Or yVal < 0 Then
                         MsgBox("Unable to add " + ptFile.fileName + " X and Y positions are not specified", , "Civil Site Design")
                     Else
 
