@@ -85,7 +85,7 @@ Public Class clsNRRoad
         ' createCoordstrings needs at least one section.
         [cstr] = createCoordstrings()
         For Each lp In leftLP
-            lp.LP.Visible = True
+            lp.LP.Visible = False
         Next
 
         For i = 0 To [cstr].list.Count - 1
