@@ -33,7 +33,7 @@ Public Class clsNRVC0
             _g1 = 0.0#
             IPCh.makeEqual(startVC)
             IPCh.makeEqual(endVC)
-            computeg2()
+            If nextIP IsNot Nothing Then computeg2() Else _g2 = 0.0#
             a = 0.0#
             b = 0.0#
             c = IPCh.level
