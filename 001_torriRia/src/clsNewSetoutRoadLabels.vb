@@ -20,10 +20,10 @@ Public Class clsNewSetoutRoadLabels
     Public Function makestring() As String
         makestring = "roadNewSetLabel|" _
             & label & "|" _
-            & extraOffset.ToString & "|" _
-            & extraLevel.ToString & "|" _
+            & extraOffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" _
+            & extraLevel.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" _
             & surface & "|" _
-            & lineAngleOffset.ToString & "|" _
+            & lineAngleOffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" _
             & rotation & "|" _
             & textOffset.ToString & "|" _
             & chkUseEdgeForStartOffset & "|" _
