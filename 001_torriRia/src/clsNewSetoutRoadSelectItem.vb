@@ -1,5 +1,6 @@
 Option Compare Text
 Imports System.Text
+Imports System.Globalization
 Imports torriRia.modPublics
 ''' <summary>
 ''' One road row of a set-out selection. It is saved as a "|"-delimited record, and a list of rows
@@ -49,9 +50,9 @@ Public Class clsNewSetoutRoadSelectItem
         sb.Append("|")
         sb.Append(roadType)
         sb.Append("|")
-        sb.Append(startCh.ToString)
+        sb.Append(startCh.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(endCh.ToString)
+        sb.Append(endCh.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
         sb.Append(spacingStyle)
         sb.Append("|")
