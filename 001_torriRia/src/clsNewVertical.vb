@@ -830,6 +830,7 @@ CalcVC:    'Find which two ips the chainage is between & calculate a VC around t
         If c1 <= 0 And c2 <= 0 Then Exit Sub
 
         Dim startChain As Double, OutChain As Double, maxlen As Double
+        Dim CurrentInGrade As Double, CurrentOutGrade As Double
 
         'Calc the min & max chainage of the parabola
         startChain = VC(IPNO).Chain - VC(IPNO).vclen * 0.5
@@ -866,7 +867,7 @@ CalcVC:    'Find which two ips the chainage is between & calculate a VC around t
         HiX = VC(IPNO).Chain + x
         HiY = a * x * x + b * x + c
 
-        If HiX < VC(IPNO).Level Then bHigh = 2 Else bHigh = 1
+        If HiY < VC(IPNO).Level Then bHigh = 2 Else bHigh = 1
 
     End Sub
 
@@ -876,13 +877,13 @@ CalcVC:    'Find which two ips the chainage is between & calculate a VC around t
         bError = False
         If XValue < VC(1).Chain Then
             G1 = UndefDbl
-            G2 = 100 * (YValue - VC(1).Level) / (XValue - VC(1).Chain)
+            G2 = (YValue - VC(1).Level) / (XValue - VC(1).Chain)
             Exit Sub
         End If
 
         If XValue > VC(NumIp).Chain Then
             G2 = UndefDbl
-            G1 = 100 * (YValue - VC(1).Level) / (XValue - VC(1).Chain)
+            G1 = (YValue - VC(NumIp).Level) / (XValue - VC(NumIp).Chain)
             Exit Sub
         End If
 
@@ -999,6 +1000,7 @@ CalcVC:    'Find which two ips the chainage is between & calculate a VC around t
         '
         'ensure that adding an undo always resets redos.
         If undoCount = 1 Then
+            undoCount += 1
             ReDim Preserve unDo(undoCount)
             'Update the undo with a second copy
             With unDo(undoCount)
@@ -1007,7 +1009,6 @@ CalcVC:    'Find which two ips the chainage is between & calculate a VC around t
                 .startChain = startChain
                 .endChain = endChain
             End With
-            undoCount += 1
         End If
 
 
