@@ -340,9 +340,9 @@ Public Class clsObjPipes8
 
                 ' testx and testy both hold horizontal positions here, at the downstream and
                 ' upstream ends. testx1 and testy1 hold the matching vertical positions.
-                testx = datumchainage + plotmm(pointdsxclip, 0, parent.locals3.maxminOfData4.xmin, parent.globals2.xScale)
+                testx = datumchainage + plotmm(pipe1.dsplotChain, 0, parent.locals3.maxminOfData4.xmin, parent.globals2.xScale)
 
-                testy = datumchainage + plotmm(pointusxclip, 0, parent.locals3.maxminOfData4.xmin, parent.globals2.xScale)
+                testy = datumchainage + plotmm(pipe1.usPlotChain, 0, parent.locals3.maxminOfData4.xmin, parent.globals2.xScale)
 
                 testx1 = datumLevel + plotmm(thenewpipe.ds1PipeLevels.BottomLevel, parent.topbandInMM5, parent.locals3.datumElevation, parent.globals2.yScale)
 
@@ -404,6 +404,10 @@ Public Class clsObjPipes8
                 ' and 14 and 15 for the downstream and upstream ends.
                 thecollection.dictionaryData = adddictionary(modEnums.DictionaryDraw.roadProfile4, pipe1.networkID, pipe1.pipeID, 0, 11)
                 plotting.Add(thecollection)
+                thecollection = New clsMyObjectCollection
+                thecollection.updatePolyLines = True
+                thecollection.updateText = True
+                thecollection.updateBlock = True
 
                 thedsSurface = zdat.mysurface.findSurface(pipe1.thenetwork.cboExistingSUrface.text)
                 theusSurface = zdat.mysurface.findSurface(pipe1.thenetwork.cboDesignSurface.text)
@@ -506,9 +510,10 @@ Public Class clsObjPipes8
             Dim midchain As Double = (onePipe.dsplotChain + onePipe.usPlotChain) * 0.5
             testx = datumchainage + plotmm(midchain, 0, parent.locals3.maxminOfData4.xmin, parent.globals2.xScale)
 
-            ' The stored text must hold an integer; CInt raises on an empty or non-numeric value.
-            ' An unassigned value falls back to the top position.
-            Dim textLocation As modEnums.pipesEnumNew = CType(CInt(cboPipeTextLocation.text), modEnums.pipesEnumNew)
+            ' A non-empty stored text must hold an integer; CInt raises on a non-numeric value.
+            ' An empty or unassigned value falls back to the top position.
+            Dim textLocation As modEnums.pipesEnumNew = modEnums.pipesEnumNew.unassigned
+            If Trim(cboPipeTextLocation.text) <> vbNullString Then textLocation = CType(CInt(cboPipeTextLocation.text), modEnums.pipesEnumNew)
             If textLocation = modEnums.pipesEnumNew.unassigned Then textLocation = modEnums.pipesEnumNew.pipeposTop
             Select Case textLocation
                 Case modEnums.pipesEnumNew.pipeposTop
