@@ -331,7 +331,7 @@ Public Class clsObjProfileAnySurface6
         tpoint = alist.Count - 1
         If chainage > alist(tpoint).x + 0.0001 Then Return False
 
-        If tpoint = 2 Then  'only three points in list
+        If tpoint = 1 Then  'only two points in list
             'interpolate
             z = myUtility.RoadPtsInterpolate(alist(0).x, alist(0).y, alist(1).x, alist(1).y, chainage)
             Return True
