@@ -271,7 +271,7 @@ Public Class clsObjProfileExist2
                     Continue For
                 End Try
                 ' Chainages beyond the ground data get no label rather than an extrapolated level.
-                If Not interpolateInList(plotList, ch.chainage, zz) Then Continue For
+                If plotList.Count = 0 OrElse Not interpolateInList(plotList, ch.chainage, zz) Then Continue For
                 xx = insertx + plotmm(ch.chainage, 0.0#, parent.locals3.maxminOfData4.xmin, _
                                       parent.globals2.xScale)
                 yy = inserty + plotmm(zz, parent.topbandInMM5, parent.locals3.datumElevation, _
