@@ -381,7 +381,7 @@ Public Class clsObjProfileOffset7
     ''' <remarks></remarks>
     Public Function interpolateInList(ByVal alist As List(Of clsXYPoint), ByVal chainage As Double, ByRef z As Double, ByRef offset As Double) As Boolean
 
-        If chainage < (alist(0).x - 0.0001) Then
+        If alist.Count = 0 OrElse chainage < (alist(0).x - 0.0001) Then
             Return False
 
         End If
