@@ -740,6 +740,7 @@ Public Class clsObjProfileStyles201
         If bvcStyle Is Nothing Then Exit Sub
         If evcStyle Is Nothing Then Exit Sub
         If dataEntryObject.vcplotlist.ContainsKey(cboCommonTPStyle.text) Then commonStyle = dataEntryObject.vcplotlist(cboCommonTPStyle.text).actualPlotStyle
+        If commonStyle Is Nothing AndAlso dataEntryObject.chainagePlotList.ContainsKey(cboCommonTPStyle.text) Then commonStyle = dataEntryObject.chainagePlotList(cboCommonTPStyle.text).actualPlotStyle
         If commonStyle Is Nothing Then commonStyle = evcStyle
 
         Dim alldata = parent.globals2.mycurrentCache
@@ -803,7 +804,7 @@ Public Class clsObjProfileStyles201
                     ' the IP's plotted y. Otherwise the bar goes txtdmindistToDetailsHor above the
                     ' highest profile point between the clipped start and end. It is also never
                     ' below either leader's end.
-                    If detailsDictionary.userEdit63 = 4 Then
+                    If Not detailsDictionary Is Nothing AndAlso detailsDictionary.userEdit63 = 4 Then
                         horizontalY = detailsDictionary.dataValue62 + yIP
                     Else
                         maxLevel = maximumVCValue(onePortionOfVC.startSpot.chainageToPlot, onePortionOfVC.endSpot.chainageToPlot, minLevel)
@@ -858,11 +859,13 @@ Public Class clsObjProfileStyles201
                             Next
                         End If
                     End If
+                Else
+                    onePortionOfVC.startSpot.lineDIrection = If(horizontalY < ystart, -1, 1)
                 End If
 
                 If Not onePortionOfVC.endSpot.trunctated Then
                     plottedvalues(onePortionOfVC.endSpot.chainageToPlot, onePortionOfVC.endSpot.levelToPlot, xend, yend)
-                    endStyle = evcStyle
+                    If Not onePortionOfVC.endSpot.commonPt Then endStyle = evcStyle
                     If Not startLine Is Nothing And Not endLine Is Nothing Then
                         setupvc(onePortionOfVC.endSpot.vcNo, vc, endStyle, vcGrades.isIP)
                         endDictionary = addVCdictionary(DictionaryDraw.roadProfile4, objectELement.designVCDetailsEnd6, onePortionOfVC.endSpot.vcID, endStyle.internalID)
@@ -1060,6 +1063,7 @@ Public Class clsObjProfileStyles201
                     LinesData.amendlastY(horizontalY - insertY - txtdDetailsYAdjustment.Value)
             End Select
         End If
+        Return lineDirection
     End Function
 
     ''' <summary>
