@@ -228,7 +228,7 @@ Public Class clsObjProfilesChainages200
             newend = newstart + maxLength
             ' The last range is clipped to endchainage. If startChainage is already past
             ' endchainage, this gives a single range from startChainage back to endchainage.
-            If newend > endchainage Then
+            If newend >= endchainage Then
                 current = True
                 newend = endchainage
             End If
