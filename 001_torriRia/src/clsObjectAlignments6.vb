@@ -462,6 +462,7 @@ Public Class clsObjectALignments6
 
                             usekeycenter = entry.chkRanges.text
                             If Trim(entry.cboLabelSet.text) = "" Then
+                                usekeycenter = "0"
                             End If
                             Dim usekey As String = entry.cboStationList.text
                             roadid = CInt(zdat.guidList.returnDrawingIDfromGUID(entry.alignGUID.text, modEnums.sourceForDictionary.roadguid3, True).data)
