@@ -378,6 +378,7 @@ Public Class clsARDDictionary
                     Dim xRec As Xrecord = t.GetObject(xDict.GetAt(key), OpenMode.ForWrite)
                     xDict.UpgradeOpen()
                     xDict.Remove(xRec.ObjectId)
+                    deleteData = True
                 Catch
 
                 End Try
@@ -385,6 +386,7 @@ Public Class clsARDDictionary
             End Using
         Catch ex As Exception
             debugPrintException(ex)
+            deleteData = False
         Finally
             myDocLock.Dispose()
         End Try
@@ -581,7 +583,7 @@ Public Class clsARDTableStyle2
                 Else
                     l0 = New clsARDTableStyle0
                     l0.breakstring(Data)
-                    l1.rows.Add(l0)
+                    If l1 IsNot Nothing Then l1.rows.Add(l0)
                 End If
             Next
             For Each t As clsARDTableStyle1 In tablestyles
