@@ -133,6 +133,8 @@ Public Class clsOffsets
 
         If myOffsets(1).ignoreLevelForMax = True Then
             myOffsets(1).maxLevel = -1.0E+30
+        Else
+            myOffsets(1).maxLevel = myOffsets(1).level
         End If
 
         For i = 2 To UBound(offsets)
@@ -210,7 +212,7 @@ Public Class clsOffsets
                 If offsets(i).plottedPosition + l > offsets(i + 1).plottedPosition Then
                     Dim newpos As Double
                     newpos = offsets(i + 1).plottedPosition - l
-                    If i >= 4 And newpos < firstPosition + ddd + ddd Then newpos = firstPosition + ddd + ddd
+                    If i >= 4 And newpos < firstPosition + (i - 2) * ddd Then newpos = firstPosition + (i - 2) * ddd
                     If i = 3 And newpos < firstPosition + ddd Then newpos = firstPosition + ddd
                     If i = 2 And newpos < firstPosition Then newpos = firstPosition
 
