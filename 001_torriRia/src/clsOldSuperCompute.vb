@@ -183,7 +183,7 @@ Public Class clsOldSuperCompute
             offset(1).distance = distance
             offset(1).offset = offsetValue
         Else
-            If (Math.Abs(distance - offset(us).offset) < 0.001) Then
+            If (Math.Abs(distance - offset(us).distance) < 0.001) Then
                 Exit Sub
             Else
                 us += 1
