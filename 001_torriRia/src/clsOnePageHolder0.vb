@@ -54,6 +54,7 @@ Public Class clsOnePageHolder0
             totalWIdth = testTotalWidth
             Return False
         Else
+            testTotalWidth += globals.spacingBetweenColumns8
             If testTotalWidth > globals.maximumWidth2 Then
                 Return True
             Else
