@@ -53,7 +53,7 @@ Public Class clsOptimise0
     Public Function makeARDString() As String
         Dim opstring As New System.Text.StringBuilder()
         opstring.Append(fid) : opstring.Append("|")
-        opstring.Append(chainage.ToString) : opstring.Append("|")
+        opstring.Append(chainage.ToString(System.Globalization.CultureInfo.InvariantCulture)) : opstring.Append("|")
         opstring.Append(leftTemplate) : opstring.Append("|")
         opstring.Append(leftLocked) : opstring.Append("|")
         opstring.Append(rightTemplate) : opstring.Append("|")
