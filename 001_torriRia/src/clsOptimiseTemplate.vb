@@ -157,7 +157,7 @@ Public Sub showRangeInDrawing() Implements IDataStore.showRangeInDrawing
 End Sub
 
 ''' <summary>
-''' Copies only the three codes and the two grid strings. The target's cutList and fillList are not
+''' Copies only the three codes and the two grid strings. The target's cutList and fillList are
 ''' rebuilt from them.
 ''' </summary>
 Public Sub DeepCopy(ByRef dObj As clsOptimiseTemplate)
@@ -167,6 +167,8 @@ Public Sub DeepCopy(ByRef dObj As clsOptimiseTemplate)
         .cboOutSideCode2 = cboOutSideCode2
         .cutGridData = cutGridData
         .fillGridData = fillGridData
+        .makeList(.cutGridData, .cutList)
+        .makeList(.fillGridData, .fillList)
     End With
 
 End Sub
