@@ -112,7 +112,6 @@ Public Class clsOptimiseVC
         For i As Integer = 1 To numip
             vc.GetIP(i, v1(i), v2(i), v3(i), protect, level, amount)
             v2(i) = Par5 * (Rnd() - 0.5) + v2(i)
-            v2(i) = 50
         Next
     End Sub
     ''' <summary>
