@@ -187,9 +187,9 @@ Public Class clsParallelLines0
 
             If solved Then
                 Dim nearX, nearY As Double
-                ' For a line followed by an arc, the candidate nearest the arc's far end is taken,
-                ' not the one nearest the line's end.
-                findClosest(nextSegment.newEndXInter, nextSegment.newEndYInter, xy0, nearX, nearY)
+                ' For a line followed by an arc, the candidate nearest the line's end is taken,
+                ' not the one nearest the arc's far end.
+                findClosest(newEndXInter, newEndYInter, xy0, nearX, nearY)
 
                 newEndXInter = nearX
                 newEndYInter = nearY
