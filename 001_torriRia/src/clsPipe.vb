@@ -680,6 +680,7 @@ Public Class clsPipe
                 If inBetweenWithTolerance(minpt.x, surface.Item(I).x, surface.Item(I + 1).x, 0.0001) Then
                     Y = interpolate(surface.Item(I), surface.Item(I + 1), minpt.x)
                     domaxminY(minpt, maxpt, Y)
+                    If inBetweenWithTolerance(maxpt.x, surface.Item(I).x, surface.Item(I + 1).x, 0.0001) Then domaxminY(minpt, maxpt, interpolate(surface.Item(I), surface.Item(I + 1), maxpt.x))
                 ElseIf inBetweenWithTolerance(maxpt.x, surface.Item(I).x, surface.Item(I + 1).x, 0.0001) Then
                     Y = interpolate(surface.Item(I), surface.Item(I + 1), maxpt.x)
                     domaxminY(minpt, maxpt, Y)
