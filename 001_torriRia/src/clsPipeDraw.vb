@@ -149,8 +149,8 @@ Public Class clsPipeDraw
         Dim derivedClass As String
         returnString = ""
 
-        ' derivedName keeps the netName passed in, so blanking netName below does not change the
-        ' cboName "3" result.
+        ' derivedName keeps the netName passed in. The cboName "3" result reads netName, so
+        ' blanking netName below clears that name.
         derivedName = netName
         derivedClass = pipeclass
 
@@ -173,7 +173,7 @@ Public Class clsPipeDraw
             Case "2"
                 Name1 = pipeclass
             Case "3"
-                Name1 = derivedName
+                Name1 = netName
         End Select
         Select Case (cboName2)
             Case "1"
@@ -181,7 +181,7 @@ Public Class clsPipeDraw
             Case "2"
                 Name2 = pipeclass
             Case "3"
-                Name2 = derivedName
+                Name2 = netName
         End Select
 
 
