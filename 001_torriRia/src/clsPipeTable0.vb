@@ -42,7 +42,7 @@ Public Class clsPipeTable0
     End Function
 
     Public Sub setnominalDiameter2(pipeID As String)
-        variableData(0).Value = pipeID
+        variableData(0).text = pipeID
     End Sub
 
     Public Sub setpiperoughness9(value As Double)
