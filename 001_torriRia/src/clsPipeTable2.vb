@@ -302,7 +302,7 @@ Public Class clsPipeTable2
         Dim newClass As clsPipeTable1 = Nothing
         Dim newPipe As clsPipeTable0
         Dim dummylist As New List(Of clsDataStorage)
-        ' Any error ends the read silently and keeps whatever was loaded before it. A missing file
+        ' A line that cannot be read is skipped silently and the rest of the file is still loaded. A missing file
         ' leaves classes empty, which the constructors use to fall back to the common copy.
         Try
             lines = System.IO.File.ReadAllLines(fileName)
@@ -310,6 +310,7 @@ Public Class clsPipeTable2
 
             For Each data As String In lines
                 If Trim(data) <> "" Then
+                    Try
                     item = Split(data, "/*\")
                     ' Text that Val cannot read as a number gives 0 and matches no record type, so
                     ' the line is skipped.
@@ -324,13 +325,13 @@ Public Class clsPipeTable2
                             newClass = New clsPipeTable1
 
                             newClass.breakDefaultString(item(1))
-                            ' A repeated class name throws here and stops the read.
+                            ' A repeated class name throws here and that line is skipped.
                             classes.Add(UCase(newClass.className), newClass)
 
                         Case 6001
                             newPipe = New clsPipeTable0
                             ' Pipe and drawing records attach to the last class header read. One
-                            ' that appears before any 6003 record throws and ends the read.
+                            ' that appears before any 6003 record throws and is skipped.
                             newPipe.parentClass = newClass
                             newPipe.breakString(item(1))
                             Dim rval = UCase(newPipe.nominalDiameter2)
@@ -346,6 +347,8 @@ Public Class clsPipeTable2
                             newClass.breakdrawstring(item(1))
 
                     End Select
+                    Catch
+                    End Try
                 End If
             Next
 
