@@ -68,9 +68,9 @@ Public Class clsPipeUndelete
             Case Is = pipePlanPlot.plotMiddlePipe3
                 str = "Mid Pipe " & CStr(pipeToPlot)
             Case Is = pipePlanPlot.plotUSPit4
-                str = "DS Structure " & CStr(pitToPlot)
-            Case Is = pipePlanPlot.plotsDSPit5
                 str = "US Structure " & CStr(pitToPlot)
+            Case Is = pipePlanPlot.plotsDSPit5
+                str = "DS Structure " & CStr(pitToPlot)
         End Select
 
         row.Cells(1).Value = str
