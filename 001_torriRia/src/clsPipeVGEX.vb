@@ -89,11 +89,11 @@ Public Class clsPIPEVGEXsectDataDraw
                     End If
                     If endX < xleft Then
                         'outside the display on LHS
-                        Exit Sub
+                        Continue For
                     End If
                     If startX > xright Then
                         'outside the display on RHS
-                        Exit Sub
+                        Continue For
                     End If
 
                     tol = 0.001F * 1
