@@ -215,9 +215,9 @@ Public Class clsPlotTextLine0
         sb.Append("|")
         sb.Append(flagy)
         sb.Append("|")
-        sb.Append(x1)
+        sb.Append(x1.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(y1)
+        sb.Append(y1.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
         Return sb.ToString
     End Function
