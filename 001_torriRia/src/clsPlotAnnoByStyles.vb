@@ -180,7 +180,6 @@ Public Class clsPlotAnnoByStyles
                 ch.plottedAlready = False
             Next
 
-            returnlist = New List(Of clsObjectPlotVariables)
             '    locate list of plotItems to use from projectlist for each item
             For Each poStyle As DATfrmAlignTextSettingsFlex In plotList.gridVar
                 ' A blank style in the row falls back to the label set's default label.
