@@ -136,7 +136,7 @@ Public Class clsPlotBox
                               scalex As Double)
 
         Dim firstChainageOK As Integer = -1
-        Dim lastChainageOK As Integer
+        Dim lastChainageOK As Integer = -1
         ' Finds the first and last indices whose plotted level lies inside the frame, within
         ' 0.001. Clipping modes 1 and 2 visit only that index range.
         If clipping > 0 Then
@@ -157,7 +157,7 @@ Public Class clsPlotBox
         Select Case clipping
 
             Case 1 'by sections shorten lines
-                For i As Integer = firstChainageOK To lastChainageOK
+                For i As Integer = Max(firstChainageOK, 0) To lastChainageOK
                     Dim chainage As Double = locations(i)
                     Dim y As Double = plotmm(chainage, positionOfTopLine, datumlevelWorld, scaley)
                     Dim drawmajor As Boolean = False
@@ -318,7 +318,7 @@ Public Class clsPlotBox
                               sectionlist As clsSectionsAtChainage, isMajor As Boolean)
 
         Dim firstChainageOK As Integer = -1
-        Dim lastChainageOK As Integer
+        Dim lastChainageOK As Integer = -1
         Dim num As Integer = -1
         If clipping > 0 Then
             For Each chain As Double In locations
@@ -332,8 +332,8 @@ Public Class clsPlotBox
                 End If
             Next
         End If
-        ' When no offset lies inside the frame, both indices end up 0, so only the first location
-        ' is visited.
+        ' When no offset lies inside the frame, the first index ends up 0 and the last -1, so no
+        ' location is visited.
         If firstChainageOK < 0 Then firstChainageOK = 0
         If lastChainageOK > locations.Count - 1 Then lastChainageOK = locations.Count - 1
 
