@@ -104,9 +104,9 @@ Public Class clsPlotCranking
         '   generally top of the pipes will be lower and the profile will become uneven.
         '   this is not really what we want but the best we can do.
 
-        plotList(0).plot_lowerRightX = plotList(0).text_lowerLeftX + plotList(0).pipe_scaledPlotLength
+        plotList(0).plot_lowerRightX = plotList(0).plot_lowerLeftX + plotList(0).pipe_scaledPlotLength
 
-        ' Pipe extents are rebuilt end to end from the first text start so they line up with the
+        ' Pipe extents are rebuilt end to end from the first plot start so they line up with the
         ' chained text.
         For zz As Integer = 1 To plotList.Count - 1
             plotList(zz).plot_lowerLeftX = plotList(zz - 1).plot_lowerRightX
