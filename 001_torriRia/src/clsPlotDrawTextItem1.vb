@@ -1197,8 +1197,8 @@ Public Class clsPlotDrawTextItem1
                 ' These are offsets in drawing units (divided by scale) from the line end point to
                 ' the pre-placement position. When autotext is given, they are replaced by offsets
                 ' from its original insert point.
-                plottedX = (firstLine.lastpt.X - worktextSide) / scale
-                plottedY = (firstLine.lastpt.Y - worktextHead) / scale
+                plottedX = (worktextSide - firstLine.lastpt.X) / scale
+                plottedY = (worktextHead - firstLine.lastpt.Y) / scale
             Else
                 plottedX = 0
                 plottedY = 0
@@ -1769,7 +1769,7 @@ Public Class clsPlotDrawTextItem1
     ''' <summary>
     ''' minDist, minPos, midPoint and squareBear are ByRef and change only when a closer point is
     ''' found, so repeated calls keep the overall minimum. A Nothing polyline sets minDist to 0.
-    ''' Otherwise midPoint is always replaced by a new point, even if no side was closer.
+    ''' Otherwise midPoint is created when it is Nothing and is otherwise updated in place.
     ''' </summary>
     Private Sub findnearestsideofortext(ByVal leaderLine As clsAutocadPolyLine, ByVal testx As Double, ByVal testy As Double, ByRef minDist As Double, ByRef minPos As Integer, ByVal extras As List(Of clsTempPoint), ByRef midPoint As clsTempPoint, ByRef squareBear As Double)
         ' with a line going to the side of the text..
@@ -1779,7 +1779,7 @@ Public Class clsPlotDrawTextItem1
             minDist = 0
             Exit Sub
         End If
-        midPoint = New clsTempPoint
+        If midPoint Is Nothing Then midPoint = New clsTempPoint
         Dim x As Double
         Dim y As Double
         Dim a As Double
