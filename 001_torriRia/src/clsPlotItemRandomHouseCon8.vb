@@ -15,15 +15,15 @@ Public Class clsPlotItemRandomHouseCon8
         Dim builder As New System.Text.StringBuilder
         builder.Append(plotstyle)
         builder.Append("|")
-        builder.Append(distance)
+        builder.Append(distance.ToString(System.Globalization.CultureInfo.InvariantCulture))
         builder.Append("|")
         builder.Append(fromP)
         builder.Append("|")
         builder.Append(location)
         builder.Append("|")
-        builder.Append(offset)
+        builder.Append(offset.ToString(System.Globalization.CultureInfo.InvariantCulture))
         builder.Append("|")
-        builder.Append(scale)
+        builder.Append(scale.ToString(System.Globalization.CultureInfo.InvariantCulture))
         builder.Append("|")
         Return builder.ToString
     End Function
