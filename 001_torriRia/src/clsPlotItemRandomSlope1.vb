@@ -107,11 +107,12 @@ Public Class clsPlotItemRandomSlope1
         End If
         For Each reclt In listofitems
             ' The style is only fetched again when this item's style name differs from the last
-            ' one loaded. A blank item style reuses the last loaded name.
+            ' one loaded. A blank item style uses the list style.
             If (reclt.plotstyle = styleName) Then
             Else
                 If (Trim(reclt.plotstyle) = "") Then
-                    plotstyle = zdat.localPlotItems.getstyle(styleName)
+                    plotstyle = zdat.localPlotItems.getstyle(Me.plotstyle)
+                    styleName = Me.plotstyle
                 Else
                     plotstyle = zdat.localPlotItems.getstyle(reclt.plotstyle)
                     styleName = reclt.plotstyle
@@ -203,7 +204,6 @@ Public Class clsPlotItemRandomSlope1
                     myCollection.insertPt50.x = reclt.x
                     myCollection.insertPt50.y = reclt.y
                     myCollection.labelStyleId12 = plotstyle.internalID
-                    setoutarray = New List(Of clsMyObjectCollection)
                     plotstyle.addLabel(setoutarray, reclt.x, reclt.y, slopebear, scaling.returnScale, myCollection, ent, plotsettings)
 
                 Else
@@ -648,7 +648,7 @@ Public Class clsPlotItemRandomSlope1
                     labelsInsert = xdataRandom.entityXYFound
                     ' Only a moved insert changes the stored point 1. Point 2 keeps its stored
                     ' value.
-                    If (plotstyle.movedEntityIsInsert(splitExt.textID) = True) Then
+                    If (labelsInsert IsNot Nothing AndAlso plotstyle.movedEntityIsInsert(splitExt.textID) = True) Then
 
                         entityX = labelsInsert.x
                         entityY = labelsInsert.y
