@@ -160,6 +160,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
 
             ' The loop below changes plotstyle and plotstyleClass, so both start from the list
             ' default for each viewport.
+            plotstyle = Me.plotstyle
             plotstyleClass = zdat.localPlotItems.getstyle(plotstyle)
             For Each x As clsPlotItemRandomSurface5 In Me.listofitems
                 'if x is outside of a window then neglect it
@@ -173,6 +174,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
                     If x.plotstyle = plotstyle Then 'exit the loop as before
                         'continue to addLabels call
                     ElseIf Trim(x.plotstyle) = "" Then
+                        plotstyle = Me.plotstyle
                         plotstyleClass = zdat.localPlotItems.getstyle(plotstyle)
                     Else
                         plotstyleClass = zdat.localPlotItems.getstyle(x.plotstyle)
@@ -244,6 +246,7 @@ Public Class clsPlotItemRandomSurface6 'this single class has all the data for o
             If x.plotstyle = plotstyle Then 'exit the loop as before
                 'continue to addLabels call
             ElseIf Trim(x.plotstyle) = "" Then
+                plotstyle = Me.plotstyle
                 plotstyleClass = zdat.localPlotItems.getstyle(plotstyle)
             Else
                 plotstyleClass = zdat.localPlotItems.getstyle(x.plotstyle)
