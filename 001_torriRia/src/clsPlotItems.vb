@@ -272,7 +272,7 @@ Public Class clsPlotDrawBlock3
     End Function
     ''' <summary>
     ''' Fields are read by position and must stay in the order makeARDString writes them; p(0) is
-    ''' the FID and is skipped. Any failure, such as a short string or a non-numeric scale, stops at
+    ''' the FID and is skipped. Any failure, such as a short string, stops at
     ''' that field and leaves the later fields at their previous values.
     ''' </summary>
     Public Sub breakString(param As String) Implements IPlotItems.breakString
@@ -283,7 +283,7 @@ Public Class clsPlotDrawBlock3
             chkIncludeInBorder = p(3)
             txtdrotate = Val(p(4))
             txtdyscale = Val(p(5))
-            txtdxscale = p(6)
+            txtdxscale = Val(p(6))
             txtdy = Val(p(7))
             txtdx = Val(p(8))
             ' Flags are trimmed because they are compared with "1" exactly.
