@@ -230,6 +230,7 @@ Public Class clsPolygonFromTriangles2
                         polygonList.Add(pp)
                         ppl = pointList.Item(nextVertex)
                         nextPt = nextVertex
+                        pp.polygon.Add(nextVertex)
                         pp.polygon.Add(ppl.Item(0))
                         ppl.RemoveAt(0)
                         If ppl.Count = 0 Then
