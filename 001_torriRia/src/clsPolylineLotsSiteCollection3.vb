@@ -6,8 +6,8 @@ Public Class clsPolylineLotsSiteCollection3
     Public Sub New()
         ' makedefault runs before readallsites so the default file it writes is found by the
         ' folder scan.
-        makedefault()
         readLastNo()
+        makedefault()
         readallsites()
     End Sub
     Public Sub makedefault()
