@@ -35,6 +35,7 @@ Public Class clsPreviousSubgradeOuterDepths
         Dim diff As Double
 
         newdata = original
+        If newdata.depths IsNot Nothing Then ReDim Preserve newdata.depths(UBound(newdata.depths))
 
         For i = 1 To UBound(adjustDepths)
             layer = adjustDepths(i).thisLayerNumberMatches
