@@ -251,9 +251,9 @@ Public Class clsProfSections42
                             plotline.x2 = plotline.x1
                             plotline.y1 = Me.localSettingsSection.positionOfTopLine
                             plotline.y2 = keyPair.Value.maximumScaledYValue
+                            plotline.lineLayer = .data.cboLineLayer
+                            Me.plotobjects.linesADD(plotline)
                         End If
-                        plotline.lineLayer = .data.cboLineLayer
-                        Me.plotobjects.linesADD(plotline)
                     Next
                 End If
 
@@ -378,6 +378,7 @@ Public Class clsProfSections42
 
                 For Each textItem As clsFrmProfLevelsVC0 In Me.data.sampleLineText
                     If textItem.chkActive = "1" Then
+                        sideText = ""
 
                         Select Case textItem.itemNo
 
