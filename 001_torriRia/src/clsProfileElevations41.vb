@@ -228,7 +228,7 @@ Public Class clsProfileElevations41
             End With
             plotobjects.linesADD(line1)
 
-            ' Cleared once per chainage, not once per item.
+            ' Cleared once per chainage; the label text is also cleared once per item.
             te = ""
             chainage1 = Nothing
 
@@ -236,6 +236,7 @@ Public Class clsProfileElevations41
             text1 = New List(Of clsAutocadText)
 
             For Each thing1 As clsFrmProfLevelsVC0 In data.elevationText
+                te = ""
 
                 ' Under Option Compare Text the item names match regardless of case.
                 Select Case thing1.itemNo
