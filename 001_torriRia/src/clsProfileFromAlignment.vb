@@ -394,7 +394,7 @@ Public Class clsProfileFromAlignment
         existingProfile.delete()
         ReDim Preserve profile(j)
         '-- set the extension
-        Dim surfaceName As String
+        Dim surfaceName As String = surface
         Dim startChainagePlotting() As modStructures.profileType
         Dim endChainagePlotting() As modStructures.profileType
         ReDim startChainagePlotting(0)
