@@ -152,6 +152,7 @@ Public Class clsProfilePlotEdit
         If startIsCommon Then
             'take no action - vc start & end are the same
             startDeltaX = plotmm(startPoly.vcChainage, 0, startProfileChainage6, scalex1) + originx4 - lastXValue
+            If lastXValue < -1.0E+29 Then startDeltaX = -1.0E+30
         Else
             plotVertical(labelsPlotting, startPoly, startDeltaX, "S")
         End If
