@@ -286,6 +286,7 @@ Public Class clsProfilePlotOnePt1
         Dim xval, level1 As Double
 
         For i = 0 To plotPts.Count - 2
+            If plotPts.Item(i).nolevel Or plotPts.Item(i + 1).nolevel Then Continue For
             If myUtility.LineIntersectPts(leftxval, level, rightxval, level, plotPts.Item(i).chainage, plotPts.Item(i).level, plotPts.Item(i + 1).chainage, plotPts.Item(i + 1).level, xval, level1, False, 0.001) Then
 
                 intersects.Add(xval)
