@@ -321,9 +321,9 @@ Public Class clsProfileSplitDatum
     End Sub
 
     Public Sub addShiftToRanges(ByRef mainAlign1 As Integer, ByRef align2 As Integer)
-        ' If getSHift raises, the loop carries on and the range takes whatever startchain last
-        ' held.
-        On Error Resume Next
+        ' If getSHift raises, the error passes to the caller and no range is left with a
+        ' stale chainage.
+        On Error GoTo 0
         Dim i As Integer
         Dim startchain, leftlevel, rightlevel As Double
 
