@@ -24,7 +24,7 @@ Public Class clsProfileSuperLabel
 
         For i = 1 To UBound(result)
             testAR = Split(result(i), ",")
-            If UCase(roadName) = Trim(UCase(testAR(0))) Then
+            If UBound(testAR) >= 1 AndAlso UCase(roadName) = Trim(UCase(testAR(0))) Then
                 Return UCase(Trim(testAR(1)))
             End If
         Next
