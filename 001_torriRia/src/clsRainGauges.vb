@@ -48,6 +48,7 @@ Public Class clsRainGauge0
             End If
             If .returnChecked Then
                 If Not .returnInList(cboReturnPeriod) Then
+                    Return False
                 End If
             End If
         End With
