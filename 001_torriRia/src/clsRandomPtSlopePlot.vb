@@ -42,6 +42,7 @@ Public Class clsRandomSlopesPlot
         Else
             tslope = New clsSurfaceSlope
         End If
+        If tslope Is Nothing Then tslope = New clsSurfaceSlope
 
         ' Slope is level difference over plan distance, e.g. levels 10 and 12 at 40 apart give
         ' 0.05. Zero distance gives 0 to avoid dividing by zero.
@@ -134,6 +135,7 @@ Public Class clsRandomPtPlot
             tslope = New clsSurfaceSlope
         End If
 
+        If tslope Is Nothing Then tslope = New clsSurfaceSlope
         ' Without a second surface level2 is 0, so depth, cut and fill all equal level1.
         If surf2 > 0 Then
             level2 = zdat.mysurface.getHeight(surf2, x, y)
@@ -208,7 +210,7 @@ Public Class clsRandomPtPlot
         Yv = y
         ' The label follows the surface slope direction only when the style has a slope; otherwise
         ' it sits at bearing 0.
-        If plotStyle.hasslope Then
+        If plotStyle IsNot Nothing AndAlso plotStyle.hasslope Then
             startBear = tslope.textangle
         Else
             startBear = 0
@@ -362,7 +364,7 @@ Public Class clsAlignmentChainageRangeAnnotation0
     Public endCh As Double
     Public labelGroup As String
     Public Function makeString() As String
-        Return "annoChRange|" + startCh.ToString + "|" + endCh.ToString + "|" + labelGroup
+        Return "annoChRange|" + startCh.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + endCh.ToString(System.Globalization.CultureInfo.InvariantCulture) + "|" + labelGroup
     End Function
     Public Sub breakString(data As String)
         Dim bits As String() = Split(data, "|")
