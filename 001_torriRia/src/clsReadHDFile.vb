@@ -55,15 +55,15 @@ Public Class clsReadHDFile
         End If
         ' check the xml is metric
         Dim default_branch As Xml.XmlNodeList = myDoc.GetElementsByTagName("Units")
-        ' angularUnit stays 0 unless a Metric element names radians or decimal degrees. It scales
-        ' every curve delta below.
+        ' angularUnit stays 0 unless a Metric or Imperial element names radians or decimal degrees.
+        ' It scales every curve delta below.
         Dim metrics As Boolean = False
         For Each node As Xml.XmlNode In default_branch
             'iterate thru all children of this node
             For Each kid As Xml.XmlNode In node.ChildNodes
                 Select Case kid.Name
-                    Case "Metric"
-                        metrics = True
+                    Case "Metric", "Imperial"
+                        If kid.Name = "Metric" Then metrics = True
                         Dim att As Xml.XmlAttributeCollection = kid.Attributes
                         Dim n As Xml.XmlAttribute = att.ItemOf("angularUnit")
                         ' Option Compare Text makes this match, and the other string cases in this
@@ -95,6 +95,7 @@ Public Class clsReadHDFile
 
 getonworthy:
         default_branch = myDoc.GetElementsByTagName("Alignment")
+        belrezaAlignUpdates = New List(Of clsAlignmentUpdates)
         For Each Anode As Xml.XmlNode In default_branch
             'iterate thru all children of this node
             Dim att As Xml.XmlAttributeCollection = Anode.Attributes
@@ -111,9 +112,6 @@ getonworthy:
             n = att.ItemOf("length")
             Dim length As Double = Val(n.Value)
 
-            ' Recreated for each Alignment element, so after the loop it holds at most the entry
-            ' from the last one.
-            belrezaAlignUpdates = New List(Of clsAlignmentUpdates)
             ' List.Contains compares exactly, so names in readlist must match the file's letter
             ' case, unlike the other string comparisons here.
             If readlist.Contains(name) = False Then GoTo nextalign
@@ -141,14 +139,14 @@ getonworthy:
                                         Select Case subkid2.Name
                                             Case "Start"
                                                 ' Points are given as "northing easting" separated
-                                                ' by a single space, so index 0 is Y and index 1 is
+                                                ' by white space, so index 0 is Y and index 1 is
                                                 ' X. Example: "6250.00 3120.50" gives X 3120.5, Y
-                                                ' 6250. Extra spaces shift the indices.
-                                                barray = Split(subkid2.InnerText, " ")
+                                                ' 6250. Runs of spaces, tabs or line breaks count as one.
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aline.InTanX = Val(barray(1))
                                                 aline.InTanY = Val(barray(0))
                                             Case "End"
-                                                barray = Split(subkid2.InnerText, " ")
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aline.OutTanX = Val(barray(1))
                                                 aline.OutTanY = Val(barray(0))
                                         End Select
@@ -196,15 +194,15 @@ getonworthy:
                                         For Each subkid2 As Xml.XmlNode In subkid
                                             Select Case subkid2.Name
                                                 Case "Start"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.InTanX = Val(barray(1))
                                                     aSpiral.InTanY = Val(barray(0))
                                                 Case "End"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.StartCveX = Val(barray(1))
                                                     aSpiral.StartCveY = Val(barray(0))
                                                 Case "PI"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.IpX = Val(barray(1))
                                                     aSpiral.IpY = Val(barray(0))
                                             End Select
@@ -228,15 +226,15 @@ getonworthy:
                                         For Each subkid2 As Xml.XmlNode In subkid
                                             Select Case subkid2.Name
                                                 Case "Start"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.EndCveX = Val(barray(1))
                                                     aSpiral.EndCveY = Val(barray(0))
                                                 Case "End"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.OutTanX = Val(barray(1))
                                                     aSpiral.OutTanY = Val(barray(0))
                                                 Case "PI"
-                                                    barray = Split(subkid2.InnerText, " ")
+                                                    barray = splitPoint(subkid2.InnerText)
                                                     aSpiral.IpX = Val(barray(1))
                                                     aSpiral.IpY = Val(barray(0))
                                             End Select
@@ -268,19 +266,19 @@ getonworthy:
                                     For Each subkid2 As Xml.XmlNode In subkid
                                         Select Case subkid2.Name
                                             Case "Start"
-                                                barray = Split(subkid2.InnerText, " ")
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aCurve.StartCveX = Val(barray(1))
                                                 aCurve.StartCveY = Val(barray(0))
                                             Case "End"
-                                                barray = Split(subkid2.InnerText, " ")
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aCurve.EndCveX = Val(barray(1))
                                                 aCurve.EndCveY = Val(barray(0))
                                             Case "PI"
-                                                barray = Split(subkid2.InnerText, " ")
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aCurve.IpX = Val(barray(1))
                                                 aCurve.IpY = Val(barray(0))
                                             Case "Center"
-                                                barray = Split(subkid2.InnerText, " ")
+                                                barray = splitPoint(subkid2.InnerText)
                                                 aCurve.CurveCentrex = Val(barray(1))
                                                 aCurve.CurveCentreY = Val(barray(0))
                                         End Select
@@ -468,12 +466,13 @@ ter1:
             Dim aa As clsAlignAnnotation_cc = alignAnnotateStuffJob.returnDefaultAnnotation(description)
             If aa Is Nothing Then aa = alignAnnotateStuffJob.returnDefaultAnnotation("ROAD")
             Dim useAlign As clsMyAlignment = myalign.GetAlignment(name, True)
-            ' IPMethod is a by-value parameter, so once cleared here it stays False for every
-            ' later alignment in the file.
-            If IPMethod Then
-                If Not useAlign.canSupportIPMethod(theConstruct) Then IPMethod = False
+            ' IPMethod is applied to this alignment only where it can support it; later
+            ' alignments are checked afresh.
+            Dim useIPMethod As Boolean = IPMethod
+            If useIPMethod Then
+                If Not useAlign.canSupportIPMethod(theConstruct) Then useIPMethod = False
             End If
-            useAlign.createAlignFromElements(theConstruct, IPMethod, IPMethod, Nothing)
+            useAlign.createAlignFromElements(theConstruct, useIPMethod, useIPMethod, Nothing)
             useAlign.expandAlign()
             If aa IsNot Nothing Then useAlign.alignAnnotate_cc = aa
             useAlign.saveAlignment()
@@ -492,6 +491,10 @@ nextalign:
         Next Anode
 
     End Sub
+
+    Private Function splitPoint(ByVal text As String) As String()
+        Return text.Split(New Char() {" "c, ControlChars.Tab, ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
 
 
 End Class
