@@ -40,9 +40,9 @@ Public Class clsRetainByAlign0
         s = Split(data, "\G#@")
         info = Split(s(0), "|")
         cboMainRoadName = info(0)
-        txtdstartchainage = myUVal(info(1))
-        txtdendchainage = myUVal(info(2))
-        cboside = info(3)
+        cboside = info(1)
+        txtdstartchainage = myUVal(info(2))
+        txtdendchainage = myUVal(info(3))
         info = Split(s(1), "\#@")
         segments = New List(Of clsRetainByAlignment1)
         Dim n As clsRetainByAlignment1
