@@ -419,13 +419,13 @@ Public Class clsRoadMaxMinSections
             If xR1 > xR2 Then
                 ' Puts the lower offset first for the copy.
                 swapDouble(xR1, xR2)
-                section1.design.CopySectionTwo(t, n, xR1, xR2, True)
-                newpoints01 = New List(Of sectionTYPEQZ)
-                For i1 = 1 To n
-                    newpoints01.Add(t(i1))
-                Next
-                Return newpoints01 'section 1 is wholly within section 2
             End If
+            section1.design.CopySectionTwo(t, n, xR1, xR2, True)
+            newpoints01 = New List(Of sectionTYPEQZ)
+            For i1 = 1 To n
+                newpoints01.Add(t(i1))
+            Next
+            Return newpoints01 'section 1 is wholly within section 2
         End If
 
         'here the minimum value is less than zero so have a go.
