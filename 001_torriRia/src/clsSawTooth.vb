@@ -134,6 +134,14 @@ Public Class clsSawTooth
                         Continue For
                     End If
                 End If
+                If inRange(Me.dataToDraw(oneSeg).x, minpt.x, maxpt.x) Then
+                    minpt.y = Math.Min(minpt.y, Me.dataToDraw(oneSeg).y)
+                    maxpt.y = Math.Max(maxpt.y, Me.dataToDraw(oneSeg).y)
+                End If
+                If inRange(Me.dataToDraw(oneSeg + 1).x, minpt.x, maxpt.x) Then
+                    minpt.y = Math.Min(minpt.y, Me.dataToDraw(oneSeg + 1).y)
+                    maxpt.y = Math.Max(maxpt.y, Me.dataToDraw(oneSeg + 1).y)
+                End If
                 ' A segment crossing a window edge contributes the interpolated height at that
                 ' edge. When one segment spans both edges, only the minimum-x crossing is used.
                 If inRange(minpt.x, Me.dataToDraw(oneSeg).x, Me.dataToDraw(oneSeg + 1).x) Then
