@@ -16,7 +16,7 @@ Public Class clsscanlistAndNames
         ' A first entry of "*" accepts every name.
         If Me.listofnames(0) = "*" Then Return True
 
-        If Me.listofnames.Contains(name) Then Return True
+        If Me.listofnames.Exists(Function(n) n = name) Then Return True
 
         Return False
     End Function
