@@ -206,8 +206,8 @@ Public Class clsSection1
                 If leftOf(xmin, xsectCLS(i).offsetQZ - xoffset) Then Return False
                 If leftOf(xmax, xsectCLS(i - 1).offsetQZ - xoffset) Then
                     If myUtility.LineIntersectPts(x1, y1, x2, y2,
-                                      xsectCLS(i).offsetQZ + xoffset, xsectCLS(i).levelQZ - yoffset,
-                                      xsectCLS(i - 1).offsetQZ + xoffset, xsectCLS(i - 1).levelQZ - yoffset, x5, y5, False, 0.001) Then
+                                      xsectCLS(i).offsetQZ - xoffset, xsectCLS(i).levelQZ - yoffset,
+                                      xsectCLS(i - 1).offsetQZ - xoffset, xsectCLS(i - 1).levelQZ - yoffset, x5, y5, False, 0.001) Then
                         Return True
 
                     End If
@@ -397,7 +397,7 @@ Public Class clsSection1
             If inBetweenWithTolerance(xsectCLS(i).offsetQZ, offset1, offset2, 0.001) Then
                 listOfLevels.Add(xsectCLS(i).levelQZ)
             End If
-            If (i + 1) <> ptCounter Then
+            If i < ptCounter Then
                 If inBetweenWithTolerance(offset1, xsectCLS(i).offsetQZ, xsectCLS(i + 1).offsetQZ, 0.001) Then
                     myUtility.RoadPtsInterpolate(xsectCLS(i).offsetQZ, xsectCLS(i).levelQZ,
                                                  xsectCLS(i + 1).offsetQZ, xsectCLS(i + 1).levelQZ, offset1, level)
@@ -1644,10 +1644,10 @@ Public Class clsSection1
 
     End Function
 
-    Public Function findnearestCodePairs(offset As Double, ByRef code1 As Double, ByRef offset1 As Double,
-                         ByRef code2 As String, offset2 As Double) As Integer
+    Public Function findnearestCodePairs(offset As Double, ByRef code1 As String, ByRef offset1 As Double,
+                         ByRef code2 As String, ByRef offset2 As Double) As Integer
 
-        If ptCounter = 0 Then Return ""
+        If ptCounter = 0 Then Return 0
         If ptCounter > UBound(xsectCLS) Then ptCounter = UBound(xsectCLS)
         Dim a As Integer = ptCounter
         If a > UBound(xsectCLS) Then
