@@ -553,9 +553,9 @@ Public Class clsSectionFilter
             pts.Add(p01)
         Next
         ' Right points not past the last left x by more than 0.0005 are skipped, which drops the
-        ' centre-line point that separateLeftRight puts on both sides. leftSide must hold at least
-        ' one point here.
-        Dim tol As Double = leftSide(leftSide.Count - 1).x + 0.0005
+        ' centre-line point that separateLeftRight puts on both sides. With leftSide empty, every
+        ' right point is kept.
+        Dim tol As Double = If(leftSide.Count > 0, leftSide(leftSide.Count - 1).x + 0.0005, -1.0E+30)
         For Each xypt As xyzoffset In rightSide
             If xypt.x > tol Then
                 p01 = New clsSectionPoint0
@@ -777,7 +777,7 @@ Public Class clsSectionFilter
         For i As Integer = startPt + 1 To endPt - 1
             grade = Math.Abs(currentlist(i).level - (gra * currentlist(i).offset + int))
             dist = Math.Max(grade, dist)
-            If dist > distTol3 Then Return dist
+            If dist > minOffsetDist4 Then Return dist
 
         Next
         Return dist
