@@ -271,7 +271,7 @@ Public Class clsSectionManager
         '.................................
         For Each item In newList
             newch = item.Value.gch.chainage
-            keynewitem = makeKey(newch)
+            keynewitem = item.Key
             If chainDictionary.ContainsKey(keynewitem) Then
                 'this occurs when chainage entered twice on a grading file but this not match the existing file chainages 
                 'therefore not key found.
