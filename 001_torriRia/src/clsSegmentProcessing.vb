@@ -15,11 +15,11 @@ Public Class clsSegmentProcessing
                 Case lineSegmentArcStatus.linesegment1
                     Dim x3 As Double = 0
                     Dim l1, l2 As Double
-                    ' Tested against the last kept segment, whatever its status. When l2 is within
-                    ' 0.001 the new end point extends that segment instead of starting a new
-                    ' piece.
+                    ' Tested against the last kept segment. When that segment is a straight line
+                    ' and l2 is within 0.001 the new end point extends that segment instead of
+                    ' starting a new piece.
                     qDistAlong(newbits(num).pt1.section.xQZ, newbits(num).pt1.section.yQZ, newbits(num).pt2.section.xQZ, newbits(num).pt2.section.yQZ, bits(i).pt2.section.xQZ, bits(i).pt2.section.yQZ, x3, l1, l2)
-                    If System.Math.Abs(l2) > 0.001 Then
+                    If newbits(num).status <> lineSegmentArcStatus.linesegment1 OrElse System.Math.Abs(l2) > 0.001 Then
                         newbits.Add(bits(i))
                     Else
                         newbits(num).pt2 = bits(i).pt2
