@@ -1,4 +1,5 @@
 Option Compare Text
+Imports System.Globalization
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
@@ -21,13 +22,13 @@ Public Class clsSetOutSpacingStyle0
         sb.Append("SpacingStyle|")
         sb.Append(cboSpacingStyleName)
         sb.Append("|")
-        sb.Append(txtDTangentSpacing.ToString)
+        sb.Append(txtDTangentSpacing.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(txtDFractionValue.ToString)
+        sb.Append(txtDFractionValue.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(txtDEqualSpacing.ToString)
+        sb.Append(txtDEqualSpacing.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
-        sb.Append(txtdSwitchOverLength.ToString)
+        sb.Append(txtdSwitchOverLength.ToString(CultureInfo.InvariantCulture))
         sb.Append("|")
         sb.Append(optMethod.ToString)
         sb.Append("|")
