@@ -254,7 +254,11 @@ noClosing:
             myline.addNextPoint(txtdSwalex.Value, txtdSwaley.Value)
         End If
         Dim bearing As Double
-        bearing = myUtility.calcbearing(txtdGRX.Value, txtdGRY.Value, txtdROWX.Value, txtdROWY.Value)
+        If Trim(txtdROWX.text) <> "" Then
+            bearing = myUtility.calcbearing(txtdGRX.Value, txtdGRY.Value, txtdROWX.Value, txtdROWY.Value)
+        Else
+            bearing = myUtility.calcbearing(txtdGRX.Value, txtdGRY.Value, txtdSwalex.Value, txtdSwaley.Value)
+        End If
         bearing = Math.PI / 2 - bearing
         myobj.polylines.Add(myline)
         addtext(txtdROWX, txtdROWY, txtdROWZ, myobj, bearing)
@@ -407,7 +411,7 @@ noClosing:
         designVar.Add(optSBDelta)
         designVar.Add(optSBDist)
         designVar.Add(optSBSQ)
-        designVar.Add(optswdeltaz)
+        designVar.Add(optswsq)
         designVar.Add(optswdeltaz)
         designVar.Add(optswdist)
         designVar.Add(txtsbdeltaz)
