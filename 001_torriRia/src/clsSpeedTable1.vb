@@ -71,7 +71,7 @@ Public Class clsSpeedTable1
 
         ' The cache is by path only, so an edited file with the same name is not read again.
         If lastReadFile = fileName Then Exit Sub
-        lastReadFile = fileName
+        lastReadFile = ""
 
         Dim lines() As String = File.ReadAllLines(fileName)
 
@@ -142,6 +142,7 @@ Public Class clsSpeedTable1
             If idx.speed > highestSpeed.speed Then highestSpeed = idx
             If idx.speed < lowestSpeed.speed Then lowestSpeed = idx
         Next
+        lastReadFile = fileName
     End Sub
 
     Public Sub addToSpeedList(newitem As clsSpeedTable0)
