@@ -26,8 +26,9 @@ Public Class clsStringIdentifiervbmgd2
     Public Function firstItem(data As String, sep As String) As String
 
         Dim i As Integer = InStr(data, sep)
-        ' Text before the first sep, upper-cased. If sep is absent, InStr returns 0 and Mid throws
-        ' on length -1.
+        If i = 0 Then i = Len(data) + 1
+        ' Text before the first sep, upper-cased. If sep is absent, InStr returns 0 and the
+        ' whole text is used.
         firstItem = UCase(Mid(data, 1, i - 1))
 
     End Function
