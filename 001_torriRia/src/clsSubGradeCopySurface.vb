@@ -498,6 +498,7 @@ Public Class clsSubGradeCopySurface
         Dim cnt As Integer, cntn As Integer
         For Each aSubGradeCopy In Me.finalp3
             Dim newSection As New clsSection1
+            newList = New qList2
             For cnt = 0 To aSubGradeCopy.Count - 2
 
                 newList.addALine(cnt, aSubGradeCopy(cnt), cnt + 1, aSubGradeCopy(cnt + 1))
