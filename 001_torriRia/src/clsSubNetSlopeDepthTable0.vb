@@ -20,9 +20,10 @@ Public Class clsSubNetSlopeDepthTable0
     ''' to 15, with a trailing "|".
     ''' </summary>
     Public Function makeString() As String
-        makeString = FID() & "|" & startCh.ToString & "|" & endCh.ToString & "|" & insideCode & "|" & outSideCOde & "|" & layer & "|"
-        makeString = makeString & insideMatchLayer & "|" & insideThick1.ToString & "|" & insideThick2.ToString & "|" & slope1.ToString & "|" & slope2.ToString & "|" & outsideThickness1.ToString & "|" & outsideThickness2.ToString & "|" & slopeModeIS & "|" & calculateBy1To7 & "|"
-        makeString = makeString & adjustThick.ToString & "|"
+        Dim ic As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InvariantCulture
+        makeString = FID() & "|" & startCh.ToString(ic) & "|" & endCh.ToString(ic) & "|" & insideCode & "|" & outSideCOde & "|" & layer & "|"
+        makeString = makeString & insideMatchLayer & "|" & insideThick1.ToString(ic) & "|" & insideThick2.ToString(ic) & "|" & slope1.ToString(ic) & "|" & slope2.ToString(ic) & "|" & outsideThickness1.ToString(ic) & "|" & outsideThickness2.ToString(ic) & "|" & slopeModeIS & "|" & calculateBy1To7 & "|"
+        makeString = makeString & adjustThick.ToString(ic) & "|"
     End Function
     Public Function FID() As String
         Return "SUBDEPTH"
