@@ -139,6 +139,7 @@ Public Class clsSubgrade3
                                 ' Using only disposes the managed wrapper at the end of the block.
                                 Using acSol3D As New Solid3d() ' Define 3D object
 
+                                    acSol3D.CreateSculptedSolid(surfaceArray, myCollection)
                                     acBlkTblRec.AppendEntity(acSol3D)
                                     acTrans.AddNewlyCreatedDBObject(acSol3D, True)
                                     acSol3D.Layer = "CSD-" & matlist1.material

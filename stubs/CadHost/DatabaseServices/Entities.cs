@@ -536,5 +536,7 @@ namespace Teigha.DatabaseServices
         internal const string DxfTypeName = "3DSOLID";
         public Solid3d() { }
         public override void TransformBy(Matrix3d m) { }
+        // The stand-in keeps no solid geometry: shaping a solid from bounding surfaces leaves it as it is.
+        public void CreateSculptedSolid(Entity[] limitingBodies, IntegerCollection limitingFlags) { }
     }
 }
