@@ -59,12 +59,12 @@ Public Class clsSundryTranslation1
 
 
             Select Case Trim(parts(0))
-                ' Code 1 starts a new item. A repeated ID makes Dictionary.Add throw.
+                ' Code 1 starts a new item. A repeated ID replaces the earlier item.
                 Case "1"    'ID on new item
                     sundryT = New clsSundryTranslation0
                     sundryT.ID = Trim(parts(1))
 
-                    translist.Add(sundryT.ID, sundryT)
+                    translist(sundryT.ID) = sundryT
 
 
                 ' Code 2 and 3 lines must follow a code 1 line, because they write to the current
@@ -84,13 +84,13 @@ nextLine:
     End Sub
 
     ''' <summary>
-    ''' Returns the key itself when no translation exists. It returns Nothing for an ID that had no
+    ''' Returns the key itself when no translation exists, including an ID that had no
     ''' code 3 line.
     ''' </summary>
     Public Function findTranslation(ByVal key As String) As String
         readIn()
 
-        If translist.ContainsKey(key) Then
+        If translist.ContainsKey(key) AndAlso translist.Item(key).translated IsNot Nothing Then
             Return translist.Item(key).translated
         Else
             Return key
