@@ -258,8 +258,8 @@ Public Class clsSuper
             .values(2).radius = 100 : .values(2).transLen = 70
             .values(3).radius = 150 : .values(3).transLen = 45
             .values(4).radius = 170 : .values(4).transLen = 40
-            .values(5).radius = 200 : .values(5).transLen = 240
-            .values(6).radius = 30 : .values(6).transLen = 60
+            .values(5).radius = 200 : .values(5).transLen = 30
+            .values(6).radius = 240 : .values(6).transLen = 60
             .values(7).radius = 300 : .values(7).transLen = 25
             .values(8).radius = 360 : .values(8).transLen = 20
             .values(9).radius = 400 : .values(9).transLen = 20
