@@ -50,6 +50,7 @@ Public Class clsTemplate
         ReDim right_legs(0)
         ReDim oldLeft(0)
         ReDim oldRight(0)
+        ReDim origData(0)
         ReDim interpolations(0)
         ReDim conditional(0)
         keepslope = New List(Of clsVar057LIB)
@@ -660,12 +661,14 @@ Public Class clsTemplate
                             z = zdat.mysurface.getHeight(surfacenumber, E, N) + rightChanges(j).level
                             secLevel = calcs(rightPoint).levelQZ
                             If Err.Number = 0 Then
-                                calcs(rightPoint).levelQZ = z
-                                calcs(rightPoint).offsetQZ = offset
-                                If Trim(rightChanges(j).optionalInsideCode) <> "" Then
-                                    ' secLevel - z is the point's drop; inner points up to the
-                                    ' inside code move by the same amount.
-                                    adjustInsideRight(rightPoint, calcs, rightChanges(j).optionalInsideCode, secLevel - z)
+                                If z > -1.0E+29 Then
+                                    calcs(rightPoint).levelQZ = z
+                                    calcs(rightPoint).offsetQZ = offset
+                                    If Trim(rightChanges(j).optionalInsideCode) <> "" Then
+                                        ' secLevel - z is the point's drop; inner points up to the
+                                        ' inside code move by the same amount.
+                                        adjustInsideRight(rightPoint, calcs, rightChanges(j).optionalInsideCode, secLevel - z)
+                                    End If
                                 End If
                             Else
                                 zdat.errorReport.addError(myalign.guidstuffCH(alignmentName, GUIDSTuff.output), chainage, errorReportingENUM.alignmentVarError, myalign.guidstuffCH(alignmentName, GUIDSTuff.output) + "  Unable to compute right elevation SURFACE at " + Trim(myUtility.fPbFormat(chainage, 10, 3)))
