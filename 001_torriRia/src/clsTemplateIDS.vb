@@ -100,9 +100,9 @@ Public Class clsTemplateIDS
         Return aList
     End Function
     Sub returnLabelsInList(ByRef stringNames() As String)
-        ' ReDim sets an upper bound of IDS.Count, so slot 0 stays empty and slots 1 to Count hold
-        ' the keys.
-        ReDim stringNames(IDS.Count)
+        ' ReDim sets an upper bound of zdat.templateIDS.IDS.Count, so slot 0 stays empty and slots 1
+        ' to Count hold the keys.
+        ReDim stringNames(zdat.templateIDS.IDS.Count)
 
         Dim i As Integer = 0
         'flip through the dictionary
