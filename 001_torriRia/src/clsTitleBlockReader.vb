@@ -44,9 +44,9 @@ Public Class clsTitleBlockReader
         For fnum = 0 To UBound(LayoutData) Step 2
             tempName = LayoutData(fnum)
             bits = Split(LayoutData(fnum + 1), ",")
-            ' From here on, any error in this procedure resumes at the next statement. A missing
-            ' field leaves its variable holding the previous record's value.
-            On Error Resume Next
+            ' Any error in this procedure goes to errorhandler, including a missing field on a
+            ' coordinate line.
+            On Error GoTo errorhandler
             x1 = Val(bits(0))
             y1 = Val(bits(1))
             x2 = Val(bits(2))
