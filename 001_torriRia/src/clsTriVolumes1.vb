@@ -230,6 +230,9 @@ Public Class clsTriVolumes2
 
         totalCut = 0
         totalFill = 0
+        cutArea = 0
+        fillArea = 0
+        computedvoltriangles.Clear()
         Dim a As Double
         Dim b As Double
         Dim c As Double
