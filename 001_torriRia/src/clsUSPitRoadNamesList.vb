@@ -48,9 +48,21 @@ Public Class clsUSPitRoadNamesList
         clone = New List(Of clsUSPitRoadNames)
         Dim newdata As clsUSPitRoadNames = Nothing
         For Each anitem In pits
-            Dim astring As String = anitem.makestring
+            Dim lines As New List(Of String)
+            anitem.makestring(lines)
             newdata = New clsUSPitRoadNames
-            newdata.breakString(astring)
+            For Each adata In lines
+                If Trim(adata) = "" Then Continue For
+                Dim bvar() As String = Split(adata, "|")
+                If bvar(0) = 2015 Then
+                    newdata.breakString(adata)
+                    newdata.roads.Clear()
+                ElseIf bvar(0) = 2016 Then
+                    Dim roaddata As New clsUSPitRoadNames0
+                    roaddata.breakstring(adata)
+                    newdata.roads.Add(roaddata)
+                End If
+            Next
             clone.Add(newdata)
         Next
     End Sub
