@@ -161,6 +161,11 @@ Public Class clsUniversalDataChainage1
             End If
             dataList.Add(topData)
         Next
+        ' Each chainage's stamp as it stood before this call, for the GUID editTime test below.
+        Dim priorStamp As New Dictionary(Of clsUniversalDataSection0, String)
+        For Each pitem As clsUniversalDataSection0 In dataList
+            priorStamp(pitem) = pitem.creationTime
+        Next
         Dim surfaceNumber As Integer
         surfaceNumber = myalign.findAlignment(surfaceNumber)
         If ADD_LIST.Count > 0 AndAlso myalign.findAlignment(alName) > 0 Then
@@ -303,7 +308,7 @@ Public Class clsUniversalDataChainage1
                         ' A blank editTime never forces a resample. The test compares strings, so
                         ' it orders correctly only if both stamps use a format that sorts as text.
                         If Trim(thiSs.editTime) <> "" Then
-                            If thiSs.editTime > pitem.creationTime Then
+                            If thiSs.editTime > priorStamp(pitem) Then
                                 pitem.guidData(surfaceNumber) = Nothing
                             End If
                         End If
@@ -451,7 +456,7 @@ Public Class clsUniversalDataChainage1
                         trimSectionCodes(section1.section, thiSs)
                         ' Trimming runs before this check. A section whose first point is labelled
                         ' NODATA is emptied to ptCount 0 and a single unused element.
-                        If UBound(section1.section.xsectCLS) > 1 Then
+                        If UBound(section1.section.xsectCLS) >= 1 Then
                             If UCase(section1.section.xsectCLS(1).desLabelQZ) = "NODATA" Then
                                 section1.section.ptCount = 0
                                 ReDim section1.section.xsectCLS(0 To 0)
