@@ -77,7 +77,7 @@ Public Class clsUnstableTempCond1
         Dim entries() As String
         Dim ca As clsUnstableTemplate1 = Nothing
         Dim lc As clsUnstableTempCond0 = Nothing
-        Dim type As Integer
+        Dim type As Integer = -1
         Dim line As String
         Dim cleanline As String
 
