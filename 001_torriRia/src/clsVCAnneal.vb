@@ -15,6 +15,7 @@ Public Class clsVCAnneal1
             pt = New clsVCAnneal0
             pt.chain = x(i)
             pt.level = y(i)
+            pts.Add(pt)
         Next
     End Sub
     ''' <summary>
@@ -33,7 +34,7 @@ Public Class clsVCAnneal1
         Return val
     End Function
     Function findy(ByVal x As Double)
-        For i = 0 To pts.Count - 1
+        For i = 0 To pts.Count - 2
             If x >= pts(i).chain And x <= pts(i + 1).chain Then
 
             End If
