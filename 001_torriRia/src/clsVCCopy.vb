@@ -1145,8 +1145,8 @@ Public Class clsVCCopy
     End Sub
     ''' <summary>
     ''' Gives grades for a trial IP at XValue, YValue against its neighbours, and the longest curve
-    ''' it could take without meeting their curves. Outside the profile the single grade is
-    ''' multiplied by 100. Inside, both grades are plain ratios. Example: a previous curve ending at
+    ''' it could take without meeting their curves. Grades are plain ratios, outside the profile
+    ''' as inside. Example: a previous curve ending at
     ''' 120, a next curve starting at 190 and a trial at 150 leave room of 30 and 40, so maxLen =
     ''' 60.
     ''' </summary>
@@ -1167,14 +1167,14 @@ Public Class clsVCCopy
         If XValue < vc(1).chain Then
             'This ip is to the left of the proposed VC
             g1 = undefDbl
-            g2 = 100.0# * (YValue - vc(1).level) / (XValue - vc(1).chain)
+            g2 = (YValue - vc(1).level) / (XValue - vc(1).chain)
             Exit Sub
         End If
 
         If XValue > vc(NumIp).chain Then
             'This IP is to the right of the VC
             g2 = undefDbl
-            g1 = 100.0# * (YValue - vc(NumIp).level) / (XValue - vc(NumIp).chain)
+            g1 = (YValue - vc(NumIp).level) / (XValue - vc(NumIp).chain)
             Exit Sub
         End If
 
@@ -1321,8 +1321,8 @@ Public Class clsVCCopy
         'under redo.
 
         Dim iIATemp As Integer
-        ' Snapshot 1 is the floor: undo from it reports an error and leaves undoCount at 1. No
-        ' affectedRange event is raised here, unlike in reDoVC.
+        ' Snapshot 1 is the floor: undo from it reports an error and leaves undoCount at 1. As in
+        ' reDoVC, a restore raises affectedRange over the whole range.
         undoCount = undoCount - 1
         If undoCount < 1 Then
             bError = True
@@ -1335,6 +1335,7 @@ Public Class clsVCCopy
         startChain = undo(undoCount).startChain
         endChain = undo(undoCount).endChain
         CurrentIP = 0
+        RaiseEvent affectedRange(undefDbl, largeNum)
 
     End Sub
 
@@ -1400,6 +1401,7 @@ Public Class clsVCCopy
             CurrentIP = 0
             ReDim Preserve vc(NumIp)
             endChain = vc(NumIp).chain
+            bError = False
         Else
             'ok, its somewehere within the vertical curve
             For i = ipe To NumIp - 1
@@ -1491,6 +1493,7 @@ Public Class clsVCCopy
         If startChForEase < vc(1).chain Then
             'adjust point no 1
             vc(1).chain = startChForEase - 1.0
+            startChain = vc(1).chain
         End If
     End Sub
 
@@ -1509,6 +1512,7 @@ Public Class clsVCCopy
             'adjust the last point
 
             vc(NoIps).chain = endChForEase + 1.0
+            endChain = vc(NoIps).chain
         End If
     End Sub
 
@@ -1632,8 +1636,8 @@ Public Class clsVCCopy
 
     End Sub
     ''' <summary>
-    ''' Only the first parameter is tested, and an IP is marked when its curve span contains that
-    ''' chainage. Both parameters shadow the fields of the same name, so those fields are not
+    ''' An IP is marked when its curve span overlaps startChain to endChain. Both parameters
+    ''' shadow the fields of the same name, so those fields are not
     ''' changed.
     ''' </summary>
     Public Sub setSave(ByRef startChain As Double, ByRef endChain As Double)
@@ -1644,7 +1648,7 @@ Public Class clsVCCopy
         For i = 1 To NumIp
             StartCIP = vc(i).chain - vc(i).vcLen * 0.5
             EndCIP = vc(i).chain + vc(i).vcLen * 0.5
-            If startChain >= StartCIP Then
+            If endChain >= StartCIP Then
                 If startChain <= EndCIP Then
                     vc(i).ipSaved = 1
                 End If
@@ -1664,7 +1668,7 @@ Public Class clsVCCopy
         For i = 1 To NumIp
             StartCIP = vc(i).chain - vc(i).vcLen * 0.5
             EndCIP = vc(i).chain + vc(i).vcLen * 0.5
-            If startChain >= StartCIP Then
+            If endChain >= StartCIP Then
                 If startChain <= EndCIP Then
                     vc(i).ipSaved = 0
                 End If
@@ -1797,6 +1801,7 @@ Public Class clsVCCopy
         For i = 1 To UBound(data)
             'discontiguous
             dataParts = Split(data(i), ",")
+            If Trim(data(i)) = "" Then Continue For
             currentX = Val(dataParts(0))
             If currentX - lastX < 0.003 Then   ' 3 mm change from last chainage
                 Continue For
@@ -1814,7 +1819,8 @@ Public Class clsVCCopy
             End With
 
         Next
-        If UBound(data) = 0 Then
+        If ipCount = 0 Then
+            NumIp = 0
             Exit Sub
         End If
         NumIp = ipCount
@@ -2206,6 +2212,7 @@ done:
                 vc(i).level = vc(i).level + amount
             Next
         End If
+        CurrentIP = 0
         startChain = vc(1).chain
         endChain = vc(NumIp).chain
         RaiseEvent affectedRange(startChain, endChain)
@@ -2236,6 +2243,7 @@ done:
             endChain = 0.0#
             NumIp = 0
         End If
+        CurrentIP = 0
         RaiseEvent affectedRange(startChain, endChain)
     End Sub
 
@@ -2913,9 +2921,8 @@ done:
                 If clip(vc2.startCh, vc2.endCh, leftLimit, rightLimit, left, top) Then
                     getLevel(vc2.startCh, levelAtStart, grade, ipNo, IPcType, berror)
                     getLevel(vc2.ipChainage, levelAtIP, grade, ipNo, IPcType, berror)
-                    ' A curve is flagged as a sag when the level at its start is above the level
-                    ' at its IP.
-                    If levelAtStart > levelAtIP Then
+                    ' A curve is flagged as a sag when the grade increases across it.
+                    If vc2.acg > 0 Then
                         'It is a sag
                         VC.isSag = True
                     Else
@@ -2933,7 +2940,7 @@ done:
     Public Function leftMostOffset() As Double Implements IUSClipData.leftMostOffset
 
         'returns the far left chainage for the given curve limit.
-        leftMostOffset = vc(0).chain
+        leftMostOffset = vc(1).chain
     End Function
 
     Public Function rightMostOffset() As Double Implements IUSClipData.rightMostOffset
