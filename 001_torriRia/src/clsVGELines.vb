@@ -116,7 +116,7 @@ Public Class clsVGELines
                                                  levelData(i).level, 0, drawStuff.cVgeVerticalLeader, 1)
             End If
         Next
-        If levelData(iLast).plottedChainage < -1.0# * 10 ^ 29 Or _
+        If iLast < 0 OrElse levelData(iLast).plottedChainage < -1.0# * 10 ^ 29 OrElse _
             levelData(iLast).level < -1.0# * 10 ^ 29 Then
             'don't attempt to draw anything
         Else
@@ -127,8 +127,8 @@ Public Class clsVGELines
 
         ' Starts far to the left so that the first labelled point always has room.
         Dim chainageLastText As Double = -1.0# * 10 ^ 30
-        ' Starts at 1, so point 0 never gets labels.
-        For i As Integer = 1 To iLast
+        ' Starts at 0, so every point can get labels.
+        For i As Integer = 0 To iLast
             chainageNow = levelData(i).plottedChainage
 
             If levelData(i).level > -1.0# * 10 ^ 29 Then
@@ -206,6 +206,7 @@ Public Class clsVGELines
         If Not checkExtents Then Exit Sub
 
         For Each vgePoint As clsVGEPoint In levelData
+            If vgePoint.plottedChainage < -1.0# * 10 ^ 29 Or vgePoint.level < -1.0# * 10 ^ 29 Then Continue For
             xmin = Math.Min(xmin, vgePoint.plottedChainage)
             ymin = Math.Min(ymin, vgePoint.level)
             xmax = Math.Max(xmax, vgePoint.plottedChainage)
