@@ -127,6 +127,7 @@ Public Class clsVGEScaling
 
         ' A flat data range would make yscaling infinite, so it is treated as one unit.
         If dataRange.y <= 0 Then dataRange.y = 1
+        If dataRange.x <= 0 Then dataRange.x = 1
 
         xscaling = controlRange.x / dataRange.x
         yscaling = controlRange.y / dataRange.y
