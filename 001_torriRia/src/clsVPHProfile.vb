@@ -47,6 +47,6 @@ Public Class clsVPHProfile
     End Function
 
     Public Function ProfileOffsetFromLeft(ByVal scale As Double) As Double
-        Return fullLength() * 0.5
+        Return fullLength() * 0.5 * scale
     End Function
 End Class
