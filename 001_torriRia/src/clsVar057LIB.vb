@@ -195,7 +195,7 @@ Public Class clsVar057LIB
     ''' Ignores case but not spaces. Returns False when the names differ.
     ''' </summary>
     Public Function alignmentInUse(ByVal alignmentName As String) As Boolean Implements IDataStore.alignmentInUse
-        If cbo057OptionalAlign.ToUpper = alignmentName.ToUpper Then Return True
+        If cbo057OptionalAlign IsNot Nothing AndAlso cbo057OptionalAlign.ToUpper = alignmentName.ToUpper Then Return True
     End Function
 
     Public Function chainagesInRange(ByVal startCh As Double, ByVal endCh As Double) As Boolean Implements IDataStore.chainagesInRange
