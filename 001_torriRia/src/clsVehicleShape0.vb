@@ -13,7 +13,8 @@ Public Class clsVehicleShape0
     Public Function makeString() As String
 
         Dim txt As String = ""
-        txt = x1.ToString & "|" & y1.ToString & "|" & x2.ToString & "|" & y2.ToString
+        Dim ic As System.Globalization.CultureInfo = System.Globalization.CultureInfo.InvariantCulture
+        txt = x1.ToString(ic) & "|" & y1.ToString(ic) & "|" & x2.ToString(ic) & "|" & y2.ToString(ic)
         Return txt
     End Function
     ''' <summary>
