@@ -43,8 +43,8 @@ Public Class clsWaterNetwork
     Public nodeDictTime As Date
 
     ''' <summary>
-    ''' Nodes by coordinate string. It is filled only by addDsNode1 and addUSNode2 and is not saved
-    ''' to file.
+    ''' Nodes by coordinate string. It is rebuilt from nodes by buildNodes, added to by addDsNode1 and
+    ''' addUSNode2, and is not saved to file.
     ''' </summary>
     Public nodeCoords As Dictionary(Of String, clsWaterNetworkNode)
     ''' <summary>
@@ -579,12 +579,14 @@ Public Class clsWaterNetwork
 
     End Sub
     Public Sub buildNodes(checkTime As Boolean)
-        ' The dictionary is rebuilt only when it is older than the last edit. Passing False forces
+        ' The dictionary is rebuilt only when it is not newer than the last edit. Passing False forces
         ' a rebuild. Dictionary.Add throws if two nodes share a number.
-        If checkTime Then If nodeDictTime >= networkEditTime Then Exit Sub
+        If checkTime Then If nodeDictTime > networkEditTime Then Exit Sub
         nodeDict.Clear()
+        nodeCoords.Clear()
         For Each anode In nodes
             nodeDict.Add(anode.nodeNumber, anode)
+            nodeCoords(clsACW.makeCoordString(anode.location.x, anode.location.y)) = anode
         Next
         nodeDictTime = Now
 
@@ -592,7 +594,7 @@ Public Class clsWaterNetwork
 
     Public Sub buildPipes(checkTime As Boolean)
         ' Keyed by entity handle, and Dictionary.Add throws if two pipes share a handle.
-        If checkTime Then If pipeDictTime >= networkEditTime Then Exit Sub
+        If checkTime Then If pipeDictTime > networkEditTime Then Exit Sub
         pipeDict.Clear()
 
         For Each apipe In pipes
@@ -1029,7 +1031,7 @@ Public Class clsWaterNetwork
 
     ''' <summary>
     ''' Pipe ends that produce the same coordinate string share one node, and that string alone
-    ''' decides connectivity. A newly created node is marked used, but a reused node is not marked
+    ''' decides connectivity. A newly created node and a reused node are both marked used
     ''' here.
     ''' </summary>
     Public Sub addDsNode1(pipe As clsWaterNetworkPipe, x As Double, y As Double)
@@ -1038,6 +1040,7 @@ Public Class clsWaterNetwork
         Dim anode As clsWaterNetworkNode
         If nodeCoords.ContainsKey(key) Then
             anode = nodeCoords(key)
+            anode.usedInDrawing = True
             pipe.ds1Node = anode
         Else
 
@@ -1061,6 +1064,7 @@ Public Class clsWaterNetwork
         Dim anode As clsWaterNetworkNode
         If nodeCoords.ContainsKey(key) Then
             anode = nodeCoords(key)
+            anode.usedInDrawing = True
             pipe.us2Node = anode
         Else
 
@@ -1127,7 +1131,7 @@ Public Class clsWaterNetwork
         mystrings.Add(";ID        Elev       Demand")
         mystrings.Add(";---------------------------")
         For Each anode In nodes
-            If anode.epaNetStuff.jType = epaNetJunctionType.junction Then
+            If anode.epaNetStuff.jType = epaNetJunctionType.junction Or anode.epaNetStuff.jType = epaNetJunctionType.unassigned Then
                 ' G17 keeps full double precision in the file.
                 mystrings.Add(anode.epaNETID & "    " & anode.levels.elevationz.ToString("G17") & "   " & anode.epaNetStuff.demand.ToString("G17") & "  " & anode.epaNetStuff.pattern)
             End If
@@ -1168,7 +1172,7 @@ Public Class clsWaterNetwork
         Dim roughnessRange As New clsMaxMinXY
 
         For Each apipe In pipes
-            If apipe.pipeGeometry.pType <> pipesEnumNew.epanetPipe Then Continue For
+            If apipe.pipeGeometry.pType = pipesEnumNew.epaNETPump Or apipe.pipeGeometry.pType = pipesEnumNew.epaNETValve Then Continue For
             ' The diameter comes from the pipe table entry for the pipe's family and size. An
             ' unknown size falls back to an internal diameter of 0.1. Roughness always comes from
             ' the pipe itself, not from the table.
@@ -1267,7 +1271,21 @@ Public Class clsWaterNetwork
             mystrings.Add(aLine)
             curves.Add(";PUMP " & apipe.epaNETID)
             MsgBox("check this")
-            curves.Add(apipe.epaNETcurveNumber & "   " & apipe.epaNETPump.txtdDesignHead.ToString & "  " & apipe.epaNETPump.txtdDesignFlow)
+            curves.Add(apipe.epaNETcurveNumber & "   " & apipe.epaNETPump.txtdDesignFlow.ToString & "  " & apipe.epaNETPump.txtdDesignHead)
+        Next
+        mystrings.Add(" ")
+        mystrings.Add("[VALVES]")
+        mystrings.Add(";ID              " & vbTab & "Node1           " & vbTab & "Node2           " & vbTab & "Diameter    " & vbTab & "Type" & vbTab & "Setting     " & vbTab & "MinorLoss   ")
+        For Each apipe In pipes
+            If apipe.pipeGeometry.pType <> pipesEnumNew.epaNETValve Then Continue For
+            aLine = "V" & apipe.pipeNumber & "      "
+            aLine = aLine & apipe.ds1Node.epaNETID & "     "
+            aLine = aLine & apipe.us2Node.epaNETID & "     "
+            aLine = aLine & Format(apipe.epanetValve.txtdValveDiameter, fmt) & "     "
+            aLine = aLine & apipe.epanetValve.cboValveType & "     "
+            aLine = aLine & Format(apipe.epanetValve.txtdValveSetting, fmt) & "     "
+            aLine = aLine & Format(apipe.epanetValve.txtdValueMinorLossCoeff, fmt)
+            mystrings.Add(aLine)
         Next
         mystrings.Add(" ")
         mystrings.Add("[CURVES]")
@@ -1338,7 +1356,7 @@ Public Class clsWaterNetwork
         System.IO.File.WriteAllText(batchFileName, batFileContents)
         ' Shell returns without waiting, so the report and output files appear only after the
         ' solver finishes.
-        Shell(batchFileName, AppWinStyle.MinimizedFocus)
+        Shell(dquote & batchFileName & dquote, AppWinStyle.MinimizedFocus)
         Exit Sub
 
     End Sub
@@ -1432,14 +1450,14 @@ Public Class clsWaterNetwork
         Return xt
     End Function
     ''' <summary>
-    ''' Junctions get J, tanks T and reservoirs R, followed by the node number. Nodes of any other
+    ''' Junctions and unassigned nodes get J, tanks T and reservoirs R, followed by the node number. Nodes of any other
     ''' type keep whatever ID they already had. Curve numbers restart at 1 on every export because
     ''' the list is replaced.
     ''' </summary>
     Public Sub assignEpaNETIDs()
         curveNumbers = New List(Of Integer)
         For Each anode In nodes
-            If anode.epaNetStuff.jType = epaNetJunctionType.junction Then
+            If anode.epaNetStuff.jType = epaNetJunctionType.junction Or anode.epaNetStuff.jType = epaNetJunctionType.unassigned Then
                 anode.epaNETID = "J" & anode.nodeNumber
             ElseIf anode.epaNetStuff.jType = epaNetJunctionType.tank Then
                 anode.epaNETID = "T" & anode.nodeNumber
