@@ -42,7 +42,7 @@ Public Class clsWaterNetworkPipe
         ' Swapped so the two chainages can be given in either order.
         If firstchainage > secondchainage Then swapDouble(firstchainage, secondchainage)
         Dim newchainage As Double
-        For i = 0 To lastProfileEntry() - 1
+        For i = 0 To lastProfileEntry()
             If inBetweenWithTolerance(Me.profilePVIsDStoUS(i).station, firstchainage, secondchainage, 0.001) Then
                 'insert point 
                 If directionOK Then
@@ -139,7 +139,7 @@ Public Class clsWaterNetworkPipe
         End If
 
         Me.actualPipe = drawingData.pipeTables.returnactualPipe(Me.pipeFamily, Me.pipeType)
-        If Me.actualPipe Is Nothing Then
+        If Me.actualPipe Is Nothing AndAlso Me.pipeClassHeader IsNot Nothing Then
             Me.pipeType = Me.pipeClassHeader.firstPipe()
             Me.actualPipe = Me.pipeClassHeader.firstPipe(True)
         End If
