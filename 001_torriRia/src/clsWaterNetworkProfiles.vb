@@ -39,7 +39,7 @@ Public Class clsWaterNetworkProfiles0
         Dim newprofile As New List(Of clsWaterNetworkProfileSequence)
         Dim started As Boolean = False
         If profilePipes(0).pit1No = pitNo Then
-            profilePipes.RemoveAt(0)
+            ' Nothing precedes the first node, so the profile is kept as it is.
 
             Return True
 
@@ -69,7 +69,7 @@ Public Class clsWaterNetworkProfiles0
         Dim lastItem As Integer
         lastItem = profilePipes.Count - 1
         If profilePipes(lastItem).pit1No = pitNo Then
-            profilePipes.RemoveAt(lastItem)
+            ' Nothing follows the last node, so the profile is kept as it is.
 
             Return True
 
@@ -277,6 +277,17 @@ Public Class clsWaterNetworkProfiles0
             ablock = New clsAutocadBlock
             ablock.name = "WSStartProfile.DWG"
             anobj.blocks.Add(ablock)
+            For Each adrainPipe In parentNetwork.pipes
+                If adrainPipe.ds1Pit.globalPitID = profilePipes(0).pit1No Then
+                    x = adrainPipe.ds1Pit.x
+                    y = adrainPipe.ds1Pit.y
+                    Exit For
+                ElseIf adrainPipe.us2Pit.globalPitID = profilePipes(0).pit1No Then
+                    x = adrainPipe.us2Pit.x
+                    y = adrainPipe.us2Pit.y
+                    Exit For
+                End If
+            Next
             ablock.x = x
             ablock.y = y
         End If
