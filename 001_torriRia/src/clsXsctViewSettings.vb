@@ -86,13 +86,13 @@ Public Class clsXsctViewSettings
         stringIn = stringIn & chkPercenXFall & zdat.cSep
         stringIn = stringIn & chkDepth & zdat.cSep
         stringIn = stringIn & chkLockView & zdat.cSep
-        stringIn = stringIn & Trim(Format(txtDEndPadding, "#######0.###")) & zdat.cSep
+        stringIn = stringIn & Trim(txtDEndPadding.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & zdat.cSep
         stringIn = stringIn & chkShowCode & zdat.cSep
         stringIn = stringIn & chkShowPipes & zdat.cSep
         stringIn = stringIn & _editNumber.ToString & zdat.cSep
         stringIn = stringIn & optOffsetDisplay.ToString & zdat.cSep
         stringIn = stringIn & cboByCode & zdat.cSep
-        stringIn = stringIn & txtdfixedOffset.ToString & zdat.cSep
+        stringIn = stringIn & txtdfixedOffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & zdat.cSep
         stringIn = stringIn & chkSubGradeDetails & zdat.cSep
         ' G17 lets the value read back exactly through myUVal.
         stringIn = stringIn & txtdSwitchPercen.ToString("G17") & zdat.cSep
