@@ -95,6 +95,8 @@ Public Class clsXsectHatchingRegions
 
         trimSurface(ns, StartPoint, EndPoint)
         trimSurface(des, StartPoint, EndPoint)
+        If UBound(Arr1) <= 1 Then Exit Sub
+        If UBound(Arr2) <= 1 Then Exit Sub
 
         bError = False
         'Add extra points if surfaces do not extend to EndPoint
