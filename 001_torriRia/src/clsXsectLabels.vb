@@ -74,7 +74,7 @@ Public Class clsXsectLabels
         End If
         position = UBound(labels) + 1
         ReDim Preserve labels(position)
-        labels(position).name = name
+        labels(position).name = Trim(name)
         labels(position).decimalsDist = "3"
         labels(position).decimalsXFall = "2"
         ReDim labels(position).entries(0)
