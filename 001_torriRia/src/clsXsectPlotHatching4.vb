@@ -80,13 +80,13 @@ Public Class clsXsectPlotHatching4
         outstring = outstring & Me.data.cboSurface1 & "|"
         outstring = outstring & Me.data.cboSurface2 & "|"
         outstring = outstring & Me.data.cboFillPattern & "|"
-        outstring = outstring & Me.data.txtDFillScale & "|"
+        outstring = outstring & Me.data.txtDFillScale.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         outstring = outstring & Me.data.cboFillLayer & "|"
         outstring = outstring & Me.data.cboCutPattern & "|"
-        outstring = outstring & Me.data.txtDCutScale & "|"
+        outstring = outstring & Me.data.txtDCutScale.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         outstring = outstring & Me.data.cboCutLayer & "|"
-        outstring = outstring & Me.data.txtDStartStation & "|"
-        outstring = outstring & Me.data.txtDEndStation & "|"
+        outstring = outstring & Me.data.txtDStartStation.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
+        outstring = outstring & Me.data.txtDEndStation.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         outstring = outstring & Me.data.txtIDrawingID
         Return outstring
     End Function
