@@ -9,7 +9,7 @@ Public Class clsNationalCh0 : Implements IComparable
     Public AlignmentChainage As Double
 
     Public Function makeString()
-        Return x.ToString & "|" & y.ToString & "|" & natChainage
+        Return x.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & y.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & natChainage
     End Function
 
     Public Sub breakString(data As String)
