@@ -307,7 +307,7 @@ Public Class clsProfileExtendPlotting
         ' This local roadAlign hides the field of the same name, so the field is not updated by
         ' this method.
         Dim roadAlign As Integer
-        Dim startLength, endingExtra As Double
+        Dim startLength, endingExtra, startExtra As Double
 
         Dim startX, startY, startBear As Double
         Dim endX, endY, endBear As Double
@@ -322,10 +322,15 @@ Public Class clsProfileExtendPlotting
 
         endingExtra = txtDEndDistance
 
-        ' A distance of 0.1 or less falls back to 20. This one length serves both the start and
-        ' the end tangent.
+        ' A distance of 0.1 or less falls back to 20. endingExtra serves the end tangent and
+        ' startExtra the start tangent.
         If endingExtra <= 0.1 Then
             endingExtra = 20
+        End If
+
+        startExtra = txtDStartDistance
+        If startExtra <= 0.1 Then
+            startExtra = 20
         End If
 
 
@@ -345,7 +350,7 @@ Public Class clsProfileExtendPlotting
             endBear = myUtility.fGetBearRad(startX, startY, endX, endY)
             ' Extend the algnment by the initial additional length
             'and the total adjusted length
-            myUtility.sPBBandD(startX, startY, endBear + 1.570796326794895, endingExtra, finishX, finishY)
+            myUtility.sPBBandD(startX, startY, endBear + 1.570796326794895, startExtra, finishX, finishY)
 
             tempAlignStart = "_T_E_M_P_S_T_A_R_T"
             ' Any alignment already under this name is deleted before the new one is added, so
