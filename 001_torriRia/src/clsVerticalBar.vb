@@ -255,7 +255,7 @@ Public Class clsVerticalBar
     ''' Rebuilds the list with only the bar entities. The grip point is dropped, so the next
     ''' displayGrip makes a new one.
     ''' </summary>
-    Public Sub clearData(eyeShot As ViewportLayout, gripsDisplayed As Boolean, gripsMoving As Boolean)
+    Public Sub clearData(eyeShot As ViewportLayout, ByRef gripsDisplayed As Boolean, ByRef gripsMoving As Boolean)
         eyeShot.Entities.Clear()
         eyeShot.Entities.Add(quad, 0, Color.LightSlateGray)
         eyeShot.Entities.Add(topTri, 0, Color.Red)
