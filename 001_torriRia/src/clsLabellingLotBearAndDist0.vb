@@ -19,7 +19,7 @@ Public Class clsLabellingLotBearAndDist0
         sb.Append("|")
         sb.Append(polyid)
         sb.Append("|")
-        sb.Append(distance)
+        sb.Append(distance.ToString(System.Globalization.CultureInfo.InvariantCulture))
         sb.Append("|")
         sb.Append(offset)
         sb.Append("|")
