@@ -25,7 +25,7 @@ Public Class clsMMAddRoad
         optOnOff = DSArray(4)
     End Sub
     Public Function makeString() As String
-        Return _fID & "|" & roadName & "|" & startChain.ToString & "|" & endChain.ToString & "|" & optOnOff
+        Return _fID & "|" & roadName & "|" & startChain.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & endChain.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & optOnOff
     End Function
     Public Function fid() As String Implements ImodelManager.fid
         Return _fID
