@@ -31,7 +31,7 @@ Public Class clsMMSAddStrings
         If gridData.Count > 0 AndAlso gridData(gridData.Count - 1) = "" Then gridData.RemoveAt(gridData.Count - 1)
     End Sub
     Public Function makeString() As String
-        Dim s As String = _fID & "|" & roadName & "|" & startChain.ToString & "|" & endChain.ToString & "|" & optOnOff
+        Dim s As String = _fID & "|" & roadName & "|" & startChain.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & endChain.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & optOnOff
         s = s & "\G#@" & makeStringArray(gridData)
         Return s
     End Function
