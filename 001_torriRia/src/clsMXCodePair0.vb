@@ -42,8 +42,8 @@ Public Class clsMXCodePair0
     ''' </summary>
     Public Function makeARDstring() As String Implements ILabelling.makeARDstring
         Dim sb As New Text.StringBuilder
-        appendItem(sb, CStr(startchainage))
-        appendItem(sb, CStr(endchainage))
+        appendItem(sb, startchainage.ToString(System.Globalization.CultureInfo.InvariantCulture))
+        appendItem(sb, endchainage.ToString(System.Globalization.CultureInfo.InvariantCulture))
         appendItem(sb, ardCode)
         appendItem(sb, mxcode)
         Return sb.ToString
