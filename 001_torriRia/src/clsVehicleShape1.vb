@@ -196,7 +196,7 @@ Public Class clsVehicleShape1
     ''' </summary>
     Public Function makeString() As String
         vehicleName = Replace(vehicleName, "|", "_")
-        Dim txt As String = txtbackWheelX.ToString & "|" & txtfrontWheelX.ToString & "|" & vehicleName & "|"
+        Dim txt As String = txtbackWheelX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & txtfrontWheelX.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|" & vehicleName & "|"
         txt = txt & "\G#@"
         For Each ln In lines
             txt = txt & ln.makeString & "\#@"
