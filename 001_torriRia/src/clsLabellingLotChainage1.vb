@@ -126,9 +126,8 @@ Public Class clsLabellingLotChainage1
                     Try
                         myalign.stationOffset(lnidx, p.x1, p.y1, p.roadchainage, p.roadoffset, z)
                     Catch ex As Exception
-                        ' A failed stationing leaves chainage -999 and offset 0. An offset of 0
-                        ' wins the comparison below, so a failed end gets chosen unless the other
-                        ' end also has an offset of 0.
+                        ' A failed stationing leaves chainage -999 and offset 0, and is passed over
+                        ' in the comparison below when the other end succeeds.
                         p.roadchainage = -999
                         p.roadoffset = 0
                     End Try
@@ -147,7 +146,7 @@ Public Class clsLabellingLotChainage1
                     Dim lp As clsLotChainage
                     ' This is a strict less-than, so ties go to the second entry. For example,
                     ' offsets 3.2 and -7.5 give the first entry, and 4 and -4 give the second.
-                    If Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset) Then
+                    If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
                         lp = np.Item(0)
                     Else
                         lp = np.Item(1)
@@ -275,7 +274,7 @@ nextJ:
         End Try
 
         Dim lp As clsLotChainage
-        If Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset) Then
+        If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
             lp = np.Item(0)
         Else
             lp = np.Item(1)
@@ -733,7 +732,7 @@ nextq:
                 End Try
 
                 Dim lp As clsLotChainage
-                If Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset) Then
+                If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
                     lp = np.Item(0)
                 Else
                     lp = np.Item(1)
