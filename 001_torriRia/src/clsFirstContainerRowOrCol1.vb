@@ -31,6 +31,7 @@ Public Class clsFirstContainerRowOrCol1
             totalHeight = testMaximumHeight
             Return False
         End If
+        testMaximumHeight += globals.spacingBetweenRows9
         If testMaximumHeight > globals.maximumColumnHeight1 Then
             Return True
         Else
