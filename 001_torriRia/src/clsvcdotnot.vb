@@ -1304,12 +1304,12 @@ Public Class clsvcdotnot
         Dim i As Integer
         If XValue < vc(1).ipChainage Then
             g1 = undefDbl
-            g2 = 100.0# * (YValue - vc(1).ipLevel) / (XValue - vc(1).ipChainage)
+            g2 = (YValue - vc(1).ipLevel) / (XValue - vc(1).ipChainage)
             Exit Sub
         End If
         If XValue > vc(NumIp).ipChainage Then
             g2 = undefDbl
-            g1 = 100.0# * (YValue - vc(1).ipLevel) / (XValue - vc(1).ipChainage)
+            g1 = (YValue - vc(NumIp).ipLevel) / (XValue - vc(NumIp).ipChainage)
 
             Exit Sub
         End If
