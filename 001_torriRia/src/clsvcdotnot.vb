@@ -1850,6 +1850,7 @@ Public Class clsvcdotnot
         Dim strBits() As String
         Dim thisCh As Double
         For i = 1 To UBound(data)
+            If Trim(data(i)) = "" Then Continue For
             strBits = Split(data(i), ",")
             thisCh = Val(strBits(0))
             If thisCh - prevChainage < 0.003 Then Continue For
@@ -1877,7 +1878,7 @@ Public Class clsvcdotnot
                 End If
             End With
         Next i
-        If UBound(data) = 0 Then Exit Sub
+        If ipValue = 0 Then NumIp = 0 : Exit Sub
         NumIp = ipValue
         ReDim Preserve vc(NumIp)
         startChain = vc(1).ipChainage
@@ -2601,8 +2602,7 @@ Public Class clsvcdotnot
     End Function
     ''' <summary>
     ''' Shifts the pieces to start at index 1, as addIPsFromfILEsTRING expects. The empty piece
-    ''' after the trailing '|' reads as chainage 0. The spacing check skips it as long as the last
-    ''' IP chainage is above −0.003.
+    ''' after the trailing '|' is skipped there.
     ''' </summary>
     Public Sub breakString(ByVal data As String)
         Dim quickArray() As String
