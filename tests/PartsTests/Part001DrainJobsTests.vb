@@ -97,6 +97,14 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
+    Public Sub PitToRoad_CancelKeepsThePitsRoads()
+        returnCurrentDrawing().checkpitoffsets()
+        returnCurrentDrawing().pitRoadOffsets.addPit(901).roads(0).roadName = "R1"
+        Run(Sub() Call New torriRiaCommands().pitToRoad(), "cmdCancel")
+        Assert.Equal("R1", returnCurrentDrawing().pitRoadOffsets.pitDict(901).roads(0).roadName)
+    End Sub
+
+    <Fact>
     Public Sub XmlSurfaces_ReadsTheTickedSurface()
         Dim name As String = Unique("XmlGround")
         Dim file As String = Path.Combine(Path.GetTempPath(), name & ".xml")
