@@ -42,7 +42,6 @@ Partial Public Class clsMyAlignment
         If intoseg > 0 Then
             ' Find the IP leg that holds the point, so intoseg becomes an IP index.
             Dim bestExcess As Double = Double.MaxValue
-            Dim tangentSeg As Integer = intoseg
             For k = 1 To UBound(HorizAlignIntPt) - 1
                 Dim excess As Double = myUtility.distance(HorizAlignIntPt(k).IntPtX, HorizAlignIntPt(k).IntPtY, iX, iY) _
                     + myUtility.distance(iX, iY, HorizAlignIntPt(k + 1).IntPtX, HorizAlignIntPt(k + 1).IntPtY) _
@@ -52,7 +51,7 @@ Partial Public Class clsMyAlignment
                     intoseg = k
                 End If
             Next
-            If intoseg = tangentSeg AndAlso bestExcess = Double.MaxValue Then intoseg = 0
+            If bestExcess = Double.MaxValue Then intoseg = 0
         End If
         If intoseg > 0 Then
             Dim leng As Integer

@@ -458,13 +458,7 @@ Partial Public Class clsMySurfaces
         Dim dl As clsDTMLabelling = SurfaceList(surfaceNo).dtmLabels
         dl.chkImportTriangles = setting
 
-        If SurfaceList(surfaceNo).isImported Then
-            Dim fName As String = importedSurfaceData()
-            fName = fName & SurfaceList(surfaceNo).name & ".SDF"
-            writeDTMDefinition(fName, dl, 0)
-        Else
-            writeDTMDefinition(SurfaceList(surfaceNo).name, dl)
-        End If
+        saveDTMSettingsDefinition(SurfaceList(surfaceNo).name, dl)
         ' setupsurface runs first so the surface object exists before its flag is set.
         ' importFastTriangles then redraws with the new setting.
         If dl.chkImportTriangles Then

@@ -1146,9 +1146,8 @@ Public Class clsVCCopy
     ''' <summary>
     ''' Gives grades for a trial IP at XValue, YValue against its neighbours, and the longest curve
     ''' it could take without meeting their curves. Grades are plain ratios, outside the profile
-    ''' as inside. Example: a previous curve ending at
-    ''' 120, a next curve starting at 190 and a trial at 150 leave room of 30 and 40, so maxLen =
-    ''' 60.
+    ''' as inside. Example: a previous curve ending at 120, a next curve starting at 190 and a
+    ''' trial at 150 leave room of 30 and 40, so maxLen = 60.
     ''' </summary>
     Public Sub TrialGrades(ByRef XValue As Double, ByRef YValue As Double, ByRef g1 As Double, ByRef g2 As Double, ByRef maxLen As Double, ByRef bError As Boolean)
         'Given a chainage, level value on a profile results are returned to help
