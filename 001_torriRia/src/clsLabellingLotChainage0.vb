@@ -118,7 +118,7 @@ Public Class clsLabellingLotChainage0
         End Try
 
         Dim stuff As clsLotChainage
-        If pts(1).roadchainage = -999 OrElse (pts(0).roadchainage <> -999 AndAlso Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset)) Then stuff = pts(0) Else stuff = pts(1)
+        stuff = clsLotChainage.nearerEnd(pts(0), pts(1))
 
         linedata = stuff
         Return 0
@@ -185,7 +185,7 @@ Public Class clsLabellingLotChainage0
         End Try
 
         Dim stuff As clsLotChainage
-        If pts(1).roadchainage = -999 OrElse (pts(0).roadchainage <> -999 AndAlso Math.Abs(pts(0).roadoffset) < Math.Abs(pts(1).roadoffset)) Then stuff = pts(0) Else stuff = pts(1)
+        stuff = clsLotChainage.nearerEnd(pts(0), pts(1))
 
         ' offset becomes -1, 0 or 1 for the side of the polyline, and is set only on success.
         offset = Math.Sign(sign)

@@ -144,13 +144,9 @@ Public Class clsLabellingLotChainage1
                     End Try
 
                     Dim lp As clsLotChainage
-                    ' This is a strict less-than, so ties go to the second entry. For example,
+                    ' nearerEnd gives ties to the second entry. For example,
                     ' offsets 3.2 and -7.5 give the first entry, and 4 and -4 give the second.
-                    If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
-                        lp = np.Item(0)
-                    Else
-                        lp = np.Item(1)
-                    End If
+                    lp = clsLotChainage.nearerEnd(np.Item(0), np.Item(1))
 
                     Dim a As Double
                     ' Only the sign of the stored offset matters. With a negative sign the text
@@ -274,11 +270,7 @@ nextJ:
         End Try
 
         Dim lp As clsLotChainage
-        If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
-            lp = np.Item(0)
-        Else
-            lp = np.Item(1)
-        End If
+        lp = clsLotChainage.nearerEnd(np.Item(0), np.Item(1))
 
         Dim a As Double
         If offset < 0 Then
@@ -732,11 +724,7 @@ nextq:
                 End Try
 
                 Dim lp As clsLotChainage
-                If np.Item(1).roadchainage = -999 OrElse (np.Item(0).roadchainage <> -999 AndAlso Math.Abs(np.Item(0).roadoffset) < Math.Abs(np.Item(1).roadoffset)) Then
-                    lp = np.Item(0)
-                Else
-                    lp = np.Item(1)
-                End If
+                lp = clsLotChainage.nearerEnd(np.Item(0), np.Item(1))
 
                 Dim a As Double
                 If offset < 0 Then

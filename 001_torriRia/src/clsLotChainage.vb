@@ -25,5 +25,13 @@ Public Class clsLotChainage
         y = (y1 + y2) * 0.5
 
     End Sub
+    ''' <summary>
+    ''' Of a segment's two ends, the one closer to the road. An end whose projection failed
+    ''' (chainage -999) is passed over when the other end projected; ties go to the second end.
+    ''' </summary>
+    Public Shared Function nearerEnd(first As clsLotChainage, second As clsLotChainage) As clsLotChainage
+        If second.roadchainage = -999 OrElse (first.roadchainage <> -999 AndAlso Math.Abs(first.roadoffset) < Math.Abs(second.roadoffset)) Then Return first
+        Return second
+    End Function
 
 End Class
