@@ -49,6 +49,7 @@ Public Class clsxsectplotpipes18Lists1
         newItem = New clsxsectplotpipes18Lists0
         pipelist.Add(newItem)
         With newItem
+            .chain = chain
             .x = x
             .y = y
             .bear = bear
