@@ -141,7 +141,7 @@ Public Class clsGenericMasking
         appendItem(sb, txtdLeftMaskOffset.ToString("G17"))
         appendItem(sb, cborightmaskAlignment)
         appendItem(sb, cborightmaskcode)
-        appendItem(sb, CStr(txtdrightmaskoffset))
+        appendItem(sb, txtdrightmaskoffset.ToString("G17"))
         appendItem(sb, CStr(optPlotOptions))
 
         Return sb.ToString
