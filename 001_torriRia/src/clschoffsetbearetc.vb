@@ -375,9 +375,10 @@ Public Class clschoffsetbearetc1
                             End If
                             chainages1 = Nothing
                         End If
+                        ln.Dispose()
                     Next
                 Catch ex As System.Exception
-
+                    Application.DocumentManager.MdiActiveDocument.Editor.WriteMessage(vbLf & "Entity not intersected: " & ex.Message)
                 End Try
             Next
         End Using
