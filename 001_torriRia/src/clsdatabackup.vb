@@ -52,6 +52,7 @@ Public Class clsdatabackup
             Case modenums.backupType.startup
                 Dim output As New List(Of String)
                 createBackupDetails(output)
+                output(1) = lastbackMinutesFrom1900.ToString
                 writeToDataFolder(output)
                 writeToBackUpFolder(output)
                 If zdat.myDefaults.FileCopyTimesSettings.cboCopyMethod = "None" Or Trim(zdat.myDefaults.FileCopyTimesSettings.cboCopyMethod) = "" Then
@@ -71,6 +72,9 @@ Public Class clsdatabackup
                     If timeDiff < Val(zdat.myDefaults.FileCopyTimesSettings.cboCopyTime) Then Return ""
                 End If
 
+                output(1) = minutesFrom1900().ToString
+                writeToDataFolder(output)
+                writeToBackUpFolder(output)
                 Return backUpDataFolder()
 
             Case modenums.backupType.command
