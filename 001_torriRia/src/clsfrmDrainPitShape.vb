@@ -24,6 +24,7 @@ Public Class clsfrmDrainPitShape
         form.cmdApply.Visible = False
         setUpForm()
         form.ShowDialog()
+        form.Dispose()
     End Sub
 
     Sub setUpForm()
