@@ -63,6 +63,7 @@ Public Class clsfrmObjectPlanCSD
         form.TreeView1.ExpandAll()
         addHandlers()
         Bricscad.ApplicationServices.Application.ShowModalDialog(form)
+        form.Dispose()
     End Sub
     Public Sub addHandlers()
         AddHandler form.TreeView1.DoubleClick, AddressOf TreePlot_DoubleClick
@@ -260,6 +261,7 @@ Public Class clsfrmObjectPlanCSD
     End Sub
     Private Sub TreePlot_DoubleClick(sender As Object, e As EventArgs)
         Dim selectedNode As clsObjTreeNode = form.TreeView1.SelectedNode
+        If selectedNode Is Nothing Then Exit Sub
         Dim id As Integer
         ' Passes the type's DataID, so on a child node too this opens the add form, not the edit
         ' form.
