@@ -311,6 +311,7 @@ Public Class clsfrmObjectVCPlotCSD
     ''' case-insensitive.
     ''' </summary>
     Public Sub roadOn()
+        somethingChanged()
         Dim sROAD As String
         For i As Integer = 0 To Me.form.DataGridView1.Rows.Count - 1
             sROAD = form.DataGridView1.Rows.Item(i).Cells.Item(2).Value
@@ -320,6 +321,7 @@ Public Class clsfrmObjectVCPlotCSD
         Next
     End Sub
     Public Sub roadOff()
+        somethingChanged()
         Dim sROAD As String
         For i As Integer = 0 To Me.form.DataGridView1.Rows.Count - 1
             sROAD = form.DataGridView1.Rows.Item(i).Cells.Item(2).Value
@@ -378,8 +380,8 @@ Public Class clsfrmObjectVCPlotCSD
     End Sub
 
     Public Sub cmdOK_Click()
-        readfromform()
-        form.DialogResult = Windows.Forms.DialogResult.OK
+        somethingChanged()
+        exitForm()
     End Sub
     Public Sub cmdApply_Click()
         readfromform()
@@ -537,6 +539,9 @@ Public Class clsfrmObjectVCPlotCSD
     End Sub
 
     Private Sub cmdSortData_Click(sender As Object, e As EventArgs)
+        If IsNothing(form.DataGridView1.CurrentCell) Then
+            Exit Sub
+        End If
         Dim currentColumnIndex As Integer = form.DataGridView1.CurrentCell.ColumnIndex
         ' Only columns 0 to 5 have a sort order.
         If currentColumnIndex < 0 Or currentColumnIndex > 5 Then
