@@ -15,6 +15,7 @@ Public Class clsfrmPlateManager
         addHandlers()
         form.cboCurrentPlate.Text = "Default Lots"
         Bricscad.ApplicationServices.Application.ShowModalDialog(form)
+        form.Dispose()
 
     End Sub
 
