@@ -55,6 +55,7 @@ Public Class clsfrmPolyLineLotSide
     Private formclass As IFormControls = Nothing
     Private formData() As IFormControls
     Private selectcomboMethod As clsComboOptions
+    Private methodControls As New List(Of Control)
     Public Sub showform()
         'display as a modal dialog
         If Not swalePoint Is Nothing Then
@@ -120,6 +121,11 @@ Public Class clsfrmPolyLineLotSide
         ' ShowModalDialog blocks until the dialog closes; the highlight is then removed.
         Bricscad.ApplicationServices.Application.ShowModalDialog(form)
         drawHighLightLine(True)
+        form.Dispose()
+        For Each c As Control In methodControls
+            c.Dispose()
+        Next
+        methodControls.Clear()
     End Sub
     Public Sub readForm()
         ' Point edit hides the side data, so only the current point's relation is read there.
@@ -363,7 +369,10 @@ Public Class clsfrmPolyLineLotSide
         Try
 
 
-            pt = clsACW.GetPoint(getmess)
+            Dim ed As Editor = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Editor
+            Using ed.StartUserInteraction(CType(clsACW.interactForm(form), System.Windows.Forms.Control))
+                pt = clsACW.GetPoint(getmess)
+            End Using
             Dim dist As Double = 0
             Dim boundDist As Double
             Dim boundXY As Double
@@ -384,7 +393,10 @@ Public Class clsfrmPolyLineLotSide
         getmess = GETTEXT(-9999, "Select building point on boundary")
         Try
 
-            pt = clsACW.GetPoint(getmess)
+            Dim ed As Editor = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Editor
+            Using ed.StartUserInteraction(CType(clsACW.interactForm(form), System.Windows.Forms.Control))
+                pt = clsACW.GetPoint(getmess)
+            End Using
             Dim dist As Double = 0
             Dim boundDist As Double
             Dim boundXY As Double
@@ -674,6 +686,10 @@ Public Class clsfrmPolyLineLotSide
             Debug.Print("error")
         End Try
         If controlList Is Nothing Then Exit Sub
+        For Each c As Control In controlList.Values
+            If Not methodControls.Contains(c) Then methodControls.Add(c)
+            If Not c.FindForm() Is Nothing AndAlso Not methodControls.Contains(c.FindForm()) Then methodControls.Add(c.FindForm())
+        Next
         Dim container As GroupBox = Nothing
 
         Dim containerdict As New Dictionary(Of String, GroupBox)
