@@ -19,7 +19,7 @@ Public Class clsfrmPolyLotRoadChainAndCode
         ' attached twice.
         If firstTime = True Then
             AddHandler form.cmdRoadOffset.Click, AddressOf pick
-            AddHandler form.cboCode.SelectionChangeCommitted, AddressOf fixcombo
+            AddHandler form.cboRoadOffset.SelectionChangeCommitted, AddressOf fixcombo
             firstTime = False
         End If
 
