@@ -502,6 +502,7 @@ Public Class clsfrmProfSuper26
             vc.prefix = ""
             vc.suffix = zdat.myU.Text("(m)", "'")
             vc.decimals = zdat.myU.Value(3, 2)
+            .chainageText.Add(vc)
 
             vc = New clsFrmProfLevelsVC0
             vc.chkActive = "1"
