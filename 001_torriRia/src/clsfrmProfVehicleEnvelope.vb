@@ -909,7 +909,7 @@ Public Class clsfrmProfVehicleEnvelope
     ''' With neither row it returns lastPosition unchanged.
     ''' </summary>
     Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
-        computeVCGradeAndLengPositions = 0
+        computeVCGradeAndLengPositions = lastPosition
         midbandPlottingIsUsed = False 'for each new vertical curve this is set to false and is used to
         'set whether the grade and length positions need setting or not.
         '-----------
