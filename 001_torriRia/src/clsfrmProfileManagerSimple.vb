@@ -54,6 +54,7 @@ Public Class clsfrmProfileManagerSimple
         form = New frmProfileManagerSimple
         setUpForm()
         form.ShowDialog()
+        form.Dispose()
     End Sub
 
     Private defaultBack As System.Drawing.Color
