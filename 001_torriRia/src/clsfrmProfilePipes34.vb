@@ -472,6 +472,7 @@ Public Class clsfrmProfilePipes34
             ' Object mode builds fresh geometry and labels on every call.
             plotobjects = New clsMyObjectCollection
             plotobjects.dictionaryData = Me.adddictionary(DictionaryDraw.roadProfile4, objectELement.pipeProfile34, 999, 999, 999)
+            labelsPlotting = Nothing
 
             plotPipeProfiles()
 
@@ -956,7 +957,7 @@ Public Class clsfrmProfilePipes34
         createLocalPipes()
 
         Dim network1 As oldV7Node
-        Dim pitPos As New Dictionary(Of Int32, Int32)
+        Dim pitPos As New Dictionary(Of String, Int32)
 
 
         For Each pipe In localPipePlotting
@@ -1010,11 +1011,11 @@ Public Class clsfrmProfilePipes34
                             End With
                             key = xdata.makeLabelKeystring
 
-                            ' pitPos holds each pit number already labelled, so a pit shared by
+                            ' pitPos holds each network and pit number already labelled, so a pit shared by
                             ' two pipes gets only one label. The first pipe in localPipePlotting
                             ' that reaches the pit decides which style is used.
-                            If Not pitPos.ContainsKey(pipe.thePipe.dsPitNo) Then
-                                pitPos.Add(pipe.thePipe.dsPitNo, pipe.thePipe.dsPitNo)
+                            If Not pitPos.ContainsKey(pipe.thePipe.networkNo & ":" & pipe.thePipe.dsPitNo) Then
+                                pitPos.Add(pipe.thePipe.networkNo & ":" & pipe.thePipe.dsPitNo, pipe.thePipe.dsPitNo)
                                 network1 = pipe.theNetwork.nodes(pipe.thePipe.dsPitNo)
                                 pipe.thePipe.dsPit.addvaluesforLabelling(thisstyle, network1)
                                 ' Object mode adds the insert point and hands the label to the
@@ -1063,8 +1064,8 @@ Public Class clsfrmProfilePipes34
                                 .pipeStructureID = pipe.pipeIDInfo.networkID
                             End With
                             key = xdata.makeLabelKeystring
-                            If Not pitPos.ContainsKey(pipe.thePipe.usPitNo) Then
-                                pitPos.Add(pipe.thePipe.usPitNo, pipe.thePipe.usPitNo)
+                            If Not pitPos.ContainsKey(pipe.thePipe.networkNo & ":" & pipe.thePipe.usPitNo) Then
+                                pitPos.Add(pipe.thePipe.networkNo & ":" & pipe.thePipe.usPitNo, pipe.thePipe.usPitNo)
                                 network1 = pipe.theNetwork.nodes(pipe.thePipe.usPitNo)
                                 pipe.thePipe.usPit.addvaluesforLabelling(upstreamstyle, network1)
                                 If isobject Then
