@@ -286,6 +286,7 @@ Public Class clsfrmRandomLabelsOBJECT
             Return
         End If
 
+        readfromform()
         Dim thisCurrentXY As Point3d
         Dim thisEntry As DATfrmRandomLabelsOBJECTCSDFLEX = dataClass.findEntryByNumber(thisCurrentNumber)
         If thisEntry Is Nothing Then
@@ -304,6 +305,7 @@ Public Class clsfrmRandomLabelsOBJECT
                 finalXY = clsACW.GetPoint(thisCurrentXY.TransformBy(ed.CurrentUserCoordinateSystem.Inverse), "Locate new position", False)
                 thisEntry.txtX.setValueAndText(finalXY.X, 12, 3)
                 thisEntry.txtY.setValueAndText(finalXY.Y, 12, 3)
+                somethingChanged()
                 Dim objClass As New clsObjectPlanDataCollection
                 objClass.singleItemDraw = True
                 objClass.singleDataItem = thisEntry
@@ -368,6 +370,7 @@ Public Class clsfrmRandomLabelsOBJECT
                     genericreadfromformDICT(dataClass.formVar, controldict, currentDrawing.comboDict)
                     Dim newEntry As DATfrmRandomLabelsOBJECTCSDFLEX
                     newEntry = dataClass.addEntry(detectPointer.X, detectPointer.Y)
+                    somethingChanged()
                     Dim objClass As New clsObjectPlanDataCollection
                     objClass.singleItemDraw = True
                     objClass.singleDataItem = newEntry
@@ -415,6 +418,7 @@ Public Class clsfrmRandomLabelsOBJECT
         MsgBox("reset edits")
     End Sub
     Public Sub cmdDeleteSoftDeleted()
+        readfromform()
         With dataClass
             .deleteUserItems(Nothing)
         End With
