@@ -438,6 +438,7 @@ Public Class clsfrmRandomOffsetsOBJECTCSD
 			'remove from drawing
 			Dim draw As New clsObjectPlanDataCollection
 			draw.singleItemDraw = True
+			draw.singleDataItem = deletedItem
 			draw.updateFromForm = True
 			dataClass.deleteDrawEntities(draw)
 		End If
