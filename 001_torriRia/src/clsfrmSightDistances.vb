@@ -15,6 +15,7 @@ Public Class clsfrmSightDistances
         form.cmdApply.Visible = False
         setUpForm()
         form.ShowDialog()
+        form.Dispose()
     End Sub
     Sub setUpForm()
         form.Text = form.Text & " " & currentDrawing.drawingName
