@@ -8,6 +8,7 @@ Public Class clsfrmUSProfileChainage
     Dim defaultBack As Color
     Dim defaultFore As Color
     Dim comboFont As Font
+    Dim comboBoldFont As Font
     Public OKPressed As Boolean
     ''' <summary>
     ''' The OK and Cancel handlers report the outcome through OKPressed.
@@ -150,7 +151,8 @@ Public Class clsfrmUSProfileChainage
                 If p2.combo Then
                     Dim cbo As ComboBox = controldict(key)
                     cbo.FlatStyle = FlatStyle.Flat
-                    cbo.Font = New Font(comboFont, FontStyle.Bold)
+                    If comboBoldFont Is Nothing Then comboBoldFont = New Font(comboFont, FontStyle.Bold)
+                    cbo.Font = comboBoldFont
                 Else
                     controldict(key).BackColor = Color.LemonChiffon
                 End If
