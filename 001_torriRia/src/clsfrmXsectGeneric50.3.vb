@@ -484,7 +484,7 @@ Partial Public Class clsfrmXsectGeneric50
                     ' A curve end that falls outside the drawn window gets the alternative end
                     ' symbol on the detail line instead of the normal end.
                     If plotsettings.t.startch.isInRange = False Then adjustLeftHandSymbol(newData.dProfileAnnotations.cboAltSymbolLeft, plotsettings.vcDetailsPlot)
-                    If plotsettings.t.endch.isInRange = False Then adjustRightHandSymbol(newData.dProfileAnnotations.cboAltSymbolLeft, plotsettings.vcDetailsPlot)
+                    If plotsettings.t.endch.isInRange = False Then adjustRightHandSymbol(newData.dProfileAnnotations.cboAltSymbolRight, plotsettings.vcDetailsPlot)
                 End If
 
 
