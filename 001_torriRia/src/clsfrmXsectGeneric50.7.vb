@@ -80,7 +80,7 @@ Partial Public Class clsfrmXsectGeneric50
                 ' into this one.
                 .clearData()
                 .addToPlotVarDouble("plotlayAlignCh-1", chainage)
-                .addToPlotVarDouble("plotlayOffset-2", chainage)
+                .addToPlotVarDouble("plotlayOffset-2", passthrclass.editxd.offset)
                 .addToPlotVarDouble("plotlayLevel-3", Level)
                 .addToPlotVarString("plBlank", "")
                 .setVCValues()
