@@ -393,6 +393,7 @@ Partial Public Class clsfrmXsectGeneric50
                                 plotLabel = modPublics.zdat.localPlotItems.getstyle(newData.labelStyles.cboSUrfaceLabelStyle)
                                 Xsect = normalSurface.section
                                 setOffsetFrame.layerData = New clsSectionWidth
+                                If setOffsetFrame.isHeightDiff Then xsection = plotzzdifference
                                 ' Points are numbered from 1. For design, code and CSD data, only
                                 ' points flagged for plotting get a label.
                                 For forpt As Integer = 1 To xsection.ptCount
