@@ -456,7 +456,7 @@ Partial Public Class clsfrmXsectGeneric50
                     normalSurface.section.yRange(l1, h1, minx, maxx)
                 End If
                 ' A low value of 1.0E+14 or more in size is ignored, leaving miny as passed in.
-                If Math.Abs(l1) < 1.0E+14 Then
+                If Not isLayer() AndAlso Math.Abs(l1) < 1.0E+14 Then
 
                     miny = l1
                 End If
