@@ -675,10 +675,10 @@ Public Class clsfrmXsectPlotPipe18
                     c2 = plotmm(.level2, posTopLine, datumLevel, globalSettings.scaley)
                     ' A run starting left of the left sheet line is cut there. Its level at that
                     ' offset is interpolated between the two ends, and x0offs, which receives it,
-                    ' is plotted as a level. The cut end is then drawn at offset 0.
+                    ' is plotted as a level. The cut end is then drawn at the left sheet line.
                     If .dist1 < basicSetting.data.txtdleftlines Then
                         myUtility.RoadPtsInterpolate(.dist1, .level1, .dist2, .level2, basicSetting.data.txtdleftlines, x0offs)
-                        x0 = plotmm(0, 0, 0, globalSettings.scalex)
+                        x0 = plotmm(basicSetting.data.txtdleftlines, 0, 0, globalSettings.scalex)
                         C1 = plotmm(x0offs, posTopLine, datumLevel, globalSettings.scaley)
                     End If
                     ' A run passing the right sheet line likewise ends at txtdrightlines with an
