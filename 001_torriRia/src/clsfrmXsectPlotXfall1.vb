@@ -396,6 +396,7 @@ nextPair:
                                         .xfall = modPublics.myUtility.calcSlope(section.xsectCLS(ip2).offsetQZ, section.xsectCLS(ip2).levelQZ, section.xsectCLS(ip2 + 1).offsetQZ, section.xsectCLS(ip2 + 1).levelQZ)
                                         .surfaceXFAalls = True
                                         .slopemethod = 2
+                                        slopeCalculatedUsingRegression = True
                                         Exit For
                                     End If
                                 Next ip2
