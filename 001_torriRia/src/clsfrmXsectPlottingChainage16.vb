@@ -84,18 +84,18 @@ Public Class clsfrmXsectPlottingChainage16
         i = i & data.cboChainageTrailingZero & csep
         i = i & data.cboChainageTrailingDecimal & csep
         ' Numbers keep at most three decimals, e.g. 12.34567 is saved as "12.346" and 5 as "5".
-        i = i & Trim(Format(data.txtDChainageXOffset, "#######0.###")) & csep
-        i = i & Trim(Format(data.txtDCHainageYOffset, "#######0.###")) & csep
-        i = i & Trim(Format(data.txtDStartChainage, "#######0.###")) & csep
-        i = i & Trim(Format(data.txtDEndChainage, "#######0.###")) & csep
+        i = i & Trim(CDbl(data.txtDChainageXOffset).ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        i = i & Trim(CDbl(data.txtDCHainageYOffset).ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        i = i & Trim(CDbl(data.txtDStartChainage).ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        i = i & Trim(CDbl(data.txtDEndChainage).ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         i = i & data.cboHeadingLayer & csep
         i = i & data.cboHeadingStyle & csep
-        i = i & Trim(Format(data.txtDHeadingHeight, "#######0.###")) & csep
+        i = i & Trim(CDbl(data.txtDHeadingHeight).ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         ' Str puts a leading space before positive numbers, which Trim removes.
         i = i & Trim(Str(data.txtiDrawingID)) & csep
         i = i & data.chkBoxAroundLabel & csep
         ' Unlike the other numbers, this one is not rounded to three decimals.
-        i = i & data.txtDBoxOffset.ToString & csep
+        i = i & CDbl(data.txtDBoxOffset).ToString(System.Globalization.CultureInfo.InvariantCulture) & csep
         i = i & data.cboBoxOffsetLineLayer & csep
 
         Return i
