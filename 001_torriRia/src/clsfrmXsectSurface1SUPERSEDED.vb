@@ -1761,7 +1761,7 @@ Public Class clsfrmXsectSurface1SUPERSEDED : Implements IMultiPlotting
                 addbanddata(labelStyle, tagData)
                 Select Case data.cboCrankSettings
                     Case "Recompute", "Combine"
-                        xcenter = 0
+                        xcenter = offsetValue.originalScaledPosition
                         If lev1 > -1.0E+30 Then
                             ycenter = plotmm(lev1, localSettings.positionOfTopLine, localSettings.datumlevelWorld, globalSettings.scaley)
                         Else
