@@ -311,7 +311,7 @@ Public Class clsfrmXsectplotMXCodes23
     ''' dictionary.
     ''' </summary>
     Public Sub returnOffsets(localSettings As clsXsectLocal2, specifiedOffsets As Boolean) Implements IMultiPlotting.returnOffsets
-        Dim priority As Integer = 0
+        Dim priority As Integer = 10
         localOffsetList = New List(Of clsfrmprofilePlotChainagePosition)
         'first filter crossections that precede the vertical alignment boundaries
         For n = 1 To section.design.ptCount
