@@ -311,7 +311,7 @@ Public Class clsfrmXsectplotOffsets14
             Next
         End If
 
-        If data.chkOffsetsActive = "1" Then
+        If data.chkCodesactive = "1" Then
 
             ' Each code is looked up in section.design, so section must be set through
             ' passInSectionClasses before this runs.
