@@ -341,10 +341,9 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
 
         If data.chkShowXFalls = "1" Then
             If xfallclass IsNot Nothing Then
-                ' After this assignment the plotobjects field refers to the crossfall
-                ' collection, not this band's own, so any later call that adds to or draws
-                ' plotobjects works on the crossfall entities.
-                plotobjects = xfallclass.plotobjects
+                ' Within this block plotobjects is a local that refers to the crossfall
+                ' collection. The field still holds this band's own collection.
+                Dim plotobjects As clsMyObjectCollection = xfallclass.plotobjects
 
 
                 With cornerAdjustments
