@@ -242,6 +242,8 @@ Public Class clsfrmPolyLineLotSide
         computeBuilding()
         Dim resultEnts As clsAutocadEntities
         resultEnts = zdat.dictionaryData.returnENtities("_MODEL_", "", False)
+        ' With no lot chosen (the defaults grid's edit) there is nothing to draw.
+        If currentItemLot Is Nothing Then Exit Sub
         currentItemLot.setParent()
         currentItemLot.setNotComputed()
         currentItemLot.computePoints()

@@ -386,7 +386,9 @@ Public Class clsfrmpolylot
 		frmSide.currentpoint = rightClickMenuDataItem
 
 		' Fills the edit form's front, back, swale and building points for the clicked point.
-		currentItem.findallsidePoints(frmSide.currentpoint, frmSide.frontPoint, frmSide.backPoint, frmSide.swalePoint, frmSide.buildPoint)
+		If currentItem IsNot Nothing Then
+			currentItem.findallsidePoints(frmSide.currentpoint, frmSide.frontPoint, frmSide.backPoint, frmSide.swalePoint, frmSide.buildPoint)
+		End If
 		frmSide.polylots = polylots
 		Call frmSide.showform()
 		Call writeInCoords()
@@ -467,6 +469,8 @@ GetPoly:
 			Exit Sub
 		End If
 		Call polylots.deleteEntry(currentItem)
+		currentItem = Nothing
+		form.gridCoords.Rows.Clear()
 		Call polylots.write("")
 		Call turnOnButtons(False)
 		Call polylots.fillcombo(form.cboCurrentItem)
@@ -621,6 +625,7 @@ GetPoly:
 		Call writeInCoords()
 	End Sub
 	Public Sub addSide2()
+		Call readform()
 		Dim frmSide As New clsfrmPolyLineLotSide
 		frmSide.currentItemLot = currentItem
 		Dim ifrontPt As Integer
@@ -781,7 +786,10 @@ GetPoly:
 				Dim ptZ As Double
 
 				Try
-					Call currentItem.polyalignment.checkOffsetSeg(PToPick.X, PToPick.Y, rOffsetNear, roffset)
+					If Not currentItem.polyalignment.checkOffsetSeg(PToPick.X, PToPick.Y, rOffsetNear, roffset) Then
+						Call okMessage("Error. Point is not offset to a side line")
+						Continue Do
+					End If
 				Catch ex As System.Exception
 					Dim mess12 As String = "Error. Point is not offset to a side line"
 					Call okMessage(mess12)
