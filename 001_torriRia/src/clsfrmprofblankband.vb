@@ -146,13 +146,15 @@ Public Class clsfrmProfBlankBand
             ' The left frame line sits at x = 0 and the right one at the maximum plotted X.
             tline.x1 = 0
             tline.x2 = 0
-            tline.y1 = topLineY
+            tline.y1 = bottomLineY
+            tline.y2 = topLineY
             tline.lineLayer = basicSettings.basicClass.data.cboBasicLineWorkLayer
             plotobjects.linesADD(tline)
             tline = New clsAutocadLine
             tline.x1 = basicSettings.maximumXValuePlotted
             tline.x2 = basicSettings.maximumXValuePlotted
-            tline.y1 = topLineY
+            tline.y1 = bottomLineY
+            tline.y2 = topLineY
             tline.lineLayer = basicSettings.basicClass.data.cboBasicLineWorkLayer
             plotobjects.linesADD(tline)
         End If
