@@ -118,9 +118,9 @@ Public Class clsfrmxsectBoundaryLines35
         ' Tags the plotted objects with the driveway and drawing IDs.
         Dim myxdata As New clsDriveXDATA(drivewayID, data.txtIDrawingID)
         plotobjects.setOutXData = myxdata.makeString
-        ' The same collection object is added each call. A second call adds it again and
-        ' overwrites the translation used by both entries.
+        ' The collection is handed on and then cleared, so the next sheet starts a new one.
         plotting.Add(plotobjects)
+        plotobjects = Nothing
     End Sub
 
     Public ReadOnly Property FID As String Implements IMultiPlotting.FID
@@ -449,13 +449,13 @@ Public Class clsfrmxsectBoundaryLines35
 
     Public Function mainsurfacekey(left As Double, right As Double) As String
         Dim mystring As String = data.cboMainSurface
-        mystring = mystring & Trim(myUtility.fPbFormat(left, 10, 3)) & Trim(myUtility.fPbFormat(left, 10, 3))
+        mystring = mystring & Trim(myUtility.fPbFormat(left, 10, 3)) & Trim(myUtility.fPbFormat(right, 10, 3))
         Return mystring
     End Function
 
     Public Function altsurfacekey(left As Double, right As Double) As String
         Dim mystring As String = data.cboAlternateSurface
-        mystring = mystring & Trim(myUtility.fPbFormat(left, 10, 3)) & Trim(myUtility.fPbFormat(left, 10, 3))
+        mystring = mystring & Trim(myUtility.fPbFormat(left, 10, 3)) & Trim(myUtility.fPbFormat(right, 10, 3))
         Return mystring
     End Function
 
