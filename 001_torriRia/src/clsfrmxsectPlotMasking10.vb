@@ -94,8 +94,8 @@ Public Class clsfrmxsectPlotMasking10
         output &= data.cboAlignment2 & csep
         ' Keeps at most three decimals. For example, 1234.5678 is written as "1234.568", and Val
         ' reads it back as 1234.568.
-        output &= Trim$(Format$(data.txtdStartChainage, "#######0.###")) & csep
-        output &= Trim$(Format$(data.txtdEndChainage, "#######0.###")) & csep
+        output &= Trim$(data.txtdStartChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        output &= Trim$(data.txtdEndChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
 
         output &= data.cboMaskType & csep
 
