@@ -394,6 +394,8 @@ Public Class clsfrmxsectplotXfalls15
         End If
 
 
+        If p Is Nothing Then Exit Sub
+
         For Each kvp As KeyValuePair(Of String, clsfrmXsectPlotXfall0) In Me.crossFallData.xfalllist
             ' Entries with a Nothing value are skipped.
             If kvp.Value Is Nothing Then Continue For
@@ -437,7 +439,7 @@ Public Class clsfrmxsectplotXfalls15
 
                 End If
             Case "ANYY"
-                If t.plotFlag1 = "N" And t.plotFlag2 = "N" Then
+                If t.plotFlag1 = "Y" Or t.plotFlag2 = "Y" Then
 
                 Else
                     Exit Sub
