@@ -283,7 +283,7 @@ Public Class clsfrmxsectplotsymbols17
                         If plotstyle IsNot Nothing Then
 
 
-                            labelsObjectsPlot = New List(Of clsMyObjectCollection)
+                            If labelsObjectsPlot Is Nothing Then labelsObjectsPlot = New List(Of clsMyObjectCollection)
 
                             Dim tgclass As New clsTagsIntersection
                             tgclass.tagclass = New clsTags
@@ -712,10 +712,12 @@ Public Class clsfrmxsectplotsymbols17
                                 dataitem.Symbol = Trim(parts(3))
                             Catch ex As Exception
                                 Dim err As String = GETTEXT(-9999, "Error in line") & " " & itm
+                                MsgBox(err, MsgBoxStyle.OkOnly, "Civil Site Design")
+                                counter = counter - 1
+                                Continue For
                             End Try
-                            ' The same item is reused for every line. When a line is short, the
-                            ' fields it could not set keep the previous line's values, and the
-                            ' line is still stored.
+                            ' The same item is reused for every line. A short line is reported
+                            ' and skipped, so it is not stored.
                             data.SYmbols(counter) = dataitem
                         End If
                     Next
