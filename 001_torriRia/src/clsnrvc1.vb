@@ -55,7 +55,7 @@ Public Class clsnrvc1
             If update Then
                 createVC()
             End If
-            parentRoad.modified = True
+            If parentRoad IsNot Nothing Then parentRoad.modified = True
         Else
             ' Inserting by chainage keeps the list sorted. A chainage equal to an existing one
             ' falls through to findafter and goes after that IP.
@@ -64,19 +64,19 @@ Public Class clsnrvc1
                 If update Then
                     createVC()
                 End If
-                parentRoad.modified = True
+                If parentRoad IsNot Nothing Then parentRoad.modified = True
             ElseIf chain > lastChainage() Then
                 vc.Add(ip)
                 If update Then
                     createVC()
                 End If
-                parentRoad.modified = True
+                If parentRoad IsNot Nothing Then parentRoad.modified = True
             Else
                 ' If no gap matches, the IP is not added and modified is left unchanged.
                 mysearch = findafter(chain)
                 If mysearch >= 0 Then
                     vc.Insert(mysearch, ip)
-                    parentRoad.modified = True
+                    If parentRoad IsNot Nothing Then parentRoad.modified = True
                 End If
                 ' When update is False, the neighbour links and curves stay stale until
                 ' createVC is called.
@@ -160,12 +160,15 @@ Public Class clsnrvc1
         If currentIP Is Nothing Then
             currentIP = searchIP(chainage, 0)
         End If
-        If currentIP.vcLevel(chainage, level, dummy) Then
+        If currentIP IsNot Nothing AndAlso currentIP.vcLevel(chainage, level, dummy) Then
             Return True
         Else
-            currentIP = searchIP(chainage, currentIP.IPNO)
-            currentIP.vcLevel(chainage, level, dummy)
-            Return True
+            Dim found As clsNRVC0 = Nothing
+            If currentIP IsNot Nothing Then found = searchIP(chainage, currentIP.IPNO)
+            If found Is Nothing Then found = searchIP(chainage, 0)
+            If found Is Nothing Then Return False
+            currentIP = found
+            Return currentIP.vcLevel(chainage, level, dummy)
         End If
     End Function
 
@@ -176,7 +179,7 @@ Public Class clsnrvc1
     Public Function searchIP(chainage As Double, startPos As Integer) As clsNRVC0
         Dim lastNo As Integer = vc.Count - 1
         For j = startPos To vc.Count - 1
-            If inBetweenWithTolerance(chainage, vc.Item(j).IPCh.chainage, vc.Item(j + 1).IPCh.chainage, 0.0001) Then
+            If j < lastNo AndAlso inBetweenWithTolerance(chainage, vc.Item(j).IPCh.chainage, vc.Item(j + 1).IPCh.chainage, 0.0001) Then
                 Return vc.Item(j)
             End If
             ' A chainage can lie on a tangent between one curve's end and the next curve's
