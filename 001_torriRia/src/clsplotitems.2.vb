@@ -79,6 +79,7 @@ Public Class clsPlotTextItem3
     ''' Each style gets a new group number and is indexed under it.
     ''' </summary>
     Public Sub resetIDs()
+        plotlistbyInteger.Clear()
         For Each kvp As KeyValuePair(Of String, clsPlotDrawAllItems) In plotlist
             kvp.Value.internalID = clsACW.plottingGroupNumber()
 
@@ -349,13 +350,13 @@ Public Class clsPlotItemRandomSurface5 : Implements IlabelsUndelete
 
         astring.Append(number)
         astring.Append("|")
-        astring.Append(x)
+        astring.Append(x.ToString(System.Globalization.CultureInfo.InvariantCulture))
         astring.Append("|")
-        astring.Append(y)
+        astring.Append(y.ToString(System.Globalization.CultureInfo.InvariantCulture))
         astring.Append("|")
         astring.Append(plotstyle)
         astring.Append("|")
-        astring.Append(scale)
+        astring.Append(scale.ToString(System.Globalization.CultureInfo.InvariantCulture))
         astring.Append("|")
         ' This rewrites text1 and text2 in place, so a "|" in the text becomes "!" for good. For
         ' example, 5, 10.5, 20, "A", 1, "a|b", "" gives "5|10.5|20|A|1|a!b||".
