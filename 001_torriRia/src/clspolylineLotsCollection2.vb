@@ -83,7 +83,7 @@ Public Class clsLotPlate
     Public Function formstring() As String Implements IPolyLotRelate.formstring
         Dim t As String
         t = GETTEXT(-9999, "Another Plate")
-        t = t & " " & cboPlateName.text & " " & cboPlateName.text
+        t = t & " " & cboPlateName.text & " " & cboPlatePoint.text
         Return t
     End Function
 End Class
@@ -483,7 +483,7 @@ Public Class clsPolylineLotsCollection2 'myPolyCollection
                                 End If
                             End If
                         ' A relation record attaches to the point read just before it.
-                        Case CType(3105, DataID) To CType(3112, DataID)
+                        Case CType(3105, DataID) To CType(3112, DataID), CType(3114, DataID), CType(3115, DataID)
                             Dim pText As IPolyLotRelate = polylotClassFactory(dType)
                             pText.breakString(mline)
                             If Not onep Is Nothing Then
