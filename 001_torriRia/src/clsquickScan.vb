@@ -1,6 +1,7 @@
 Option Compare Text
 
 Imports Microsoft.VisualBasic.Compatibility
+Imports System.Globalization
 
 Public Class clsquickScan
     Public chkCheckCrossfalls As String
@@ -25,14 +26,14 @@ Public Class clsquickScan
         returnValue = returnValue & chkCheckCrossfalls & zdat.cSep
         returnValue = returnValue & chkCheckWidths & zdat.cSep
 
-        returnValue = returnValue & Trim(VB6.Format(Val(txtdXFallLow), "########.000")) & zdat.cSep
-        returnValue = returnValue & Trim(VB6.Format(Val(txtdXFallHigh), "########.000")) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtdXFallLow).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtdXFallHigh).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
 
-        returnValue = returnValue & Trim(VB6.Format(Val(txtdWidthLow), "########.000")) & zdat.cSep
-        returnValue = returnValue & Trim(VB6.Format(Val(txtdWidthHigh), "########.000")) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtdWidthLow).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtdWidthHigh).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
 
-        returnValue = returnValue & Trim(VB6.Format(Val(txtDStartChain), "########.000")) & zdat.cSep
-        returnValue = returnValue & Trim(VB6.Format(Val(txtDEndChain), "########.000")) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtDStartChain).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
+        returnValue = returnValue & Trim(Val(txtDEndChain).ToString("########.000", CultureInfo.InvariantCulture)) & zdat.cSep
         Return returnValue
     End Function
 
