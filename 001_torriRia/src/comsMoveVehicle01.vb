@@ -90,11 +90,11 @@ Public Class yclsVehiclePosition
                 btr.AppendEntity(pl)
                 tr.AddNewlyCreatedDBObject(pl, True)
                 ' Any failure before Commit leaves the drawing unchanged, and the exception is
-                ' swallowed.
+                ' passed on to the caller.
                 tr.Commit()
             End Using
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
