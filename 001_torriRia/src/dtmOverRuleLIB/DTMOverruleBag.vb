@@ -111,7 +111,7 @@ Namespace dtmOverRuleLIB
             Me.Unregister(RegisterClass)
             ' The shared class object is disposed here, so any later registration needs a new
             ' RXClass passed in.
-            mRegisterClass.Dispose()
+            If mRegisterClass IsNot Nothing Then mRegisterClass.Dispose()
         End Sub
 
         '' Set the extended data
