@@ -216,7 +216,7 @@ Public Class clsAutocadOverRuleBucket
       End Try
     Catch ex As System.Exception
     Finally
-      docLock.Dispose()
+      If docLock IsNot Nothing Then docLock.Dispose()
     End Try
     ' Runs after the lock is released whatever happened above, because every exception is caught.
     ign.resetIgnoreSetting()
