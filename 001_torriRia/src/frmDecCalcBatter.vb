@@ -23,21 +23,21 @@ Public Class frmDecCalcBatter
         With passedInClass
             .cboGoTo = cboGoTo.Text
             .cboSurface = cboSurface.Text
-            .txtdStrip = Val(txtdStrip.Text)
-            .txtdOffset = Val(txtdOffset.Text)
+            .txtdStrip = myUVal(txtdStrip.Text)
+            .txtdOffset = myUVal(txtdOffset.Text)
             .txtSComment = txtSComment.Text
             .txtSCode = txtSCode.Text
             .chkDecBatPlotFlag = readCheckBox01(chkDecBatPlotFlag)
             ' A filled slope always wins over height. Only the chosen value is written back, so
             ' the other field keeps its earlier stored value.
             If Trim(txtdSlope.Text) <> "" Then
-                .txtdSlope = Val(txtdSlope.Text)
+                .txtdSlope = myUVal(txtdSlope.Text)
                 .useHt = 0
             Else
-                .txtDHeight = Val(txtDHeight.Text)
+                .txtDHeight = myUVal(txtDHeight.Text)
                 .useHt = 1
             End If
-            .txtDWidth = Val(txtDWidth.Text)
+            .txtDWidth = myUVal(txtDWidth.Text)
         End With
     End Sub
     Public Sub writetoform()
@@ -74,7 +74,7 @@ Public Class frmDecCalcBatter
     End Sub
     Public Function checkData() As Boolean
         ' Val gives 0 for blank or non-numeric text, so such a width is rejected here.
-        If Val(txtDWidth.Text) < 0.001 Then
+        If myUVal(txtDWidth.Text) < 0.001 Then
             MsgBox("Please specify a width > zero", , "Civil Site Design"): Return False
         End If
         If Trim(txtDHeight.Text) = "" And Trim(txtdSlope.Text) = "" Then
@@ -90,7 +90,7 @@ Public Class frmDecCalcBatter
                 Case 0
                     ' Only the magnitude is checked, so a negative slope passes. A height is not
                     ' range-checked.
-                    If Math.Abs(Val(txtdSlope.Text)) < 0.001 Then
+                    If Math.Abs(myUVal(txtdSlope.Text)) < 0.001 Then
                         MsgBox("Please specify a slope > 0.001", , "Civil Site Design"): Return False
                     End If
             End Select
