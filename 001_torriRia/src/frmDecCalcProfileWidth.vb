@@ -34,8 +34,8 @@ Public Class frmDecCalcProfileWidth
             txtSComment.Text = .txtSComment
             txtSCode.Text = .txtSCode
             ' Shows at most three decimals, rounding, e.g. 12.34567 shows as 12.346.
-            txtDStrip.Text = Trim(Format(.txtDStrip, "#####0.###"))
-            txtDWidth.Text = Trim(Format(.txtDWidth, "#####0.###"))
+            txtDStrip.Text = Trim(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:#####0.###}", .txtDStrip))
+            txtDWidth.Text = Trim(String.Format(System.Globalization.CultureInfo.InvariantCulture, "{0:#####0.###}", .txtDWidth))
             Call SetCheckBox01(.chkDecBatPlotFlag, chkDecBatPlotFlag)
         End With
     End Sub
