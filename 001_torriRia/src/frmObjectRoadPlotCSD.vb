@@ -395,7 +395,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
             ' Column 2 is the road type and is compared, case-insensitively, to the selection
             ' text; column 0 is the on/off check box.
             Dim s As String = form.DataGridView1.Rows(r).Cells(2).Value
-            If Trim(UCase(s)) = Trim(UCase(form.cboSelection.Text)) Then
+            If Trim(UCase(s)) = Trim(UCase(form.cboSelection.Text)) Or Trim(UCase(form.cboSelection.Text)) = "ALL" Then
                 form.DataGridView1.Rows(r).Cells(0).Value = True
             End If
         Next
@@ -404,7 +404,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
     Sub roadOff()
         For r As Integer = 0 To form.DataGridView1.Rows.Count - 1
             Dim s As String = form.DataGridView1.Rows(r).Cells(2).Value
-            If Trim(UCase(s)) = Trim(UCase(form.cboSelection.Text)) Then
+            If Trim(UCase(s)) = Trim(UCase(form.cboSelection.Text)) Or Trim(UCase(form.cboSelection.Text)) = "ALL" Then
                 form.DataGridView1.Rows(r).Cells(0).Value = False
             End If
         Next
@@ -484,6 +484,13 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
 
     Sub cmdOK_Click()
         readfromform()
+        If Trim(dataClass.description) = "" Then
+            okMessage(GETTEXT(-9999, "Error. Label set name is blank"))
+            Exit Sub
+        ElseIf currentDrawing.objectPlanDescriptionIsDuplicate(dataClass) Then
+            okMessage(GETTEXT(-9999, "Error. Label set name is duplicate"))
+            Exit Sub
+        End If
         form.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
@@ -630,6 +637,7 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
     End Sub
 
     Private Sub cmdSortData_Click(sender As Object, e As EventArgs)
+        If form.DataGridView1.CurrentCell Is Nothing Then Exit Sub
         Dim i = form.DataGridView1.CurrentCell.ColumnIndex
         ' Only columns 0 to 5 have a sort order.
         If (i < 0 Or i > 5) Then
@@ -647,7 +655,9 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
             Case 0  'on-off
                 dataClass.gridVar.Sort(New clsRNDSortByChkOnCSD)
             Case 1
+                GUIDTonames()
                 dataClass.gridVar.Sort(New clsRNDSortByRoadNameCSD)
+                NamesToGUID()
             Case 2
                 dataClass.gridVar.Sort(New clsRNDSortByRoadTypeCSD)
             Case 3
