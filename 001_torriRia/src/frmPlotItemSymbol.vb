@@ -29,7 +29,7 @@ Public Class frmPlotItemSymbol
             .txtdrotate = Val(Me.txtdrotate.Text)
 
             .txtdyscale = Val(Me.txtdyscale.Text)
-            .txtdxscale = CDbl(Me.txtdxscale.Text)
+            .txtdxscale = Val(Me.txtdxscale.Text)
 
             .txtdy = Val(Me.txtdy.Text)
             .txtdx = Val(Me.txtdx.Text)
