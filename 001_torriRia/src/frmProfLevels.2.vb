@@ -156,7 +156,7 @@ Partial Public Class frmProfLevels
 
             Case "Existing Code"
                 Label15.Visible = True
-                cboExistingSUrface.Visible = False
+                cboExistingSUrface.Visible = True
                 Label14.Visible = True
                 Label14.Text = "Code"
                 cboOffsetAlignment.Visible = False
