@@ -17,7 +17,7 @@ Partial Public Class frmXsectPlotMain
         Else
 
             Dim readText() As String = File.ReadAllLines(pathname)
-            zdat.PlottingLayerPrefix = readText(0)
+            If readText.Length > 0 Then zdat.PlottingLayerPrefix = readText(0) Else zdat.PlottingLayerPrefix = ""
         End If
 
 
