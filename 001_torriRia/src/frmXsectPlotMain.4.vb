@@ -323,14 +323,14 @@ Partial Public Class frmXsectPlotMain
                 Case "sectionplotProfPipes"
                     If showItem("sectionplotProfPipes") Then
                         Dim crootNode As clsTreeNodeZ = treeStuff.rootNodeHash.Item("STD")
-                        rootnode = addNode(crootNode.node, "profileViewPort40", "STD")
+                        rootnode = addNode(crootNode.node, "sectionplotProfPipes", "STD")
                         rootnode.dataClass = pm
                         rootnode.node.Text = pm.makeFormString
                     End If
                 Case "sectionplotProfOther"
                     If showItem("sectionplotProfOther") Then
                         Dim crootNode As clsTreeNodeZ = treeStuff.rootNodeHash.Item("STD")
-                        rootnode = addNode(crootNode.node, "profileViewPort40", "STD")
+                        rootnode = addNode(crootNode.node, "sectionplotProfOther", "STD")
                         rootnode.dataClass = pm
                         rootnode.node.Text = pm.makeFormString
 
