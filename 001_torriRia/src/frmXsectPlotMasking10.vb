@@ -121,8 +121,8 @@ Public Class frmXsectPlotMasking10
 
 
             ' For example, 1234.56789 shows as "1234.568".
-            Me.txtdStartChainage.Text = Trim(Format(.txtdStartChainage, "#####0.###"))
-            Me.txtdEndChainage.Text = Trim(Format(.txtdEndChainage, "#####0.###"))
+            Me.txtdStartChainage.Text = Trim(CDbl(.txtdStartChainage).ToString("#####0.###", System.Globalization.CultureInfo.InvariantCulture))
+            Me.txtdEndChainage.Text = Trim(CDbl(.txtdEndChainage).ToString("#####0.###", System.Globalization.CultureInfo.InvariantCulture))
             ' With a DropDownList style, this only shows a value matching one of the items added
             ' in UserForm_Initialize.
             Me.cboMaskType.Text = .cboMaskType
