@@ -204,13 +204,14 @@ Partial Public Class frmXsectPlotUniversalBand
             form.dataClass = myCodes
             Dim result As Integer = AcApp.ShowModalDialog(form)
             ' Codes are written back only for a nonzero result. Any failure while reading, showing
-            ' or writing is logged, not shown to the user.
+            ' or writing is logged and shown to the user.
             If result Then
                 myCodes.writetofile()
             End If
             Exit Sub
         Catch ex As Exception
             debugPrintException(ex)
+            MsgBox("Error. Codes could not be read or saved: " & ex.Message, MsgBoxStyle.OkOnly, "Civil Site Design")
         End Try
 
     End Sub
