@@ -418,7 +418,7 @@ Public Class frmXsectTreeViewExample
             Exit Sub
         End If
 
-        Dim addEdit As New frmAddEdit
+        Using addEdit As New frmAddEdit
         ' editCancelled is set True only when the dialog does not return OK. The add and copy
         ' paths read it right after this call.
         editCancelled = False
@@ -433,6 +433,7 @@ Public Class frmXsectTreeViewExample
         Else
             editCancelled = True
         End If
+        End Using
 
         TreeView1.Focus()
 
