@@ -106,7 +106,7 @@ Partial Public Class frmxsectplotHeadings9
             If optCentre.Checked = True Then .optJustification = 2
             If optRightJustify.Checked = True Then .optJustification = 3
 
-            .txtDOffsetFromBorder = Val(txtDOffsetFromBorder.Text)
+            .txtDOffsetFromBorder = myUVal(txtDOffsetFromBorder.Text)
 
             .chkShowHeadings = readCheckBox01(chkShowHeadings)
 
