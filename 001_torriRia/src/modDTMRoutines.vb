@@ -184,7 +184,7 @@ Module modDTMRoutines
     ''' </summary>
     Sub Find3DPolyLayers(ByRef vLayers As Object)
         Dim laynames As String
-        Dim myPolyLine As BricscadDb.Acad3DPolyline
+        Dim myPolyLine As Object
         Dim mysel As AcadSelectionSet
 
         laynames = ","
@@ -197,9 +197,10 @@ Module modDTMRoutines
                     End If
                 End If
             Next
+            If Len(laynames) < 2 Then Exit Sub
             ' Strips the outer commas before splitting, so ",A,B," becomes A and B.
             vLayers = Split(Mid(laynames, 2, Len(laynames) - 2), ",", , CompareMethod.Text)
-            If (UBound(vLayers) > 2) Then stringsort(vLayers)
+            If (UBound(vLayers) > 0) Then stringsort(vLayers)
 
         End If
 
@@ -223,6 +224,7 @@ Module modDTMRoutines
                     If InStr(laynames, "," & mypoint.Layer & ",", CompareMethod.Text) = 0 Then laynames = laynames & mypoint.Layer & ","
                 End If
             Next
+            If Len(laynames) < 2 Then Exit Sub
             Dim vlayers As Object = Split(Mid(laynames, 2, Len(laynames) - 2), ",", , CompareMethod.Text)
             If (UBound(vlayers) > 1) Then stringsort(vlayers)
         End If
