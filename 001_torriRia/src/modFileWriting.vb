@@ -117,8 +117,9 @@ Public Module modFileWriting
     ''' <param name="TsTR"></param>
     ''' <remarks></remarks>
     Public Sub filePutASC(ByVal aList As clsMyFileWrite, ByRef TsTR As String)
-        ' Unlike the file-number overload, a Nothing string is not replaced, and ToString then
-        ' throws a NullReferenceException.
+        ' As in the file-number overload, a Nothing string is stored as an empty entry; because
+        ' TsTR is ByRef, the caller's variable also becomes an empty string.
+        If TsTR Is Nothing Then TsTR = ""
         aList.data.Add(TsTR.ToString)
     End Sub
     Public Sub filePutASC(ByVal aList As clsMyFileWrite, ByRef AlONG As Long)
