@@ -245,6 +245,7 @@ Public Module modMakeBorderPts
     myobj.text.Add(dat)
     'write out leader
     line.lineLayer = box.leaderLayer
+    If Not box.textEdited AndAlso box.chkAddLeader = "1" Then myobj.lines.Add(line)
 
         If box.textEdited Then
             If box.chkAddLeader = "1" Then
