@@ -100,11 +100,10 @@ Public Module modSectionProfileDrawing
                     headingTop(settings, skipit, framegap)
                     headingBottom(settings, skipit, framegap)
                 End If
+            End If
 
-                If Trim(blocksetting) = "" Then
-                    GoTo finishHeadingNowLikely
-
-                End If
+            If Trim(blocksetting) = "" Then
+                GoTo finishHeadingNowLikely
 
             End If
         End If
@@ -464,7 +463,9 @@ Public Module modSectionProfileDrawing
                                     ulineleft = acadtext.y + HALF * textlength
                                     uLineright = acadtext.y - HALF * textlength
                             End Select
-                            drawlineunderheadingV(settings, (settings.leftxoffset - framegap + xvalue) * HALF, ulineleft, uLineright)
+                            Dim rightedge As Double = settings.leftxoffset - framegap
+                            If loopcounter = 0 Then rightedge = xvalue + headinggap - settings.txtDHeadingHeight
+                            drawlineunderheadingV(settings, (rightedge + xvalue) * HALF, ulineleft, uLineright)
 
                         Next
                 End Select
