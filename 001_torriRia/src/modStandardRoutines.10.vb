@@ -53,6 +53,12 @@ Partial Public Module modStandardRoutines
             Try
                 newPieces = piece.Offset(-delta)
             Catch ex As Exception
+                For Each poly In deletedPolys
+                    poly.Delete()
+                Next
+                For m As Integer = 0 To UBound(results)
+                    results(m).Delete()
+                Next m
                 ignored.resetIgnoreSetting()
                 Return polyLine
             End Try
@@ -663,6 +669,8 @@ Partial Public Module modStandardRoutines
             ByRef chend As Double) As Boolean
         ' A value below -1E29 means undefined. If only one end is defined, it is copied to the
         ' other; for example, start -1E30 and end 250 give 250 for both.
+        chstart = startFromForm
+        chend = endFromForm
         If chstart < -1 * 10 ^ 29 And chend < -1 * 10 ^ 29 Then
             Return False
         ElseIf chstart < -1 * 10 ^ 29 Then
@@ -677,8 +685,8 @@ Partial Public Module modStandardRoutines
         'if constantflag = "1" then the endval = startval
         Dim nr As Double
         If constantFlag = "1" Then endVal = startVal
-        ' If either end value is undefined, -1E29 is returned instead of an interpolated value.
-        If startVal < -1 * 10 ^ 29 Or endVal < -1 * 10 ^ 29 Then Return -1 * 10 ^ 29
+        ' If either end value is undefined, -1E30 is returned instead of an interpolated value.
+        If startVal < -1 * 10 ^ 29 Or endVal < -1 * 10 ^ 29 Then Return -1 * 10 ^ 30
         myUtility.RoadPtsInterpolate(chstart, startVal, chend, endVal, chainage, nr)
         Return nr
     End Function
