@@ -433,6 +433,7 @@ Partial Public Module modStandardRoutines
         myPoly.SetXData(myiatcode, myivalue)
         'Clear flags
         Dim objModifyFlags As New clsIgnoreObjectModify
+        Try
         ' All database writes happen under the document lock. The lock is released only after the
         ' transaction has committed.
         Using myDocumentLock As Bricscad.ApplicationServices.DocumentLock = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.LockDocument 'lock the document for current drawing
@@ -487,7 +488,9 @@ Partial Public Module modStandardRoutines
                 myt.Commit()
             End Using
         End Using
+        Finally
         objModifyFlags.resetIgnoreSetting()
+        End Try
     End Sub
     ''' <summary>
     ''' Hatches the polyline given by ObjectId into the block of the layout named layoutname. The
