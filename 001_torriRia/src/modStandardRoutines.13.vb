@@ -241,6 +241,7 @@ Partial Public Module modStandardRoutines
         If Not clsACW.getObjIDFromHandle(polyID, PltOBJid) Then Exit Sub
 
         Dim ignore As New clsIgnoreObjectModify
+        Dim failure As Exception = Nothing
 
         Dim acCurDb As Database
         acCurDb = Application.DocumentManager.MdiActiveDocument.Database
@@ -262,15 +263,19 @@ Partial Public Module modStandardRoutines
                     alignmentToPoly(CType(newEnt, Polyline), alignment)
 
                 Catch ex As Exception
-
+                    failure = ex
                 End Try
-                ' Commit runs even when the conversion threw, so anything changed before the error
-                ' is kept, such as the cleared vertices.
-                acTrans.Commit()
+                ' Commit runs only when the conversion completed; otherwise the changes are discarded.
+                If failure Is Nothing Then
+                    acTrans.Commit()
+                Else
+                    acTrans.Abort()
+                End If
             End Using
         End Using
         ' The ignore setting is reset only after the lock and transaction are released.
         ignore.resetIgnoreSetting()
+        If failure IsNot Nothing Then Throw failure
 
     End Sub
 
@@ -573,15 +578,13 @@ Partial Public Module modStandardRoutines
             Dim dist As Double
             pos = 0
             For i = 1 To UBound(XYZ)
+                ' Distance runs along the polyline from the first vertex with a level, through
+                ' every later vertex whether or not it had a level.
+                If pos > 0 Then dist += myUtility.distance(XYZ(i).x, XYZ(i).y, XYZ(i - 1).x, XYZ(i - 1).y)
                 If XYZ(i).z < -1000000.0 Then Continue For
                 pos += 1
                 If pos = 1 Then
                     dist = 0
-                Else
-                    ' Distance is added from the previous vertex in XYZ, whether or not that
-                    ' vertex had a level.
-                    dist += myUtility.distance(XYZ(i).x, XYZ(i).y, XYZ(i - 1).x, XYZ(i - 1).y)
-
                 End If
                 trialLine(pos).x = dist
                 trialLine(pos).y = XYZ(i).z
@@ -610,6 +613,7 @@ Partial Public Module modStandardRoutines
 
 
         End If
+        Return True
     End Function
     Public Function getlevel(ByVal desSurf As Integer, ByVal existSurface As Integer, ByVal x As Double, ByVal y As Double) As Double
 
