@@ -89,7 +89,7 @@ ByRef extension As String)
         ' preferred, and '/' is used only when there is none. Example: "C:\dir\file.txt" gives
         ' "C:\dir\", "file" and "txt", with the separator kept on pathName.
         pos = InStrRev(fullPath, ".")
-        If pos > 0 Then
+        If pos > InStrRev(fullPath, "\") AndAlso pos > InStrRev(fullPath, "/") Then
             extension = Mid(fullPath, pos + 1)
             fullPath = Mid(fullPath, 1, pos - 1)
         Else
