@@ -406,6 +406,8 @@ Partial Public Module modStandardRoutines
             doc.Layers.Add(layerName)
             intoCAD.Layer = layerName
         End Try
+        ' -1 (as modDTMRoutines passes) leaves the new line's default colour, ByLayer.
+        If color >= 0 Then intoCAD.color = color
 
         ignoreM.resetIgnoreSetting()
 
