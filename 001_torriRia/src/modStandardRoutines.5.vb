@@ -29,7 +29,8 @@ Partial Public Module modStandardRoutines
             Dim pdfName3 As String
             Dim pdfName4 As String
 
-            Dim sr As New System.IO.StreamReader(outPutfile)
+            Dim useDefPSS As Boolean
+            Using sr As New System.IO.StreamReader(outPutfile)
             ' The file is read by position: name, flag, name, flag, device name, media name. Only
             ' the fourth and the last two lines are used here. A non-boolean flag line makes CBool
             ' throw, and the outer Catch then leaves the layout unchanged.
@@ -37,12 +38,11 @@ Partial Public Module modStandardRoutines
             usePSD = CBool(sr.ReadLine)
             pdfName2 = sr.ReadLine
 
-            Dim useDefPSS As Boolean
             useDefPSS = CBool(sr.ReadLine)
             pdfName3 = sr.ReadLine
             pdfName4 = sr.ReadLine
 
-            sr.Close()
+            End Using
 
             If useDefPSS Then
 
@@ -294,10 +294,10 @@ Partial Public Module modStandardRoutines
 
         Dim factor As Double
 
-        ' Adding 0.0001 before truncating lets a level just under a multiple still count. With
-        ' major 5, level 9.99995 gives Fix(2.00001)*5 = 10, within 0.0001, so it is major. Level
+        ' Adding 0.0001 before rounding down lets a level just under a multiple still count. With
+        ' major 5, level 9.99995 gives Int(2.00001)*5 = 10, within 0.0001, so it is major. Level
         ' 12 gives 10, off by 2, so it is not.
-        factor = Fix((level + 0.0001) / majorCOnt) * majorCOnt
+        factor = Int((level + 0.0001) / majorCOnt) * majorCOnt
 
         If Math.Abs(factor - level) < 0.0001 Then Return True
 
