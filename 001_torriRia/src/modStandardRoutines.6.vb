@@ -422,6 +422,9 @@ Partial Public Module modStandardRoutines
                         End If
 
                         returnRotationAngle(columnList(j).cboHeading3Rotation, mtAngleNo, StartAg)
+                        If mtAngleNo <> 999 Then
+                            tableObj.SetTextRotation(tu, j - 1, mtAngleNo)
+                        End If
 
                 End Select
 
