@@ -153,7 +153,7 @@ Partial Public Module modStandardRoutines
             If (apos + 4) < Len(filepath) Then
                 Return pbFixed(filepath) & "DTM\"
             Else
-                Return filepath
+                Return pbFixed(filepath)
             End If
         End If
 
