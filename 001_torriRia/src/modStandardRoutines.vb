@@ -104,7 +104,7 @@ Partial Public Module modStandardRoutines
             columnsettings(n).txtDDataTextSize = If(tableobject.txtDItemSize.Value <> 0, tableobject.txtDItemSize.Value, body.txtdBodySize.Value)
 
             columnsettings(n).cboHeadingFont2 = If(Trim(tableobject.cboHeadingFont2.text) <> "", tableobject.cboHeadingFont2.text, body.cboBodyStyle.text)
-            columnsettings(n).txtDHeadingRowHeight2 = If(tableobject.txtSHeading2.Value <> 0, tableobject.txtSHeading2.Value, body.txtdBodySize.Value)
+            columnsettings(n).txtDHeadingRowHeight2 = If(tableobject.txtDHeadingSize2.Value <> 0, tableobject.txtDHeadingSize2.Value, body.txtdBodySize.Value)
         Next
 
         ' The first row is an empty placeholder, and the header rows follow it in the order H1,
@@ -353,8 +353,10 @@ Partial Public Module modStandardRoutines
     End Function
 
     Public Function numberIsNoGood(ByVal text As String, ByVal message As String) As Boolean
+        ' A blank entry is allowed (the shipped pipe tables leave columns blank).
+        If Trim(text) = "" Then Return False
         Try
-            Dim value As Double = Val(Trim(text))
+            Dim value As Double = Double.Parse(Trim(text), Globalization.CultureInfo.InvariantCulture)
             Return False
         Catch ex As Exception
             MsgBox(message, , "Civil Site Design")
@@ -389,6 +391,12 @@ Partial Public Module modStandardRoutines
     Public Sub setNextItemID(ByVal value As Integer)
         Dim path As String = pbFixed(zdat.filePaths.datafolder) & "txtIDrawingID.txt"
         Dim currentValue As Integer
+        If PBFileExists(path) Then
+            Dim lines As String() = File.ReadAllLines(path)
+            If lines.Length > 0 Then
+                currentValue = CInt(Val(lines(0)))
+            End If
+        End If
         If value > currentValue Then
             currentValue = value
             Dim array(0) As String
