@@ -442,7 +442,7 @@ Public Module modUtilStandard
         ' lastused is the index of the last column, not the column count.
         lastused = flex.Columns.Count - 1
         If lastused > UBound(indexList) Then ReDim indexList(lastused)
-        For i = 0 To lastused
+        For i = 0 To UBound(indexList)
             indexList(i) = -1
         Next
         ' indexList maps a field index to a column index, with -1 meaning no column matches.
@@ -469,7 +469,7 @@ Public Module modUtilStandard
                                 ' chainageList11 bypasses the combo lookup. Like any field with no
                                 ' combo option, it falls back to the formatted number or to
                                 ' textProp.
-                                If data.combo = modUtilStandard.comboSpecial.chainageList11 Then
+                                If data.combo = modUtilStandard.comboSpecial.chainageList11 OrElse combolist Is Nothing Then
                                     comboOption = Nothing
                                 Else
                                     comboOption = combolist.findcombo(CInt(data.combo))
@@ -536,7 +536,7 @@ Public Module modUtilStandard
         'Lastused now = the last column number not total columns
 
         If lastused > UBound(indexList) Then ReDim indexList(lastused)
-        For r = 0 To lastused
+        For r = 0 To UBound(indexList)
             indexList(r) = -1
         Next
 
@@ -573,7 +573,7 @@ Public Module modUtilStandard
                                 data.setTextAndCompute(CStr(flex.Rows(r).Cells(indexList(c)).Value), 0)
 
                             Case modEnums.controltype.flexCombo
-                                If data.combo = modUtilStandard.comboSpecial.chainageList11 Then
+                                If data.combo = modUtilStandard.comboSpecial.chainageList11 OrElse combolist Is Nothing Then
                                     comboOption = Nothing
                                 Else
                                     comboOption = combolist.findcombo(CInt(data.combo))
