@@ -10,12 +10,15 @@ Module modWinters
         Dim db As Teigha.DatabaseServices.Database = DOC.Database
         Dim tm As Teigha.DatabaseServices.TransactionManager = DOC.TransactionManager
         Dim tr As Teigha.DatabaseServices.Transaction = tm.StartTransaction()
+        Try
         Dim blockSourceDb As New Teigha.DatabaseServices.Database()
+        Try
         'Open BlockName file
         blockSourceDb.ReadDwgFile(FromFile, IO.FileShare.Read, True, "")
         'reading the file using transactionmanager
         Dim trBlockSourceDb As Teigha.DatabaseServices.TransactionManager = blockSourceDb.TransactionManager
         Dim trBlock As Teigha.DatabaseServices.Transaction = trBlockSourceDb.StartTransaction()
+        Try
         'open the block tables for the blocksourcedb
         Dim blockSourceBlockTable As Teigha.DatabaseServices.BlockTable
         blockSourceBlockTable = blockSourceDb.BlockTableId.GetObject(Teigha.DatabaseServices.OpenMode.ForRead)
@@ -33,13 +36,19 @@ Module modWinters
         'transfer blocksourceblock to the current database
         db.WblockCloneObjects(objCollection, db1BlockTable.ObjectId, xdfMapping, Teigha.DatabaseServices.DuplicateRecordCloning.Replace, False)
         tr.Commit()
-        tr.Dispose()
-        tm.Dispose()
+        Finally
         ' The source transaction is disposed without a commit. It only read from the source file,
         ' and it is disposed before the source database.
         trBlock.Dispose()
         trBlockSourceDb.Dispose()
+        End Try
+        Finally
         blockSourceDb.Dispose()
+        End Try
+        Finally
+        tr.Dispose()
+        tm.Dispose()
+        End Try
     End Sub
 
 End Module
