@@ -37,6 +37,7 @@ Public Class myRoadWayState
 
       Dim currentSurfaceElevation As Double = _
          zdat.mysurface.getHeight(dtm.surfaceNumber, X, y)
+      If Err.Number <> 0 Then Return False
       If testPoint.elevation > currentSurfaceElevation Then
         Return True
       Else
