@@ -305,6 +305,7 @@ Public Class oldipeIndividualSettings
 
         ii = twothird
         manningsSpecies = txtDmannings
+        If manningsSpecies <= 0 Then manningsSpecies = 0.013
 
         If isBox Then
             With Me
