@@ -555,12 +555,14 @@ Public Class clsLotSpecifiedHt
         Dim outstring As New StringBuilder
         appendItem(outstring, fid)
         appendItem(outstring, txtSpecifiedElevation.text)
+        appendItem(outstring, chkOmit.text)
         output.Add(outstring.ToString)
     End Sub
     Public Sub breakString(data As String) Implements IPolyLotRelate.breakString
         ' Field 0 is the record id. The elevation text is in field 1.
         Dim sp() As String = Split(data, "|")
         txtSpecifiedElevation.setTextAndCompute(sp(1), 0)
+        If UBound(sp) >= 2 Then chkOmit.setTextAndCompute(sp(2), 0)
     End Sub
     Public Function fid() As String Implements IPolyLotRelate.fid
         Return CStr(3105)
