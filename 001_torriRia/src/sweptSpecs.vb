@@ -363,7 +363,9 @@ nextItem:
     ''' </summary>
     Public Function findvehicle(makeandmodel As String) As clsVehicleSweptSHape0
         Dim tmp() As String = Split(makeandmodel, " - ")
+        If UBound(tmp) < 1 Then Return Nothing
         Dim foundhh As clsVehicleSweptSHape1 = finditem(tmp(0))
+        If foundhh Is Nothing Then Return Nothing
         Dim foundtt As clsVehicleSweptSHape0 = foundhh.findName(tmp(1))
         Return foundtt
     End Function
