@@ -521,8 +521,8 @@ Public Class zclsDrawGraphEyeShot
         alpha = devDept.Geometry.Utility.DegToRad(90)
         ' The offset is divided by yScale because drawText passes y through scaleY, so the
         ' label lands 0.2 × size below the axis in drawn units.
-        drawText(xAxisLabel, (xmax - xMin) / 2, ymin - size * 0.2 / yScale, size, 0, CType(10, devDept.Eyeshot.Entities.textAlignment), Color.Cyan)
-        drawText(yAxiSLabel, xMin - size * 0.4, (ymax - ymin) / 2, size, alpha, CType(4, devDept.Eyeshot.Entities.textAlignment), Color.Cyan)
+        drawText(xAxisLabel, xMin + (xmax - xMin) / 2, ymin - size * 0.2 / yScale, size, 0, CType(10, devDept.Eyeshot.Entities.textAlignment), Color.Cyan)
+        drawText(yAxiSLabel, xMin - size * 0.4, ymin + (ymax - ymin) / 2, size, alpha, CType(4, devDept.Eyeshot.Entities.textAlignment), Color.Cyan)
 
         ' add values
 
