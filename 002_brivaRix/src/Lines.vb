@@ -210,13 +210,13 @@ Public Class clsArc
 
 
     ''' <summary>
-    ''' Angles are stored as passed here, while the setters route them through SmallerThan2Pi. The
+    ''' Angles are routed through SmallerThan2Pi here, as in the setters. The
     ''' quadrant tests in CalcExtents assume values in [0, 2pi).
     ''' </summary>
     Public Sub New(ByVal Centre As clsPointXY, ByVal Radius As Double, ByVal StartAngle As Double, ByVal EndAngle As Double)
         MyBase.New(Centre, Radius)
-        storedStartAng = StartAngle
-        storedEndAng = EndAngle
+        storedStartAng = SmallerThan2Pi(StartAngle)
+        storedEndAng = SmallerThan2Pi(EndAngle)
         ' The overrides return these same objects, and CalcExtents rewrites them in place, so a
         ' caller holding one sees later changes.
         Extents1 = New clsPointXY(0.0, 0.0)
