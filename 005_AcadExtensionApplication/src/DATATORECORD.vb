@@ -90,7 +90,7 @@ Module datatorecord
                     ' phrase, less the two characters just ahead of it. For example, "TREE
                     ' Replaced point ID 12" gives code "TREE" and number "12".
                     replacementnumber = Trim(Mid(sTemp, replaceptnum + 18))
-                    replacementcode = Mid(sTemp, 1, replaceptnum - 3)
+                    replacementcode = Mid(sTemp, 1, Math.Max(0, replaceptnum - 3))
 
                     For i = 0 To recordindex - 1
                         If surveyrec(1, i) = replacementnumber Then
@@ -556,6 +556,7 @@ Module datatorecord
                         ' Columns 1 to 5 are folded into the note as comma-separated text and then
                         ' cleared. The note then begins "Coord,12,100.000,200.000,10.000,", so the
                         ' old values stay readable after the row becomes a Note.
+                        temptext = surveyrec(6, jj)
                         surveyrec(6, jj) = "Coord"
 
                         For i = 1 To 5
