@@ -82,6 +82,7 @@ Module export_polylines_to_12d
 			' File number 1 is fixed; both export subs write to it, so it must stay open until
 			' FileClose below.
 			FileOpen(1, filename, OpenMode.Output)
+			Try
 			' orient the file project to work without knowing models
 			PrintLine(1, "null -999")
 			PrintLine(1, "model ""Survey""")
@@ -352,7 +353,9 @@ Module export_polylines_to_12d
 
 			' NO END MODEL if you end_model here you need to close the model in writing out 3d and 2d polylines
 
-			FileClose(1)
+			Finally
+				FileClose(1)
+			End Try
 
 		End If
 
@@ -393,7 +396,8 @@ end_of_sub:
 	End Sub
 
 	''' <summary>
-	''' Same contract as export3dpoly_to_12d, but coordinates holds x,y pairs and the name is not
+	''' Same contract as export3dpoly_to_12d, but coordinates holds x,y pairs (x,y,z triples for
+	''' old-style polylines, whose z is not written) and the name is not
 	''' added to polylinelinenames.
 	''' </summary>
 	Public Sub export2dpoly_to_12d(current_polyline_code As String)
@@ -409,7 +413,9 @@ end_of_sub:
 		PrintLine(1, "Z 0")
 
 		PrintLine(1, "data_2d {")
-		For jk = 0 To UBound(coordinates) - 1 Step 2
+		Dim stride As Integer = 2
+		If acad_object.ObjectName <> "AcDbPolyline" Then stride = 3
+		For jk = 0 To UBound(coordinates) - 1 Step stride
 			PrintLine(1, (Format(coordinates(jk), "0.000000000") & " " & Format(coordinates(jk + 1), "0.000000000")))
 		Next
 		PrintLine(1, "}")
