@@ -35,8 +35,9 @@ Partial Public Class FORM_COORDINATES
             psi.FileName = misclosesfilename
             psi.UseShellExecute = True
             Process.Start(psi)
-        Catch
+        Catch ex As Exception
             FileClose(3)
+            MsgBox(ex.Message)
         End Try
     End Sub
     Public Sub init()
@@ -70,7 +71,7 @@ Partial Public Class FORM_COORDINATES
                 Exit For
             End If
         Next I
-        If I <= 0 Then
+        If I < 0 Then
             For I = SA_POINTS.recordnum To 0 Step -1
                 If surveyrec(0, I) = "Coord" Then
                     bs_op.Text = surveyrec(1, I)
@@ -443,10 +444,12 @@ hh:
             CMD_REDUCE.BackColor = SystemColors.Control
 
 
-            ' SA_POINTS.recordnum itself is the loop variable, so it ends at recordindex + 1.
+            Dim keeprecordnum = SA_POINTS.recordnum
+            ' SA_POINTS.recordnum itself is the loop variable, so the selected record is kept and put back.
             For SA_POINTS.recordnum = 0 To recordindex
                 createlistrecord(SA_POINTS.recordnum)
             Next
+            SA_POINTS.recordnum = keeprecordnum
 
         Else
             CMD_REDUCE.ForeColor = Color.White
@@ -516,8 +519,8 @@ hh:
                 mytabindex = TabControl1.SelectedIndex
 
             End If
-        Catch
-
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -540,6 +543,7 @@ hh:
         Dim controldir As String = "C:"
         Dim returnvalue As Object
         Dim i As Short
+        Dim previousfilename As String = datafilename
         For i = 1 To Len(datafilename)
             If Mid(datafilename, i, 1) = ":" Then
                 returnvalue = Mid(datafilename, 1, i)
@@ -582,6 +586,7 @@ hh:
         Exit Sub
 ' Any error during the dialog or the export is reported as a cancelled save.
 err_Renamed:
+        datafilename = previousfilename
         MsgBox("Saveas Cancelled")
 
     End Sub
