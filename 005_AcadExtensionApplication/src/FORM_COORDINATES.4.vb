@@ -11,6 +11,7 @@ Partial Public Class FORM_COORDINATES
     ''' </summary>
     Private Sub bs_accept_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles bs_accept.Click
         Dim amendedtext As String
+        Dim insertedrecord As Integer
         Dim cols As Integer
         Dim amendedattribute As Integer
 
@@ -69,6 +70,8 @@ Partial Public Class FORM_COORDINATES
                 amendedattribute = SA_POINTS.recordnum
                 createlistrecord(amendedattribute)
 
+                insertedrecord = SA_POINTS.recordnum
+
                 ' need to check all other orientations under this point and any shots taken from
                 ' this point (or orientation) and update the occupied point
                 For SA_POINTS.recordnum = SA_POINTS.recordnum + 1 To listrecords.Rows.Count - 1
@@ -93,7 +96,7 @@ Partial Public Class FORM_COORDINATES
                 Next SA_POINTS.recordnum
 
                 ' restore the recordnum counter
-                SA_POINTS.recordnum = recordindex
+                SA_POINTS.recordnum = insertedrecord
 
             End If
 
