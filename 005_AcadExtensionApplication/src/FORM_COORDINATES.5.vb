@@ -15,7 +15,7 @@ Partial Class FORM_COORDINATES
     Private Sub th_cancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles th_cancel.Click
 
 
-        Frame_ss.Visible = False
+        Frame_th.Visible = False
         Options.Visible = True
         ADDSURVEY.Visible = False
         Options.Top = (topofeditboxes)
@@ -190,6 +190,7 @@ Partial Class FORM_COORDINATES
         For I = currentrecnumber To 0 Step -1
             If surveyrec(0, I) = "Orient" Then Exit For
         Next
+        If I < 0 Then Exit Sub
 
         ' File number 2 is opened and closed here, so it must not already be open when this runs.
         FileOpen(2, RTA_filename, OpenMode.Append)
@@ -408,6 +409,7 @@ Partial Class FORM_COORDINATES
         Dim txtCHAR As String
         Dim i As Short
         Dim numstr As String = ""
+        Dim parsed As Double
 
         For i = 1 To Len(textstring)
             txtCHAR = Mid(textstring, i, 1)
@@ -416,8 +418,8 @@ Partial Class FORM_COORDINATES
                     numstr = numstr & txtCHAR
             End Select
         Next i
-        If Len(numstr) > 0 Then
-            checkisreal = CDbl(numstr)
+        If Len(numstr) > 0 AndAlso Double.TryParse(numstr, parsed) Then
+            checkisreal = parsed
         Else
             checkisreal = -9999
         End If
@@ -590,6 +592,7 @@ Partial Class FORM_COORDINATES
                     End With
                     recordindex = recordindex + 1
                 Loop
+                recordindex = j
 
             End If
             Combo_angle.Items.Clear()
