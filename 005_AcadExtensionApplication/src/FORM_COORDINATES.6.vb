@@ -45,6 +45,7 @@ Partial Public Class FORM_COORDINATES
                 listrecords.Item(2, currentindex).Value = surveyrec(2, currentindex)
                 listrecords.Item(3, currentindex).Value = surveyrec(3, currentindex)
                 listrecords.Item(4, currentindex).Value = surveyrec(4, currentindex)
+                listrecords.Item(5, currentindex).Value = ""
                 listrecords.Item(6, currentindex).Value = surveyrec(6, currentindex)
                 ' A comma in the code field means more than one code, and the field is then shown
                 ' in magenta.
