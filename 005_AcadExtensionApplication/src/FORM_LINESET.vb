@@ -40,7 +40,9 @@ Friend Class FORM_LINESET
   Public Sub CREATERADIATION()
     On Error Resume Next
     deletetemplines()
+    Err.Clear()
     drawtemporaryline()
+    If Err.Number <> 0 Then Exit Sub
     'THE LAYER IS SET
     If CInt(CheckBox1.CheckState) Then
       temp_line.Layer = sub_registry.App.ActiveDocument.GetVariable("clayer")
