@@ -38,6 +38,8 @@ Partial Public Class FORM_LINESET_bylayer
                     Dim lineptas(3) As Double
                     lineptas(0) = pt1(0) : lineptas(1) = pt1(1) : lineptas(2) = pt2(0) : lineptas(3) = pt2(1)
                     traverse_poly = App.ActiveDocument.ModelSpace.AddLightWeightPolyline(lineptas)
+                    If CreateLayer(ComboBox_layers.Text, 7) Then traverse_poly.Layer = ComboBox_layers.Text
+                    traverse_poly.Update()
                 Else
                     Dim lineptas() As Double
                     lineptas = traverse_poly.Coordinates
@@ -374,7 +376,7 @@ Partial Public Class FORM_LINESET_bylayer
                 CurrentBearing = 0
                 input_bearing = ""
             Else
-                turned_angle = dmstodeci(CurrentBearing) * PI / 180
+                turned_angle = CurrentBearing * PI / 180
                 CurrentBearing = (PI / 2) - (CurrentBearing * PI / 180)
             End If
         End If
@@ -679,9 +681,9 @@ Partial Public Class FORM_LINESET_bylayer
             Case "F"
                 CurrentDistance *= 0.3048
             Case "I"
-                ' For Inches the value is reparsed from tb_distance.Text, not from
-                ' entered_distance or the sum above.
-                CurrentDistance = convert_inches(tb_distance.Text)
+                ' For Inches the value is reparsed from entered_distance, not from
+                ' the sum above.
+                CurrentDistance = convert_inches(entered_distance)
             Case "C"
                 ' 1 chain = 20.1168 m and 1 link = 0.201168 m, a hundredth of a chain. For
                 ' example, 50 links = 10.0584 m. Metres has no case and passes through unchanged.
@@ -732,7 +734,7 @@ Partial Public Class FORM_LINESET_bylayer
 
         'ComboBox_frompt.Text Basepoint   
         Try
-            SApoint = all_pointsarray(CInt(ComboBox_frompt.Text))
+            SApoint = all_pointsarray(CInt(ComboBox_anglereference.Text))
             ' ComboBox_anglereference.Text   the reference for angle. Bearings need to be recalculated. 
             If ComboBox_anglereference.Visible And Not tb_bearing.Text = "" Then
             End If
@@ -751,7 +753,7 @@ Partial Public Class FORM_LINESET_bylayer
 
     End Sub
     Private Sub tb_distance_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tb_distance.GotFocus
-        tb_bearing.SelectionStart = 0
-        tb_bearing.SelectionLength = Len(tb_bearing.Text)
+        tb_distance.SelectionStart = 0
+        tb_distance.SelectionLength = Len(tb_distance.Text)
     End Sub
 End Class
