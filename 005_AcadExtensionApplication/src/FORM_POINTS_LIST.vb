@@ -163,32 +163,33 @@ Public Class FORM_POINTS_LIST
         Dim pointnumber As Long
         Dim desc As String
         Dim index As Long
+        Dim parsed(2) As Boolean
         ' Column 0 is read-only, so the point number read back is the one loaded and is used as
         ' the key into all_pointsarray.
         pointnumber = CLng(DataGridView1.Item(0, e.RowIndex).Value)
         aecpoint = Nothing
         aecpoint = all_pointsarray(pointnumber)
 
-        point_coord(0) = DataGridView1.Item(1, e.RowIndex).Value
+        parsed(0) = Double.TryParse(Convert.ToString(DataGridView1.Item(1, e.RowIndex).Value), point_coord(0))
 
-        point_coord(1) = DataGridView1.Item(2, e.RowIndex).Value
-        point_coord(2) = DataGridView1.Item(3, e.RowIndex).Value
+        parsed(1) = Double.TryParse(Convert.ToString(DataGridView1.Item(2, e.RowIndex).Value), point_coord(1))
+        parsed(2) = Double.TryParse(Convert.ToString(DataGridView1.Item(3, e.RowIndex).Value), point_coord(2))
         desc = DataGridView1.Item(4, e.RowIndex).Value
         index = Val(DataGridView1.Item(6, e.RowIndex).Value)
         Select Case e.ColumnIndex
             Case 1
                 ' An unchanged value returns early, so no point update is triggered.
-                If point_coord(0) = aecpoint.Easting Then Exit Sub
+                If Not parsed(0) OrElse point_coord(0) = aecpoint.Easting Then Exit Sub
                 aecpoint.Easting = point_coord(0)
                 pointgroupcommands.update_point_location_info(aecpoint, False)
             Case 2
-                If point_coord(1) = aecpoint.Northing Then Exit Sub
+                If Not parsed(1) OrElse point_coord(1) = aecpoint.Northing Then Exit Sub
                 aecpoint.Northing = point_coord(1)
                 pointgroupcommands.update_point_location_info(aecpoint, False)
             Case 3
                 ' Compared against True_elevation, but both Elevation and True_elevation are
                 ' overwritten.
-                If point_coord(2) = aecpoint.True_elevation Then Exit Sub
+                If Not parsed(2) OrElse point_coord(2) = aecpoint.True_elevation Then Exit Sub
                 aecpoint.Elevation = point_coord(2)
                 aecpoint.True_elevation = point_coord(2)
                 pointgroupcommands.update_point_location_info(aecpoint, False)
