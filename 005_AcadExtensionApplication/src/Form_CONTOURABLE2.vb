@@ -63,7 +63,8 @@ Partial Public Class Form_CONTOURABLE2
                 acad_polyline.Highlight(True)
             End If
         Catch ex As Exception
-
+            highlight_object = 0
+            MsgBox("Could not show the selected item: " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
     Private Sub PictureBoxZoomIn_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBoxZoomIn.Click
