@@ -72,6 +72,7 @@ Partial Public Class FORM_COORDINATES
 
 userpressedcancel:
 
+        FileClose(1)
         MsgBox("Append File Cancelled")
     End Sub
 
@@ -314,18 +315,18 @@ userpressedcancel:
                 ' for joining.
                 If UBound(codesarray) > 0 Then
                     lookingstring = codesarray(0)
-                    alldigits = False
+                    alldigits = (Len(lookingstring) > 0)
                     For I = 1 To Len(lookingstring)
-                        If Asc(Mid(line1, I, 1)) = -9 Then
-                            alldigits = True
+                        If Not Char.IsDigit(CChar(Mid(lookingstring, I, 1))) Then
+                            alldigits = False
                         End If
                     Next
                     If alldigits = False Then
-                        allalphas = False
                         lookingstring = codesarray(1)
+                        allalphas = (Len(lookingstring) > 0)
                         For I = 1 To Len(lookingstring)
-                            If Asc(Mid(line1, I, 1)) = -25 Then
-                                allalphas = True
+                            If Not Char.IsLetter(CChar(Mid(lookingstring, I, 1))) Then
+                                allalphas = False
                             End If
                         Next
                         If allalphas = False Then
