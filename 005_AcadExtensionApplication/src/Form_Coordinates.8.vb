@@ -92,9 +92,10 @@ Partial Public Class FORM_COORDINATES
         Next c
 
         'Compute scaled cos and sin of the rotation.
+        If B = 0 Then GoTo skipit
         actCosB = A / B
         ' With one point, or local points that all coincide, B is zero and these Double divisions
-        ' give NaN rather than raising an error, so the skipit handler does not run.
+        ' would give NaN rather than raising an error, so that case goes to skipit first.
         actSinB = actSinB / B
 
         'Compute translation parameters.
@@ -445,9 +446,13 @@ skipit:
     Private Sub TraverseAdjustmentToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TraverseAdjustmentToolStripMenuItem.Click
         ' This form stays disabled while the modal adjustment dialog is open.
         Me.Enabled = False
-        Dim myform5 As New Form_traverse_adjustment
-        Application.ShowModalDialog(myform5)
-        Me.Enabled = True
+        Try
+            Using myform5 As New Form_traverse_adjustment
+                Application.ShowModalDialog(myform5)
+            End Using
+        Finally
+            Me.Enabled = True
+        End Try
     End Sub
 
     Private Sub FORM_COORDINATES_Resize(sender As Object, e As EventArgs) Handles Me.Resize
