@@ -43,6 +43,7 @@ Err_Renamed:
         Catch ex As Exception
         End Try
         cb_delete.Visible = False
+        tb_code.Visible = False
     End Sub
 
     Private Sub cb_radiationpt_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles cb_radiationpt.Click
@@ -51,7 +52,12 @@ Err_Renamed:
 
         Me.cb_delete.Visible = False
         ' Passing basept makes GetPoint rubber-band from the base point.
-        radpt = App.ActiveDocument.Utility.GetPoint(basept, "Select Radiation Point")
+        Try
+            radpt = App.ActiveDocument.Utility.GetPoint(basept, "Select Radiation Point")
+        Catch ex As Exception
+            Me.Show()
+            Exit Sub
+        End Try
         DIST_FROM_RAD = distance(basept, radpt)
         ' Angle from the X axis (counterclockwise, radians) becomes degrees, then 90 minus it
         ' gives a clockwise bearing from north. Example: a point to the north-west is at 135°, 90
@@ -95,7 +101,12 @@ Err_Renamed:
         Dim HEIGHT_TEXT As Double
         Dim TEXTHEIGHT As Double = 2.2
 
-        basept = App.ActiveDocument.Utility.GetPoint(, "Indicate Insertion Point for Table")
+        Try
+            basept = App.ActiveDocument.Utility.GetPoint(, "Indicate Insertion Point for Table")
+        Catch ex As Exception
+            Me.Show()
+            Exit Sub
+        End Try
         PLEASE_TEXT = App.ActiveDocument.ModelSpace.AddText(Tb_header.Text, (basept), TEXTHEIGHT * curscale)
 
         ' 3π/2 points straight down. The underline sits 0.3 text heights below the heading and is
