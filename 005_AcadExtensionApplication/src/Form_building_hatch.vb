@@ -9,7 +9,7 @@ Partial Public Class Form_building_hatch
         Dim acad_layers As BricscadDb.AcadLayers
         acad_layers = App.ActiveDocument.Layers
 
-        Dim layerlist() As String
+        Dim layerlist() As String = New String() {}
         Dim num_layers As Integer
         num_layers = -1
         Dim layer_test As Boolean
