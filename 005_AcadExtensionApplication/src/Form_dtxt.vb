@@ -44,6 +44,7 @@ Public Class Form_dtxt
         For Each ofont In System.Drawing.FontFamily.Families
             LIST_OF_EXISTING_FONTS.Add(ofont.Name)
         Next
+        Try
         Do While Not EOF(2)
             STYLE_ARRAY = New List(Of String)
             Temp_line = LineInput(2)
@@ -61,7 +62,9 @@ Public Class Form_dtxt
             STYLE_DICTIONARY.Add(STYLE_ARRAY)
             co_text.Items.Add(STYLE_ARRAY(0))
         Loop
+        Finally
         FileClose(2)
+        End Try
         ' Setting the index fires SelectedIndexChanged, which replaces STYLE_ARRAY (left holding
         ' the last file row by the loop) with row 0 and fills the labels. An empty file leaves no
         ' items, so this line throws.
