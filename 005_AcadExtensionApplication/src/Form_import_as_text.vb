@@ -129,10 +129,14 @@ Partial Public Class Form_import_as_text
         Catch
             ' Reached when the settings file cannot be opened or read. The user must pick a code
             ' list, and STORE_VALUES then writes a new settings file.
+            FileClose(1)
             code_list_file = CHOOSE_CORRELATION_FILE("")
             ' If the dialog is cancelled, CHOOSE_CORRELATION_FILE returns Nothing. In VB, Nothing
             ' compares equal to "".
-            If code_list_file = "" Then Me.Close()
+            If code_list_file = "" Then
+                Me.Close()
+                Exit Sub
+            End If
             STORE_VALUES()
         End Try
 
@@ -185,7 +189,7 @@ Partial Public Class Form_import_as_text
             Dim X As String = OpenFileDialog1.FileName
             CHOOSE_CORRELATION_FILE = X
         Else
-            Me.Close()
+            If EXISTING_FILE = "" Then Me.Close()
         End If
     End Function
     Public Sub READ_CORRELATION_FILE()
@@ -205,10 +209,9 @@ Partial Public Class Form_import_as_text
 
         ListView1.Items.Clear()
         correlation_of_codes = New Dictionary(Of String, correlation)
-        ' The first line is a header and is skipped.
-        ln = LineInput(1)
-
         Try
+            ' The first line is a header and is skipped.
+            ln = LineInput(1)
             Do While Not EOF(1)
                 ln = LineInput(1)
                 line_array = Split(ln, ",")
@@ -230,7 +233,7 @@ Partial Public Class Form_import_as_text
                     stringer_event.SubItems.Add(line_array(1))
                     correlation_data.description = line_array(1)
                     correlation_data.colour = 7
-                    If Not THIS_FILE_IS_SDB Then
+                    If Not THIS_FILE_IS_SDB And UBound(line_array) > 1 Then
                         If IsNumeric(line_array(2)) Then
                             correlation_data.colour = Val(line_array(2))
                         Else
@@ -391,10 +394,12 @@ Partial Public Class Form_import_as_text
 
                         Case 1
                             coord_point = New coordinate_data(line_array(0), line_array(2), line_array(1))
-                            If IsNumeric(line_array(3)) Then
-                                coord_point.elevation = line_array(3)
-                            Else
-                                coord_point.elevation = -999
+                            If UBound(line_array) > 2 Then
+                                If IsNumeric(line_array(3)) Then
+                                    coord_point.elevation = line_array(3)
+                                Else
+                                    coord_point.elevation = -999
+                                End If
                             End If
                             If UBound(line_array) > 3 Then
                                 'reading master code file with elevations
@@ -570,8 +575,8 @@ Partial Public Class Form_import_as_text
             Dim mini_event_description As String
             Dim mini_event_colour As Integer = 7
 
-            ' Only single-character numeric codes are padded here, so "5" becomes "005".
-            If coord_point.code.Length < 2 And IsNumeric(coord_point.code) Then coord_point.code = Format(Val(coord_point.code), "000")
+            ' Numeric codes shorter than three characters are padded here, so "5" becomes "005".
+            If coord_point.code.Length < 3 And IsNumeric(coord_point.code) Then coord_point.code = Format(Val(coord_point.code), "000")
 
             ' The lookup uses only the first three characters. For example "005A" is looked up as
             ' "005".
