@@ -67,6 +67,7 @@ Public Class Form_keydescrip_form
             Button_convert.Enabled = False
             tb_SymbolLayer.Enabled = False
             PictureBox1.Image = Nothing
+            PictureBox1.BackgroundImage = originalbackground
         Else
             Button_convert.Enabled = True
             KEYRECORDS(LISTINDEX).symname = cb_dwgfiles.Text
@@ -494,8 +495,8 @@ blech:
     Private Sub Tb_newcode_KeyPress(ByVal sender As System.Object, ByVal EventArgs As System.Windows.Forms.KeyPressEventArgs) Handles tb_newcode.KeyPress
         Dim KeyAscii As Short = Asc(EventArgs.KeyChar)
         If KeyAscii = 13 Then
-            KEYRECORDS(LISTINDEX).scfix = Val(Tb_fixscale.Text)
-            CB_ROTPARAM.Focus()
+            ' Moving focus on fires tb_newcode_Leave, which confirms the code.
+            tb_descr.Focus()
         End If
         EventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then EventArgs.Handled = True
@@ -666,6 +667,7 @@ blech:
             edittemp.ComboBox_List_of_templates.SelectedIndex = 0
         End If
         edittemp.ShowDialog()
+        edittemp.Dispose()
         Me.Show()
     End Sub
 
