@@ -93,6 +93,8 @@ l0:     ReDim ptnumarray(0)
                 tr.Commit()
 
 
+            Else
+                newlayerrec.Dispose()
             End If
 
         End Using
