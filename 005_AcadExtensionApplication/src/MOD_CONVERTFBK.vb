@@ -37,7 +37,7 @@ Module Mod_CONVERTFBK
         End If
 
         FileOpen(1, FBKFILENAME, OpenMode.Input)
-        FileOpen(2, rwfilename, OpenMode.Output)
+        OpenOutput(rwfilename)
         PrintLine(2, "--Created from file : " & FBKFILENAME)
         PrintLine(2, "--This Filename : " & rwfilename)
 
@@ -114,7 +114,7 @@ Module Mod_CONVERTFBK
                         Case 1
                             azimuthset = False
                         Case 2
-                            azimuthset = False
+                            azimuthset = True
                             Pn = DATAARRAY(1)
                             ha = DATAARRAY(2)
                         Case 3
@@ -303,6 +303,15 @@ Module Mod_CONVERTFBK
 L0:     MsgBox(Err().Description)
         FileClose(1)
         FileClose(2)
+    End Sub
+
+    Private Sub OpenOutput(ByRef rwfilename As String)
+        Try
+            FileOpen(2, rwfilename, OpenMode.Output)
+        Catch
+            FileClose(1)
+            Throw
+        End Try
     End Sub
 
     Public Function insertparam(ByRef textcode As String, ByRef param As String)
