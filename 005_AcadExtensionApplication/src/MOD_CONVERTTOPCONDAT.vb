@@ -24,13 +24,14 @@ Module MOD_CONVERTTOPCONDAT
             rwfilename = rwfilename & ".rw5"
         End If
 
+        Try
         FileOpen(1, topfilename, OpenMode.Input)
         FileOpen(2, rwfilename, OpenMode.Output)
 
         PrintLine(2, "--Created from file : " & topfilename)
         PrintLine(2, "--This Filename : " & rwfilename)
 
-        Do Until EOF(1)
+        Do Until EOF(1) And Not REPEATREAD
             ' A line read ahead by a type 3 record that was not a continuation is processed on
             ' this pass instead of reading a new one.
             If Not REPEATREAD Then STR_LINE = LineInput(1)
@@ -72,7 +73,7 @@ Module MOD_CONVERTTOPCONDAT
                         End If
                         WriteBack = False
 
-                        STR_LINE = LineInput(1)
+                        STR_LINE = If(EOF(1), "", LineInput(1))
 
                         If Val(Mid(STR_LINE, 1, 4)) = 13 Then
                             RECORD = RECORD & Mid(STR_LINE, 4, Len(STR_LINE) - 5)
@@ -142,8 +143,10 @@ Module MOD_CONVERTTOPCONDAT
 
         Loop
 
+        Finally
         FileClose(1)
         FileClose(2)
+        End Try
 
     End Sub
 
