@@ -35,7 +35,7 @@ Friend Module MOD_CONVERT_GT7
         PrintLine(2, "--Created from file : " & topfilename)
         PrintLine(2, "--This Filename : " & rwfilename)
         tempREC = True
-        Do While Not EOF(1)
+        Do While Not EOF(1) Or tempREC = False
             ' tempREC is False only after an HD or SD record has already read the next line ahead,
             ' so that line is processed here without another read.
             If tempREC = True Then STR_LINE = LineInput(1)
@@ -133,8 +133,8 @@ Friend Module MOD_CONVERT_GT7
                     ' VA and SD.
                     If Not EOF(1) Then
                         STR_LINE = LineInput(1)
+                        tempREC = False
                     End If
-                    tempREC = False
                     If Left(UCase(STR_LINE), 6) = "OFFSET" Then
                         dogt7offset()
                         tempREC = True
@@ -157,8 +157,8 @@ Friend Module MOD_CONVERT_GT7
                     End If
                     If Not EOF(1) Then
                         STR_LINE = LineInput(1)
+                        tempREC = False
                     End If
-                    tempREC = False
                     If Left(UCase(STR_LINE), 6) = "OFFSET" Then
                         dogt7offset()
                         tempREC = True
@@ -178,6 +178,8 @@ err_handle:
         ' Shows the error and the input line being processed when it occurred.
         MsgBox(Err.Description)
         MsgBox(STR_LINE)
+        FileClose(1)
+        FileClose(2)
     End Sub
 
     ''' <summary>
