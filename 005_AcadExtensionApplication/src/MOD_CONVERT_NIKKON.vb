@@ -26,6 +26,7 @@ Module MOD_CONVERT_NIKKON
         End If
 
         ' Fixed file numbers 1 and 2 must not be held by any other open file while this runs.
+        Try
         FileOpen(1, NIKfilename, OpenMode.Input)
         FileOpen(2, rwfilename, OpenMode.Output)
 
@@ -173,8 +174,10 @@ Module MOD_CONVERT_NIKKON
 
         End While
 
-        FileClose(1)
-        FileClose(2)
+        Finally
+            FileClose(1)
+            FileClose(2)
+        End Try
 
     End Sub
 
