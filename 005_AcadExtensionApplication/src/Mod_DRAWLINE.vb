@@ -204,7 +204,7 @@ Module Mod_DRAWLINE
         If BRGRAD < 0 Then BRGRAD = BRGRAD + 360
         ' Adds the angle of the current UCS X axis, so the result is measured from the UCS X axis
         ' rather than from world east.
-        BRGRAD = BRGRAD * Math.PI / 180 + Math.Atan(GBASE(1) / GBASE(0))
+        BRGRAD = BRGRAD * Math.PI / 180 + Math.Atan2(GBASE(1), GBASE(0))
         Return False
     End Function
 End Module
