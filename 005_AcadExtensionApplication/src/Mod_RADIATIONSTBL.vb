@@ -11,6 +11,7 @@ Module Mod_RADIATIONSTBL
    Public Sub CREATE_TBL()
       Dim pt(1) As Double
       Dim p1 As Object
+      Dim tblrow As Integer = 1
       p1 = sub_registry.App.ActiveDocument.Utility.GetPoint(, "Insertion Point for Table <Select Existing Table> : ")
       aecpoint = SELECTPT()         'index 0
       ' A point number of 0 means no station was picked, so the sub ends before any table is
@@ -37,10 +38,14 @@ Module Mod_RADIATIONSTBL
          ' Plain grid distance, for example offsets of 3 east and 4 north give 5.000.
          DIST = Math.Sqrt(deltaeast * deltaeast + deltanorth * deltanorth)
          ' angle display
-         acad_table.SetCellValue(1, 0, aecpoint.Rawdescription)
+         If tblrow > 1 Then
+            acad_table.InsertRows(tblrow, acad_table.GetRowHeight(1), 1)
+         End If
+         acad_table.SetCellValue(tblrow, 0, aecpoint.Rawdescription)
          ' The bearing is formatted to six decimals before the degrees-minutes-seconds conversion.
-         acad_table.SetCellValue(1, 1, DECI_to_DMS((Format(CALCANGLE, "0.000000")), 1))
-         acad_table.SetCellValue(1, 2, Format(DIST, "0.000"))
+         acad_table.SetCellValue(tblrow, 1, DECI_to_DMS((Format(CALCANGLE, "0.000000")), 1))
+         acad_table.SetCellValue(tblrow, 2, Format(DIST, "0.000"))
+         tblrow = tblrow + 1
          aecpoint = SELECTPT()         'index l+1
       Loop
 

@@ -735,6 +735,8 @@ namespace BricscadDb
         public void SetCellValue(int row, int col, object val) { tb.SetTextString(row, col, Convert.ToString(val, System.Globalization.CultureInfo.InvariantCulture)); Com.Changed(obj); }
         public void SetColumnWidth(int col, double Width) { tb.SetColumnWidth(col, Width); Com.Changed(obj); }
         public void SetRowHeight(int row, double Height) { tb.SetRowHeight(row, Height); Com.Changed(obj); }
+        public double GetRowHeight(int row) => tb.RowHeight(row);
+        public void InsertRows(int row, double Height, int Rows) { tb.InsertRows(row, Height, Rows); Com.Changed(obj); }
         public void SetCellTextHeight(int row, int col, double TextHeight) { tb.SetTextHeight(row, col, TextHeight); }
         public void SetCellAlignment(int row, int col, AcCellAlignment CellAlignment) { }
         public void SetCellType(int row, int col, AcCellType CellType) { }

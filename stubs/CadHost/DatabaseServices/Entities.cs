@@ -451,6 +451,7 @@ namespace Teigha.DatabaseServices
         public void SetTextString(int row, int column, string value) => cells[row, column] = value;
         public string TextString(int row, int column) => cells[row, column] ?? "";
         public void SetRowHeight(int row, double height) => rowHeights[row] = height;
+        public double RowHeight(int row) => rowHeights[row];
         public void SetRowHeight(double height) { for (int i = 0; i < rowHeights.Length; i++) rowHeights[i] = height; }
         public void SetColumnWidth(int col, double width) => colWidths[col] = width;
         public void SetColumnWidth(double width) { for (int i = 0; i < colWidths.Length; i++) colWidths[i] = width; }
