@@ -124,7 +124,10 @@ Friend Module Mod_building_hatch
                     Try
                         current_hatch = sub_registry.App.ActiveDocument.ModelSpace.AddHatch(2, hatch_name, True)
                     Catch
-
+                        MsgBox("Hatch pattern not found.", vbOKOnly, "Hatching Offsets")
+                        hatch_polyline.Delete()
+                        hatch_polyline = Nothing
+                        Exit Sub
                     End Try
                 End Try
             End Try
