@@ -212,6 +212,7 @@ Module Mod_calcs
 
         ' These carries keep seconds and minutes under 60 and degrees under 360 in the printed
         ' text.
+        sec = Math.Round(sec, MidpointRounding.AwayFromZero)
         If sec >= 60 Then
             min = min + 1
             sec = sec - 60
@@ -257,6 +258,16 @@ Module Mod_calcs
                 End If
             End If
         End If
+        sec = Math.Round(sec, MidpointRounding.AwayFromZero)
+        If sec >= 60 Then
+            sec = sec - 60
+            min = min + 1
+            If min > 59 Then
+                min = 0
+                deg = deg + 1
+                If deg = 360 Then deg = 0
+            End If
+        End If
         DECI_to_DMS = Format(deg, "##0") & Chr(176) & Format(min, "00") & "'" & Format(sec, "00") & Chr(34)
     End Function
 
@@ -285,7 +296,7 @@ Module Mod_calcs
                 If min > 59 Then
                     min = 0
                     ' A rounding carry moves degrees away from zero, keeping the sign.
-                    If deg > 0.0# Then
+                    If dmsangle >= 0.0# Then
                         deg = deg + 1.0#
                     Else
                         deg = deg - 1.0#
@@ -294,7 +305,7 @@ Module Mod_calcs
                 End If
             End If
         End If
-        Actual_DECI_to_DMS = Format(deg, "##0") & Chr(176) & Format(min, "00") & "'" & Format(sec, "00") & Chr(34)
+        Actual_DECI_to_DMS = If(dmsangle < 0 And deg = 0, "-", "") & Format(deg, "##0") & Chr(176) & Format(min, "00") & "'" & Format(sec, "00") & Chr(34)
     End Function
 
     ''' <summary>
@@ -307,11 +318,11 @@ Module Mod_calcs
         Dim deg As Short
         Dim min As Single
         Dim sec As Single
-        Dim temp As Single
+        Dim temp As Decimal
         deg = Fix(dmsangle)
-        temp = (dmsangle - deg) * 100
+        temp = (CDec(dmsangle) - deg) * 100
         ' The three digits after the minutes become seconds with one decimal, so .1525 gives 15.2.
-        sec = Fix((temp - Fix(temp)) * 1000.0#) / 10
+        sec = Fix((temp - Fix(temp)) * 1000D) / 10
         dmstodeci = deg + ((Fix(temp) * 60) + sec) / 3600.0#
     End Function
 
@@ -322,9 +333,10 @@ Module Mod_calcs
         Dim X, temp As String
         tdmstodeci = -1.0#
         temp = dmsangle
-        ' Dots are removed and the degree sign becomes the only separator, so 45°30'15" becomes
-        ' "45.3015".
-        temp = Replace(temp, ".", "")
+        ' When a degree sign is present, dots are removed and it becomes the only separator, so
+        ' 45°30'15" becomes "45.3015".
+        Dim hasDeg As Boolean = InStr(temp, Chr(176)) > 0
+        If hasDeg Then temp = Replace(temp, ".", "")
         temp = Replace(temp, "'", "")
         temp = Replace(temp, Chr(34), "")
         temp = Replace(temp, Chr(176), ".")
@@ -333,7 +345,7 @@ Module Mod_calcs
 
         ' A degree sign needs at least one digit before it. Without a degree sign, the whole
         ' remaining text is read as degrees.
-        If dPos > 1 Then
+        If hasDeg And dPos > 1 Then
             Dim deg As Short = CInt(Left(temp, dPos - 1))
             Dim min, sec As Single
             If Len(temp) > dPos Then
