@@ -103,7 +103,10 @@ Module Mod_civil3dspecific
         form_convert.cd_selectaccess.Title = "Select Drawing Name for Export"
         form_convert.cd_selectaccess.Filter = "Drawing File|*.dwg"
         form_convert.cd_selectaccess.DefaultExt = "dwg"
-        form_convert.cd_selectaccess.ShowDialog()
+        If form_convert.cd_selectaccess.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            form_convert.Close()
+            Exit Sub
+        End If
         AccessFileName = StrConv(form_convert.cd_selectaccess.FileName, vbUpperCase)
         form_convert.Close()
         If Right(AccessFileName, 4) <> ".DWG" Then
@@ -116,11 +119,12 @@ Module Mod_civil3dspecific
         App.ActiveDocument.setvariable("expert", 3)
         App.ActiveDocument.SetVariable("cmddia", 0)
         ' "*" writes the whole drawing to the file.
-        App.ActiveDocument.SendCommand("-WBLOCK" & vbCr & AccessFileName & vbCr & "*" & vbCr & "N" & vbCr)
-        ' These are reset to fixed values, not to what they were before.
-        App.ActiveDocument.SetVariable("FILEDIA", 1)
-        App.ActiveDocument.setvariable("expert", 0)
-        App.ActiveDocument.SetVariable("cmddia", 1)
+        ' These are reset to fixed values, not to what they were before, in the same command
+        ' string so they apply only after WBLOCK has run.
+        App.ActiveDocument.SendCommand("-WBLOCK" & vbCr & AccessFileName & vbCr & "*" & vbCr & "N" & vbCr _
+            & "SETVAR" & vbCr & "FILEDIA" & vbCr & "1" & vbCr _
+            & "SETVAR" & vbCr & "EXPERT" & vbCr & "0" & vbCr _
+            & "SETVAR" & vbCr & "CMDDIA" & vbCr & "1" & vbCr)
     End Sub
 
     Function delete_3dPLines() As Integer
