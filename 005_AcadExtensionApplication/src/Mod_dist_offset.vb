@@ -155,7 +155,7 @@ Module Mod_dist_offset
                 End Try
                 Try
                     code1 = app.ActiveDocument.Utility.GetString(1, "Enter Code <" & code & "> :")
-                    code = code1
+                    If code1 <> "" Then code = code1
                 Catch
                 End Try
                 Try
@@ -301,7 +301,7 @@ Module Mod_dist_offset
                     pt3d_1(0) = ptcollection(0)
                     pt3d_1(1) = ptcollection(1)
                     'build 2d polyline search
-                    For pl2ptcount = 0 To UBound(ptcollection) - 1 Step 2
+                    For pl2ptcount = 3 To UBound(ptcollection) - 2 Step 3
                         pt3d_2(0) = ptcollection(pl2ptcount)
                         pt3d_2(1) = ptcollection(pl2ptcount + 1)
                         If Abs(distance(pt3d_1, pt3d_2) - distance(pt3d_1, coor) - distance(pt3d_2, coor)) < 0.01 Then
@@ -629,7 +629,7 @@ Module Mod_dist_offset
                 If Right(gradetext, 1) = "%" Then dist = (baselinelength) * Val(gradetext) / 100 Else dist = Val(gradetext)
 
                 ' Entering 0, pressing Enter or typing non-numeric text ends the command.
-                If dist = 0 Then Exit Sub
+                If dist = 0 Then Exit Do
                 needoffsetpoint = polar(basepoint1, BASELINEBRG, dist)
                 Try
                     code1 = app.ActiveDocument.Utility.GetString(1, "Enter Code <" & code & "> :")
@@ -655,7 +655,7 @@ Module Mod_dist_offset
                         gradetext = app.ActiveDocument.Utility.GetString(0, "Enter Slope to Use 1 : ")
 
                         ' The first point has no earlier slope, so Enter here ends the command.
-                        If gradetext = "" Then Exit Sub
+                        If gradetext = "" Then Exit Do
                         If Right(gradetext, 1) = "%" Then
                             elevation = Val(gradetext) / 100
                         Else
