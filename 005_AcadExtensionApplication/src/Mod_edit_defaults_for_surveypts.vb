@@ -150,9 +150,8 @@ Module Mod_edit_defaults_for_surveypts
                                 Case "num_decimals"
                                     newatt(6) = currentattribute
                                     ' Val gives 0 for non-numeric text. A value outside the
-                                    ' NumericUpDown range throws and is absorbed by the Catch
-                                    ' below.
-                                    pointsform.NumericUpDown_prec.Value = Val(newatt(6).TextString)
+                                    ' NumericUpDown range is clamped to that range.
+                                    pointsform.NumericUpDown_prec.Value = Math.Min(pointsform.NumericUpDown_prec.Maximum, Math.Max(pointsform.NumericUpDown_prec.Minimum, CDec(Val(newatt(6).TextString))))
                             End Select
 
                         End If
