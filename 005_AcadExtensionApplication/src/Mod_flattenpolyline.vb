@@ -27,6 +27,7 @@ Module Mod_flattenpolyline
         Else
             ssPLines.SelectOnScreen(gFiltTypes, gFiltCodes)
         End If
+        On Error GoTo 0
 
         Dim Pline As AcadLWPolyline
         Dim l As AcadLine
@@ -39,6 +40,7 @@ Module Mod_flattenpolyline
 
         Dim plinecnt As Integer
         Dim i As Integer
+        Dim sw As Double, ew As Double
 
         Dim npl As AcadLWPolyline
         Dim Ppoly As AcadPolyline
@@ -75,7 +77,13 @@ Module Mod_flattenpolyline
                         Debug.Print("here")
                     End If
                     npl = App.ActiveDocument.ModelSpace.AddLightWeightPolyline(Coords)
-                    If npl.Normal(0) <> 0 Or npl.Normal(1) <> 0 Or npl.Normal(2) <> 1 Then
+                    npl.Normal = Pline.Normal
+                    For i = 0 To (UBound(Coords) + 1) \ 2 - 1
+                        npl.SetBulge(i, Pline.GetBulge(i))
+                        Pline.GetWidth(i, sw, ew)
+                        npl.SetWidth(i, sw, ew)
+                    Next i
+                    If Pline.Normal(0) <> 0 Or Pline.Normal(1) <> 0 Or Pline.Normal(2) <> 1 Then
                         Debug.Print("Norm not 0")
                     End If
                     npl.Layer = acadobject.Layer
@@ -108,6 +116,9 @@ Module Mod_flattenpolyline
 
                     End If
                     npl = App.ActiveDocument.ModelSpace.AddLightWeightPolyline(Coords)
+                    For i = 0 To (UBound(Coords) + 1) \ 2 - 1
+                        npl.SetBulge(i, Ppoly.GetBulge(i))
+                    Next i
                     npl.Layer = Ppoly.Layer
                     npl.LinetypeGeneration = True
                     npl.Closed = Ppoly.Closed

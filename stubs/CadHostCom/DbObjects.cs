@@ -495,7 +495,13 @@ namespace BricscadDb
             get => pl.Elevation;
             set { pl.Elevation = value; Com.Changed(obj); }
         }
-        public object Normal => Com.Arr(new Point3d(pl.Normal.X, pl.Normal.Y, pl.Normal.Z));
+        public object Normal
+        {
+            get => Com.Arr(new Point3d(pl.Normal.X, pl.Normal.Y, pl.Normal.Z));
+            set { var n = Com.Pt(value); pl.Normal = new Vector3d(n.X, n.Y, n.Z); Com.Changed(obj); }
+        }
+        public void GetWidth(int Index, out double StartWidth, out double EndWidth) { StartWidth = pl.GetStartWidthAt(Index); EndWidth = pl.GetEndWidthAt(Index); }
+        public void SetWidth(int Index, double StartWidth, double EndWidth) { pl.SetStartWidthAt(Index, StartWidth); pl.SetEndWidthAt(Index, EndWidth); Com.Changed(obj); }
         public bool LinetypeGeneration
         {
             get => pl.Plinegen;

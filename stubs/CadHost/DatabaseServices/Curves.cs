@@ -323,6 +323,8 @@ namespace Teigha.DatabaseServices
         public void SetBulgeAt(int index, double bulge) { Check(index); var v = vs[index]; v.Bulge = bulge; vs[index] = v; }
         public void SetStartWidthAt(int index, double startWidth) { Check(index); var v = vs[index]; v.Sw = startWidth; vs[index] = v; }
         public void SetEndWidthAt(int index, double endWidth) { Check(index); var v = vs[index]; v.Ew = endWidth; vs[index] = v; }
+        public double GetStartWidthAt(int index) { Check(index); return vs[index].Sw; }
+        public double GetEndWidthAt(int index) { Check(index); return vs[index].Ew; }
         /// <summary>Keeps the first numVerts vertices (all of them when reuse is false: none).</summary>
         public void Reset(bool reuse, int vertices) { if (!reuse) vs.Clear(); else if (vertices < vs.Count) vs.RemoveRange(vertices, vs.Count - vertices); }
         internal override List<Seg> Segs()
