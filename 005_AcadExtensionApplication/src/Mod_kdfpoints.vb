@@ -344,6 +344,7 @@ Module Mod_kdfpoints
             newtable.SetText(i + 2, 0, temptableinfo.code)
             newtable.SetText(i + 2, 1, temptableinfo.Description)
             If Len(temptableinfo.symbol) > 0 Then
+                NEWBLOCK = Nothing
                 Try
                     blkRec = app.ActiveDocument.Blocks.Item(temptableinfo.symbol)
 
@@ -366,6 +367,10 @@ Module Mod_kdfpoints
                     newtable.SetBlockScale(i + 2, 2, newscale)
                     newtable.SetBlockTableRecordId(i + 2, 2, blkRec.ObjectID, True)
                 Catch
+                    If NEWBLOCK IsNot Nothing Then
+                        Try : NEWBLOCK.Delete() : Catch : End Try
+                    End If
+                    MsgBox("There is a problem with Symbol  " & temptableinfo.symbol)
                 End Try
             End If
             If Len(temptableinfo.linelayer) > 0 Then
