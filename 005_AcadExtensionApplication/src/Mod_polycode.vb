@@ -194,7 +194,7 @@ get_line:
         End Select
         getpointsinbox(acadpoly)
 
-        If pointsarray Is Nothing Then
+        If pointsarray Is Nothing OrElse pointsarray.Count = 0 Then
             MsgBox("No Points Found. The Polyline may be defective (duplicate vertices or crossing)")
             Exit Sub
         End If
@@ -302,6 +302,7 @@ get_line:
                     If tempdist < smallestdist Then
                         smallestdist = tempdist
                         num = index3
+                        localpoint = aecpoint
                     End If
                     If smallestdist < 0.001 Then Exit For
                 Next
@@ -314,7 +315,7 @@ get_line:
                     ' With mycounter starting at -1, the first ReDim cuts any earlier list to one
                     ' slot, dropping entries from a previous run.
                     ReDim Preserve tempptlist(mycounter)
-                    tempptlist(mycounter) = aecpoint
+                    tempptlist(mycounter) = localpoint
                     ' The code is the first word cut at its first period, e.g. "TC.3 KERB" gives
                     ' "TC".
                     final_string = Split(tempptlist(mycounter).Rawdescription, " ")
@@ -383,7 +384,12 @@ get_line:
     ''' </summary>
     Sub fixpoly()
         acadpoly = Nothing
+        On Error Resume Next
         App.ActiveDocument.Utility.GetEntity(acadpoly, basepnt, "Select Polyline : ")
+        On Error GoTo 0
+        If acadpoly Is Nothing Then
+            Exit Sub
+        End If
         Dim response
         Dim index As Object, use_array As Boolean
         Dim savex(2) As Double
@@ -396,15 +402,16 @@ get_line:
         Select Case UCase(acadpoly.ObjectName)
             Case "ACDBPOLYLINE"
                 polycoords = acadpoly.coordinates
+                ReDim savex(1)
                 savex(0) = polycoords(0)
                 savex(1) = polycoords(1)
                 For index = 2 To UBound(polycoords) Step 2
 
-                    ' A vertex is kept only when both x and y differ from the vertex before it in
+                    ' A vertex is kept only when x or y differs from the vertex before it in
                     ' the original list.
-                    If (polycoords(index) <> polycoords(index - 2) And polycoords(index + 1) <> polycoords(index - 1)) Then
-                        numvertices = numvertices + 3
-                        ReDim Preserve savex(numvertices + 2)
+                    If (polycoords(index) <> polycoords(index - 2) Or polycoords(index + 1) <> polycoords(index - 1)) Then
+                        numvertices = numvertices + 2
+                        ReDim Preserve savex(numvertices + 1)
                         savex(numvertices) = polycoords(index)
                         savex(numvertices + 1) = polycoords(index + 1)
                     Else
@@ -417,14 +424,16 @@ get_line:
                 polycoords = acadpoly.coordinates
                 savex(0) = polycoords(0)
                 savex(1) = polycoords(1)
-                ' Only x and y are compared and copied; each z slot of savex stays 0.
+                savex(2) = polycoords(2)
+                ' Only x and y are compared; z is copied with each kept vertex.
                 For index = 3 To UBound(polycoords) Step 3
 
-                    If polycoords(index) <> polycoords(index - 3) And polycoords(index + 1) <> polycoords(index - 2) Then
+                    If polycoords(index) <> polycoords(index - 3) Or polycoords(index + 1) <> polycoords(index - 2) Then
                         numvertices = numvertices + 3
                         ReDim Preserve savex(numvertices + 2)
                         savex(numvertices) = polycoords(index)
                         savex(numvertices + 1) = polycoords(index + 1)
+                        savex(numvertices + 2) = polycoords(index + 2)
                     Else
                         use_array = True
                     End If
