@@ -22,6 +22,7 @@ Module Mod_readtriangles
         If Len(Filename) = 0 Then Exit Sub
         gettemplatefile.Close()
         FileOpen(1, Filename, OpenMode.Input)
+        Try
         ' Starts at -1 so the first point is stored at index 0.
         counter = -1
         Do Until EOF(1)
@@ -38,6 +39,7 @@ Module Mod_readtriangles
         Loop
         Do Until EOF(1)
             line_of_text = LineInput(1)
+            If Len(Trim$(line_of_text)) = 0 Then Continue Do
             Values = Split(Trim$(line_of_text), separators, -1, CompareMethod.Text)
             ' Triangle lines hold 1-based point numbers, so point 1 is POINTS(0).
             p1(0) = POINTS(Val(Values(0)) - 1).Easting
@@ -54,7 +56,9 @@ Module Mod_readtriangles
             ' Repeating p1 as the fourth corner makes the face a triangle.
             polyFace = App.ActiveDocument.ModelSpace.Add3DFace(p1, p2, p3, p1)
         Loop
+        Finally
         FileClose(1)
+        End Try
         ReDim POINTS(0)
 
     End Sub
