@@ -45,7 +45,7 @@ Module Mod_replacetrees
             ' gets two symbol sets and is counted twice.
             For Each aecpoint In all_pointsarray.Values.ToList
                 If Len(aecpoint.Rawdescription) > 0 Then
-                    adesc = Split(Replace(Trim(aecpoint.Rawdescription), "  ", " "))
+                    adesc = Trim(aecpoint.Rawdescription).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                     ' Drops a dotted suffix from the code, so "TR.2" matches "TR". A leading dot
                     ' is kept.
                     If InStr(adesc(0), ".") > 1 Then adesc(0) = Left(adesc(0), InStr(adesc(0), ".") - 1)
@@ -226,7 +226,7 @@ Module Mod_replacetrees
                 ' reference leaves only the definition. A failure jumps to label 3, which marks
                 ' the data folder as the next place to try.
                 treeblock = App.ActiveDocument.ModelSpace.InsertBlock(inspt, TreeData(ct) & ".DWG", 1, 1, 1, 0, Reflection.Missing.Value)
-                treeblock.Delete()
+                If Not isexternal Then treeblock.Delete()
                 If isexternal Then
                     On Error GoTo 4
                     treeblock = App.ActiveDocument.ModelSpace.InsertBlock(inspt, StringerData & "data\" & TreeData(ct) & ".DWG", 1, 1, 1, 0, Reflection.Missing.Value)
@@ -368,6 +368,7 @@ Module Mod_replacetrees
         FileClose(1)
         tform.TreeView1.Nodes("Base001").Expand()
         Bricscad.ApplicationServices.Application.ShowModalDialog(tform)
+        tform.Dispose()
     End Sub
 
 
