@@ -102,9 +102,9 @@ Friend Module Mod_slopedata
                     oPoint = all_pointsarray.Item(nextpoint)
 
                 Catch
-                    ' After this message oPoint still holds the previous point, so the next pass
-                    ' reports that point again.
+                    ' After this message the command ends, as it does for the first offset point.
                     MsgBox("No Point")
+                    Exit Sub
                 End Try
             Catch
                 Exit Sub
