@@ -56,8 +56,12 @@ Friend Module Mod_text_to_csv
             textarray(i).x = Val(Format(textarray(i).x, "0.0"))
             If xdic.ContainsKey(textarray(i).y) Then
                 temp_dic = xdic(textarray(i).y)
-                ' Two texts that round to the same x and y make Add throw, and the command stops.
-                temp_dic.Add(textarray(i).x, textarray(i).t)
+                ' Two texts that round to the same x and y share one cell, joined by a space.
+                If temp_dic.ContainsKey(textarray(i).x) Then
+                    temp_dic(textarray(i).x) = temp_dic(textarray(i).x) & " " & textarray(i).t
+                Else
+                    temp_dic.Add(textarray(i).x, textarray(i).t)
+                End If
                 xdic(textarray(i).y) = temp_dic
             Else
                 temp_dic = New Dictionary(Of Single, String)
@@ -106,7 +110,7 @@ Friend Module Mod_text_to_csv
 
         Dim path, filenumber As String
         path = App.ActiveDocument.FullName
-        path = Replace(path, ".dwg", "_table.csv")
+        path = System.IO.Path.ChangeExtension(path, Nothing) & "_table.csv"
 
         ' OpenMode.Output replaces any file of the same name, e.g. site.dwg gives site_table.csv.
         FileOpen(1, path, OpenMode.Output)
