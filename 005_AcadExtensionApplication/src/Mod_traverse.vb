@@ -25,7 +25,7 @@ Module Mod_traverse
         If UBound(polycoords_TRAV) > 0 Then
             EndPoint(0) = polycoords_TRAV(0)
             EndPoint(1) = polycoords_TRAV(1)
-            EndPoint(2) = polycoords_TRAV(2)
+            EndPoint(2) = 0
 
             Dim frmTraverse As New FORM_LinzTRAVERSE
             Bricscad.ApplicationServices.Application.ShowModelessDialog(frmTraverse)
@@ -62,6 +62,7 @@ tryagain:
             Err.Clear()
             result = MsgBox("Not a Polyline", vbRetryCancel, "Select a Polyline")
             If result = vbCancel Then
+                ReDim polycoords_TRAV(0)
                 GoTo L0
             Else
                 GoTo tryagain
