@@ -26,7 +26,7 @@ Module Module_CREATE_TEXT_STYLE
         Dim ed As Editor = doc.Editor
 
         Dim TEXTSIZE As Double = Val(STYLE_ARRAY(3)) * currentscale()
-        Dim OBAngle As Double = STYLE_ARRAY(6) * Math.PI / 180
+        Dim OBAngle As Double = Val(STYLE_ARRAY(6)) * Math.PI / 180
 
 
         Using (trans)
