@@ -138,6 +138,10 @@ Module Module_importexcel
 				xlWorkBook.Close()
 				xlWorkBook = Nothing
 			End If
+			If xlApp IsNot Nothing Then
+				xlApp.Quit()
+				xlApp = Nothing
+			End If
 
 		End Try
 
@@ -243,7 +247,11 @@ Module Module_importexcel
 									coordin_reduced_pts(counter).Elevation = -999
 								End If
 								coordin_reduced_pts(counter).True_elevation = coordin_reduced_pts(counter).Elevation
-								coordin_reduced_pts(counter).Rawdescription = A(orderofimport.d)
+								If orderofimport.d >= 0 Then
+									coordin_reduced_pts(counter).Rawdescription = A(orderofimport.d)
+								Else
+									coordin_reduced_pts(counter).Rawdescription = ""
+								End If
 								' Fields past the format's last position are rejoined with commas,
 								' so descriptions that contain the delimiter stay whole.
 								For z = mattemp + 1 To UBound(A)

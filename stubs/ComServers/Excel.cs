@@ -12,6 +12,8 @@ namespace Microsoft.Office.Interop.Excel
     {
         public bool Visible { get; set; }
         public Workbooks Workbooks { get; } = new Workbooks();
+        /// <summary>Ends the program; the stand-in runs none, so there is nothing to end.</summary>
+        public void Quit() { }
     }
 
     public class Workbooks
