@@ -149,7 +149,7 @@ Module Module_parcel_area
 
                 End Try
 
-                parcel_number = CLng(parcel_number) + 1
+                If IsNumeric(parcel_number) Then parcel_number = CLng(parcel_number) + 1
                 frm_Form_parcel_area.TextBox_next_lot_number.Text = parcel_number
 
             End If
@@ -209,7 +209,11 @@ Module Module_parcel_area
                         End Select
                         area_string = Format(acadpoly.Area / area_divide, frm_Form_parcel_area.ComboBox3.Text) & area_append
 
-                        centroidpoint = getcentroidpoint(acadpoly)
+                        If TypeOf acadpoly Is AcadLWPolyline Then
+                            centroidpoint = getcentroidpoint(acadpoly)
+                        Else
+                            centroidpoint = get2dcentroidpoint(acadpoly)
+                        End If
 
                         check_text_scalefactor()
                         Try
@@ -234,7 +238,7 @@ Module Module_parcel_area
 
                         End Try
 
-                        If Val(parcel_number) > 0 Then
+                        If IsNumeric(parcel_number) AndAlso Val(parcel_number) > 0 Then
                             parcel_number = CLng(parcel_number) + 1
                             frm_Form_parcel_area.TextBox_next_lot_number.Text = parcel_number
                         End If
@@ -274,6 +278,18 @@ Module Module_parcel_area
         centroidpoint(0) = pointx * 2.0# / counter
         centroidpoint(1) = pointy * 2.0# / counter
 
+        Return centroidpoint
+    End Function
+    Private Function get2dcentroidpoint(ByVal currentpolyline As AcadPolyline) As Object
+        Dim point_array() As Double = currentpolyline.Coordinates
+        Dim vertexcount As Long = (UBound(point_array) + 1) \ 3
+        Dim pointx As Double = 0.0#, pointy As Double = 0.0#
+        For counter As Long = 0 To vertexcount - 1
+            pointx = pointx + point_array(counter * 3)
+            pointy = pointy + point_array(counter * 3 + 1)
+        Next
+        centroidpoint(0) = pointx / vertexcount
+        centroidpoint(1) = pointy / vertexcount
         Return centroidpoint
     End Function
     ''' <summary>
