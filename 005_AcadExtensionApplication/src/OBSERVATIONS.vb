@@ -128,6 +128,11 @@ Module OBSERVATIONS
                         transaction.AddNewlyCreatedDBObject(xrecord1, True)
                     End Try
                 Next ' observations_in_group
+                ' Records numbered above this store's count are left from an earlier, longer group.
+                Do While setup_groupdictionary.Contains("obs_" & (observation_setnumber + 1))
+                    observation_setnumber += 1
+                    setup_groupdictionary.Remove("obs_" & observation_setnumber)
+                Loop
             Next 'dictionary_survey_observations.values.tolist
             ' The commit comes only after every group is written. Any exception leaves the drawing
             ' as it was.
