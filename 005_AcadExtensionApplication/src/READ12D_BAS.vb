@@ -313,19 +313,19 @@ Module READ12D_BAS
 
                     numpts = -1
                     While lnarray(0) <> "}"
-                        ' Entries beyond the number of vertices in pts are dropped, so indexes
-                        ' stay inside pts.
+                        ' A line with more entries than pts has vertices is cut down to that
+                        ' many entries.
                         If UBound(lnarray) > UBound(pts) Then
                             ReDim Preserve lnarray(UBound(pts))
                         End If
 
+                        numpts = numpts + 1
                         For I = 0 To UBound(lnarray)
-                            numpts = numpts + 1
 
 
                             ' Numeric tokens become the point number. All other tokens are
-                            ' appended to the description, each with two leading spaces. numpts
-                            ' carries on across lines, so the tokens fill the vertices in order.
+                            ' appended to the description, each with two leading spaces. Each
+                            ' line belongs to the next vertex in order.
                             If IsNumeric(lnarray(I)) Then
                                 pts(numpts).num = Val(lnarray(I))
                             Else
@@ -473,7 +473,7 @@ finished_twelved:
 
     Public Sub readtext()
         GETLINE()
-        Dim str As String
+        Dim str As String = ""
         Dim pt(2) As Double
         Dim ang, worldsize As Double
         Dim txt As BricscadDb.AcadText
@@ -489,22 +489,22 @@ finished_twelved:
                     layer = lnarray(1) & "_TXT"
                 Case "TEXT"
                     If UBound(lnarray) > 0 Then
-                        str = lnarray(1)
+                        str = String.Join(" ", lnarray, 1, UBound(lnarray))
                     Else
                         str = ""
                     End If
                 Case "X" 'X	      = 358770.561
-                    pt(0) = Val(lnarray(1))
+                    pt(0) = Val(lnarray(UBound(lnarray)))
                 Case "Y" 'Y	      = 6107824.727
-                    pt(1) = Val(lnarray(1))
+                    pt(1) = Val(lnarray(UBound(lnarray)))
                 Case "Z" 'Z	      = 0.0000
-                    pt(2) = Val(lnarray(1))
+                    pt(2) = Val(lnarray(UBound(lnarray)))
                 Case "ANGLE" 'ANGLE    = 30.56850223
                     ' The angle arrives in degrees, but Rotation takes radians. For example, 90
                     ' becomes about 1.5708.
-                    ang = Val(lnarray(1)) * Math.PI / 180
+                    ang = Val(lnarray(UBound(lnarray))) * Math.PI / 180
                 Case "WORLDSIZE" 'WORLDSIZE = 0.2540
-                    worldsize = Val(lnarray(1))
+                    worldsize = Val(lnarray(UBound(lnarray)))
 
             End Select
 
