@@ -63,6 +63,7 @@ Partial Public Class STRINGERX
         ' File number 2 is used by every load and save here. It must be closed before another
         ' routine opens it, or FileOpen raises an error.
         FileOpen(2, STRLINEFILEPATH, OpenMode.Input)
+        Try
         arraycount = 0
         co_LIST.Items.Clear()
         Do Until EOF(2)
@@ -79,7 +80,10 @@ Partial Public Class STRINGERX
 
             arraycount = arraycount + 1
         Loop
+        Finally
         FileClose(2)
+        End Try
+        arraycount = co_LIST.Items.Count - 1
         ' The file must hold at least one line. Selecting index 0 also raises co_LIST_TextChanged,
         ' which fills the labels.
         co_LIST.SelectedIndex = 0
@@ -125,6 +129,7 @@ Partial Public Class STRINGERX
 
         STRTEXTFILEPATH = STRKEYFILEPATH_pr & "TEXTSTYL\textstyl" & ".DAT"
         FileOpen(2, STRTEXTFILEPATH, OpenMode.Input)
+        Try
         arraycount = 0
         co_text.Items.Clear()
         Do Until EOF(2)
@@ -137,7 +142,10 @@ Partial Public Class STRINGERX
 
             arraycount = arraycount + 1
         Loop
+        Finally
         FileClose(2)
+        End Try
+        arraycount = co_text.Items.Count - 1
 
         co_text.SelectedIndex = 0
     End Sub
@@ -188,7 +196,7 @@ Partial Public Class STRINGERX
         Else
             LB1T.Text = pr.Linetype
             LB2T.Text = pr.Layer
-            temp = pr.Layer
+            temp = App.ActiveDocument.Layers.Item(pr.Layer)
             If pr.color = ACAD_COLOR.acByLayer Then
                 LB3T.Text = "ByLayer"
             Else
@@ -221,6 +229,7 @@ ETITHWES:
         Dim CUROBJ As Object
         Dim TEMPCOLOUR As Object
 
+        On Error GoTo ETEXTSHOW
         App.ActiveDocument.Utility.GetEntity(pr, outpoint, "Select the Sample TEXT")
 
         If pr.ObjectName <> "AcDbText" Then
@@ -228,7 +237,7 @@ ETITHWES:
         Else
             LBTT1.Text = CObj(pr).StyleName
             LBTT2.Text = pr.Layer
-            myfont = CObj(pr).StyleName
+            myfont = App.ActiveDocument.TextStyles.Item(CObj(pr).StyleName)
             curscale = currentscale()
             If pr.color = ACAD_COLOR.acByLayer Then
                 LBTT4.Text = "ByLayer"
@@ -258,6 +267,7 @@ ETITHWES:
             TB_NEWTS.Focus()
 
         End If
+ETEXTSHOW:
         Me.Show()
     End Sub
 
@@ -287,8 +297,8 @@ ETITHWES:
             For i As Long = 0 To arraycount
                 co_LIST.Items.Add(string_arraylist(i, 0))
             Next i
-            ' Deleting the only entry leaves the list empty, and setting index 0 then throws.
-            co_LIST.SelectedIndex = 0
+            ' Deleting the only entry leaves the list empty, and no entry is then selected.
+            If co_LIST.Items.Count > 0 Then co_LIST.SelectedIndex = 0
             arraycount = co_LIST.Items.Count - 1
         End If
     End Sub
