@@ -68,17 +68,18 @@ abc:
 			cb_symboldir_GET()
 		End If
 		' Still empty if the user set no folder, so the editor is not opened.
-		If Len(blockdirectory) = 0 Then Exit Sub
+		If Len(blockdirectory) = 0 Then Show() : Exit Sub
 		lb_symdirect.Text = blockdirectory
 		drawingfilelist()
 		Dim editform As Form_keydescrip_form = New Form_keydescrip_form
         Application.ShowModalDialog(editform)
+        editform.Dispose()
     End Sub
 	
 	Private Sub cb_symboldir_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cb_symboldir.Click
 		Me.Hide()
 		Call cb_symboldir_GET()
-		If Len(blockdirectory) = 0 Then Exit Sub
+		If Len(blockdirectory) = 0 Then MyBase.Show() : Exit Sub
 		lb_symdirect.Text = blockdirectory
 		MyBase.Show()
 	End Sub
