@@ -128,7 +128,7 @@ Module brd
             End If
 
         Next
-        Array.Sort(layernames)
+        If x >= 0 Then Array.Sort(layernames)
 
         ' x stays -1 when no layer qualifies, and this loop then adds nothing.
         For lc = 0 To x
@@ -157,6 +157,10 @@ Module brd
         If auto_placement_of_annotation = True Then
             brdform.Button1.Visible = True
             Bricscad.ApplicationServices.Application.ShowModalDialog(brdform)
+            brdform.ReadForm()
+            usefileroundings = brdform.CheckBox_usefileroundings.Checked
+            distaccuracy = Convert.ToInt32(brdform.NumericUpDown2.Value)
+            brgaccuracy = Convert.ToInt32(brdform.NumericUpDown3.Value)
             Dim filterType(1) As Short
             Dim filterValue(1) As Object
 
@@ -293,10 +297,12 @@ _finish:
         Select Case UCase(Acad_Object.ObjectName)
             Case "ACDB2DPOLYLINE", "ACDBPOLYLINE"
 
-                Dim PLine1 As AcadLWPolyline
+                Dim PLine1 As Object
 
                 PLine1 = Acad_Object
                 pointarray = PLine1.Coordinates
+                ' An old-style 2D polyline lists X,Y,Z for each vertex, so only X and Y are kept.
+                If UCase(Acad_Object.ObjectName) = "ACDB2DPOLYLINE" Then pointarray = xy_from_xyz(pointarray)
 
                 If PLine1.Closed = True Then
                     ' Coordinates is a flat X,Y list, and copying the first pair to the end adds
@@ -327,6 +333,10 @@ _finish:
                     count = loc
                     If PLine1.GetBulge(count / 2) <> 0 Then
 
+                        ' As for arc entities, the chord distance and bearing carry no prepend or
+                        ' append; form_arc_text puts each line's own prefix in front instead.
+                        return_label_distance = rounded_distance(acadpt1, acadpt2, distaccuracy, brd_dictionary("Dist_rounding"))
+                        returnbrg = convert_angle(CALCANGLE, brgaccuracy)
                         segmentdistance = distance(acadpt1, acadpt2)
                         segmentarcradius = PLine1.GetBulge(count / 2)
                         bulging = Math.Abs(PLine1.GetBulge(count / 2))
@@ -345,6 +355,8 @@ _finish:
                         ' 4 * atan(bulge) is the included angle, so this is angle times radius.
                         ' For bulge 1 and chord 10 it gives pi * 5, about 15.708.
                         segmentarclength = Math.Abs(4 * Math.Atan(PLine1.GetBulge(count / 2)) * segmentarcradius)
+                        ' From here DEFL holds the whole included angle for the arc label.
+                        DEFL = 4 * DEFL
                         ' A negative bulge runs clockwise. The sign is kept on the radius so
                         ' place_brd_text offsets the label to the other side of the chord.
                         If PLine1.GetBulge(count / 2) < 0 Then
@@ -403,6 +415,7 @@ _finish:
 
                 segmentarclength = Arc1.ArcLength
                 segmentarcradius = Arc1.Radius
+                DEFL = Arc1.TotalAngle
                 place_brd_text()
 
             Case Else
@@ -412,6 +425,20 @@ _finish:
 
 
     End Sub
+
+    ''' <summary>
+    ''' Keeps the X and Y of each X,Y,Z vertex in a flat coordinate list.
+    ''' </summary>
+    Private Function xy_from_xyz(ByVal xyz() As Double) As Double()
+        Dim n As Integer = (UBound(xyz) + 1) \ 3
+        Dim xy(2 * n - 1) As Double
+        Dim i As Integer
+        For i = 0 To n - 1
+            xy(2 * i) = xyz(3 * i)
+            xy(2 * i + 1) = xyz(3 * i + 1)
+        Next
+        Return xy
+    End Function
 
     ''' <summary>
     ''' Places the label for the current segment from the module fields acadpt1, deltaeast,
@@ -780,11 +807,12 @@ _finish:
                                 End If
                             Case "ArcAngle"
                                 If s.Length > 0 Then
-                                    ' DEFL is in radians and is converted to degrees for
-                                    ' DECI_to_DMS.
-                                    s = s & vbCrLf & arclabelvalue.Prepend & DECI_to_DMS(DEFL / (3.14159265358979 / 180), 1)
+                                    ' DEFL is the included angle in radians. DECI_to_DMS would
+                                    ' turn it as a direction (90 - angle), so radians_to_DMS
+                                    ' prints it; the brackets pass a copy, as it is ByRef.
+                                    s = s & vbCrLf & arclabelvalue.Prepend & radians_to_DMS((DEFL), 1)
                                 Else
-                                    s = arclabelvalue.Prepend & DECI_to_DMS(DEFL / (3.14159265358979 / 180), 1)
+                                    s = arclabelvalue.Prepend & radians_to_DMS((DEFL), 1)
                                 End If
                             Case "ChordLength"
                                 If s.Length > 0 Then
@@ -1043,7 +1071,7 @@ _skip2:
             End If
 
             For cnt = 0 To UBound(accuracies, 2)
-                instr = accuracies(0, cnt) & "," & accuracies(1, cnt) & "," & accuracies(2, cnt)
+                instr = accuracies(0, cnt).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & accuracies(1, cnt).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & accuracies(2, cnt).ToString(System.Globalization.CultureInfo.InvariantCulture)
                 PrintLine(1, instr)
             Next
 

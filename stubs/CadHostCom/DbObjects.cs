@@ -555,6 +555,7 @@ namespace BricscadDb
         internal AcadArc(DBObject o) : base(o) { }
         Arc a => (Arc)obj;
         public double ArcLength => a.Length;
+        public double TotalAngle => a.TotalAngle;
         public double Radius
         {
             get => a.Radius;
