@@ -17,12 +17,12 @@ Module checkblocks
         Dim openPath As String = BlockPath
 
         '' Find the file using Host Services
-        HostApplicationServices.Current.FindFile(openPath, doc.Database, FindFileHint.Default)
+        openPath = HostApplicationServices.Current.FindFile(openPath, doc.Database, FindFileHint.Default)
 
         Dim doc1 As Document = acApp.DocumentManager.MdiActiveDocument
         ' The database is created empty so that ReadDwgFile can fill it with the drawing's
         ' contents.
-        Dim myDatabase As New Database(False, False)
+        Using myDatabase As New Database(False, False)
         'Read the drawing file into our database
         myDatabase.ReadDwgFile(openPath, IO.FileShare.Read, True, Nothing)
 
@@ -72,10 +72,11 @@ Module checkblocks
 
             myTransaction.Commit()
 
-            ' The source database is released only after the commit, once its contents have been
-            ' copied.
+            ' The source database is closed after the commit, once its contents have been
+            ' copied, and is released on every path when the outer block ends.
             myDatabase.CloseInput(True)
             myDatabase.Dispose()
+        End Using
         End Using
     End Sub
 
