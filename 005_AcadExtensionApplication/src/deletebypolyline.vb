@@ -137,6 +137,7 @@ Module deletebypolyline
         If Err.Number = 0 Then
             sub_registry.App.ActiveDocument.SelectionSets.Item("SSET").Delete()
         End If
+        On Error GoTo 0
         ss2 = sub_registry.App.ActiveDocument.SelectionSets.Add("SSET")
 
         ' Crossing mode takes entities that are inside the boundary or touch it.
