@@ -187,16 +187,20 @@ Public Class eventhandlers
             End If
             drawingfilelist()
 
-            ' The document that just became current gets its own command and database handlers, so
-            ' edits in it are also tracked.
-            AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandWillStart, AddressOf callback_commandstarted
-            AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectModified, AddressOf callback_Objectmodified
-            AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectErased, AddressOf callback_Objecterased
-            AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandEnded, AddressOf callback_commandended
-
-
-        Catch
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
         End Try
+
+        ' The document that just became current gets its own command and database handlers, so
+        ' edits in it are also tracked.
+        RemoveHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandWillStart, AddressOf callback_commandstarted
+        RemoveHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectModified, AddressOf callback_Objectmodified
+        RemoveHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectErased, AddressOf callback_Objecterased
+        RemoveHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandEnded, AddressOf callback_commandended
+        AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandWillStart, AddressOf callback_commandstarted
+        AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectModified, AddressOf callback_Objectmodified
+        AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database.ObjectErased, AddressOf callback_Objecterased
+        AddHandler Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.CommandEnded, AddressOf callback_commandended
     End Sub
 
 
