@@ -365,7 +365,7 @@ rwerror:
                 IH = Val(surveyrec(1, currentindex))
             Case "PC"
                 createfbkrecord = "PC," & surveyrec(1, currentindex)
-            Case "Shot"
+            Case "Shot", "Trav"
                 Dim shotcorr As String
                 shotcorr = surveyrec(6, currentindex)
                 CHECKFBKCORR(currentindex)
