@@ -121,8 +121,9 @@ Module export_to_dtm_file
         End If
 
         SA_POINTS.aecpoints = Nothing
+        contourablepoints = Nothing
         ' If several groups are named "contourable" (any case), the last one wins.
-        ' contourablepoints is a module field and keeps its value between calls.
+        ' contourablepoints is a module field and is cleared before each search.
         For i = 0 To UBound(point_group_array)
             If point_group_array(i).pointgroupname = "contourable" Then
                 contourablepoints = xrecords_class.filter_points(point_group_array(i)) 'store the points of the contourable set of points
@@ -245,14 +246,14 @@ Module export_to_dtm_file
             ' externalsegments is always empty here.
             Try
                 CSDApi.Utilities.CreateCSDSurface("", SURFACENAME, bpoints, True, False, checkpointuniqueness, "standard", Nothing, Nothing, Nothing)
-            Catch
-
+            Catch ex As Exception
+                MsgBox("Surface " & SURFACENAME & " could not be created: " & ex.Message)
             End Try
         Else
             Try
                 CSDApi.Utilities.CreateCSDSurface("", SURFACENAME, bpoints, True, False, checkpointuniqueness, "standard", externalsegments, breaklines, Nothing)
-            Catch
-
+            Catch ex As Exception
+                MsgBox("Surface " & SURFACENAME & " could not be created: " & ex.Message)
             End Try
         End If
 
@@ -545,6 +546,7 @@ Module export_to_dtm_file
         Dim cod As Object
         Dim xDataType As Object
 
+        contourablepoints = Nothing
         For i = 0 To UBound(point_group_array)
             If point_group_array(i).pointgroupname = "contourable" Then
                 contourablepoints = xrecords_class.filter_points(point_group_array(i))
