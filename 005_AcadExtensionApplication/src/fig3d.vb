@@ -92,8 +92,9 @@ Module fig3d
 
 
     ''' <summary>
-    ''' All errors are skipped, so a failed step leaves earlier state in place and the routine
-    ''' carries on.
+    ''' Most errors are skipped, so a failed step leaves earlier state in place and the routine
+    ''' carries on. A vertex with no nearby survey point, or a 3D polyline that cannot be created,
+    ''' ends the routine for this polyline.
     ''' </summary>
     Sub create3dstring(ByRef cpline As BricscadDb.AcadEntity)
         On Error Resume Next
@@ -116,7 +117,9 @@ Module fig3d
         For pc = 0 To (UBound(icoordinates) + 1) / numvert - 1
             ' Only x and y are taken. The height always comes from the snapped survey point.
             PickPt = {icoordinates(pc * numvert), icoordinates(pc * numvert + 1)}
+            curpt = Nothing
             findnearest()
+            If curpt Is Nothing Then Exit Sub
             ENDOFFIGURE = False
             ' blge belongs to the segment ending at this vertex, because it is read after
             ' processing. It is reset to 0 first, so the first vertex always goes through
@@ -152,7 +155,9 @@ Module fig3d
             final3dpoints(K * 3 + 2) = LISTPTS(2, K)
         Next K
 
+        Err.Clear()
         Stringer.NEW3DPOLYLINE = sub_registry.App.ActiveDocument.ModelSpace.Add3DPoly(final3dpoints)
+        If Err.Number <> 0 Then Exit Sub
 
         '-----3DPOLYLINE-----
         Dim XDATA_TYP(1) As Short, XDATA_VAL(1) As Object
