@@ -45,7 +45,11 @@ Public Class fm_repcode
     End Sub
 
     Private Sub fm_repcode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Icon = New System.Drawing.Icon(Me.GetType(), "StringerSurveyS.ico")
+        Static iconLoaded As Boolean
+        If Not iconLoaded Then
+            Me.Icon = New System.Drawing.Icon(Me.GetType(), "StringerSurveyS.ico")
+            iconLoaded = True
+        End If
         NAME_OF_FORM = Me.Text
         lb_pointnum.Text = CStr(curpointnumber)
         ' A point number of zero leaves the label blank and puts focus on the code to replace.
@@ -59,14 +63,14 @@ Public Class fm_repcode
             ' Shown here whether or not the current code is a string code.
             CB_SCANFOR.Visible = True
             lb_pointnum.Text = Format(curpointnumber)
-            tb_pointdesc.Focus()
+            If sender IsNot CB_SCANFOR Then tb_pointdesc.Focus()
             tb_pointdesc.SelectionStart = 0
             tb_pointdesc.SelectionLength = Len(tb_pointdesc.Text)
         End If
     End Sub
 
     ''' <summary>
-    ''' Entering this button re-runs the Load handler, which resets the labels, focus and button
+    ''' Entering this button re-runs the Load handler, which resets the labels and button
     ''' visibility; the handler never reads its event argument, so passing Nothing is harmless.
     ''' </summary>
     Private Sub CB_SCANFOR_Enter(sender As Object, e As EventArgs) Handles CB_SCANFOR.Enter
