@@ -5,7 +5,7 @@ Partial Friend Class form_bowditch
 		' Any state but Unchecked, Indeterminate included, counts as accepted; clearing it hides
 		' both follow-on options.
 		If CheckBox1.CheckState Then
-			If Ckb_move.CheckState = True Then
+			If Ckb_move.CheckState = System.Windows.Forms.CheckState.Checked Then
 				Ckb_move.Visible = True
 			Else
 				Ckb_move.Visible = False
