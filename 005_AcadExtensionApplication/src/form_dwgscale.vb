@@ -57,7 +57,7 @@ Partial Friend Class form_dwgscale
         temp_currentscale = ComboBox_scales.Text
         ' Val gives 0 for empty or non-numeric text, so such input leaves the drawing unchanged.
         If Val(temp_currentscale) > 0 Then
-            If Val(temp_currentscale) <> currentscale() Then
+            If Val(temp_currentscale) / 1000 <> currentscale() Then
                 ' The drawing stores the scale as N/1000, so choosing 500 sets dimscale to 0.5.
                 App.ActiveDocument.SetVariable("dimscale", Val(temp_currentscale) / 1000)
 
