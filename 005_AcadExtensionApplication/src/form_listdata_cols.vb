@@ -34,6 +34,8 @@ Friend Class form_listdata_cols
         Try
             FileOpen(3, AccessFileName, OpenMode.Output)
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Return
         End Try
         PrintLine(3, Me.Text)
         s_list = Listbox1.Columns(0).Text
@@ -83,7 +85,7 @@ Friend Class form_listdata_cols
 
                     Stringer.point.blockref.Delete()
                 Catch ex As Exception
-                    PrintLine(3, "")
+                    Continue For
                 End Try
 
             End If
@@ -136,6 +138,7 @@ Friend Class form_listdata_cols
         End Try
         sset = App.ActiveDocument.SelectionSets.Add("SSET")
         sset.Select(BricscadDb.AcSelect.acSelectionSetAll, , , mydata_types, mydata_values)
+        sset.Erase()
         sset.Delete()
 
 
