@@ -126,11 +126,12 @@ Friend Class form_listview
     Private Sub Button_ZOOMIN_Click(sender As System.Object, e As System.EventArgs)
         Try
 
-            ' VIEWSIZE is halved into an Integer, so fractional view heights are rounded.
-            zoomfACTOR = App.ActiveDocument.GetVariable("VIEWSIZE") / 2
+            ' VIEWSIZE is halved as a Double for the zoom; the Integer field keeps a rounded copy.
+            Dim halfsize As Double = App.ActiveDocument.GetVariable("VIEWSIZE") / 2
+            zoomfACTOR = halfsize
             Dim viewpoint = App.ActiveDocument.GetVariable("VIEWCTR")
 
-            App.ActiveDocument.Application.ZoomCenter(viewpoint, zoomfACTOR)
+            App.ActiveDocument.Application.ZoomCenter(viewpoint, halfsize)
 
         Catch ex As Exception
         End Try
