@@ -12,6 +12,7 @@ Partial Public Class form_pointedit
     Dim RESTOFCODE As String
     Dim ONOFF As Boolean
     Dim CURPARAM As String
+    Dim PARSING As Boolean
     Private Sub CB_ARCONLY_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CB_ARCONLY.CheckStateChanged
         ONOFF = (CB_ARCONLY.CheckState <> 0)
         CURPARAM = ".A"
@@ -72,6 +73,7 @@ Partial Public Class form_pointedit
     ''' 2" with LINE ticked becomes "KERB.L 2".
     ''' </summary>
     Private Sub CHECKPARAM()
+        If PARSING Then Exit Sub
         LB_NUMBER.Visible = False
         tb_number.Visible = False
         If ONOFF = True Then
@@ -106,17 +108,22 @@ Partial Public Class form_pointedit
                 Case ".C"
                     FIRSTCODE = Replace(FIRSTCODE, ".C", "")
                     FIRSTCODE = Replace(FIRSTCODE, ".B", "")
+                Case Else
+                    FIRSTCODE = Replace(FIRSTCODE, CURPARAM, "")
 
             End Select
             FIRSTCODE = FIRSTCODE & CURPARAM
+        ElseIf CURPARAM = ".B" Then
+            ' Unticking box also removes the count that follows it.
+            FIRSTCODE = System.Text.RegularExpressions.Regex.Replace(FIRSTCODE, "\.B[0-9]*", "")
         Else
             ' Unticking removes every occurrence of the flag, not only the last one added.
             FIRSTCODE = Replace(FIRSTCODE, CURPARAM, "")
         End If
 
         tb_pointdesc.Text = FIRSTCODE & RESTOFCODE
-        ' Re-parsing resyncs every tick box. Setting a box to the state it already has raises no
-        ' event, so the chain of handlers stops once the boxes match the text.
+        ' Re-parsing resyncs every tick box. The handlers do not act while the parse sets the
+        ' boxes, so no chain of handlers follows.
         FINDPARAMETERS()
 
     End Sub
@@ -176,7 +183,8 @@ Partial Public Class form_pointedit
     ''' contourable.
     ''' </summary>
     Private Sub FINDPARAMETERS()
-
+        Dim KEEPPARAM As String = CURPARAM
+        PARSING = True
 
         Dim nextspace As Integer
         nextspace = InStr(tb_pointdesc.Text, " ")
@@ -235,8 +243,13 @@ Partial Public Class form_pointedit
         Else
             CB_BOX.CheckState = CheckState.Unchecked
         End If
-        ' ".G" is never looked for, so polygon is always shown unticked after a parse.
-        CB_POLYGON.CheckState = CheckState.Unchecked
+        If InStr(FIRSTCODE, ".G") Then
+            CB_POLYGON.CheckState = CheckState.Checked
+        Else
+            CB_POLYGON.CheckState = CheckState.Unchecked
+        End If
+        CURPARAM = KEEPPARAM
+        PARSING = False
     End Sub
     Private Sub UserForm_Deactivate()
         Me.Hide()
