@@ -6,6 +6,7 @@ Partial Public Class form_ptrange
     Private Sub cb_accept_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CB_ACCEPT.Click
         ' Set before hiding so the caller sees it once the dialog closes; Cancel leaves it
         ' unchanged.
+        tb_END_afterupdate()
         SA_POINTS.PROCEED = True
         Me.Hide()
 
@@ -114,9 +115,18 @@ Partial Public Class form_ptrange
 
     End Sub
 	
+	Private ptrange_shown As Boolean
+
+	' However the dialog is closed (Accept, Cancel or its close box), the next showing starts afresh.
+	Private Sub form_ptrange_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+		If Not Visible Then ptrange_shown = False
+	End Sub
+
 	Private Sub form_ptrange_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
-		' Runs on every activation, so focus returns to the start box whenever the dialog is
-		' reshown.
+		' Runs on the first activation after each showing, so focus returns to the start box
+		' whenever the dialog is reshown.
+		If ptrange_shown Then Exit Sub
+		ptrange_shown = True
 		NAME_OF_FORM = Me.Text
 		SubClass()
         TB_START.Focus()
