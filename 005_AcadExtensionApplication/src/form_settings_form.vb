@@ -81,7 +81,7 @@ Partial Friend Class form_settings_form
 	
 	Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
 		Dim KeyAscii As Integer = Asc(e.KeyChar)
-		If KeyAscii < 47 Or KeyAscii > 58 Then
+		If KeyAscii < 48 Or KeyAscii > 57 Then
 			e.KeyChar = Chr(0)
 		End If
 		
@@ -89,7 +89,7 @@ Partial Friend Class form_settings_form
 
 	Private Sub TextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox3.KeyPress
 		Dim KeyAscii As Integer = Asc(e.KeyChar)
-		If KeyAscii < 47 Or KeyAscii > 58 Then
+		If KeyAscii < 48 Or KeyAscii > 57 Then
 			e.KeyChar = Chr(0)
 		End If
 		
