@@ -7,7 +7,7 @@ Module fun_IsArray
         On Error Resume Next
 
         ' Attempt to get the UBound of the array.
-        Dim ub As Short
+        Dim ub As Integer
         ub = UBound(AnArray)
 
         ' See if there was an error.
