@@ -20,6 +20,7 @@ Module increment_pts
     Sub run_incr(ByVal wherefrom As Integer)
         Dim Form As New INCREMENTSTRNUMS_FORM()
         Call Bricscad.ApplicationServices.Application.ShowModalDialog(Form)
+        Form.Dispose()
 
         ' Option 1 with an empty selection takes every key of all_pointsarray; any other wherefrom
         ' leaves the list empty, but rejoin and export still run.
