@@ -57,9 +57,9 @@ Public Class clsXyzPoint
     ''' </summary>
     Public Function makestring() As String
         Dim txt As New System.Text.StringBuilder
-        appendItem(txt, x.ToString("G17"), ",")
-        appendItem(txt, y.ToString("G17"), ",")
-        txt.Append(z.ToString("G17"))
+        appendItem(txt, x.ToString("G17", System.Globalization.CultureInfo.InvariantCulture), ",")
+        appendItem(txt, y.ToString("G17", System.Globalization.CultureInfo.InvariantCulture), ",")
+        txt.Append(z.ToString("G17", System.Globalization.CultureInfo.InvariantCulture))
         Return txt.ToString
     End Function
 End Class
