@@ -739,6 +739,7 @@ Public Class clsvcdotnot
             point.vcLen = vc(i).vcLen
             point.IPProtection = vc(i).IPProtection
             point.ipSaved = vc(i).ipSaved
+            point.vcID = vc(i).vcID
             newVC.Add(point)
         Next
         newVC.Reverse()
@@ -1431,6 +1432,8 @@ Public Class clsvcdotnot
             startChain = undo(undoCount).startChain
             endChain = undo(undoCount).endChain
             CurrentIP = 0
+            dateAndTime = Now
+            RaiseEvent affectedRange(undefDbl, largeNum)
         End If
     End Sub
     ''' <summary>
@@ -1472,6 +1475,7 @@ Public Class clsvcdotnot
             CurrentIP = 0
             ReDim Preserve vc(NumIp)
             endChain = vc(NumIp).ipChainage
+            bError = False
         Else
             For i = iDelete To NumIp - 1
                 vc(i) = vc(i + 1)
@@ -1537,6 +1541,8 @@ Public Class clsvcdotnot
 
         If startChForEase < vc(1).ipChainage Then
             vc(1).ipChainage = startChForEase - 1.0#
+            startChain = vc(1).ipChainage
+            CurrentIP = 0
         End If
 
     End Sub
@@ -1548,6 +1554,8 @@ Public Class clsvcdotnot
         indEnd = UBound(vc)
         If endChForEase > vc(indEnd).ipChainage Then
             vc(indEnd).ipChainage = endChForEase + 1.0#
+            endChain = vc(indEnd).ipChainage
+            CurrentIP = 0
         End If
 
     End Sub
@@ -2875,7 +2883,7 @@ Public Class clsvcdotnot
         Dim chainage2 As Double
         For chCount = 2 To NumIp - 1
             chainage1 = vc(chCount - 1).ipChainage + vc(chCount - 1).vcLen * 0.5
-            chainage2 = vc(chCount + 1).ipChainage - vc(chCount + 1).vcLen * 0.05
+            chainage2 = vc(chCount + 1).ipChainage - vc(chCount + 1).vcLen * 0.5
             leng = Math.Abs(vc(chCount).ipChainage - chainage2) * 2.0#
             If leng < vc(chCount).vcLen Then
                 vc(chCount).vcLen = leng
@@ -2897,7 +2905,7 @@ Public Class clsvcdotnot
         message = ""
         chCount = IPNo
         chainage1 = vc(chCount - 1).ipChainage + vc(chCount - 1).vcLen * 0.5
-        chainage2 = vc(chCount + 1).ipChainage - vc(chCount + 1).vcLen * 0.05
+        chainage2 = vc(chCount + 1).ipChainage - vc(chCount + 1).vcLen * 0.5
         leng = Math.Abs(vc(chCount).ipChainage - chainage1) * 2.0# - 0.002
         If leng < vc(chCount).vcLen Then
             message = "START   "
