@@ -2262,13 +2262,13 @@ Public Class clsfrmProfLevels
     ''' at 15 and lengths at 19. With no grade item shown, lengths go to 14.
     ''' </summary>
     Public Function computeVCGradeAndLengPositions(ByVal lastPosition As Double) As Double Implements IMultiPlotting.computeVCGradeAndLengPositions
-        computeVCGradeAndLengPositions = 0.0#
+        computeVCGradeAndLengPositions = lastPosition
         midbandPlottingIsUsed = False
         _verticalDetailsGradeOffsetFromDatum = -1.0E+30
         _verticalDetailsLengthOffsetFromDatum = -1.0E+30
 
-        ' Only "0" turns details off; both rows then stay at -1.0E+30 and the function returns 0,
-        ' not lastPosition.
+        ' Only "0" turns details off; both rows then stay at -1.0E+30 and lastPosition is returned
+        ' unchanged.
         If chkVCDetails = "0" Then Exit Function
 
         Dim gradecount As Integer
