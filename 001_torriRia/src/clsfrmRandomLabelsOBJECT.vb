@@ -402,6 +402,7 @@ Public Class clsfrmRandomLabelsOBJECT
         If Not deletedItem Is Nothing Then
             Dim objClass As New clsObjectPlanDataCollection
             objClass.singleItemDraw = True
+            objClass.singleDataItem = deletedItem
             objClass.updateFromForm = True
             objClass.drawToModelSpace = True
             dataClass.deleteDrawEntities(objClass)
