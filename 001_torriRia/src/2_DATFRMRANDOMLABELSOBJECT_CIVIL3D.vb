@@ -229,7 +229,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     Public Function deleteDrawEntities(data As clsObjectPlanDataCollection) As Boolean Implements ITreeViewData.deleteDrawEntities
         If True = data.singleItemDraw Then
             If True = data.drawToModelSpace Then
-                Dim item As DATfrmRandomLabelsOBJECTCSDFLEX = Nothing
+                Dim item As DATfrmRandomLabelsOBJECTCSDFLEX = data.singleDataItem
                 item.ideleted.text = "1"
                 Me.deleteUserItems(data)
             Else
