@@ -137,9 +137,9 @@ Module Module_import_as_text_base
             layer_2 = defaultlayer
             layercolour = 7
             justn_string = ""
-            ' A one-character numeric code is padded to three digits, so "5" becomes "005".
-            ' Two-character codes are left as they are.
-            If single_coordinate_data.code.Length < 2 And IsNumeric(single_coordinate_data.code) = True Then
+            ' A numeric code shorter than three characters is padded to three digits, so "5"
+            ' becomes "005" and "42" becomes "042".
+            If single_coordinate_data.code.Length < 3 And IsNumeric(single_coordinate_data.code) = True Then
                 single_coordinate_data.code = Format(Val(single_coordinate_data.code), "000")
             End If
             text_value_array = Split(single_coordinate_data.code, " ", , CompareMethod.Text)
