@@ -543,7 +543,7 @@ Public Class frmRoadProfilePlotting
             zdat.PlottingLayerPrefix = ""
         Else
             Dim ReadLine = System.IO.File.ReadAllLines(file)
-            zdat.PlottingLayerPrefix = ReadLine(0)
+            If ReadLine.Length > 0 Then zdat.PlottingLayerPrefix = ReadLine(0) Else zdat.PlottingLayerPrefix = ""
         End If
         lblLayerPrefix.Text = zdat.PlottingLayerPrefix
     End Sub
