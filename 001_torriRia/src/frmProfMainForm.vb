@@ -530,8 +530,8 @@ Public Class frmProfMainForm
 
         Else
             Dim lines() As String = System.IO.File.ReadAllLines(filepath)
-            ' Only the first line is used. An empty file makes lines(0) throw.
-            zdat.PlottingLayerPrefix = lines(0)
+            ' Only the first line is used. An empty file gives an empty prefix.
+            If lines.Length > 0 Then zdat.PlottingLayerPrefix = lines(0) Else zdat.PlottingLayerPrefix = ""
         End If
         lblLayerPrefix.Text = zdat.PlottingLayerPrefix
 
