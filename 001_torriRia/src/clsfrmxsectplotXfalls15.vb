@@ -184,18 +184,18 @@ Public Class clsfrmxsectplotXfalls15
 
         ' The format keeps at most three decimals and drops trailing zeros: 1250.5 stays 1250.5
         ' and 0.12345 becomes 0.123.
-        anS = anS & Trim(Format(data.txtDStartChainage, "#######0.###")) & csep
-        anS = anS & Trim(Format(data.txtDEndChainage, "#######0.###")) & csep
+        anS = anS & Trim(data.txtDStartChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        anS = anS & Trim(data.txtDEndChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         anS = anS & data.chkall & csep
 
-        anS = anS & Trim(Format(data.txtDXFallMaxSlope, "#######0.###")) & csep
+        anS = anS & Trim(data.txtDXFallMaxSlope.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         anS = anS & data.cboXFallTrailingZero & csep
         anS = anS & data.cboXFallTrailingDecimal & csep
         anS = anS & data.cboXFallDecimalPlaces & csep
 
         anS = anS & data.cboHeadingLayer & csep
         anS = anS & data.cboHeadingStyle & csep
-        anS = anS & Trim(Format(data.txtDHeadingHeight, "#######0.###")) & csep
+        anS = anS & Trim(data.txtDHeadingHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         anS = anS & data.cboXFALLSetting & csep
         ' Str puts a leading space before a non-negative number (Str(7) is " 7"), which Trim
         ' removes.
