@@ -180,28 +180,28 @@ Public Class clsfrmXsectplotOtherSUrface20 : Implements IMultiPlotting
         res = res & data.chkMasking & csep
         ' This format keeps at most three decimals, e.g. 12.34567 is written as "12.346", so
         ' more precise widths are rounded when read back.
-        res = res & Trim$(Format$(data.txtDLeftWidth, "#######0.###")) & csep
-        res = res & Trim$(Format$(data.txtDRightWidth, "#######0.###")) & csep
+        res = res & Trim$(data.txtDLeftWidth.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        res = res & Trim$(data.txtDRightWidth.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         res = res & data.optShowAllLevels & csep
         res = res & data.cboLineLayer & csep
         res = res & data.cboTextLayer & csep
         res = res & data.cboTextStyle & csep
-        res = res & Trim$(Format$(data.txtDTextHeight, "#######0.###")) & csep
+        res = res & Trim$(data.txtDTextHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         res = res & data.txtSTextPrefix & csep
         res = res & data.cboDecimals & csep
         res = res & data.txtSTextSuffix & csep
-        res = res & Trim$(Format$(data.txtDRowHeight, "#######0.###")) & csep
+        res = res & Trim$(data.txtDRowHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         res = res & data.txtSHeadingLine1 & csep
         res = res & data.txtSHeadingLine2 & csep
         res = res & data.cboHeadingLayer & csep
         res = res & data.cboHeadingStyle & csep
-        res = res & Trim$(Format$(data.txtDHeadingHeight, "#######0.###")) & csep
+        res = res & Trim$(data.txtDHeadingHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         res = res & data.txtIDrawingID & csep
 
         res = res & data.cboXFALLLayer & csep
         res = res & data.cboXFallTextStyle & csep
         ' G17 writes enough digits for the Double to read back as the same value.
-        res = res & data.txtdXFallHeight.ToString("G17") & csep
+        res = res & data.txtdXFallHeight.ToString("G17", System.Globalization.CultureInfo.InvariantCulture) & csep
 
         res = res & data.chkApplyLabelStyle & csep
         res = res & data.cboLabelStyle & csep
