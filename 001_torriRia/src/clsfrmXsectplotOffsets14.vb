@@ -28,7 +28,7 @@ Public Class clsfrmXsectplotOffsets14Data
         Dim outp As String = ""
         Dim a As Double
         For Each a In offsets
-            outp = outp & a.ToString & "|"
+            outp = outp & a.ToString(System.Globalization.CultureInfo.InvariantCulture) & "|"
         Next
         Return outp
     End Function
@@ -155,8 +155,8 @@ Public Class clsfrmXsectplotOffsets14
         output = FID & csep
 
         ' Keeps at most three decimals. For example, 250.12345 is written as "250.123".
-        output &= Trim$(Format$(data.txtDStartChainage, "#######0.###")) & csep
-        output &= Trim$(Format$(data.txtDEndChainage, "#######0.###")) & csep
+        output &= Trim$(data.txtDStartChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
+        output &= Trim$(data.txtDEndChainage.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         output &= data.chkIgnoreOffsets & csep
         ' Str$ puts a leading space before a positive number. Trim$ removes it before saving.
         output &= Trim$(Str$(data.txtIDrawingID)) & csep
