@@ -134,15 +134,15 @@ Public Class clsfrmXsectplotMXCodes23
         thestring = thestring & data.cboTextStyle & csep
         ' Keeps at least one integer digit and at most three decimals, for example 2 gives "2",
         ' 0.25 gives "0.25" and 1.23456 gives "1.235".
-        thestring = thestring & Trim(Format(data.txtDTextHeight, "#######0.###")) & csep
+        thestring = thestring & Trim(data.txtDTextHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         thestring = thestring & data.txtSTextPrefix & csep
         thestring = thestring & data.txtSTextSuffix & csep
-        thestring = thestring & Trim(Format(data.txtDRowHeight, "#######0.###")) & csep
+        thestring = thestring & Trim(data.txtDRowHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         thestring = thestring & data.txtSHeadingLine1 & csep
         thestring = thestring & data.txtSHeadingLine2 & csep
         thestring = thestring & data.cboHeadingLayer & csep
         thestring = thestring & data.cboHeadingStyle & csep
-        thestring = thestring & Trim(Format(data.txtDHeadingHeight, "#######0.###")) & csep
+        thestring = thestring & Trim(data.txtDHeadingHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
         thestring = thestring & data.txtIDrawingID & csep
         ' The trailing separator produces an empty 15th element on Split, which breakString never
         ' reads.
