@@ -84,16 +84,16 @@ Public Class frmxsectplotChainage16
             .cboChainageDecimals = Me.cboChainageDecimals.Text
             .cboChainageTrailingZero = Me.cboChainageTrailingZero.Text
             .cboChainageTrailingDecimal = Me.cboChainageTrailingDecimal.Text
-            ' Val reads only the leading number and always uses "." as the decimal point, so
-            ' "12abc" gives 12 and a blank gives 0.
-            .txtDChainageXOffset = Val(Me.txtDChainageXOffset.Text)
-            .txtDCHainageYOffset = Val(Me.txtDCHainageYOffset.Text)
+            ' myUVal reads a decimal comma as a point, then only the leading number, so "12,5"
+            ' gives 12.5, "12abc" gives 12 and a blank gives 0.
+            .txtDChainageXOffset = myUVal(Me.txtDChainageXOffset.Text)
+            .txtDCHainageYOffset = myUVal(Me.txtDCHainageYOffset.Text)
             .cboHeadingLayer = Me.cboHeadingLayer.Text
             .cboHeadingStyle = Me.cboHeadingStyle.Text
-            .txtDHeadingHeight = Val(Me.txtDHeadingHeight.Text)
+            .txtDHeadingHeight = myUVal(Me.txtDHeadingHeight.Text)
             .txtiDrawingID = CInt(Val(Me.txtiDrawingID.Text))
             .chkBoxAroundLabel = modStandardRoutines.readCheckBox01(Me.chkBoxAroundLabel)
-            .txtDBoxOffset = Val(Me.txtDBoxOffset.Text)
+            .txtDBoxOffset = myUVal(Me.txtDBoxOffset.Text)
             .cboBoxOffsetLineLayer = Me.cboBoxOffsetLineLayer.Text
         End With
     End Sub
