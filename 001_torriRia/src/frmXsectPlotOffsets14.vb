@@ -66,8 +66,8 @@ Public Class frmXsectPlotOffsets14
     	dim theoffset as string 
     	loc = passedinclass.data
     	With loc
-            .txtDStartChainage = Val(Me.txtDStartChainage.Text)
-            .txtDEndChainage = Val(Me.txtDEndChainage.Text)
+            .txtDStartChainage = myUVal(Me.txtDStartChainage.Text)
+            .txtDEndChainage = myUVal(Me.txtDEndChainage.Text)
             .chkIgnoreOffsets = modStandardRoutines.readCheckBox01(chkIgnoreOffsets)
             .chkOffsetsActive = modStandardRoutines.readCheckBox01(chkOffsetsActive)
             .chkCodesactive = modStandardRoutines.readCheckBox01(chkCodesactive)
@@ -82,8 +82,9 @@ Public Class frmXsectPlotOffsets14
                 ' is skipped below.
                 theoffset = Trim(Me.flexOffsets.Rows(Ii).Cells(0).Value)
                 If theoffset <> vbNullString Then
-                    ' Val reads only the leading number, so "12.5m" gives 12.5 and "abc" gives 0.
-                    .offsets.Add(Val(theoffset))
+                    ' myUVal reads a decimal comma as a point, then only the leading number, so
+                    ' "12,5m" gives 12.5 and "abc" gives 0.
+                    .offsets.Add(myUVal(theoffset))
                 End If
             Next
             'read the codes
