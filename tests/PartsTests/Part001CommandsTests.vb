@@ -150,6 +150,35 @@ Public Class Part001CommandsTests
     End Sub
 
     <Fact>
+    Public Sub PlanObject_ARandomLabelDeletedFromItsRowIsGone()
+        Dim style As String = "Rnd" & Now.Ticks
+        zdat.localPlotItems.addStyle(New clsGenericLabelStyleItem(style, "ROADS"))
+        Dim rows As New List(Of Integer)
+        Dim failure As Exception = Nothing
+        ' Add labels with one point picked, then Esc; then the point's row selected and Delete (message boxes take OK)
+        Run("3049" & vbLf & "500,600" & vbLf & Editor.CancelWord & vbLf, Sub(f)
+                                                                             If Not TypeOf f Is frmRandomLabelsOBJECTCSD Then CadHost.Dialogs.Answer(f, "") : Return
+                                                                             Try
+                                                                                 f.Controls.Find("txtsdescription", True)(0).Text = style
+                                                                                 f.Controls.Find("cboStyle", True)(0).Text = style
+                                                                                 f.Controls.Find("cboSurface1", True)(0).Text = "[Existing]"
+                                                                                 CType(f.Controls.Find("cmdAddLabels", True)(0), Button).PerformClick()
+                                                                                 Dim grid = CType(f.Controls.Find("dataGridview1", True)(0), DataGridView)
+                                                                                 rows.Add(grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                                                                                 grid.CurrentCell = grid.Rows(0).Cells(0)
+                                                                                 CType(f.Controls.Find("cmdHardDelete", True)(0), Button).PerformClick()
+                                                                                 rows.Add(grid.Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow))
+                                                                             Catch ex As Exception
+                                                                                 failure = ex
+                                                                             Finally
+                                                                                 If f.Visible Then f.Close()
+                                                                             End Try
+                                                                         End Sub, Sub() Call New torriRiaCommands().planObject())
+        Assert.Null(failure)
+        Assert.Equal({1, 0}, rows)
+    End Sub
+
+    <Fact>
     Public Sub PlanObject_RoadPlotListsChainagesUnderTheRoadsOwnFolder()
         Dim drawing As clsALLData = returnCurrentDrawing()
         Dim road As String = "Test" & Now.Ticks

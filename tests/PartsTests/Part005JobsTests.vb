@@ -189,6 +189,22 @@ Public Class Part005JobsTests
         Assert.EndsWith(",00512", surveyrec(6, 7))
     End Sub
 
+    ' STRC on a job whose control point is set twice and whose last point is noted only "Replaced point ID 4": the file is
+    ' read to its end, and the first setting, made a note, keeps its code.
+    <Fact>
+    Public Sub FieldFile_ReplacedPointWithNoCodeAndAPointSetTwice()
+        Typed(Temp(".rw5", "SP,PN100,N 5000.0000,E 1000.0000,EL 100.0000,--STN", "SP,PN100,N 5000.0000,E 1000.0000,EL 100.0000,--STN2",
+                   "SP,PN5,N 5000.0000,E 1000.0000,EL 10.0000,--Replaced point ID 4"), "")
+        CadApp.DialogDriver = AddressOf CadHost.Dialogs.Drive
+        Try
+            Call New Stringer_Function_calls().STRINGER_CONNECT()
+        Finally
+            CadApp.DialogDriver = Nothing
+        End Try
+        Assert.Equal({"Coord", "4", "10.000"}, {surveyrec(0, 2), surveyrec(1, 2), surveyrec(4, 2)})
+        Assert.Equal("Coord,100,1000.000,5000.000,100.000,,STN", surveyrec(6, 0))
+    End Sub
+
     ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
     <Fact>
     Public Sub Import_PointsFileMakesSurveyPointsOnTheirCodeLayers()
@@ -395,6 +411,22 @@ Public Class Part005JobsTests
         Assert.Equal(5.0, trees("TREESPREAD").ScaleFactors.X)
         Assert.Equal(10.5, trees("TREE3D").Position.Z)
         Assert.Equal({"TREES_SYM3D", "TREES_SYM", "TREES_SYM"}, {trees("TREE3D").Layer, trees("TREESPREAD").Layer, trees("TREETRUNK").Layer})
+    End Sub
+
+    ' str_brd_auto (its settings dialog closed): each segment of an old-style 2D polyline gets its bearing and distance.
+    <Fact>
+    Public Sub Annotation_BearingsAndDistancesOfAnOldStylePolyline()
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim ms As BlockTableRecord = tr.GetObject(CType(tr.GetObject(db.BlockTableId, OpenMode.ForRead), BlockTable)(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
+            Dim pl As New Polyline2d(Poly2dType.SimplePoly, New Teigha.Geometry.Point3dCollection({New Teigha.Geometry.Point3d(0, 20, 0), New Teigha.Geometry.Point3d(10, 20, 0), New Teigha.Geometry.Point3d(10, 30, 0)}), 0, False, 0, 0, Nothing)
+            ms.AppendEntity(pl)
+            tr.AddNewlyCreatedDBObject(pl, True)
+            tr.Commit()
+        End Using
+        Typed("all")
+        Answering(Sub() Call New Stringer_Function_calls().brd_auto())
+        Assert.Equal({"90°00'00""", "10.00", "0°00'00""", "10.00"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).ToArray())
     End Sub
 
     ' str_swap_text: two texts trade their contents.
