@@ -102,7 +102,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
         ' form.
         If data.updateFromForm = True Then
             If data.singleItemDraw = True Then
-                plotItem = createPlotVariable(Nothing, defaultStyle, scaling, surfno, surfno2)
+                plotItem = createPlotVariable(data.singleDataItem, defaultStyle, scaling, surfno, surfno2)
                 plotItemList.Add(plotItem)
             Else
                 For Each aline In gridVar
