@@ -320,7 +320,7 @@ ETEXTSHOW:
             For i As Long = 0 To arraycount
                 co_text.Items.Add(string_arraylist(i, 0))
             Next i
-            co_text.SelectedIndex = 0
+            If co_text.Items.Count > 0 Then co_text.SelectedIndex = 0
             arraycount = co_text.Items.Count - 1
         End If
     End Sub
