@@ -305,6 +305,15 @@ Module Mod_calcs
                 End If
             End If
         End If
+        sec = Math.Round(sec, MidpointRounding.AwayFromZero)
+        If sec >= 60 Then
+            sec = sec - 60
+            min = min + 1
+            If min > 59 Then
+                min = 0
+                If dmsangle >= 0.0# Then deg = deg + 1.0# Else deg = deg - 1.0#
+            End If
+        End If
         Actual_DECI_to_DMS = If(dmsangle < 0 And deg = 0, "-", "") & Format(deg, "##0") & Chr(176) & Format(min, "00") & "'" & Format(sec, "00") & Chr(34)
     End Function
 
