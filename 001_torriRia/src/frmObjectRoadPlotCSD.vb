@@ -483,15 +483,9 @@ Public Class clsfrmObjectRoadPlotCSD : Implements IFormDataEntry
     End Sub
 
     Sub cmdOK_Click()
-        readfromform()
-        If Trim(dataClass.description) = "" Then
-            okMessage(GETTEXT(-9999, "Error. Label set name is blank"))
-            Exit Sub
-        ElseIf currentDrawing.objectPlanDescriptionIsDuplicate(dataClass) Then
-            okMessage(GETTEXT(-9999, "Error. Label set name is duplicate"))
-            Exit Sub
-        End If
-        form.DialogResult = Windows.Forms.DialogResult.OK
+        ' OK saves even an unchanged form, through exitForm's name checks.
+        itemChanged = True
+        exitForm()
     End Sub
 
     Sub cmdApply_Click()
