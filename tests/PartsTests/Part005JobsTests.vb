@@ -426,7 +426,7 @@ Public Class Part005JobsTests
         End Using
         Typed("all")
         Answering(Sub() Call New Stringer_Function_calls().brd_auto())
-        Assert.Equal({"90°00'00""", "10.00", "0°00'00""", "10.00"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).ToArray())
+        Assert.Equal({"90" & ChrW(176) & "00'00""", "10.00", "0" & ChrW(176) & "00'00""", "10.00"}, Model().OfType(Of DBText)().Select(Function(t) t.TextString).ToArray())
     End Sub
 
     ' str_swap_text: two texts trade their contents.
