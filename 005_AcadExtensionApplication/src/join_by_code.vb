@@ -210,7 +210,7 @@ Module join_by_code
                         ' string renames from the new code and not from the original.
                         For k = j To UBound(sortedlist)
                             newaecpoint = all_pointsarray(sortedlist(k))
-                            newaecpoint.rawdescription = Replace(newaecpoint.rawdescription, joincode, continue1, , , vbTextCompare)
+                            newaecpoint.rawdescription = replacecodetoken(newaecpoint.rawdescription, joincode, continue1)
                             UPDATEPOINT(newaecpoint)
                         Next
                         joincode = continue1
@@ -332,6 +332,7 @@ DEFAULT_ERROR_HANDLER2:
         linelen = Len(joincode)
         Dim inc As Object
         inc = -1
+        ReDim pline_list_of_pts(0)
 
         For Each point In all_pointsarray.Values.ToList
             Dim tempdescription As Object
@@ -379,6 +380,16 @@ DEFAULT_ERROR_HANDLER2:
         End If
 NextInt:
     End Sub
+    Private Function replacecodetoken(ByVal description As String, ByVal oldcode As String, ByVal newcode As String) As String
+        Dim tokens() As String = Split(description, " ")
+        For t As Integer = 0 To UBound(tokens)
+            Dim tail As String = Mid(tokens(t), Len(oldcode) + 1, 1)
+            If Left(tokens(t), Len(oldcode)) = oldcode And (tail = "" Or tail = "." Or tail = ",") Then
+                tokens(t) = newcode & Mid(tokens(t), Len(oldcode) + 1)
+            End If
+        Next
+        Return Join(tokens, " ")
+    End Function
     Public Sub joinall()
         surfaceprogramme = "joinall"
         getsurfacename(1)
@@ -462,7 +473,7 @@ NextInt:
             Next
 
         Next
-        For i = 0 To UBound(listofcodes)
+        For i = 0 To indexofcode
             ReDim pline_list_of_pts(UBound(pointnumbers(i).ARRAYOFSURVEYPOINTS))
             For k As Long = 0 To UBound(pointnumbers(i).ARRAYOFSURVEYPOINTS)
                 pline_list_of_pts(k) = all_pointsarray(pointnumbers(i).ARRAYOFSURVEYPOINTS(k))
@@ -601,7 +612,7 @@ NEXTINT:
                 For k = i To UBound(pline_list_of_pts)
                     breakupat = i
                     newaecpoint = pline_list_of_pts(k)
-                    newaecpoint.rawdescription = Replace(newaecpoint.rawdescription, joincode, newid, , , vbTextCompare)
+                    newaecpoint.rawdescription = replacecodetoken(newaecpoint.rawdescription, joincode, newid)
                     UPDATEPOINT(newaecpoint)
                     ' The renamed point is written back into the list so later replacements act on
                     ' the updated description.
