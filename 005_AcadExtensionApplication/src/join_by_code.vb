@@ -380,7 +380,7 @@ DEFAULT_ERROR_HANDLER2:
         End If
 NextInt:
     End Sub
-    Private Function replacecodetoken(ByVal description As String, ByVal oldcode As String, ByVal newcode As String) As String
+    Public Function replacecodetoken(ByVal description As String, ByVal oldcode As String, ByVal newcode As String) As String
         Dim tokens() As String = Split(description, " ")
         For t As Integer = 0 To UBound(tokens)
             Dim tail As String = Mid(tokens(t), Len(oldcode) + 1, 1)

@@ -80,11 +80,11 @@ Module Mod_INCR_DOTDOT
                 tempstring = Mid(startingpartofname, 1, Len(startingpartofname) - last2) & suffix 'cut of the last character
                 ' Numbers already taken by any code in the drawing are skipped, and each new name
                 ' is added to allpoints so it is not handed out again.
-                While allpoints.Contains(tempstring)
+                While allpoints.Contains(UCase(tempstring))
                     suffix += 1
                     tempstring = Mid(startingpartofname, 1, Len(startingpartofname) - last2) & suffix 'cut of the last character
                 End While
-                allpoints.Add(tempstring)
+                allpoints.Add(UCase(tempstring))
 
                 aecpoint = thispoint
                 aecpoint.Rawdescription = Replace(aecpoint.Rawdescription, startingpartofname & "..", tempstring, , , CompareMethod.Text)
@@ -108,11 +108,11 @@ Module Mod_INCR_DOTDOT
                         If dotdot_position > 0 Then
                             suffix = suffix + 1
                             tempstring = Mid(startingpartofname, 1, Len(startingpartofname) - last2) & suffix 'cut of the last character
-                            While allpoints.Contains(tempstring)
+                            While allpoints.Contains(UCase(tempstring))
                                 suffix += 1
                                 tempstring = Mid(startingpartofname, 1, Len(startingpartofname) - last2) & suffix 'cut of the last character
                             End While
-                            allpoints.Add(tempstring)
+                            allpoints.Add(UCase(tempstring))
                             split_words(split2) = Replace(split_words(split2), startingpartofname & "..", tempstring, 1, 1, CompareMethod.Text)
 
                         Else
@@ -219,7 +219,7 @@ Module Mod_INCR_DOTDOT
         If newstringnumber = 0 Then newstringnumber = 300
 
 
-        For counter = 0 To UBound(alloldnums)
+        For counter = 0 To VancouverToOctoberPartOne
 
             Dim alllinkedpoints As Object
             alllinkedpoints = Split(allpoints(counter), ",", , CompareMethod.Text)
@@ -231,7 +231,7 @@ Module Mod_INCR_DOTDOT
 
                 'REPLACE OLD STRING NAMES WITH THE NEW ONE
                 newaecpoint = all_pointsarray.Item(alllinkedpoints(pointcounter))
-                newaecpoint.Rawdescription = Replace(newaecpoint.Rawdescription, joincode, cliplongstring, , , CompareMethod.Text)
+                newaecpoint.Rawdescription = replacecodetoken(newaecpoint.Rawdescription, joincode, cliplongstring)
                 update_description_only(newaecpoint)
             Next
             newstringnumber = newstringnumber + 1
