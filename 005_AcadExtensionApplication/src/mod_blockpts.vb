@@ -282,13 +282,13 @@ Module mod_blockpts
                 End If
 
 
-                ' A block whose attributes cannot be read ends the whole scan here. Points already
-                ' added stay, and the CSD pass below does not run.
+                ' A block whose attributes cannot be read is skipped, and the scan goes on with the
+                ' next block.
                 Try
                     atts = objs.GetAttributes
                 Catch
 
-                    Return
+                    Continue For
                 End Try
 
                 curpoint.Easting = objs.InsertionPoint(0)
