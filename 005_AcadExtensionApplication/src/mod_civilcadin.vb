@@ -38,7 +38,7 @@ Module mod_civilcadin
         If IsNumeric(testpointnumber) Then
             Return CInt(testpointnumber)
         Else
-            If alpha_ids.ContainsKey(UCase(testpointnumber)) Then
+            If alpha_ids IsNot Nothing AndAlso alpha_ids.ContainsKey(UCase(testpointnumber)) Then
                 Return alpha_ids(UCase(testpointnumber))
             Else
                 MsgBox("Error with Point Number Correlation", MsgBoxStyle.OkOnly)
@@ -104,6 +104,7 @@ Module mod_civilcadin
 
         ' Starts at -1 so the first point record lands at index 0.
         counter = -1
+        alpha_ids = Nothing
 
         If EOF(4) Then
             GoTo probno
@@ -420,7 +421,7 @@ Module mod_civilcadin
             If Not EOF(4) Then
                 dataline = Trim(LineInput(4))
             Else
-                GoTo probno
+                Exit Do
             End If
 
             Do While dataline = "" And Not EOF(4)
@@ -516,7 +517,6 @@ Module mod_civilcadin
                     dataline = Trim(LineInput(4))
                     LINEARRAY = Split(dataline, ",")
                     CURLAYER = Mid(LINEARRAY(0), 3)
-                    ptest3d = False
 
                     'END OF LAYER NAME
                     'END OF B FILE INFO
