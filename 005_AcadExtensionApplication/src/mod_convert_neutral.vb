@@ -42,6 +42,7 @@ Module mod_convert_neutral
         End If
         ' Fixed file numbers 1 and 2 are used, so the caller must not hold either number open
         ' while this runs.
+        Try
         FileOpen(1, neufilename, OpenMode.Input)
         FileOpen(2, rwfilename, OpenMode.Output)
         PrintLine(2, "--Created from file : " & neufilename)
@@ -90,7 +91,7 @@ Module mod_convert_neutral
                     RL = 0.0#
                     RL = Val(STRIPAFTER("H=", STR_LINE))
                     CODE = ""
-                    CODE = Trim(STRIPAFTER(STR_LINE, "CO=")) 'LETS JUST IGNORE CODE FOR NOW
+                    CODE = Trim(STRIPAFTER("CO=", STR_LINE))
                     RECORD = "SP ,PN " & Pn & ",E " & Format(EAST, "#0.0000###") & ",N " & Format(NORTH, "#0.0000###") & ",EL " & Format(RL, "#0.0000###") & ",--" & CODE
                     PrintLine(2, RECORD)
                     OLDPN = Pn
@@ -109,6 +110,7 @@ Module mod_convert_neutral
                                 Pn = Trim(DATAARRAY(0))
                                 ha = Val(DATAARRAY(1))
                         End Select
+                        AZ = ha
                     End If
                     RECORD = "BK ,OP " & basestation & ",BP" & Pn & ",BC" & Format(AZ, "#0.0000") & ",BS" & Format(ha, "#0.0000")
                     PrintLine(2, RECORD)
@@ -202,8 +204,10 @@ Module mod_convert_neutral
                     PrintLine(2, "--" & STR_LINE)
             End Select
         Loop
-        FileClose(1)
-        FileClose(2)
+        Finally
+            FileClose(1)
+            FileClose(2)
+        End Try
     End Sub
     ''' <summary>
     ''' Angles go through STRC_DECI_to_DMS only after an ANG=DECDEG note has been read.
