@@ -43,6 +43,8 @@ Module mod_convertdc
             rwfilename = rwfilename & ".rw5"
         End If
 
+        On Error GoTo PROBLEM
+
         ' GETSDRSHOT also prints to file number 2, so these numbers must stay fixed.
         FileOpen(1, sdrfilename, OpenMode.Input)
         FileOpen(2, rwfilename, OpenMode.Output)
@@ -90,6 +92,7 @@ Module mod_convertdc
         '------------------------------------------------------------
 
         FileOpen(1, sdrfilename, OpenMode.Input)
+        shotwaiting = False
 
         Do While EOF(1) = False
 
@@ -140,6 +143,8 @@ Module mod_convertdc
                     End If
 
                 Case "E1", "07"
+                    If shotwaiting = True Then PrintLine(2, RECORD)
+                    shotwaiting = False
 
                     ' Backsight point is at 21 and is 13 wide, circle reading at 34, bearing at
                     ' 53.
@@ -188,6 +193,9 @@ Module mod_convertdc
                         RECORD = RECORD & " " & tempstring
                     End If
                 Case Else
+
+                    If shotwaiting = True Then PrintLine(2, RECORD)
+                    shotwaiting = False
 
                     PrintLine(2, "--" & STR_LINE)
 
