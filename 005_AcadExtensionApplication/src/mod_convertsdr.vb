@@ -27,7 +27,8 @@ Module mod_convertsdr
         On Error GoTo ErrorDetected
         'get sdrfilename
         'Possible File Types SDR0,SDR1,SDR2,SDR200,SDR2++,SDR200++
-        Dim ii, oppoint, fppoint As Integer
+        Dim ii As Integer
+        Dim oppoint, fppoint As String
         Dim temparray() As String
 
         Dim degang As Double = 0
@@ -59,6 +60,7 @@ Module mod_convertsdr
         ' 20 selects the narrow column layout (four-character point names, ten-character fields)
         ' and 33 the wide one (sixteen-character names). Every record case branches on it.
         sdrfiletype = 20
+        NEWSTATIONSETUP = False
         ' Slot 0 exists before any alias is read; numrepl starts at -1 so the first alias fills
         ' that slot.
         ReDim replacements(1, 0)
@@ -182,9 +184,9 @@ Module mod_convertsdr
                         'SP ,PN 103,S -1 06'11.7",E 59 25'06.2",EL 228.989,--MON
 
                         RECORD = "SP ,PN " & Mid(STR_LINE, 5, 4) & ptdir & Format(Val(Mid(STR_LINE, 9, 10)), "#0.0000###") & ptang & Format(Val(Mid(STR_LINE, 19, 10)), "#0.0000###")
-                        ' In the narrow layout the elevation takes only columns 29-37, because the
+                        ' In the narrow layout the elevation takes columns 29-38, because the
                         ' instrument height follows in 39-48 and the comment starts at 49.
-                        RECORD = RECORD & ",EL " & Format(Val(Mid(STR_LINE, 29, 9)), "#0.0000###")
+                        RECORD = RECORD & ",EL " & Format(Val(Mid(STR_LINE, 29, 10)), "#0.0000###")
                         RECORD = RECORD & ",--" & RTrim(Mid(STR_LINE, 49))
                         hiangle = Val(Mid(STR_LINE, 39, 10))
 
@@ -379,10 +381,10 @@ Module mod_convertsdr
                     '-------Disable Temp -------
                     temparray = Split(RECORD, ",")
                     ' RECORD here is "BR,OP x,FPy,...", so field 1 is "OP x" and field 2 is "FPy".
-                    ' Taking from column 3 skips the codes and Val reads the numbers, e.g. "OP
+                    ' Taking from column 3 skips the codes and Trim leaves the names, e.g. "OP
                     ' 8625" gives 8625 and "FP1234" gives 1234.
-                    oppoint = Val(Mid(temparray(1), 3))
-                    fppoint = Val(Mid(temparray(2), 3))
+                    oppoint = Trim(Mid(temparray(1), 3))
+                    fppoint = Trim(Mid(temparray(2), 3))
                     For ii = 0 To UBound(sdr_records)
                         temparray = Split(sdr_records(ii), ",")
 
@@ -392,8 +394,8 @@ Module mod_convertsdr
                         If UBound(temparray) = 6 Then
                             ' Field 1 of a stored line is "OP x", so skipping three characters
                             ' leaves the point number.
-                            If Val(Mid(temparray(1), 4)) = oppoint Then
-                                If Val(Mid(temparray(2), 3)) = fppoint Then
+                            If Trim(Mid(temparray(1), 4)) = oppoint Then
+                                If Trim(Mid(temparray(2), 3)) = fppoint Then
                                     Select Case temparray(0)
                                         Case "SS", "F2"
                                             ' Earlier SS or F2 shots to the same occupied and
@@ -513,19 +515,19 @@ Module mod_convertsdr
                             ' ReDim Preserve can only resize the last dimension, which is why the
                             ' alias index is the second one.
                             ReDim Preserve replacements(1, numrepl)
-                            ' The key is everything before the first "=", record code included,
+                            ' The key is the text between the record code and the first "=",
                             ' and the value is everything after it. The shot routines replace a
                             ' comment only when it equals a key, case-insensitively under Option
                             ' Compare Text, and the first match wins.
-                            replacements(0, numrepl) = Mid(STR_LINE, 1, STRLOC - 1)
+                            replacements(0, numrepl) = Mid(STR_LINE, 5, STRLOC - 5)
                             replacements(1, numrepl) = Mid(STR_LINE, STRLOC + 1)
 
                         End If
-                        If Mid(STR_LINE, 1, 2) = "TH" Then
+                        If Mid(STR_LINE, 5, 2) = "TH" Then
                             itmp = UBound(sdr_records) + 1
                             ReDim Preserve sdr_records(itmp)
                             sdr_records(itmp) = "--Rectified Target Height from Note"
-                            tmphi = Val(Mid(STR_LINE, 3))
+                            tmphi = Val(Mid(STR_LINE, 7))
                             'TH 6.960000000000000
                             itmp = UBound(sdr_records) + 1
                             ReDim Preserve sdr_records(itmp)
@@ -607,7 +609,7 @@ ErrorDetected:
                         & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 33, 10))
             Else
                 RECORD1 = "BK ,OP " & LTrim(Mid(STR_LINE, 5, 16)) & ",BP" & Trim(Mid(STR_LINE, 21, 16)) _
-                        & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 64, 13))
+                        & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 69, 15))
             End If
             itmp = UBound(sdr_records) + 1
             ReDim Preserve sdr_records(itmp)
@@ -726,9 +728,9 @@ ErrorDetected:
             End If
             mins = Fix(secs / 60)
             secs = secs - (mins * 60)
-            If secs >= 59.5 Then
+            If secs >= 59.95 Then
                 mins = mins + 1
-                secs = secs - 60
+                secs = 0
             End If
             If secs < 0 Then
                 secs = secs + 60
