@@ -26,6 +26,7 @@ Module mod_converttopcon_1
         ' pair.
         On Error GoTo TRY_AGAIN
         inputfilenum = FreeFile()
+        outputfilenum = inputfilenum
 
         ' Two-character markers that open a station record and a shot record.
         newstationcode = "_'"
@@ -42,7 +43,7 @@ Module mod_converttopcon_1
 
         FileOpen(inputfilenum, topfilename, OpenMode.Input)
         outputfilenum = FreeFile()
-        FileOpen(outputfilenum, "c:\tempfile.fc", OpenMode.Output)
+        FileOpen(outputfilenum, Path.Combine(Path.GetTempPath(), "tempfile.fc"), OpenMode.Output)
         Do Until EOF(inputfilenum)
             STR_LINE = LineInput(inputfilenum)
             ' Lines of six characters or fewer are skipped. Others lose their first character and
@@ -58,7 +59,7 @@ Module mod_converttopcon_1
         ' The record length is one character, so each record number addresses a single character.
         ' Line breaks written by PrintLine come back as control characters, and nextcharacter
         ' skips them.
-        FileOpen(inputfilenum, "c:\tempfile.fc", OpenMode.Random, , , Len(ln))
+        FileOpen(inputfilenum, Path.Combine(Path.GetTempPath(), "tempfile.fc"), OpenMode.Random, , , 1)
         ' With one-character records the byte count equals the last record number.
         lenoffile = LOF(inputfilenum)
 
@@ -69,8 +70,10 @@ Module mod_converttopcon_1
 
         ' The counter is the shared read position that nextcharacter advances.
         SA_POINTS.counter = 1
+        ln = " "
+        lastln = " "
 
-        FileGet(inputfilenum, lastln, SA_POINTS.counter, False)
+        FileGet(inputfilenum, lastln, SA_POINTS.counter, True)
         Dim startloop As Boolean = False
 
         Do While SA_POINTS.counter < lenoffile
@@ -112,6 +115,8 @@ Module mod_converttopcon_1
 
 TRY_AGAIN:
         Debug.Print(Err.Description & dln)
+        FileClose(inputfilenum)
+        FileClose(outputfilenum)
 
     End Sub
 
@@ -274,7 +279,7 @@ TRY_AGAIN:
                 STR_LINE = STR_LINE & ln
             End If
 
-            If SA_POINTS.counter = lenoffile Then Exit Sub
+            If SA_POINTS.counter >= lenoffile Then Exit Sub
 
             lastln = ln
             nextcharacter()
@@ -286,12 +291,12 @@ TRY_AGAIN:
 
     Public Sub nextcharacter()
         SA_POINTS.counter = SA_POINTS.counter + 1
-        FileGet(inputfilenum, ln, SA_POINTS.counter, False)
+        FileGet(inputfilenum, ln, SA_POINTS.counter, True)
         ' Control characters below 14, which include CR and LF, are skipped, but never past the
         ' end of the file.
         Do While Asc(ln) < 14 And SA_POINTS.counter < lenoffile
             SA_POINTS.counter = SA_POINTS.counter + 1
-            FileGet(inputfilenum, ln, SA_POINTS.counter, False)
+            FileGet(inputfilenum, ln, SA_POINTS.counter, True)
         Loop
     End Sub
 
