@@ -101,7 +101,7 @@ Module mod_createpts_c3d
 
         Dim blkName As String = "surveypoint"
         Dim rotate As Double = 0
-        Dim blockPosition As New Point3d(incomingpoint.Easting, incomingpoint.Easting, 0)
+        Dim blockPosition As New Point3d(incomingpoint.Easting, incomingpoint.Northing, 0)
 
         Dim myDocument = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument
 
@@ -117,7 +117,7 @@ Module mod_createpts_c3d
                 Try
                     Using xdb As New Teigha.DatabaseServices.Database(False, True)
 
-                        Dim blkId As Teigha.DatabaseServices.ObjectId = acDb.Insert(blkName, xdb, True)
+                        Dim blkId As Teigha.DatabaseServices.ObjectId = CType(tr.GetObject(acDb.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable).Item(blkName)
 
 
                         ' Open the Block table for read
@@ -137,6 +137,7 @@ Module mod_createpts_c3d
 
                         acBlkTblRec.AppendEntity(blkRef)
                         tr.AddNewlyCreatedDBObject(blkRef, True)
+                        InsertBlockpaper = CType(blkRef.AcadObject, BricscadDb.AcadBlockReference)
                         ' The commit is inside the Try, so an exception skips it and the
                         ' transaction ends without adding the reference.
                         tr.Commit()
