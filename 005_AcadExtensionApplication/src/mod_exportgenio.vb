@@ -176,9 +176,9 @@ Module Mod_exportgenio
             If InStr(1, SA_POINTS.aecpoint.Rawdescription, join_by_code.joincode & ".R", vbTextCompare) > 0 Then traversetype = "R"
             ' Each value takes 18 characters with 9 decimals, which matches the 3D18.9 format
             ' declared in the header.
-            PrintLine(Mod_exportgenio.filenumber, Format(SA_POINTS.aecpoint.Easting, "00000000.000000000") & _
-                                                    Format(SA_POINTS.aecpoint.Northing, "00000000.000000000") & _
-                                                    Format(SA_POINTS.aecpoint.Elevation, "00000000.000000000"))
+            PrintLine(Mod_exportgenio.filenumber, Format(SA_POINTS.aecpoint.Easting, "00000000.000000000;-0000000.000000000") & _
+                                                    Format(SA_POINTS.aecpoint.Northing, "00000000.000000000;-0000000.000000000") & _
+                                                    Format(SA_POINTS.aecpoint.Elevation, "00000000.000000000;-0000000.000000000"))
         Next pt
 
         'now see if final line of the figure
@@ -186,13 +186,14 @@ Module Mod_exportgenio
             Case Is = "C"
                 'print the first point again
                 SA_POINTS.aecpoint = array_of_points(0)
-                PrintLine(Mod_exportgenio.filenumber, Format(SA_POINTS.aecpoint.Easting, "00000000.000000000") & _
-                                                    Format(SA_POINTS.aecpoint.Northing, "00000000.000000000") & _
-                                                    Format(SA_POINTS.aecpoint.Elevation, "00000000.000000000"))
+                PrintLine(Mod_exportgenio.filenumber, Format(SA_POINTS.aecpoint.Easting, "00000000.000000000;-0000000.000000000") & _
+                                                    Format(SA_POINTS.aecpoint.Northing, "00000000.000000000;-0000000.000000000") & _
+                                                    Format(SA_POINTS.aecpoint.Elevation, "00000000.000000000;-0000000.000000000"))
             ' Rectangle: the group needs at least three points. A fourth corner is built from the
             ' third point using the angle and length between the first two points, and then the
             ' first point is repeated to close the shape.
             Case Is = "R"
+                If array_of_points.Count < 3 Then Exit Select
                 'copy up points for break lines
                 SA_POINTS.aecpoint = array_of_points(0)
                 curpt(0) = SA_POINTS.aecpoint.Easting
@@ -209,12 +210,12 @@ Module Mod_exportgenio
                 angleXY = ANGLEFROMXAXIS(arrayofpoint1, curpt)
                 dist = distance(curpt, arrayofpoint1)
                 arrayofpoint1 = polar(arrayofpoint2, angleXY, dist)
-                PrintLine(Mod_exportgenio.filenumber, Format(arrayofpoint1(0), "00000000.000000000") & _
-                                            Format(arrayofpoint1(1), "00000000.000000000") & _
-                                            Format(elev, "00000000.000000000"))
-                PrintLine(Mod_exportgenio.filenumber, Format(curpt(0), "00000000.000000000") & _
-                                            Format(curpt(1), "00000000.000000000") & _
-                                            Format(curpt(2), "00000000.000000000"))
+                PrintLine(Mod_exportgenio.filenumber, Format(arrayofpoint1(0), "00000000.000000000;-0000000.000000000") & _
+                                            Format(arrayofpoint1(1), "00000000.000000000;-0000000.000000000") & _
+                                            Format(elev, "00000000.000000000;-0000000.000000000"))
+                PrintLine(Mod_exportgenio.filenumber, Format(curpt(0), "00000000.000000000;-0000000.000000000") & _
+                                            Format(curpt(1), "00000000.000000000;-0000000.000000000") & _
+                                            Format(curpt(2), "00000000.000000000;-0000000.000000000"))
 
         End Select
         ' The -999 triple ends the string for this code.
@@ -242,13 +243,19 @@ Module Mod_exportgenio
         stripCodeForExport = UCase(App.ActiveDocument.Utility.GetString(0, "Strip String Numbers from Codes ? (Y/N) <Y> :"))
         ' Any answer other than N, including an empty one, means the codes are stripped.
         If stripCodeForExport <> "N" Then stripCodeForExport = "Y"
+        Err.Clear()
         FileOpen(Mod_exportgenio.filenumber, filename, OpenMode.Output)
+        If Err.Number <> 0 Then
+            MsgBox("Moss Genio export could not open " & filename & ": " & Err.Description)
+            Exit Sub
+        End If
         PrintLine(Mod_exportgenio.filenumber, "MOSS")
         PrintLine(Mod_exportgenio.filenumber, "GENIO,DESIGN")
         PrintLine(Mod_exportgenio.filenumber, "017,NORM")
         PrintLine(Mod_exportgenio.filenumber, "001FORMAT(3D18.9)")
         PrintLine(Mod_exportgenio.filenumber, "003,ORDR,4=1,1,2,3,")
         GETARRAYOFCODES_DICTIONARY()
+        If Err.Number <> 0 Then MsgBox("Moss Genio export did not complete: " & Err.Description)
 
         PrintLine(Mod_exportgenio.filenumber, "999")
 
