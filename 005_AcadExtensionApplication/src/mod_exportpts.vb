@@ -26,7 +26,12 @@ Module mod_exportpts
 
         For i = 0 To UBound(ARRAYOFPOINTS)
             aecpoint = ARRAYOFPOINTS(i)
-            easting = Format(aecpoint.Easting, "00000000.000")
+            If aecpoint.Easting < 1000000 Then
+                easting = Format(aecpoint.Easting, "00000000.000")
+            Else
+                bigcoords = True
+                easting = Format(aecpoint.Easting, "00000000.00")
+            End If
             If aecpoint.Northing < 1000000 Then
                 northing = Format(aecpoint.Northing, "00000000.000")
             Else
@@ -195,12 +200,12 @@ Module mod_exportpts
             ptnumtxt = "0000000000000000" & Format(aecpoint.Number, "")
             ' Coordinates are written as whole millimetres, zero-padded to 16 characters.
             ' 1234.5678 becomes "0000000001234568".
-            easting = "0000000000000000" & Format(aecpoint.Easting * 1000, "0")
+            easting = "0000000000000000" & Format(Math.Abs(aecpoint.Easting * 1000), "0")
             northing = "0000000000000000" & Format(aecpoint.Northing * 1000, "0")
-            ELEVATION = "0000000000000000" & Format(aecpoint.Elevation * 1000, "0")
+            ELEVATION = "0000000000000000" & Format(Math.Abs(aecpoint.Elevation * 1000), "0")
             ' Descriptions longer than 16 characters keep only their last 16.
             curcode = "0000000000000000" & aecpoint.Rawdescription
-            PrintLine(2, "*11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 16) & " 71....+" & Right(curcode, 16) & " 81..10+" & Right(easting, 16) & " 82..10+" & Right(northing, 16) & " 83..10+" & Right(ELEVATION, 16) & " ")
+            PrintLine(2, "*11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 16) & " 71....+" & Right(curcode, 16) & " 81..10" & IIf(aecpoint.Easting < 0, "-", "+") & Right(easting, 16) & " 82..10+" & Right(northing, 16) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 16) & " ")
         Next i
         FileClose(2)
     End Sub
@@ -230,8 +235,8 @@ Module mod_exportpts
             ' Fields are 8 wide, so values of more than 8 digits lose their leading digits.
             easting = "00000000" & Format(aecpoint.Easting * 1000, "0")
             northing = "00000000" & Format(aecpoint.Northing * 1000#, "0")
-            ELEVATION = "00000000" & Format(aecpoint.Elevation * 1000#, "0")
-            PrintLine(2, "11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 8) & " 81..10+" & Right(easting, 8) & " 82..10+" & Right(northing, 8) & " 83..10+" & Right(ELEVATION, 8))
+            ELEVATION = "00000000" & Format(Math.Abs(aecpoint.Elevation * 1000#), "0")
+            PrintLine(2, "11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 8) & " 81..10+" & Right(easting, 8) & " 82..10+" & Right(northing, 8) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 8))
         Next
 
         FileClose(2)
