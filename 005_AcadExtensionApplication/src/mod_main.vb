@@ -154,6 +154,7 @@ Module mod_main
             FileClose(2)
         Catch
             ' After a failure, the values read before the error remain.
+            FileClose(2)
             MsgBox("Problem with Numeric.DAT file")
         End Try
 
@@ -443,6 +444,7 @@ Module mod_main
 
         FileOpen(1, stringerdb, Microsoft.VisualBasic.OpenMode.Input)
         ReDim KEYRECORDS(-1)
+        NUMRECORDS = -1
         Try
             ' The first line is the header written by save_file and is discarded.
             Line1 = LineInput(1)
@@ -451,11 +453,12 @@ Module mod_main
             Err.Clear()
             FileClose(1)
             MsgBox("SDB is empty. Please Select a valid SDB")
-            getkeyfile()
+            stringerdb = getkeyfile()
             If FILEEXISTS(stringerdb) = False Then Exit Sub
+            FileOpen(1, stringerdb, Microsoft.VisualBasic.OpenMode.Input)
+            If Not EOF(1) Then Line1 = LineInput(1)
 
         End Try
-        NUMRECORDS = -1
 
         Dim j As Object
         Dim keycode As Short = 0
@@ -518,7 +521,7 @@ Module mod_main
                             .layeroffset = Trim(j(16))
                             keycode = keycode + test_entry_validity(.layeroffset, "layer")
                         Else
-                            .layeroffset = layer2d & "_offset"
+                            .layeroffset = .layer2d & "_offset"
                             keycode = keycode + test_entry_validity(.layeroffset, "layer")
                         End If
 
@@ -1092,10 +1095,10 @@ Module mod_main
             End If
         End If
 
-        ' The angle is 90 minus the value in degrees, so 0 gives 90 and 30 gives 60. This result
-        ' is what goes into the STR-SYMBOL xdata below.
+        ' The angle is 90 minus the value in degrees, so 0 gives 90 and 30 gives 60. The
+        ' unconverted value is what goes into the STR-SYMBOL xdata below.
         Dim ROTATIONANGLE As Double = 90 - symrotation
-        CURRENTPOint.symbolrotation = ROTATIONANGLE
+        CURRENTPOint.symbolrotation = symrotation
 
         ROTATIONANGLE = ROTATIONANGLE * pi / 180
         On Error Resume Next
@@ -1182,8 +1185,8 @@ errup:
 
         Dim notfoundkey As Boolean = True
 
-        ' A count of zero makes the table reload before the search.
-        If NUMRECORDS = 0 Then
+        ' A table that is not loaded or is empty is reloaded before the search.
+        If KEYRECORDS Is Nothing OrElse NUMRECORDS < 0 Then
             get_xdata_sdb("")
             get_kdfrecords()
         End If
@@ -1202,7 +1205,7 @@ errup:
         ' and rotation settings come from KEYRECORDS(0).
         If notfoundkey = True Then
 
-            keyrecord = KEYRECORDS(0)
+            If NUMRECORDS >= 0 Then keyrecord = KEYRECORDS(0) Else keyrecord = New keyrecord_structure
             With keyrecord
                 .contour = 0
                 .symname = ""
@@ -1429,6 +1432,8 @@ errup:
             Exit Sub
         End If
 
+        numbers = -1
+        ReDim pline_list_of_pts(-1)
         For Each point In all_pointsarray.Values.ToList
 
             arraoftemp = Split(point.Rawdescription, " ")
