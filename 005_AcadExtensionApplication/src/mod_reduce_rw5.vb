@@ -114,8 +114,8 @@ Module MOD_REDUCE_RW5
         ' origin before any Coord record is read.
         If num_xctl > 0 Then
             ReDim control_pts(num_xctl), coordin_reduced_pts(num_xctl)
-            Array.Copy(xcontrol_pts, control_pts, num_xctl)
-            Array.Copy(xcontrol_pts, coordin_reduced_pts, num_xctl)
+            Array.Copy(xcontrol_pts, control_pts, num_xctl + 1)
+            Array.Copy(xcontrol_pts, coordin_reduced_pts, num_xctl + 1)
             num_ctl = num_xctl
             num_pts = num_xctl
             add_to_datagrid(0, "Existing Control Points at Start of Job from Control File")
@@ -239,7 +239,7 @@ FINITA:
                         ' 400 gon make a full circle, hence 360/400 for degrees here and π/200 for
                         ' radians below.
                         BSANGLE = 360 * Val(surveyrec(4, currentindex)) / 400
-                        CALCANGLE = 360 * STR_DMSTODECI(Val(surveyrec(3, currentindex))) / 400
+                        CALCANGLE = 360 * Val(surveyrec(3, currentindex)) / 400
                 End Select
                 add_to_datagrid(0, "--------------")
                 ' With both a setup and a backsight number, the computed angle is replaced by the
@@ -387,7 +387,7 @@ FINITA:
                 ' A repeat shot to the same point from the same base is averaged into the stored
                 ' point instead of being added. Each repeat halves the weight of what came before:
                 ' eastings 100, 102 and 104 end at 102.5, not 102.
-                If num_pts > 0 Then
+                If num_pts >= 0 Then
                     If collate_observations = True Then
                         For tempcoords As Long = 0 To num_pts
                             If coordin_reduced_pts(tempcoords).Number = FSPTNUM And coordin_reduced_pts(tempcoords).base_pt_id = basepoint.Number Then
@@ -395,6 +395,7 @@ FINITA:
                                     .Easting = (.Easting + tempeast) / 2
                                     .Northing = (.Northing + tempnorth) / 2
                                     .Elevation = (.Elevation + tempelev) / 2
+                                    .True_elevation = .Elevation
                                     .f1f2_combined = True
                                     ptincollection = True
                                 End With
@@ -430,7 +431,7 @@ FINITA:
                             ' The angle difference in radians times the setup-to-control distance
                             ' gives the lateral miss in ground units. Example: 0.0001 rad over 200
                             ' m is 0.02 m.
-                            errorpts(errorcounter).angerr = Abs(tempxth - tempobsangle) * tempreduced
+                            errorpts(errorcounter).angerr = Abs(IEEERemainder(tempxth - tempobsangle, 2 * PI)) * tempreduced
                             errorpts(errorcounter).disterr = Abs(tempreduced - tempdist)
                             errorpts(errorcounter).align = tempobsangle
                             If FORM_COORDS1.chk_curvaturecorrection.CheckState = CheckState.Checked Then
@@ -570,12 +571,12 @@ exitloop:
     Public Function STR_DMSTODECI(ByRef dmsangle As Double) As Double
         Dim deg As Int16
         deg = CShort(Fix(dmsangle))
-        Dim tempmin As Single
-        Dim mindec As Single
-        Dim sec As Single
-        mindec = 100 * (dmsangle - deg)
+        Dim tempmin As Decimal
+        Dim mindec As Decimal
+        Dim sec As Decimal
+        mindec = 100 * (CDec(dmsangle) - deg)
         tempmin = Fix(mindec)
-        sec = Fix((mindec - tempmin) * 1000.0#) / 10
+        sec = (mindec - tempmin) * 100
         STR_DMSTODECI = deg + ((Fix(mindec) * 60) + sec) / 3600
     End Function
     '**************************************************************************************************************************************************************************
@@ -583,11 +584,13 @@ exitloop:
         Dim basefound As Boolean
         Dim backsitefound As Boolean
         Dim angagainstcurdir As Double = 0
+        Dim baseindex As Integer = 0
         backsitefound = False
         ' There is no Exit For, so with duplicate numbers the last matching control entry wins.
         For counter = 0 To num_ctl
             If Val(control_pts(counter).Number) = Val(frompointnum) Then
                 basepoint = control_pts(counter)
+                baseindex = counter
                 backsitefound = True
             End If
             If Val(control_pts(counter).Number) = Val(topointnum) Then
@@ -597,7 +600,7 @@ exitloop:
         Next
 
         If backsitefound = True Then
-            add_to_datagrid(-counter, "SET at Known Point " & basepoint.Number)
+            add_to_datagrid(-baseindex, "SET at Known Point " & basepoint.Number)
         Else
             ' A setup found only among reduced points is appended to control_pts, so later shots
             ' to it are compared as control.
@@ -720,7 +723,9 @@ exitloop:
         arraysizeincrement = UBound(surveyrec, 2)
         SA_POINTS.counter = arraysizeincrement
 
-        For counter As Integer = 0 To SA_POINTS.counter
+        Dim counter As Integer = -1
+        Do While counter < arraysizeincrement
+            counter += 1
             Select Case surveyrec(0, counter)
                 Case "Orient"
                     setupstn = Trim(surveyrec(1, counter))
@@ -808,6 +813,11 @@ exitloop:
                                                     tempangle = tempangle + 180
                                                 End If
                                             End If
+                                            If tempangle - averageangle / (numbershots - 1) > 180 Then
+                                                tempangle = tempangle - 360
+                                            ElseIf averageangle / (numbershots - 1) - tempangle > 180 Then
+                                                tempangle = tempangle + 360
+                                            End If
                                             averageangle = averageangle + tempangle
                                             averageface = averageface + tempface
                                             averagedist = Val(surveyrec(3, jj)) + averagedist
@@ -824,6 +834,12 @@ exitloop:
                         Next
                         If numbershots > 1 Then
                             averageangle = averageangle / numbershots
+                            Do While averageangle >= 360
+                                averageangle = averageangle - 360
+                            Loop
+                            Do While averageangle < 0
+                                averageangle = averageangle + 360
+                            Loop
                             averageface = averageface / numbershots
                             averagedist = averagedist / numbershots
 
@@ -840,10 +856,15 @@ exitloop:
                             surveyrec(1, firstorientrec + 1) = surveyrec(1, counter)
                             surveyrec(2, firstorientrec + 1) = surveyrec(2, counter)
                             surveyrec(3, firstorientrec + 1) = Format(averagedist, "0.0000")
-                            surveyrec(4, firstorientrec + 1) = Format(STRC_DECI_to_DMS(averageangle), "000.00000")
-                            ' averageface holds radians and is turned back to degrees before
-                            ' formatting.
-                            surveyrec(5, firstorientrec + 1) = Format(STRC_DECI_to_DMS(averageface / 0.017453292519943278), "000.00000")
+                            If angletype = 1 Then
+                                surveyrec(4, firstorientrec + 1) = Format(averageangle * 400 / 360, "000.00000")
+                                surveyrec(5, firstorientrec + 1) = Format(averageface * 200 / 3.14159265358979, "000.00000")
+                            Else
+                                surveyrec(4, firstorientrec + 1) = Format(STRC_DECI_to_DMS(averageangle), "000.00000")
+                                ' averageface holds radians and is turned back to degrees before
+                                ' formatting.
+                                surveyrec(5, firstorientrec + 1) = Format(STRC_DECI_to_DMS(averageface / 0.017453292519943278), "000.00000")
+                            End If
                             surveyrec(6, firstorientrec + 1) = surveyrec(6, counter)
                             If makenote = True Then
                                 maketonote(counter)
@@ -862,7 +883,7 @@ exitloop:
                         End If
                     End If
             End Select
-        Next
+        Loop
     End Sub
     '**************************************************************************************************************************************************************************
     Public Sub maketonote(ByRef recordnum As Integer)
@@ -953,6 +974,7 @@ exitloop:
         Dim tempstation As String = ""
 
         Dim trianglePen = New System.Drawing.Pen(Color.BlueViolet, 1)
+        Dim g As Graphics = FORM_COORDS1.Picture1.CreateGraphics()
         Dim trianglefill As Brush = Brushes.Magenta
         Dim xpt As Integer = -9999
         Dim ypt As Integer = 0
@@ -992,34 +1014,34 @@ exitloop:
                         ' previous match.
                         If InStr(temppt.codestring, codetosearchfor, vbTextCompare) Then
                             If xpt <> -9999 Then
-                                .CreateGraphics.DrawLine(Pens.Magenta, xpt, ypt, bxe, bye)
+                                g.DrawLine(Pens.Magenta, xpt, ypt, bxe, bye)
                             End If
                             xpt = bxe
                             ypt = bye
 
                             bxe = bxe - 4
                             bye = bye - 4
-                            .CreateGraphics.FillEllipse(trianglefill, bxe, bye, 8.0!, 8.0!)
+                            g.FillEllipse(trianglefill, bxe, bye, 8.0!, 8.0!)
                             bxe = bxe + 1.5
                             bye = bye + 1.5
                         Else
                             bxe = bxe - 1.5
                             bye = bye - 1.5
-                            .CreateGraphics.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
+                            g.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
                             bxe = bxe - 1.0#
                             bye = bye - 1.0#
                         End If
                     Else
                         bxe = bxe - 1.5
                         bye = bye - 1.5
-                        .CreateGraphics.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
+                        g.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
                         bxe = bxe - 1.0#
                         bye = bye - 1.0#
                     End If
                     If showcodes Then
-                        .CreateGraphics.DrawString(temppt.codestring, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 8.0!, bys - 5.0!)
+                        g.DrawString(temppt.codestring, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 8.0!, bys - 5.0!)
                     Else
-                        .CreateGraphics.DrawString(temppt.stn, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 8.0!, bys - 5.0!)
+                        g.DrawString(temppt.stn, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 8.0!, bys - 5.0!)
                     End If
                 Else
                     ' The pen colour steps each time the setup changes and wraps after ten, so
@@ -1031,43 +1053,45 @@ exitloop:
                     End If
                     bxe = CSng((temppt.xe - midx) / ratiox + midscreenx)
                     bye = CSng(midscreeny - (temppt.ye - midy) / ratiox)
-                    .CreateGraphics.DrawLine(Pen(colorindex), bxs, bys, bxe, bye)
+                    g.DrawLine(Pen(colorindex), bxs, bys, bxe, bye)
                     If highlightcodes Then
                         If InStr(temppt.codestring, codetosearchfor, vbTextCompare) Then
                             If xpt <> -9999 Then
-                                .CreateGraphics.DrawLine(Pens.Magenta, xpt, ypt, bxe, bye)
+                                g.DrawLine(Pens.Magenta, xpt, ypt, bxe, bye)
                             End If
                             xpt = bxe
                             ypt = bye
 
                             bxe = bxe - 4
                             bye = bye - 4
-                            .CreateGraphics.FillEllipse(trianglefill, bxe, bye, 8.0!, 8.0!)
+                            g.FillEllipse(trianglefill, bxe, bye, 8.0!, 8.0!)
                             bxe = bxe + 1.5
                             bye = bye + 1.5
                         Else
                             bxe = bxe - 1.5
                             bye = bye - 1.5
-                            .CreateGraphics.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
+                            g.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
                             bxe = bxe - 1.0#
                             bye = bye - 1.0#
                         End If
                     Else
                         bxe = bxe - 1.5
                         bye = bye - 1.5
-                        .CreateGraphics.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
+                        g.DrawEllipse(trianglePen, bxe, bye, 3.0!, 3.0!)
                         bxe = bxe - 1.0#
                         bye = bye - 1.0#
                     End If
-                    .CreateGraphics.DrawString(temppt.stn, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 5.0!, bys - 5.0!)
+                    g.DrawString(temppt.stn, FORM_COORDS1.Label1.Font, Brushes.Red, bxs + 5.0!, bys - 5.0!)
                     If showcodes Then
-                        .CreateGraphics.DrawString(temppt.codestring, FORM_COORDS1.Label1.Font, Brushes.Red, bxe + 8.0!, bye - 5.0!)
+                        g.DrawString(temppt.codestring, FORM_COORDS1.Label1.Font, Brushes.Red, bxe + 8.0!, bye - 5.0!)
                     Else
-                        .CreateGraphics.DrawString(temppt.endpt, FORM_COORDS1.Label1.Font, Brushes.Red, bxe + 8.0!, bye - 5.0!)
+                        g.DrawString(temppt.endpt, FORM_COORDS1.Label1.Font, Brushes.Red, bxe + 8.0!, bye - 5.0!)
                     End If
                 End If
             Next
         End With
+        g.Dispose()
+        trianglePen.Dispose()
     End Sub
     '**********************************************************************************************************************************************************
     Public Function add_to_datagrid(ByVal row_index As Integer, ByVal row_value As String) As Boolean
