@@ -145,7 +145,7 @@ Module modmain
                     ' Rewritten after every accepted pick, so the next run opens with the same
                     ' filter and location.
                     FileOpen(2, savelocation, OpenMode.Output)
-                    PrintLine(2, FORM_COORDS1.CD_OPENFILE.FileName)
+                    PrintLine(2, System.IO.Path.GetDirectoryName(FORM_COORDS1.CD_OPENFILE.FileName))
                     PrintLine(2, CStr(FORM_COORDS1.CD_OPENFILE.FilterIndex))
                     FileClose(2)
                     selectfile_Click()
@@ -184,23 +184,28 @@ Module modmain
                         ' In each converting case, the user first picks the output name, and the
                         ' converter writes to datafilename.
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         Call convert_FBK(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 2
 
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convert_neutral(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 12
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         converttopcon_1(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 13
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         converttopcondat(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 4, 9
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         codedafter = True
                         convertleica_1(file_name, datafilename)
                         ' saveinputfile is set to False at each start, so this export runs only if
@@ -209,31 +214,38 @@ Module modmain
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 5, 10
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         codedafter = False
                         convertleica_1(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 6, 7
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convertsdr(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 14
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convert_topcon_gt7(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 15, 16, 17
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convert_trimble_job(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 18
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convertdc(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 8
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convert_cng_raw(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     Case 11
                         getrw5filename()
+                        If datafilename = "" Then Exit Select
                         convert_nikkon_nik(file_name, datafilename)
                         Application.ShowModalDialog(FORM_COORDS1)
                     ' Cases 19 to 22 derive the output name without a dialog and do not open the
@@ -278,8 +290,11 @@ Module modmain
             End If
         Next i
         FORM_COORDS1.cd_newrw5Save.CheckFileExists = False
-        FORM_COORDS1.cd_newrw5Save.ShowDialog()
-        ' datafilename is upper-cased whatever the dialog returns.
+        If FORM_COORDS1.cd_newrw5Save.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            datafilename = ""
+            Exit Sub
+        End If
+        ' datafilename is upper-cased from the name the dialog returns.
         datafilename = UCase(FORM_COORDS1.cd_newrw5Save.FileName)
     End Sub
     ''' <summary>
