@@ -101,8 +101,8 @@ Module os3d
                 createoffset()
             Else
                 template2d = templatefilename
-                stringer_OS3d()
                 ISMANUALJOIN = True
+                stringer_OS3d()
             End If
         End If
 
@@ -156,6 +156,7 @@ returnhere:
 
     Public Sub create3dtemplate()
         Dim r As String, rarr As Object
+        Dim manualjoin As Boolean = ISMANUALJOIN
         On Error GoTo exitsub:
 
         templatenumber = 0
@@ -171,11 +172,13 @@ returnhere:
             layer3d = rarr(3)
             layer2d = rarr(2)
             templatenumber += 1
+            ISMANUALJOIN = manualjoin
             createoffset()
 
         End While
 exitsub:
         FileClose(1)
+        ISMANUALJOIN = False
         On Error Resume Next
 
     End Sub
@@ -352,6 +355,7 @@ exitsub:
                 YB = C2 - M2 * C1
                 If M1 = M2 Then
                     Inters = Nothing
+                    Exit Function
                 Else
                     new_X = -(YA - YB) / (M1 - M2)
                     new_Y = YA + M1 * new_X
