@@ -777,7 +777,7 @@ Partial Public Class pointgroups
             For counter = POINT_COUNTER To point_group_array.Count - 2
                 point_group_array(counter) = point_group_array(counter + 1)
                 With point_group_array(counter)
-                    xrecords_class.creategroup("Stringer_group_" & counter + 1, .pointgroupname, .includeraw, .excluderaw, .includeElev, .excludeElev, .pointstyle, POINT_COUNTER + 1, .override_style, .contouroverride, .include_pointnumbers, .exclude_pointnumbers)
+                    xrecords_class.creategroup("Stringer_group_" & counter + 1, .pointgroupname, .includeraw, .excluderaw, .includeElev, .excludeElev, .pointstyle, counter + 1, .override_style, .contouroverride, .include_pointnumbers, .exclude_pointnumbers)
 
                 End With
 
