@@ -42,6 +42,7 @@ Module sub_createpolyline
     Public Sub createpolyline()
         v_offset = False
         V_OFFSET_VALUE = 0
+        offset = 0
         ' The drawing's PLINEGEN setting is copied to every 2D line drawn in this routine.
         If App.ActiveDocument.GetVariable("plinegen") = 0 Then
             plinegeneration = False
@@ -417,7 +418,7 @@ Module sub_createpolyline
                     newpline.Closed = True
                     newpline.Update()
                     CLOSESTRING = True
-                    Replace(dimensionextension, ".R", "")
+                    dimensionextension = Replace(dimensionextension, ".R", "")
                 End If
 
             End If
@@ -447,7 +448,7 @@ Module sub_createpolyline
             Dim V As Integer
             V = UBound(newpline.Coordinates)
 
-            Dim vertices(V) As Double
+            Dim vertices() As Double = newpline.Coordinates
             For counter = 0 To offset - 1
 
                 curpt = polar(point3, bearing + spacing * counter, slen)
@@ -671,7 +672,7 @@ Module sub_createpolyline
                 strpos = InStr(stringpoint.Rawdescription, ".V")
                 If strpos > 0 Then
                     v_offset = True
-                    V_OFFSET_VALUE = Mid(curcode, strpos + 2)
+                    V_OFFSET_VALUE = Mid(curcode, InStr(curcode, ".V") + 2)
                 End If
 
                 ' V_pline_pts uses the same X,Y pairing, with newplvtx stepping 1, 3, 5.
@@ -688,8 +689,8 @@ Module sub_createpolyline
                             ptNminus1(1) = newpllist(pllist_cntr).Northing
                             v_angle = ANGLEFROMXAXIS(ptNminus1, calcpt)
 
-                            prevpt(0) = newpllist(1).Easting
-                            prevpt(1) = newpllist(1).Northing
+                            prevpt(0) = newpllist(counter + 1).Easting
+                            prevpt(1) = newpllist(counter + 1).Northing
                             Dim ANG2 As Double
                             ANG2 = ANGLEFROMXAXIS(calcpt, prevpt)
 
@@ -932,11 +933,14 @@ nextpt:
 
             If InStr(dimensionextension, ".R") > 0 Then
                 ' add on the short end of the rectangle.....
-                If hasbeenbroken = True Then Exit Sub 'it will add the last group of points from the beginning closure which should not be done
+                If hasbeenbroken = False Then
 
-                curpt = {storepts(3).Easting, storepts(3).Northing, storepts(3).Elevation}
-                CHECKSTRAIGHT()
-                LastPt = curpt
+                    curpt = {storepts(3).Easting, storepts(3).Northing, storepts(3).Elevation}
+                    CHECKSTRAIGHT()
+                    LastPt = curpt
+                Else
+                    CLOSESTRING = False 'a broken rectangle gets neither the corner nor the closure back to the beginning
+                End If
 
             End If
 
