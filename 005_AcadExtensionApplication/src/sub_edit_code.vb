@@ -100,8 +100,10 @@ Module sub_edit_code
         Dim spot As Integer
         Dim codestring As String
         Dim offsetconstant As Double = 0
+        Dim base_parameter As String = NewParameter
 
         Do
+            NewParameter = base_parameter
             aecpoint = SELECTPT()
             If curpointnumber = 0 Then Exit Do
             spot = aecpoint.Number
@@ -151,7 +153,7 @@ Module sub_edit_code
                 Select Case NewParameter
 
                     Case ".A"
-                        new_parameter_string = remove_parameter(codearray(0), "L,F,R")
+                        new_parameter_string = remove_parameter(codearray(0), "L,F,R,B,E,J")
                     Case ".F"
                         new_parameter_string = remove_parameter(codearray(0), "L,A,R,B,E,J")
                     Case ".J"
@@ -188,9 +190,9 @@ Module sub_edit_code
 
             End If
 
-            ' Every occurrence of the first code's text in the description is replaced, not only
-            ' the first code.
-            aecpoint.Rawdescription = Replace(aecpoint.Rawdescription, codearray(0), new_parameter_string)
+            ' Only the first occurrence of the first code's text, which is the first code, is
+            ' replaced.
+            aecpoint.Rawdescription = Replace(aecpoint.Rawdescription, codearray(0), new_parameter_string, 1, 1)
             Call UPDATEPOINT(aecpoint)
             checkmaxdistance = False
             ' The old string is cleared and looked up again, so lines are redrawn from the edited
