@@ -80,6 +80,12 @@ Module sub_getdirection
         ' Law of sines on chord 1-3: sin(PI - DEFLANG) equals sin(DEFLANG). Example: a deflection
         ' of PI/2 with chord 10 gives radius 5. Collinear points make the sine zero.
         Dim radius = DISTANCE3 / (2 * Math.Sin(DEFLANG))
+        If Math.Sin(DEFLANG) = 0 Then
+            BULGE1 = 0
+            BULGE2 = 0
+            lastdirection = ANG3
+            Exit Sub
+        End If
 
         HALFDIST1 = distance(ARCPT1, ARCPT2) / 2
         HALFDIST2 = distance(ARCPT2, ARCPT3) / 2
@@ -89,11 +95,13 @@ Module sub_getdirection
         'I am not sure what is happening here
         BULGE2 = TURNDIRECTION * ((radius - (Math.Sqrt((radius * radius - HALFDIST2 * HALFDIST2)))) / HALFDIST2)
 
-        ' This is asin(HALFDIST3 / radius), half the central angle of chord 1-3. The tangent at
+        ' This is half the central angle of the arc 1-2-3, which equals DEFLANG. The tangent at
         ' ARCPT3 differs from the chord direction by this much.
-        halfangle = Math.Atan(HALFDIST3 / (Math.Sqrt(radius * radius - HALFDIST3 * HALFDIST3)))
+        halfangle = DEFLANG
 
         lastdirection = ANG3 + (TURNDIRECTION * halfangle)
+        If lastdirection > 2 * PI Then lastdirection = lastdirection - 2 * PI
+        If lastdirection < 0 Then lastdirection = 2 * PI + lastdirection
 
 
     End Sub
@@ -126,6 +134,11 @@ Module sub_getdirection
         End If
 
         Dim halfangle
+        If Math.Sin(DEFLANG) = 0 Then
+            BULGE1 = 0
+            lastdirection = ANG1
+            Exit Sub
+        End If
         Dim radius = HALFDIST1 / Math.Sin(DEFLANG)
 
         BULGE1 = TURNDIRECTION * ((radius - (Math.Sqrt((radius * radius - HALFDIST1 * HALFDIST1)))) / HALFDIST1)
