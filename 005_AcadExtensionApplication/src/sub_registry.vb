@@ -160,7 +160,7 @@ L0:
 
 
     Public Sub StringerSetUnits()
-        App.ActiveDocument.SetVariable("ANGBASE", 90)
+        App.ActiveDocument.SetVariable("ANGBASE", Math.PI / 2)
         ' ANGDIR 1 makes angles run clockwise.
         App.ActiveDocument.SetVariable("ANGDIR", 1)
 
