@@ -80,7 +80,7 @@ Module sub_rep_code
         For Each ent As BricscadDb.AcadBlockReference In choice
             aecpoint = assigndata(ent)
             If InStr(1, aecpoint.Rawdescription, curcode, vbTextCompare) > 0 Then
-                aecpoint.Rawdescription = Replace(aecpoint.Rawdescription, curcode, newcodetext, 1, -1, vbTextCompare)
+                aecpoint.Rawdescription = replacecodetoken(aecpoint.Rawdescription, curcode, newcodetext)
                 UPDATEPOINT(aecpoint)
             End If
         Next
@@ -246,7 +246,7 @@ Module sub_rep_code
                             aecpoint.Rawdescription = newdesc & Mid$(aecpoint.Rawdescription, Len(pointdesc) + 1)
                             UPDATEPOINT(aecpoint)
                         Else
-                            If Mid$(aecpoint.Rawdescription, Len(pointdesc), 1) = " " Or Mid$(aecpoint.Rawdescription, Len(pointdesc), 1) = "." Then
+                            If Mid$(aecpoint.Rawdescription, Len(pointdesc) + 1, 1) = " " Or Mid$(aecpoint.Rawdescription, Len(pointdesc) + 1, 1) = "." Then
                                 aecpoint.Rawdescription = newdesc & Mid$(aecpoint.Rawdescription, Len(pointdesc) + 1)
                                 UPDATEPOINT(aecpoint)
                             End If
@@ -517,7 +517,7 @@ Module sub_rep_code
                 ' The first matching row wins, and Replace with count 1 changes only the first
                 ' occurrence, so "FE" to "WL" turns "FE12" into "WL12".
                 If curcodeonly = smallarray(0, ef) Then
-                    aecpoint.Rawdescription = Replace(gg(0), smallarray(0, ef), smallarray(1, ef), 1, 1, vbTextCompare)
+                    aecpoint.Rawdescription = Replace(gg(0), smallarray(0, ef), smallarray(1, ef), 1, 1, vbTextCompare) & Mid$(point_point, Len(gg(0)) + 1)
                     update_description_only(aecpoint)
                     Exit For
                 End If
@@ -525,6 +525,7 @@ Module sub_rep_code
         Next
         Exit Sub
 DONOTHING:
+        FileClose(5)
         MsgBox("There is no replcodes.txt file in the Stringer Folder")
     End Sub
     ''' <summary>
@@ -554,6 +555,7 @@ DONOTHING:
                                 isstring = False
                                 Exit Function
                             End If
+                            isstring = False
                             For jk = integerlength + 1 To Len(codetoscanfor)
                                 Select Case Asc(Mid$(codetoscanfor, jk, 1))
                                     Case 48 To 57
@@ -678,7 +680,7 @@ DONOTHING:
                         smallarray(0, c) = curcodeonly
                         smallarray(1, c) = newcodeonly
                     End If
-                    aecpoint.Rawdescription = curcodeonly ''NOW need to strip out the =newcode from the string
+                    aecpoint.Rawdescription = Replace(aecpoint.Rawdescription, insertcharacter, curcodeonly, 1, 1, vbTextCompare) ''NOW need to strip out the =newcode from the string
                 End If
                 If Len(newinsertcharacter) > 0 Then '' add the rest of the old description into the new one
                     newinsertcharacter = newinsertcharacter & " " & insertcharacter
@@ -804,6 +806,16 @@ DONOTHING:
             joinbycode()
         End If
     End Sub
+
+    Private Function replacecodetoken(ByVal desc As String, ByVal oldcode As String, ByVal newcode As String) As String
+        Dim parts() As String = Split(desc, " ")
+        For t As Integer = 0 To UBound(parts)
+            If parts(t) = oldcode Or Left(parts(t), Len(oldcode) + 1) = oldcode & "." Then
+                parts(t) = newcode & Mid$(parts(t), Len(oldcode) + 1)
+            End If
+        Next
+        Return Join(parts, " ")
+    End Function
 
 
 End Module
