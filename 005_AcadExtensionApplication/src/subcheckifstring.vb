@@ -49,6 +49,7 @@ Module subcheckifstring
                         If j > mod_main.integerlength Then Exit For
                         curcodeonly = Left(codetoscanfor, j)
                     ElseIf Asc(Mid(codetoscanfor, j, 1)) = 46 Then
+                        curcodeonly = Left(codetoscanfor, j - 1)
                         join_by_code.isstring = False
                         GoTo cont_
                     Else
@@ -118,6 +119,7 @@ Module subcheckifstring
             End If
         Else
             join_by_code.isstring = False
+            codenumberstring = ""
 
                 ' The first Abs(integerlength) characters are the code whatever they are, and
                 ' shorter strings are returned whole.
@@ -136,6 +138,10 @@ Module subcheckifstring
                         End If
                         codereturn = intstring
                     Next
+                    ' A number that reads as zero is not a line number.
+                    If Val(codenumberstring) = 0 Then
+                        join_by_code.isstring = False
+                    End If
                 Else
                     curcodeonly = codetoscanfor
                     codereturn = curcodeonly
