@@ -714,7 +714,7 @@ NEXTINT:
 
                         k = k + 1
                         ReDim Preserve arraytobrealine(k)
-                        point.rawdescription = Replace(point.rawdescription, searchstring, joincode, , , vbTextCompare)
+                        point.rawdescription = replacecodetoken(point.rawdescription, searchstring, joincode)
 
                         UPDATEPOINT(point)
                         arraytobrealine(k) = point
