@@ -151,7 +151,7 @@ Module join_by_code
             Next
 
         Next
-        For counter = 0 To UBound(listofcodes)
+        For counter = 0 To indexofcode
             Dim sortedarray() As Long = pointnumbers(counter).ARRAYOFSURVEYPOINTS
             Dim sortedlist() As Long = sort_array_NUMBERS(sortedarray)
             For k As Long = 0 To UBound(sortedlist)
