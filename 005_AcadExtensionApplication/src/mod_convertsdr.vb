@@ -669,7 +669,7 @@ ErrorDetected:
                         & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 33, 10))
             Else
                 RECORD = "BK ,OP " & LTrim(Mid(STR_LINE, 5, 16)) & ",BP" & Trim(Mid(STR_LINE, 21, 16)) _
-                        & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 64, 13))
+                        & ",BS" & STRC_DECI_to_DMS(Mid(STR_LINE, 69, 15))
             End If
 
             itmp = UBound(sdr_records) + 1
