@@ -201,11 +201,11 @@ Module mod_exportpts
             ' Coordinates are written as whole millimetres, zero-padded to 16 characters.
             ' 1234.5678 becomes "0000000001234568".
             easting = "0000000000000000" & Format(Math.Abs(aecpoint.Easting * 1000), "0")
-            northing = "0000000000000000" & Format(aecpoint.Northing * 1000, "0")
+            northing = "0000000000000000" & Format(Math.Abs(aecpoint.Northing * 1000), "0")
             ELEVATION = "0000000000000000" & Format(Math.Abs(aecpoint.Elevation * 1000), "0")
             ' Descriptions longer than 16 characters keep only their last 16.
             curcode = "0000000000000000" & aecpoint.Rawdescription
-            PrintLine(2, "*11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 16) & " 71....+" & Right(curcode, 16) & " 81..10" & IIf(aecpoint.Easting < 0, "-", "+") & Right(easting, 16) & " 82..10+" & Right(northing, 16) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 16) & " ")
+            PrintLine(2, "*11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 16) & " 71....+" & Right(curcode, 16) & " 81..10" & IIf(aecpoint.Easting < 0, "-", "+") & Right(easting, 16) & " 82..10" & IIf(aecpoint.Northing < 0, "-", "+") & Right(northing, 16) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 16) & " ")
         Next i
         FileClose(2)
     End Sub
@@ -233,10 +233,10 @@ Module mod_exportpts
             i = i + 1
             ptnumtxt = "00000000" & Format(aecpoint.Number, "")
             ' Fields are 8 wide, so values of more than 8 digits lose their leading digits.
-            easting = "00000000" & Format(aecpoint.Easting * 1000, "0")
-            northing = "00000000" & Format(aecpoint.Northing * 1000#, "0")
+            easting = "00000000" & Format(Math.Abs(aecpoint.Easting * 1000), "0")
+            northing = "00000000" & Format(Math.Abs(aecpoint.Northing * 1000#), "0")
             ELEVATION = "00000000" & Format(Math.Abs(aecpoint.Elevation * 1000#), "0")
-            PrintLine(2, "11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 8) & " 81..10+" & Right(easting, 8) & " 82..10+" & Right(northing, 8) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 8))
+            PrintLine(2, "11" & Format(i + 1, "0000") & "+" & Right(ptnumtxt, 8) & " 81..10" & IIf(aecpoint.Easting < 0, "-", "+") & Right(easting, 8) & " 82..10" & IIf(aecpoint.Northing < 0, "-", "+") & Right(northing, 8) & " 83..10" & IIf(aecpoint.Elevation < 0, "-", "+") & Right(ELEVATION, 8))
         Next
 
         FileClose(2)
