@@ -136,6 +136,7 @@ Public Class Part005JobsTests
     <Fact>
     Public Sub FieldFile_NeutralFileBecomesRawRecords()
         Dim rw5 As String = Path.ChangeExtension(Temp(".neu"), ".rw5")
+        MOD_REDUCE_RW5.ht = 0
         convert_neutral(Temp(".neu", "ST,STN1,1.5", "XY,ID=101,E=1000,N=5000,H=10.5"), rw5)
         Assert.Equal({"LS,HI 1.500,HR 0.000", "SP ,PN 101,E 1000.0000,N 5000.0000,EL 10.5000,--"}, File.ReadAllLines(rw5).Skip(2).ToArray())
     End Sub
@@ -187,6 +188,52 @@ Public Class Part005JobsTests
              End Sub, "ToolStripMenuItem27", "delete")
         Assert.Equal({"Note", "Coord"}, {surveyrec(0, 7), surveyrec(0, 0)})
         Assert.EndsWith(",00512", surveyrec(6, 7))
+    End Sub
+
+    ' An FC field file converted: the station and its shot come out as rw5 records.
+    <Fact>
+    Public Sub FieldFile_TopconBecomesRawRecords()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".fc"), ".rw5")
+        converttopcon_1(Temp(".fc", "x_'STN1_(DESC_)1.500xxxxx", "x_+101_ c+00010000b+0900000a+0450000_*KERB_,1.600xxxxx", "x_'STN2_(DESC_)1.500xxxxx"), rw5)
+        Dim lines As String() = File.ReadAllLines(rw5).Skip(2).ToArray()
+        Assert.Equal({"--New Station Setup DESC", "BK ,OP STN1,BP,BS0.0,BC0.0", "LS,HI 1.500", "LS,HR 1.600", "SS,OP STN1,FP 101,AR045.0000,ZE090.0000,SD010.00000,--KERB"}, lines.Take(5).ToArray())
+    End Sub
+
+    ' A DC field file whose shot is held when a backsight record follows: the shot is written before the backsight.
+    <Fact>
+    Public Sub FieldFile_DcShotBeforeABacksightIsKept()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".dc"), ".rw5")
+        convertdc(Temp(".dc", "79  " & "STN1".PadRight(16) & "101".PadRight(16) & "10.000".PadRight(16) & "90.0000".PadRight(16) & "45.0000".PadRight(16) & "KERB",
+                       "E1  " & "STN1".PadRight(16) & "BS1".PadRight(13) & "0.0000".PadRight(19) & "0.0000"), rw5)
+        Dim lines As String() = File.ReadAllLines(rw5).Skip(2).ToArray()
+        Assert.Equal(2, lines.Length)
+        Assert.StartsWith("SS,OP STN1,FP101,", lines(0))
+        Assert.EndsWith(",--KERB", lines(0))
+        Assert.StartsWith("BK ,OP STN1,BPBS1,", lines(1))
+    End Sub
+
+    ' An SDR field file's setup record: its elevation keeps all its digits.
+    <Fact>
+    Public Sub FieldFile_SdrSetupKeepsTheLastDigitOfItsElevation()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".sdr"), ".rw5")
+        Answering(Sub() convertsdr(Temp(".sdr", "00NMSDR2  V03-05    05-Sep-80 13:48 111121", "02TP1000  5000.000  1000.000   228.989     1.550STN"), rw5))
+        Assert.Equal({"--00NMSDR2  V03-05    05-Sep-80 13:48 111121", "LS,HI 1.550", "SP ,PN 1000,E 5000.0000,N 1000.0000,EL 228.9890,--STN"},
+                     File.ReadAllLines(rw5).Skip(2).ToArray())
+    End Sub
+
+    ' STRC with two control points kept from a control file: both go into the reduction as control.
+    <Fact>
+    Public Sub FieldFile_ControlFilePointsAllKept()
+        Dim a As New SA_POINTS.surveypoint With {.Number = 200, .Easting = 900, .Northing = 5000, .Rawdescription = "CP"}
+        Dim b As New SA_POINTS.surveypoint With {.Number = 201, .Easting = 900, .Northing = 5100, .Rawdescription = "CP"}
+        MOD_REDUCE_RW5.xcontrol_pts = {a, b}
+        MOD_REDUCE_RW5.num_xctl = 1
+        Try
+            Strc("TabControl1=2")
+        Finally
+            MOD_REDUCE_RW5.num_xctl = -1
+        End Try
+        Assert.Equal({200L, 201L}, MOD_REDUCE_RW5.control_pts.Take(2).Select(Function(p) p.Number).ToArray())
     End Sub
 
     ' STRC on a job whose control point is set twice and whose last point is noted only "Replaced point ID 4": the file is
@@ -252,6 +299,15 @@ Public Class Part005JobsTests
         Assert.Equal({"KERB1 TOP", "FE1"}, all_pointsarray.Values.Select(Function(p) p.Rawdescription).ToArray())
     End Sub
 
+    ' replcodes with the shipped codes file: a code is replaced and the rest of the description stays.
+    <Fact>
+    Public Sub Codes_ReplacedFromTheCodesFileKeepTheRestOfTheDescription()
+        Import("1,1000,5000,10,FE1 TOP", "2,1010,5000,10,KERB2")
+        Answering(Sub() replcodes(), Data & "replcodes.txt")
+        get_all_blockpts()
+        Assert.Equal({"51 TOP", "102"}, {all_pointsarray(1).Rawdescription, all_pointsarray(2).Rawdescription})
+    End Sub
+
     ' The key file: a code with its string number finds the record of the code.
     <Fact>
     Public Sub KeyFile_CodeWithStringNumberFindsItsRecord()
@@ -293,6 +349,19 @@ Public Class Part005JobsTests
         Answering(Sub() CadApp.DocumentManager.MdiActiveDocument.RunCommand("ERASE", Sub() sub_registry.App.ActiveDocument.HandleToObject(Handle(point)).Delete()))
         Dim kerb As Polyline = Model().OfType(Of Polyline)().Single(Function(p) p.Layer = "KERB")
         Assert.Equal(2, kerb.NumberOfVertices)
+    End Sub
+
+    ' JAC after an earlier JAC, on points with no string code: no string is drawn.
+    <Fact>
+    Public Sub Join_AllWithNoStringCodeDrawsNothing()
+        Import(Site)
+        Answering(Sub() joinall())
+        For Each e As Entity In Model()
+            sub_registry.App.ActiveDocument.HandleToObject(Handle(e)).Delete()
+        Next
+        Import("1,1000,5000,10,TREE", "2,1010,5000.5,10,TREE", "3,1020,5001,10,TREE")
+        Answering(Sub() joinall())
+        Assert.Empty(Model().OfType(Of Curve)())
     End Sub
 
     ' str_inverse_by_number: the bearing and distance from one point to another.
@@ -373,6 +442,15 @@ Public Class Part005JobsTests
         Assert.Contains(" 1010.0000 5000.5000 10.1500", text)
     End Sub
 
+    ' GSI export of a point below datum: its level is written with its sign.
+    <Fact>
+    Public Sub Export_GsiWritesALevelBelowDatumWithItsSign()
+        AccessFileName = Temp(".gsi")
+        exportgsi({New surveypoint(7, 1000, 5000, -2.5, "PIT", "", Nothing)})
+        Assert.Equal("*110001+0000000000000007 71....+0000000000000PIT 81..10+0000000001000000 82..10+0000000005000000 83..10-0000000000002500 ",
+                     File.ReadAllLines(AccessFileName)(0))
+    End Sub
+
     ' PTGROUPS: a point group is kept in the drawing beside the two standard ones, listed, and deleted.
     <Fact>
     Public Sub PointGroups_CreatedListedAndDeleted()
@@ -411,6 +489,16 @@ Public Class Part005JobsTests
         Assert.Equal(5.0, trees("TREESPREAD").ScaleFactors.X)
         Assert.Equal(10.5, trees("TREE3D").Position.Z)
         Assert.Equal({"TREES_SYM3D", "TREES_SYM", "TREES_SYM"}, {trees("TREE3D").Layer, trees("TREESPREAD").Layer, trees("TREETRUNK").Layer})
+    End Sub
+
+    ' A point with a symbol code keeps its symbol's rotation when the points are refreshed.
+    <Fact>
+    Public Sub Symbols_RotationKeptOnRefresh()
+        sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, "TREE").AddCircle(New Double() {0, 0, 0}, 1)
+        Import("6,1005,5010,10.5,TREE")
+        REFRESH_POINTS_scale()
+        Dim sym As BlockReference = Assert.Single(Model().OfType(Of BlockReference)().Where(Function(b) b.Layer = "TREES_SYM"))
+        Assert.Equal(Math.PI / 2, sym.Rotation, 6)
     End Sub
 
     ' str_brd_auto (its settings dialog closed): each segment of an old-style 2D polyline gets its bearing and distance.
