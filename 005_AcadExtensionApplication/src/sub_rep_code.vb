@@ -807,15 +807,5 @@ DONOTHING:
         End If
     End Sub
 
-    Private Function replacecodetoken(ByVal desc As String, ByVal oldcode As String, ByVal newcode As String) As String
-        Dim parts() As String = Split(desc, " ")
-        For t As Integer = 0 To UBound(parts)
-            If parts(t) = oldcode Or Left(parts(t), Len(oldcode) + 1) = oldcode & "." Then
-                parts(t) = newcode & Mid$(parts(t), Len(oldcode) + 1)
-            End If
-        Next
-        Return Join(parts, " ")
-    End Function
-
 
 End Module
