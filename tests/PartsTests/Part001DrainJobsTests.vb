@@ -7,7 +7,7 @@ Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports CadApp = Bricscad.ApplicationServices.Application
 
-' The drainage, sight distance, section checking and surface jobs of issue 21, each run through its
+' The drainage, sight distance, section checking and surface jobs, each run through its
 ' command as the host runs it: typed answers for the prompts and the dialogs (CadHost.Dialogs.Drive,
 ' as the host runner drives them), or a driver acting on the dialog.
 Public Class Part001DrainJobsTests

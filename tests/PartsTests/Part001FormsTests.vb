@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports torriRia
 
-' The plotting forms of issue 11, opened under Xvfb after the library's own start. Each test acts on
+' The plotting forms, opened under Xvfb after the library's own start. Each test acts on
 ' the shown form through its controls and checks what the form's handlers did.
 Public Class Part001FormsTests
     Implements IClassFixture(Of Part001FormsTests.LibraryStarted)

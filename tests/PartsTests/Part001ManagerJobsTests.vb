@@ -6,7 +6,7 @@ Imports Bricscad.EditorInput
 Imports Teigha.DatabaseServices
 Imports CadApp = Bricscad.ApplicationServices.Application
 
-' The profile manager, label, lot viewport, drawing dictionary and road pick jobs of issue 21, each
+' The profile manager, label, lot viewport, drawing dictionary and road pick jobs, each
 ' run through its command: typed answers for the prompts, a driver acting on its dialogs. Roads get
 ' a new name per run, since the road's settings file stays in the drawing's data folder.
 Public Class Part001ManagerJobsTests

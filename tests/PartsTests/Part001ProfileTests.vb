@@ -6,7 +6,7 @@ Imports Bricscad.EditorInput
 Imports Teigha.DatabaseServices
 Imports CadApp = Bricscad.ApplicationServices.Application
 
-' The road and driveway profile screens (issue 19), run through their commands as the host runs
+' The road and driveway profile screens, run through their commands as the host runs
 ' them: typed answers for the prompts, and a dialog driver acting on each dialog once it is shown.
 Public Class Part001ProfileTests
     Implements IClassFixture(Of Part001FormsTests.LibraryStarted)
@@ -75,7 +75,7 @@ Public Class Part001ProfileTests
         Assert.Equal("Lines A", reopened)
     End Sub
 
-    ' Issue 26: Plot to Layout gives the layout the band's viewport onto R1's plan (its middle, 15 m
+    ' Plot to Layout gives the layout the band's viewport onto R1's plan (its middle, 15 m
     ' each side), once however often it plots, also from the band read back from R1's saved list (as
     ' a new session reads it).
     <Fact>
@@ -110,7 +110,7 @@ Public Class Part001ProfileTests
         Assert.Equal({"1000,1060 30"}, reopened)
     End Sub
 
-    ' Issue 32: a viewport the user erased (its saved handle no longer in the drawing) is made anew.
+    ' A viewport the user erased (its saved handle no longer in the drawing) is made anew.
     <Fact>
     Public Sub RoadProfile_PlanViewportErasedIsMadeAgain()
         Dim views As List(Of String) = Nothing
@@ -188,9 +188,9 @@ Public Class Part001ProfileTests
         End Using
     End Function
 
-    ' Issue 26: each schematic band added from the screen draws on R1 (a 40 m curve at chainage 60 on
-    ' a 120 m straight; no superelevation here, so that band draws its frame and headings). Issue 32:
-    ' the VC band's defaults label the curve's length as well as the two 40 m tangents.
+    ' Each schematic band added from the screen draws on R1 (a 40 m curve at chainage 60 on
+    ' a 120 m straight; no superelevation here, so that band draws its frame and headings).
+    ' The VC band's defaults label the curve's length as well as the two 40 m tangents.
     <Fact>
     Public Sub RoadProfile_SchematicBandsDrawTheRoadsData()
         Dim texts As List(Of String) = Nothing
@@ -230,7 +230,7 @@ Public Class Part001ProfileTests
         End Using
     End Function
 
-    ' Issue 32: R1 opens on the shipped bands with the levels at its stations: at the IP (60) of its
+    ' R1 opens on the shipped bands with the levels at its stations: at the IP (60) of its
     ' 40 m curve between +5 % and -3.333 %, 103 - 0.08333 x 40 / 8 = 102.583.
     <Fact>
     Public Sub RoadProfile_OpensWithTheLevelsAtItsStations()
@@ -240,7 +240,7 @@ Public Class Part001ProfileTests
         Assert.Contains(key & "102.583", ModelSpaceKeys())
     End Sub
 
-    ' Issue 34: the driveway's level at a station: at the IP (20) of its 10 m curve between +5 % and
+    ' The driveway's level at a station: at the IP (20) of its 10 m curve between +5 % and
     ' -5 %, 101 - 0.1 x 10 / 8 = 100.875.
     <Fact>
     Public Sub DrivewayProfile_PlotsTheBandsOnTheDrivewaysProfile()
@@ -253,7 +253,7 @@ Public Class Part001ProfileTests
         Assert.Contains(key & "100.875", ModelSpaceKeys())
     End Sub
 
-    ' Issue 26: the vehicle library of the settings' common folder is read at the start.
+    ' The vehicle library of the settings' common folder is read at the start.
     <Fact>
     Public Sub DrivewayProfile_DriveClearancesOpens()
         Dim vehicles As List(Of String) = Nothing
@@ -268,7 +268,7 @@ Public Class Part001ProfileTests
         Assert.Contains("Car", vehicles)
     End Sub
 
-    ' Issue 32: a Drive Clearances band draws its vehicle's envelope, the lowest underside as it drives
+    ' A Drive Clearances band draws its vehicle's envelope, the lowest underside as it drives
     ' the driveway on both wheels. A vehicle whose underside stands 0.1 above its wheels on a 12 %
     ' straight: the envelope stands 0.1 / cos(atan 0.12) = 0.1007 above the profile band's line.
     <Fact>
