@@ -171,8 +171,7 @@ namespace Teigha.Geometry
         }
         public static Matrix3d Scaling(double s, Point3d center)
         {
-            var r = new double[] { s, 0, 0, center.X * (1 - s), 0, s, 0, center.Y * (1 - s), 0, 0, s, center.Z * (1 - s), 0, 0, 0, 1 };
-            return new Matrix3d(r);
+            return new Matrix3d(new double[] { s, 0, 0, center.X * (1 - s), 0, s, 0, center.Y * (1 - s), 0, 0, s, center.Z * (1 - s), 0, 0, 0, 1 });
         }
         /// <summary>Rotation by angle (radians, right-handed) about the axis through center.</summary>
         public static Matrix3d Rotation(double angle, Vector3d axis, Point3d center)
@@ -183,8 +182,7 @@ namespace Teigha.Geometry
             r[4] = t * u.X * u.Y + s * u.Z; r[5] = t * u.Y * u.Y + c; r[6] = t * u.Y * u.Z - s * u.X;
             r[8] = t * u.X * u.Z - s * u.Y; r[9] = t * u.Y * u.Z + s * u.X; r[10] = t * u.Z * u.Z + c;
             r[15] = 1;
-            var rot = new Matrix3d(r);
-            return Displacement(center.GetAsVector()) * rot * Displacement(-center.GetAsVector());
+            return Displacement(center.GetAsVector()) * new Matrix3d(r) * Displacement(-center.GetAsVector());
         }
         static Matrix3d FromAxes(Point3d o, Vector3d x, Vector3d y, Vector3d z) =>
             new Matrix3d(new double[] { x.X, y.X, z.X, o.X, x.Y, y.Y, z.Y, o.Y, x.Z, y.Z, z.Z, o.Z, 0, 0, 0, 1 });

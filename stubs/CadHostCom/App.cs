@@ -317,8 +317,7 @@ namespace BricscadApp
 
         public string GetKeyword(object Prompt = null)
         {
-            var o = new PromptKeywordOptions(Msg(Prompt)) { AllowNone = true };
-            return Ask(o, x => ed.GetKeywords((PromptKeywordOptions)x)).StringResult;
+            return Ask(new PromptKeywordOptions(Msg(Prompt)) { AllowNone = true }, x => ed.GetKeywords((PromptKeywordOptions)x)).StringResult;
         }
 
         public double GetReal(object Prompt = null) =>

@@ -79,26 +79,23 @@ namespace BricscadDb
         /// <summary>Left-aligned text at the point, in the current text style.</summary>
         public AcadText AddText(string TextString, object InsertionPoint, double Height)
         {
-            var t = new DBText { TextString = TextString, Height = Height, Position = Com.Pt(InsertionPoint), TextStyleId = db.Textstyle };
-            return Add<AcadText>(t);
+            return Add<AcadText>(new DBText { TextString = TextString, Height = Height, Position = Com.Pt(InsertionPoint), TextStyleId = db.Textstyle });
         }
 
         public AcadMText AddMText(object InsertionPoint, double Width, string Text)
         {
-            var m = new MText { Location = Com.Pt(InsertionPoint), Width = Width, Contents = Text, TextStyleId = db.Textstyle, TextHeight = db.Textsize };
-            return Add<AcadMText>(m);
+            return Add<AcadMText>(new MText { Location = Com.Pt(InsertionPoint), Width = Width, Contents = Text, TextStyleId = db.Textstyle, TextHeight = db.Textsize });
         }
 
         /// <summary>An attribute definition in this block.</summary>
         public AcadAttribute AddAttribute(double Height, AcAttributeMode Mode, string Prompt, object InsertionPoint, string Tag, string Value)
         {
-            var a = new AttributeDefinition
+            return Add<AcadAttribute>(new AttributeDefinition
             {
                 Height = Height, Prompt = Prompt, Tag = Tag, TextString = Value, Position = Com.Pt(InsertionPoint), TextStyleId = db.Textstyle,
                 Invisible = (Mode & AcAttributeMode.acAttributeModeInvisible) != 0, Constant = (Mode & AcAttributeMode.acAttributeModeConstant) != 0,
                 Verifiable = (Mode & AcAttributeMode.acAttributeModeVerify) != 0, Preset = (Mode & AcAttributeMode.acAttributeModePreset) != 0
-            };
-            return Add<AcadAttribute>(a);
+            });
         }
 
         /// <summary>
@@ -419,8 +416,7 @@ namespace BricscadDb
         {
             var have = Find(Name);
             if (have != null) return (AcadLayout)Com.Wrap(have);
-            var id = LayoutManager.Current.CreateLayout(Name);
-            return (AcadLayout)Com.Wrap(id.GetObject(OpenMode.ForRead));
+            return (AcadLayout)Com.Wrap(LayoutManager.Current.CreateLayout(Name).GetObject(OpenMode.ForRead));
         }
     }
 

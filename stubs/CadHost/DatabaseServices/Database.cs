@@ -86,7 +86,7 @@ namespace Teigha.DatabaseServices
         /// <summary>The drawing that new objects take their defaults from (the active document's).</summary>
         public static Database WorkingDatabase
         {
-            get { if (working == null) { var d = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument; working = d?.Database; } return working; }
+            get { if (working == null) working = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument?.Database; return working; }
             set { working = value; }
         }
         public static HostApplicationServicesCurrent Current { get; } = new HostApplicationServicesCurrent();
