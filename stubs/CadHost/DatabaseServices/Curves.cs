@@ -247,8 +247,7 @@ namespace Teigha.DatabaseServices
         internal override bool ExtendsAt(int k, int n) => true;
         public override void TransformBy(Matrix3d m)
         {
-            var s = m.ScaleFactor; var x = Vector3d.XAxis.TransformBy(m);
-            double turn = Math.Atan2(x.Y, x.X);
+            var s = m.ScaleFactor;
             bool mirrored = (Vector3d.XAxis.TransformBy(m).CrossProduct(Vector3d.YAxis.TransformBy(m))).Z < 0;
             var sp = StartPoint.TransformBy(m); var ep = EndPoint.TransformBy(m);
             Center = Center.TransformBy(m); Radius *= s;
@@ -354,7 +353,6 @@ namespace Teigha.DatabaseServices
         {
             int n = vs.Count; if (n < 2) return;
             var old = new List<V>(vs); vs.Clear();
-            int segs = closed ? n : n - 1;
             for (int i = n - 1; i >= 0; i--)
             {
                 var v = old[i];

@@ -74,7 +74,6 @@ namespace Teigha.DatabaseServices
         }
         internal override List<Seg> IntersectSegs()
         {
-            var e = new Extents3d(); AddExtents(ref e);
             var p = Position; double c = Math.Cos(Rotation), s = Math.Sin(Rotation), w = TextWidth, h = Height;
             var pts = new List<Point3d>();
             foreach (var (x, y) in new[] { (0.0, 0.0), (w, 0.0), (w, h), (0.0, h) }) pts.Add(new Point3d(p.X + x * c - y * s, p.Y + x * s + y * c, p.Z));
