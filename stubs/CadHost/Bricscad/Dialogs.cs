@@ -20,7 +20,7 @@ namespace CadHost
 {
     public static class Dialogs
     {
-        const BindingFlags Private = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
+        const BindingFlags AnyInstance = BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public;
         [ThreadStatic] static Timer watch;
         static readonly HashSet<Form> handed = new HashSet<Form>();
 
@@ -137,7 +137,7 @@ namespace CadHost
         {
             for (var t = o.GetType(); t != null; t = t.BaseType)
             {
-                var f = t.GetField(name, Private);
+                var f = t.GetField(name, AnyInstance);
                 if (f != null) return f.GetValue(o);
             }
             return null;
@@ -167,7 +167,7 @@ namespace CadHost
             if (c is Button b) b.PerformClick();
             else if (c is RadioButton r) r.PerformClick();
             else if (c is CheckBox cb) cb.Checked = !cb.Checked;
-            else typeof(Control).GetMethod("OnClick", Private).Invoke(c, new object[] { EventArgs.Empty });
+            else typeof(Control).GetMethod("OnClick", AnyInstance).Invoke(c, new object[] { EventArgs.Empty });
         }
 
         static void SetValue(Control c, string v)
@@ -188,7 +188,7 @@ namespace CadHost
             }
             // as typing and then tabbing out: the control's Leave and Validated handlers run
             foreach (var m in new[] { "OnLeave", "OnValidated" })
-                typeof(Control).GetMethod(m, Private).Invoke(c, new object[] { EventArgs.Empty });
+                typeof(Control).GetMethod(m, AnyInstance).Invoke(c, new object[] { EventArgs.Empty });
         }
     }
 }
