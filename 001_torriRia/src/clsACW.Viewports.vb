@@ -485,8 +485,8 @@ Partial Public Class clsACW
                 If bExists = False Then clonexisting = True
                 If MYvportlocation.cloneThisVP = True Then clonexisting = False
                 With acVp
-                    Dim ahfdfm As Double = acVp.ViewHeight
-                    Debug.Print("Viewheight  " & ahfdfm)
+                    Dim vpViewHeight As Double = acVp.ViewHeight
+                    Debug.Print("Viewheight  " & vpViewHeight)
                     .ViewDirection = Vector3d.ZAxis
                     .ViewTarget = vpCenter
                     .Locked = True
@@ -495,8 +495,8 @@ Partial Public Class clsACW
                         ' The model height shown, together with Height below, fixes the scale
                         ' until CustomScale is set further down.
                         .ViewHeight = vpMax.Y - vpMin.Y
-                        ahfdfm = acVp.ViewHeight
-                        Debug.Print("Viewheight  " & ahfdfm)
+                        vpViewHeight = acVp.ViewHeight
+                        Debug.Print("Viewheight  " & vpViewHeight)
 
                         .Width = MYvportlocation.WidthDrawingUnits
                         .Height = MYvportlocation.HeightDrawingUnits
@@ -515,8 +515,8 @@ Partial Public Class clsACW
 
                         MYvportlocation.LastCornerX = xcornerInLayoutUser
                         MYvportlocation.LastCornerY = ycornerInLayoutUser
-                        ahfdfm = acVp.ViewHeight
-                        Debug.Print("Viewheight  " & ahfdfm)
+                        vpViewHeight = acVp.ViewHeight
+                        Debug.Print("Viewheight  " & vpViewHeight)
 
                     Else
 
@@ -527,8 +527,8 @@ Partial Public Class clsACW
                         xminpaper = acVp.CenterPoint.X - acVp.Width * 0.5
                         yminpaper = acVp.CenterPoint.Y - acVp.Height * 0.5
 
-                        ahfdfm = acVp.ViewHeight
-                        Debug.Print("Viewheight  " & ahfdfm)
+                        vpViewHeight = acVp.ViewHeight
+                        Debug.Print("Viewheight  " & vpViewHeight)
 
                         Dim deltaH, deltaW, deltatwist As Double
 

@@ -88,12 +88,12 @@ Partial Public Class clsDrainNetwork1 : Implements IGenericDraw
             End If
         Next
         'now show results
-        Dim sceelg As New frmshowResults
+        Dim resultsForm As New frmshowResults
         Dim aframeText As String = gettext(-9999, "Pipe Flow Results")
         aframeText = aframeText & " " & txtsNetworkName.text & " " & returnperiod
-        sceelg.Text = aframeText
-        sceelg.data = myListArray
-        Bricscad.ApplicationServices.Application.ShowModelessDialog(sceelg)
+        resultsForm.Text = aframeText
+        resultsForm.data = myListArray
+        Bricscad.ApplicationServices.Application.ShowModelessDialog(resultsForm)
     End Sub
 
     ''' <summary>

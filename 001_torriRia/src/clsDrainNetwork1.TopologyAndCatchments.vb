@@ -188,13 +188,13 @@ Partial Public Class clsDrainNetwork1
     End Sub
 
     Public Sub saveSWMMCatchments()
-        Dim lounes As New List(Of String)
+        Dim catchmentLines As New List(Of String)
 
         For Each thecatchment As clsDrainCatchmentSWMM In swmmCatchments
-            lounes.Add(thecatchment.makeString)
+            catchmentLines.Add(thecatchment.makeString)
         Next
 
-        File.WriteAllLines(swmmCatchFIleName, lounes.ToArray)
+        File.WriteAllLines(swmmCatchFIleName, catchmentLines.ToArray)
 
     End Sub
 
@@ -206,14 +206,14 @@ Partial Public Class clsDrainNetwork1
 
 
     Public Sub saveCatchments()
-        Dim lounes As New List(Of String)
+        Dim catchmentLines As New List(Of String)
 
-        For Each salvecat As clsDrainRationalData In rationalCatchments
-            lounes.Add(salvecat.makeString)
+        For Each ratCatchment As clsDrainRationalData In rationalCatchments
+            catchmentLines.Add(ratCatchment.makeString)
         Next
 
         ' The whole file is overwritten with the current list.
-        File.WriteAllLines(ratCatchFIleName, lounes.ToArray)
+        File.WriteAllLines(ratCatchFIleName, catchmentLines.ToArray)
 
     End Sub
 

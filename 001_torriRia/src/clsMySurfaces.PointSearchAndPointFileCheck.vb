@@ -91,12 +91,12 @@ Partial Public Class clsMySurfaces
         Dim z As Double
         Dim tp As String
         Dim colx As Integer, coly As Integer, colz As Integer, colCode As Integer, colType As Integer
-        Dim emnxMxMn As clsMaxMinVals
+        Dim pointRange As clsMaxMinVals
         Dim testItemcount As Integer
         Dim badRead As Boolean
         h = False
 
-        emnxMxMn = New clsMaxMinVals
+        pointRange = New clsMaxMinVals
 
         For Each flx As String In dtmLab.INPUTPointFileList
             DTMPointFiles = New clsDTMPointFiles
@@ -113,7 +113,7 @@ Partial Public Class clsMySurfaces
                     FileArray = IO.File.ReadAllLines(DTMPointFiles.fileName)
                     ' The range tracker is reset for each file that is read, so each file reports
                     ' its own X, Y and Z ranges.
-                    emnxMxMn = New clsMaxMinVals
+                    pointRange = New clsMaxMinVals
 
 
                     If stringIsYes(DTMPointFiles.hasHeading) Then
@@ -188,7 +188,7 @@ Partial Public Class clsMySurfaces
                             Else
                                 tp = ""
                             End If
-                            emnxMxMn.maxMin(x, y, z)
+                            pointRange.maxMin(x, y, z)
                         Catch ex As Exception
 
                         End Try
@@ -202,9 +202,9 @@ Partial Public Class clsMySurfaces
             ' The range summary is appended for every file, including rejected ones.
             header.Add("  ")
             header.Add("File:  " & DTMPointFiles.fileName)
-            header.Add("X Range " & emnxMxMn.xmin.ToString() & "  " & emnxMxMn.xMax.ToString())
-            header.Add("Y Range " & emnxMxMn.ymin.ToString() & "  " & emnxMxMn.ymax.ToString())
-            header.Add("Z Range " & emnxMxMn.zmin.ToString() & "  " & emnxMxMn.zmax.ToString())
+            header.Add("X Range " & pointRange.xmin.ToString() & "  " & pointRange.xMax.ToString())
+            header.Add("Y Range " & pointRange.ymin.ToString() & "  " & pointRange.ymax.ToString())
+            header.Add("Z Range " & pointRange.zmin.ToString() & "  " & pointRange.zmax.ToString())
 
 
         Next flx

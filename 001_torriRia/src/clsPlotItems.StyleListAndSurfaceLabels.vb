@@ -283,9 +283,9 @@ Public Class clsPlotTextItem3
     Function getSource(ByVal stylename As String) As String
         Dim name As String = Trim(UCase(stylename))
         If Me.plotlist.ContainsKey(name) Then
-            Dim laToSt As clsPlotDrawAllItems
-            laToSt = Me.plotlist(name)
-            Return UCase(laToSt.sourceType)
+            Dim plotItem As clsPlotDrawAllItems
+            plotItem = Me.plotlist(name)
+            Return UCase(plotItem.sourceType)
         Else
             Return ""
         End If
