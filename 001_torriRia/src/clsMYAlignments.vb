@@ -114,8 +114,7 @@ Public Class clsMYAlignments
     End Sub
 
     Public Sub setReferenceChainage(ByVal no As Integer, ByVal chainage As Double)
-        Dim al As clsMyAlignment = GetAlignmentByNo(no)
-        al.setStartChainage(chainage)
+        GetAlignmentByNo(no).setStartChainage(chainage)
     End Sub
 
     Public Function name(ByVal no As Integer) As String

@@ -12,8 +12,7 @@ Public Class frmProfPipeProfiles
 
     ''' <summary>Fills the lists; the caller runs it before writeToForm so a saved value finds its item.</summary>
     Public Sub UserForm_Initialize()
-        Dim pipes As clsPipeForPlotting2 = drawingData.returnProfilePipes(roadName)
-        For Each group As clsPipeForPlotting1 In pipes.plotgroups
+        For Each group As clsPipeForPlotting1 In drawingData.returnProfilePipes(roadName).plotgroups
             cboPipeGroup.Items.Add(group.listName)
         Next
         fillComboWithLayers(cboStructureLayer)

@@ -8,8 +8,7 @@ Public Class Form_elevation_format
 
     Private Sub Button_apply_Click(sender As Object, e As EventArgs) Handles Button_apply.Click
         If all_pointsarray Is Nothing Then get_all_blockpts()
-        Dim selection As BricscadApp.AcadSelectionSet = getselection_of_surveypoints(CheckBox_all.Checked, "surveypoint*")
-        For Each blockref As Object In selection
+        For Each blockref As Object In getselection_of_surveypoints(CheckBox_all.Checked, "surveypoint*")
             Dim attributes As Object = blockref.GetAttributes
             Dim number As Long = 0
             For J As Integer = 0 To UBound(attributes)
