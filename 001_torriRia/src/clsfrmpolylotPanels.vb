@@ -69,7 +69,7 @@ Public Class clsfrmpolylotSurface
         Dim dwg As clsALLData = returnCurrentDrawing()
         dwg.addSurfaceToCOmboDict()
         Dim current As String = cbo.Text
-        dwg.comboDict.combos(CStr(8)).fillcombo(cbo, True)
+        dwg.comboDict.combos(CStr(comboSpecial.surfaces8)).fillcombo(cbo, True)
         If Trim(current) <> "" Then cbo.Text = current
     End Sub
 End Class

@@ -11,7 +11,7 @@ Public Class frmGetPitRoad
     Private Sub frmGetPitRoad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         belvetecTrans.evaluateForm(Me, True)
         lblPit.Text = "Structure " & pitNo & " at " & Trim(Format(pitx, "#########0.000")) & ", " & Trim(Format(pity, "#########0.000"))
-        returnCurrentDrawing().comboDict.combos(CStr(2)).fillcombo(cboRoads, True)
+        returnCurrentDrawing().comboDict.combos(CStr(comboSpecial.roads2)).fillcombo(cboRoads, True)
         cboRoads.Text = currentName
     End Sub
 
