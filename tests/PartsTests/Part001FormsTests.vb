@@ -99,8 +99,8 @@ Public Class Part001FormsTests
 
     ''' <summary>A cross-section plot of two bands, as the host hands it to frmXsectPlotMain.</summary>
     Private Shared Function NewPlotForm() As frmXsectPlotMain
-        Dim frm As New frmXsectPlotMain With {.roadname = "R1", .plotEngineType = 1} ' sections
-        frm.plotItems = New clsMultiPlottingInputData(1, "R1") With {.pagesetting = New clsfrmXsectPlotPageParam}
+        Dim frm As New frmXsectPlotMain With {.roadname = "R1", .plotEngineType = modEnums.plotEngineType.sections}
+        frm.plotItems = New clsMultiPlottingInputData(modEnums.plotEngineType.sections, "R1") With {.pagesetting = New clsfrmXsectPlotPageParam}
         Dim basics As New clsfrmProfBasics
         basics.data.cboHorizontalGridLocation = "Top" ' a new band leaves it Nothing, which its makeString cannot write
         frm.plotItems.plotProfiles.Add(basics)

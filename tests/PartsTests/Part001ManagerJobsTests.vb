@@ -155,7 +155,7 @@ Public Class Part001ManagerJobsTests
         Using tr As Transaction = CadApp.DocumentManager.MdiActiveDocument.Database.TransactionManager.StartTransaction()
             For Each tag As String In {"XT|1", "XR-S2|1"}
                 Dim label As New DBText With {.TextString = tag}
-                label.XData = New ResultBuffer(New TypedValue(1001, "_A_A"), New TypedValue(1000, tag), New TypedValue(1000, Nothing))
+                label.XData = New ResultBuffer(New TypedValue(CInt(DxfCode.ExtendedDataRegAppName), "_A_A"), New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), tag), New TypedValue(CInt(DxfCode.ExtendedDataAsciiString), Nothing))
                 ModelSpace(tr, OpenMode.ForWrite).AppendEntity(label)
                 tr.AddNewlyCreatedDBObject(label, True)
                 labels.Add(label)
