@@ -103,8 +103,8 @@ Partial Public Class clsACW
 
                                         ' Get height and width of viewport in paper space
                                         Dim extent As Extents3d = acVp.GeometricExtents()
-                                        Dim vpHeight As Double = extent.MaxPoint.X - extent.MinPoint.X
-                                        Dim vpWidth As Double = extent.MaxPoint.Y - extent.MinPoint.Y
+                                        Dim vpHeight As Double = extent.MaxPoint.Y - extent.MinPoint.Y
+                                        Dim vpWidth As Double = extent.MaxPoint.X - extent.MinPoint.X
 
                                         ' Create a 2D polyline to represent the border of the viewport
                                         '  in the drawing

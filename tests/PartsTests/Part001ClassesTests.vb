@@ -79,4 +79,37 @@ Public Class Part001ClassesTests
         Assert.NotEmpty(expected)
         Assert.Equal(expected, found)
     End Sub
+
+    ' A sheet viewport 200 wide and 100 high, showing 50 of model height, is read back as a model
+    ' outline 100 wide and 50 high.
+    <Fact>
+    Public Sub ReturnAllViewports_OutlineKeepsTheViewportsWidthAndHeight()
+        Dim db As Teigha.DatabaseServices.Database = Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument.Database
+        Dim layoutName As String = "OUTLINE" & Now.Ticks
+        Dim stored As New clsARDViewport With {.scaleP = 1}
+        Using tr As Teigha.DatabaseServices.Transaction = db.TransactionManager.StartTransaction()
+            Dim lay As Teigha.DatabaseServices.Layout = tr.GetObject(Teigha.DatabaseServices.LayoutManager.Current.CreateLayout(layoutName), Teigha.DatabaseServices.OpenMode.ForRead)
+            Dim space As Teigha.DatabaseServices.BlockTableRecord = tr.GetObject(lay.BlockTableRecordId, Teigha.DatabaseServices.OpenMode.ForWrite)
+            Dim vp As New Teigha.DatabaseServices.Viewport With {.CenterPoint = New Teigha.Geometry.Point3d(150, 100, 0), .Width = 200, .Height = 100,
+                                                                 .ViewHeight = 50, .ViewTarget = New Teigha.Geometry.Point3d(1000, 500, 0)}
+            space.AppendEntity(vp)
+            tr.AddNewlyCreatedDBObject(vp, True)
+            stored.viewPortHandle6 = vp.Handle.Value
+            tr.Commit()
+        End Using
+        zdat.viewports.read()
+        zdat.viewports.vp.Add(stored)
+        Try
+            clsACW.returnallViewports(New List(Of String) From {layoutName})
+        Finally
+            zdat.viewports.vp.Remove(stored)
+            Using tr As Teigha.DatabaseServices.Transaction = db.TransactionManager.StartTransaction()
+                CType(tr.GetObject(db.LayoutDictionaryId, Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.DBDictionary).Remove(layoutName)
+                tr.Commit()
+            End Using
+        End Try
+        Dim xs = stored.poly.coords.Select(Function(p) p.X), ys = stored.poly.coords.Select(Function(p) p.Y)
+        Assert.Equal(100, xs.Max() - xs.Min(), 6)
+        Assert.Equal(50, ys.Max() - ys.Min(), 6)
+    End Sub
 End Class
