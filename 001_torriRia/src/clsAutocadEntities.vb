@@ -434,7 +434,6 @@ Public Class clsAutocadEntities
         Dim document, doc1 As Bricscad.ApplicationServices.Document
         Dim ocount As Integer
         Dim lockedList As New Dictionary(Of String, clsCHangedLayerSTate)
-        clsACW.fixLayerStates(lockedList)
         Dim doc As Bricscad.ApplicationServices.Document
         Dim dl1 As Bricscad.ApplicationServices.DocumentLock = Nothing
         Dim layerPrefix As String
@@ -445,6 +444,7 @@ Public Class clsAutocadEntities
             ' In layers-only mode an empty list could match nothing, so the scan is not run.
             If layerlist.Count = 0 Then Return
         End If
+        clsACW.fixLayerStates(lockedList)
         ' Splits the layer filter into exact names and prefix patterns. Exact names are stored
         ' upper-cased so they match the upper-cased entity layer in the Contains test below.
         Dim layerListNoStar As New List(Of String)

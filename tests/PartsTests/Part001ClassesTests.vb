@@ -112,4 +112,21 @@ Public Class Part001ClassesTests
         Assert.Equal(100, xs.Max() - xs.Min(), 6)
         Assert.Equal(50, ys.Max() - ys.Min(), 6)
     End Sub
+
+    ' A layers-only scan given no layers leaves a frozen, locked layer frozen and locked.
+    <Fact>
+    Public Sub ScanLayersOnly_NoLayersListedLeavesLayerStatesAsTheyWere()
+        Dim layer = clsACW.acadDWG().Layers.Add("KEPT" & Now.Ticks)
+        layer.Freeze = True
+        layer.Lock = True
+        Try
+            Call New clsAutocadEntities().scanDrawingReturnTagTextsAndLayers("", New List(Of String), modEnums.taggedselection.layersonly, New List(Of clsTags))
+            Assert.True(layer.Freeze)
+            Assert.True(layer.Lock)
+        Finally
+            layer.Lock = False
+            layer.Freeze = False
+            layer.Delete()
+        End Try
+    End Sub
 End Class
