@@ -222,8 +222,6 @@ Public Class clsEd2Tab32
         AddHandler chk030DisplayonCrossSection_x6.CheckedChanged, Sub() dataEdit()
         AddHandler cbo030Active_x7.SelectedIndexChanged, Sub() dataEdit()
 
-        AddHandler cmd030Colour_x4.Click, Sub() buttonLowerColour()
-
     End Sub
 
     ''' <summary>

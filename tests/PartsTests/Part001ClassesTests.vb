@@ -129,4 +129,19 @@ Public Class Part001ClassesTests
             layer.Delete()
         End Try
     End Sub
+
+    ' One click on the line type editor's colour button raises buttonColour once.
+    <Fact>
+    Public Sub LineTypeEditor_ColourButtonRaisesItsEventOncePerClick()
+        Using frm As New Form
+            Dim panel As New Panel
+            frm.Controls.Add(panel)
+            Dim editor As New clsEd2Tab32(panel, "1")
+            Dim raised As Integer
+            AddHandler editor.buttonColour, Sub(b) raised += 1
+            frm.Show()
+            editor.cmd030Colour_x4.PerformClick()
+            Assert.Equal(1, raised)
+        End Using
+    End Sub
 End Class
