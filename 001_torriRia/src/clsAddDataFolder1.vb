@@ -246,7 +246,7 @@ Public Class clsAddDataFolder1
         For Each sh As clsAddDataFolder0 In SharedFiles
             Dim scan As New clsscanlistAndNames
             scan.scanfolder = pbFixed(sh.filePath)
-            sh.returnSurfaceNames(scan.listofnames)
+            sh.returnDrainageNames(scan.listofnames)
             If scan.listofnames.Count > 0 Then
                 ct.Add(scan)
             End If

@@ -144,4 +144,20 @@ Public Class Part001ClassesTests
             Assert.Equal(1, raised)
         End Using
     End Sub
+
+    ' The drainage list of a shared folder gives its drainage names, not its checked surfaces.
+    <Fact>
+    Public Sub AddDataFolder_DrainageListGivesTheDrainageNames()
+        Dim folders As New clsAddDataFolder1
+        Using grid As New DataGridView
+            grid.Columns.Add("path", "path")
+            grid.Rows.Add(IO.Path.GetTempPath())
+            folders.readFromForm(grid)
+        End Using
+        folders.SharedFiles(0).addNewEntry(New clsroadAndType With {.roadname = "S1", .roadtype = "<SURFACE>", .checked = "1"})
+        folders.SharedFiles(0).addNewEntry(New clsroadAndType With {.roadname = "D1", .roadtype = "<DRAINAGE>", .checked = "1"})
+        Dim found = folders.returnDrainageList()
+        Assert.Single(found)
+        Assert.Equal({"D1"}, found(0).listofnames)
+    End Sub
 End Class
