@@ -1198,7 +1198,7 @@ Public Class clsChainageKeyList1
         If superOK = True Then
             ' Example: with 17 entries, count is 16, blocks start at 1 and 9, and reads go up to
             ' index 16.
-            count = CInt((superChains.Count - 1) / 8)
+            count = (superChains.Count - 1) \ 8
             count = count * 8
             For I As Integer = 1 To count Step 8
                 If super.chkH1 = "1" Then

@@ -160,4 +160,17 @@ Public Class Part001ClassesTests
         Assert.Single(found)
         Assert.Equal({"D1"}, found(0).listofnames)
     End Sub
+
+    ' Thirteen super stations hold one block of eight after the skipped slot 0: the block is read
+    ' and nothing past the list's end.
+    <Fact>
+    Public Sub ChainageKeyList_SuperStationsReadOnlyWholeBlocks()
+        Dim supers As New List(Of Double)
+        For i As Integer = 0 To 12
+            supers.Add(100 + i)
+        Next
+        Dim keys As New clsChainageKeyList1("G", IO.Path.GetTempPath() & "none.chm", Nothing, "R", supers, False)
+        keys.setupsuper()
+        Assert.Equal({101.0, 102, 103, 104, 105, 106, 107, 108}, keys.totalList.chList.Values.Select(Function(c) c.chainage).OrderBy(Function(c) c).ToArray())
+    End Sub
 End Class
