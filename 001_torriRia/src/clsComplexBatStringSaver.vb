@@ -217,9 +217,10 @@ Public Class clsComplexBatStringSaver
 		
 		Call filePutASC(myFileWrite,UBound(cutdata))
 		For c = 1 To UBound(cutdata)
-			' Assigning the structure copies only the Data reference. The conversion below also
-			' changes the lines held in memory.
+			' Assigning the structure copies only the Data reference, so Data is copied before the
+			' conversion below, which leaves the lines held in memory unchanged.
 			wS = cutdata(c)
+			wS.Data = VB6.CopyArray(wS.Data)
 			For r = 1 To UBound(wS.Data)
 				wS.Data(r) = subNumbers(wS.Data(r))
 			Next 
@@ -233,6 +234,7 @@ Public Class clsComplexBatStringSaver
 		Call filePutASC(myFileWrite,UBound(fillData))
 		For c = 1 To UBound(fillData)
 			wS = fillData(c)
+			wS.Data = VB6.CopyArray(wS.Data)
 			For r = 1 To UBound(wS.Data)
 				wS.Data(r) = subNumbers(wS.Data(r))
 			Next 

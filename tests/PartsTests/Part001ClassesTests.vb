@@ -173,4 +173,15 @@ Public Class Part001ClassesTests
         keys.setupsuper()
         Assert.Equal({101.0, 102, 103, 104, 105, 106, 107, 108}, keys.totalList.chList.Values.Select(Function(c) c.chainage).OrderBy(Function(c) c).ToArray())
     End Sub
+
+    ' Saving the cut and fill lists leaves the lines held in memory as they were given.
+    <Fact>
+    Public Sub ComplexBatStringSaver_SavingKeepsTheLinesInMemory()
+        Dim saver As New clsComplexBatStringSaver With {.fileName = IO.Path.GetTempPath() & "batters" & Now.Ticks & ".txt"}
+        saver.passInData("A", {"", "Stop"}, modEnums.complexBattersCutFillEnum.cut)
+        saver.writeOutData()
+        Dim lines() As String = Nothing
+        saver.returnData("A", lines, modEnums.complexBattersCutFillEnum.cut)
+        Assert.Equal({"", "Stop"}, lines)
+    End Sub
 End Class
