@@ -8,11 +8,11 @@ Public Class clsPlotItemEdit1
     End Sub
 
     ''' <summary>
-    ''' Returns the first item whose editItem5 matches, or Nothing if none does.
+    ''' Returns the first item on line lineID whose editItem5 matches, or Nothing if none does.
     ''' </summary>
     Public Function searchFor(lineID As String, editItem As String) As clsPlotItemEdit0
         For Each item In allTextOneItem
-            If item.editItem5 = editItem Then Return item
+            If item.lineIDInStyle4 = lineID AndAlso item.editItem5 = editItem Then Return item
         Next
         Return Nothing
     End Function

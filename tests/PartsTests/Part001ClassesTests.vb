@@ -184,4 +184,13 @@ Public Class Part001ClassesTests
         saver.returnData("A", lines, modEnums.complexBattersCutFillEnum.cut)
         Assert.Equal({"", "Stop"}, lines)
     End Sub
+
+    ' Two lines of a label style edit the same item: the search gives the edit of the line asked for.
+    <Fact>
+    Public Sub PlotItemEdit_SearchTakesTheLineAskedFor()
+        Dim edits As New clsPlotItemEdit1
+        edits.allTextOneItem.Add(New clsPlotItemEdit0 With {.lineIDInStyle4 = "0", .editItem5 = "CH", .newText = "first"})
+        edits.allTextOneItem.Add(New clsPlotItemEdit0 With {.lineIDInStyle4 = "1", .editItem5 = "CH", .newText = "second"})
+        Assert.Equal("second", edits.searchFor("1", "CH").newText)
+    End Sub
 End Class
