@@ -9,8 +9,8 @@ Imports torriRia.modStandardRoutines
 Partial Public Class clsDelaunay
 
 
-    Public Sub intersectTriangles(ByVal triNum1 As Integer, ByVal othersurface2 As clsDelaunay,
-                                      ByVal trilist2 As List(Of Integer), ByVal tolerance As Double)
+    Public Function intersectTriangles(ByVal triNum1 As Integer, ByVal othersurface2 As clsDelaunay,
+                                      ByVal trilist2 As List(Of Integer), ByVal tolerance As Double) As List(Of clsTrianglePoint)
         Dim ax As Double, ay As Double, bx As Double, by As Double
         Dim cx As Double, cy As Double
         Dim pt As New clsXYDistOffset
@@ -202,7 +202,8 @@ Partial Public Class clsDelaunay
             pL(i).angle = myUtility.calcbearing(pL(0).x, pL(0).y, pL(i).x, pL(i).y)
         Next i
         pL.Sort()
-    End Sub
+        Return pL
+    End Function
 
 
     ''' <summary>

@@ -193,4 +193,27 @@ Public Class Part001ClassesTests
         edits.allTextOneItem.Add(New clsPlotItemEdit0 With {.lineIDInStyle4 = "1", .editItem5 = "CH", .newText = "second"})
         Assert.Equal("second", edits.searchFor("1", "CH").newText)
     End Sub
+
+    ''' <summary>A square surface of side 100 from (x0, y0), named afresh each run.</summary>
+    Private Shared Function Square(x0 As Double, y0 As Double) As Integer
+        Dim name As String = "SQ" & x0 & "-" & Now.Ticks
+        CSDApi.Utilities.CreateCSDSurface("", name, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(x0, y0, 10),
+            New BELVETECGeom.point(x0 + 100, y0, 11), New BELVETECGeom.point(x0 + 100, y0 + 100, 12), New BELVETECGeom.point(x0, y0 + 100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
+        Return zdat.mysurface.findSurface(name)
+    End Function
+
+    ' Two triangles of two surfaces, one square shifted half its size over the other, overlap:
+    ' the overlap's corners are handed back, each within both triangles.
+    <Fact>
+    Public Sub IntersectTriangles_ReturnsTheOverlapsCorners()
+        Dim one As clsDelaunay = zdat.mysurface.getSurfaceByNo(Square(0, 0))
+        Dim other As clsDelaunay = zdat.mysurface.getSurfaceByNo(Square(50, 0))
+        Dim tri1 As Integer = one.findStartingTriangle(75, 50)
+        Dim tri2 As Integer = other.findStartingTriangle(75, 50)
+        Dim corners As List(Of clsTrianglePoint) = one.intersectTriangles(tri1, other, New List(Of Integer) From {tri2}, 0.001)
+        Assert.True(corners.Count >= 3)
+        For Each c As clsTrianglePoint In corners
+            Assert.True(one.pointInTriangle(tri1, c.x, c.y) AndAlso other.pointInTriangle(tri2, c.x, c.y), c.x & "," & c.y)
+        Next
+    End Sub
 End Class
