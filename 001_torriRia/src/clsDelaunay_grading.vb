@@ -598,7 +598,7 @@ Partial Public Class clsDelaunay
         Next
     End Sub
 
-    Public Function getslope(ByVal x As Double, ByVal y As Double, ByVal deleted As Boolean) As clsSurfaceSlope
+    Public Function getslope(ByVal x As Double, ByVal y As Double, ByRef deleted As Boolean) As clsSurfaceSlope
         Dim tri As Integer = findStartingTriangle(x, y)
         Dim slope, direction As Double
         triangleDirectionAndSlope(tri, direction, slope)

@@ -202,6 +202,15 @@ Public Class Part001ClassesTests
         Return zdat.mysurface.findSurface(name)
     End Function
 
+    ' A point off the surface's points lies in a deleted triangle: it has no slope, as a point
+    ' outside the surface has none; a point on the surface has one.
+    <Fact>
+    Public Sub SurfaceSlope_IsNoneInADeletedTriangle()
+        Dim number As Integer = Square(0, 0)
+        Assert.NotNull(zdat.mysurface.getSlope(number, 60, 30))
+        Assert.Null(zdat.mysurface.getSlope(number, 150, 50))
+    End Sub
+
     ' Two triangles of two surfaces, one square shifted half its size over the other, overlap:
     ' the overlap's corners are handed back, each within both triangles.
     <Fact>
