@@ -134,7 +134,9 @@ Partial Public Class clsMySurfaces
         Dim nodes As XmlNodeList = doc.GetElementsByTagName(tagName)
         For Each node As XmlNode In nodes
             For Each childNode As XmlNode In node.ChildNodes()
-                itemName.Add(CType(CObj(childNode.InnerText), ITrimming))
+                Dim mmItem As ITrimming = Nothing
+                modMMClassFactory.modelManClassFactory(childNode.InnerText, mmItem)
+                If mmItem IsNot Nothing Then itemName.Add(mmItem)
             Next
 
         Next

@@ -225,4 +225,15 @@ Public Class Part001ClassesTests
             Assert.True(one.pointInTriangle(tri1, c.x, c.y) AndAlso other.pointInTriangle(tri2, c.x, c.y), c.x & "," & c.y)
         Next
     End Sub
+
+    ' A model manager entry of a surface's definition is read back as the entry it was saved as.
+    <Fact>
+    Public Sub LoadContents_ReadsAModelManagerEntryBack()
+        Dim entry As New clsModelManExcludeRoad With {.cboRoadNameToExclude = "R9", .chkCommandIsActive = "1"}
+        Dim doc As New System.Xml.XmlDocument
+        doc.LoadXml("<Surface><ModelManager><Layer>" & System.Security.SecurityElement.Escape(entry.makeStr1()) & "</Layer></ModelManager></Surface>")
+        Dim read As New List(Of RoadsDrainsCommunicator.ITrimming)
+        zdat.mysurface.loadCOntents(doc, "ModelManager", read)
+        Assert.Equal(entry.makeStr1(), read.Single().makeStr1())
+    End Sub
 End Class
