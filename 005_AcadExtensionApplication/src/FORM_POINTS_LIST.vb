@@ -52,8 +52,9 @@ Public Class FORM_POINTS_LIST
             .Columns(3).Width = 120
             .Columns(4).Width = 100
             .Columns(5).Width = 80
-            ' Width 1 keeps the row-index column nearly hidden while still holding a value.
-            .Columns(6).Width = 1
+            ' The least width allowed keeps the row-index column nearly hidden while still holding
+            ' a value.
+            .Columns(6).Width = .Columns(6).MinimumWidth
 
 
             .Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight

@@ -451,6 +451,21 @@ Public Class Part005JobsTests
                      File.ReadAllLines(AccessFileName)(0))
     End Sub
 
+    ' PTLIST: the points list opens with the drawing's points in its grid.
+    <Fact>
+    Public Sub Points_ListedInThePointsListGrid()
+        Import(Site)
+        Answering(Sub() xrecords_class.listpointgroups())
+        get_all_blockpts()
+        Dim list As New FORM_POINTS_LIST()
+        list.Show()
+        Dim grid As DataGridView = CType(list.Controls.Find("DataGridView1", True).Single(), DataGridView)
+        Dim northings As String() = grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(2).Value)).ToArray()
+        list.Close()
+        Assert.Equal(6, northings.Length)
+        Assert.Contains("5000.500", northings)
+    End Sub
+
     ' PTGROUPS: a point group is kept in the drawing beside the two standard ones, listed, and deleted.
     <Fact>
     Public Sub PointGroups_CreatedListedAndDeleted()
