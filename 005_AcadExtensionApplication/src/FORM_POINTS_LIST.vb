@@ -291,10 +291,11 @@ Public Class FORM_POINTS_LIST
                     AccessFileName = SaveFileDialog1.FileName
                     Me.Hide()
                     ' The second argument is a column-layout code. Here item 2 passes 0, item 3
-                    ' passes 2 and item 4 passes 1, so the codes do not follow the list order.
+                    ' passes 2, item 4 passes 1 and item 5 passes 3, so the codes do not follow the
+                    ' list order.
                     exportCSV(temppointgroup, 0)
-                    ' The CSV cases show the form again after writing. The SDR and ARE cases leave
-                    ' it hidden.
+                    ' The CSV cases show the form again after writing. The SDR, GSI and ARE cases
+                    ' leave it hidden.
                     Me.Show()
                 End If
 
@@ -323,6 +324,28 @@ Public Class FORM_POINTS_LIST
                     Me.Show()
                 End If
 
+            Case 5
+                SaveFileDialog1.Filter = "CSV (N,E,Z,C)|*.CSV"
+
+                response = SaveFileDialog1.ShowDialog()
+
+                If response = System.Windows.Forms.DialogResult.OK Then
+                    AccessFileName = SaveFileDialog1.FileName
+                    Me.Hide()
+                    exportCSV(temppointgroup, 3)
+                    Me.Show()
+                End If
+
+            Case 6
+                SaveFileDialog1.Filter = "GSI|*.GSI"
+
+                response = SaveFileDialog1.ShowDialog()
+
+                If response = System.Windows.Forms.DialogResult.OK Then
+                    AccessFileName = SaveFileDialog1.FileName
+                    exportgsi(temppointgroup)
+
+                End If
 
             Case 7
                 SaveFileDialog1.Filter = "ARE|*.ARE"

@@ -466,6 +466,27 @@ Public Class Part005JobsTests
         Assert.Contains("5000.500", northings)
     End Sub
 
+    ' PTLIST's Export: the northing-first CSV without numbers and the GSI format each write the drawing's points.
+    <Fact>
+    Public Sub Export_PointsListWritesNoNumberCsvAndGsi()
+        Import(Site)
+        Answering(Sub() xrecords_class.listpointgroups())
+        get_all_blockpts()
+        Dim csv As String = Path.ChangeExtension(Temp(".tmp"), ".csv"), gsi As String = Path.ChangeExtension(Temp(".tmp"), ".gsi")
+        Dim list As New FORM_POINTS_LIST()
+        list.Show()
+        Dim formats As ComboBox = CType(list.Controls.Find("ComboBox_exportgroup", True)(0), ComboBox)
+        Dim export As Button = CType(list.Controls.Find("Button2", True)(0), Button)
+        Typed("3")
+        formats.SelectedIndex = 5
+        Answering(Sub() export.PerformClick(), csv)
+        formats.SelectedIndex = 6
+        Answering(Sub() export.PerformClick(), gsi)
+        list.Close()
+        Assert.Contains("5000.500,1010.000,10.150,KERB1", File.ReadAllLines(csv))
+        Assert.Equal(6, File.ReadAllLines(gsi).Length)
+    End Sub
+
     ' PTGROUPS: a point group is kept in the drawing beside the two standard ones, listed, and deleted.
     <Fact>
     Public Sub PointGroups_CreatedListedAndDeleted()
