@@ -274,8 +274,8 @@ End Sub
 ''' <summary>
 ''' Zero and positive depths search fillList, and negative depths search cutList by magnitude. False
 ''' is returned only when the chosen list is empty. A match against entries jj and jj+1 gives the
-''' template of entry jj. Example with depths 0.5(A), 2(B), 5(C): depth 1 gives A and depth 3 gives
-''' B. Depth 7 or 0.2 matches no band and falls through to C.
+''' template of entry jj+1, whose band that is. Example with depths 0.5(A), 2(B), 5(C): depth 0.2
+''' gives A, depth 1 gives B and depth 3 gives C. Depth 7 matches no band and falls through to C.
 ''' </summary>
 Public Function findTemplate(ByVal depth As Double, ByRef template As String) As Boolean
 
@@ -286,10 +286,10 @@ Public Function findTemplate(ByVal depth As Double, ByRef template As String) As
         If UBound(fillList) = 0 Then
             Return False
         End If
-        For jj As Integer = 1 To UBound(fillList) - 1
+        For jj As Integer = 0 To UBound(fillList) - 1
             toll = 0.0002
             If inBetweenWithTolerance(depth, fillList(jj).depth, fillList(jj + 1).depth, toll) Then
-                template = fillList(jj).template
+                template = fillList(jj + 1).template
                 Return True
             End If
         Next
@@ -301,10 +301,10 @@ Public Function findTemplate(ByVal depth As Double, ByRef template As String) As
             Return False
         End If
         depth = Math.Abs(depth)
-        For jj As Integer = 1 To UBound(cutList) - 1
+        For jj As Integer = 0 To UBound(cutList) - 1
             toll = 0.0002
             If inBetweenWithTolerance(depth, cutList(jj).depth, cutList(jj + 1).depth, toll) Then
-                template = cutList(jj).template
+                template = cutList(jj + 1).template
                 Return True
             End If
 

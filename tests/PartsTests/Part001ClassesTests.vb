@@ -236,4 +236,22 @@ Public Class Part001ClassesTests
         zdat.mysurface.loadCOntents(doc, "ModelManager", read)
         Assert.Equal(entry.makeStr1(), read.Single().makeStr1())
     End Sub
+
+    ' Fill bands ending at 0.5 (A), 2 (B) and 5 (C), and the same in cut: a depth takes the band
+    ' that covers it, from the depth below to its own.
+    <Fact>
+    Public Sub OptimiseTemplate_ADepthTakesTheBandThatCoversIt()
+        Dim bands As New clsOptimiseTemplate
+        bands.fillGridData = "0.5|A|\#@2|B|\#@5|C|\#@"
+        bands.cutGridData = bands.fillGridData
+        bands.makeList(bands.fillGridData, bands.fillList)
+        bands.makeList(bands.cutGridData, bands.cutList)
+        Dim found As New List(Of String)
+        For Each depth As Double In {0.2, 1, 3, 7, -1}
+            Dim template As String = Nothing
+            Assert.True(bands.findTemplate(depth, template))
+            found.Add(template)
+        Next
+        Assert.Equal({"A", "B", "C", "C", "B"}, found)
+    End Sub
 End Class
