@@ -211,8 +211,8 @@ Public Class clsSuper
             .values(5).radius = 700 : .values(5).transLen = 70
             .values(6).radius = 800 : .values(6).transLen = 60
             .values(7).radius = 900 : .values(7).transLen = 55
-            .values(8).radius = 400 : .values(8).transLen = 1000
-            .values(9).radius = 50 : .values(9).transLen = 115
+            .values(8).radius = 1000 : .values(8).transLen = 50
+            .values(9).radius = 1000 : .values(9).transLen = 50
             .values(10).radius = 1200 : .values(10).transLen = 40
             .values(11).radius = 1500 : .values(11).transLen = 35
             .values(12).radius = 1800 : .values(12).transLen = 30

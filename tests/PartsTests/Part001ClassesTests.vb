@@ -254,4 +254,20 @@ Public Class Part001ClassesTests
         Next
         Assert.Equal({"A", "B", "C", "C", "B"}, found)
     End Sub
+
+    ' India, plain terrain, 100 km/h: a radius between the table's 900 and 1200 rows takes the
+    ' transition length of the row at or below it.
+    <Fact>
+    Public Sub Super_IndiaPlain100TakesTheRowBelowTheRadius()
+        Dim super As New clsSuper With {.country = "INDIA", .terrainClassification = "PLAIN", .speed = 100}
+        Dim found As New List(Of String)
+        For Each radius As Double In {950, 1100}
+            Dim reqRadius, length As Double
+            Dim flag As Integer
+            super.radius = radius
+            super.lookUpIndiaSuper(reqRadius, length, flag)
+            found.Add(reqRadius & "|" & length & "|" & flag)
+        Next
+        Assert.Equal({"900|55|0", "1000|50|0"}, found)
+    End Sub
 End Class
