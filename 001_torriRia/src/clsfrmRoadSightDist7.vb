@@ -38,12 +38,12 @@ Public Class clsfrmRoadSightDist7
         currentRoad.name.userName = selectedRoadName
 
         currentRoad.speedTable.read()
+        ' Runs before readInSuper, so the tables are built from the file name that the road's
+        ' speed file stores.
+        readSuperData()
         ' mysuper must exist before setUpForm, because fillFlexCombos calls setUpSuperMaxECombo,
         ' which reads from it.
         readInSuper()
-        ' Runs after readInSuper, so the tables are built from the stored file name before the
-        ' speed file's name is loaded into the road data.
-        readSuperData()
 
         setUpForm()
         Try

@@ -391,4 +391,28 @@ Public Class Part001CommandsTests
         Assert.Equal("P1", CType(reread.profileManager.formBandlist.Single(), DATfrmProfileManagerSimple).txtsProfileName.text)
     End Sub
 
+    ' A road whose speed file names a superelevation file (9% at 60): the dialog's Max Super
+    ' column offers that file's values, not those of the default file (6%).
+    <Fact>
+    Public Sub RoadSight_OffersTheMaxSuperOfTheRoadsStoredFile()
+        Dim road As String = "Test" & Now.Ticks
+        Dim superFile As String = pbFixed(zdat.filePaths.commonFolder) & "ARD-" & road & ".txt"
+        Dim speedFile As String = zdat.filePaths.datafolder & "Speed-" & road & ".txt"
+        Dim lines(25) As String
+        lines(17) = Path.GetFileName(superFile)
+        File.WriteAllLines(superFile, {"9,60", "100,9,40"})
+        File.WriteAllLines(speedFile, lines)
+        Dim offered As New List(Of String)
+        Try
+            Run("", Sub(f)
+                        offered.AddRange(CType(CType(f.Controls.Find("flexRoadSpeeds", True)(0), DataGridView).Columns(1), DataGridViewComboBoxColumn).Items.Cast(Of String))
+                        f.Close()
+                    End Sub, Sub() Call New clsfrmRoadSightDist7 With {.selectedRoadName = road}.showForm())
+        Finally
+            File.Delete(superFile) : File.Delete(speedFile)
+        End Try
+        Assert.Contains("9", offered)
+        Assert.DoesNotContain("6", offered)
+    End Sub
+
 End Class
