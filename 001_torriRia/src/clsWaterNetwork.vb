@@ -510,7 +510,7 @@ Public Class clsWaterNetwork
         ' swallowed.
         Try
             exportToEpaNet = New clsWaterexporttoepanet(Nothing)
-            exportToEpaNet.breakString(myStrings(1))
+            exportToEpaNet.breakString(Strings.Split(myStrings(1), "/*\")(1))
         Catch ex As Exception
 
         End Try

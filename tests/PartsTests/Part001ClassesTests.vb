@@ -270,4 +270,16 @@ Public Class Part001ClassesTests
         Next
         Assert.Equal({"900|55|0", "1000|50|0"}, found)
     End Sub
+
+    ' A water network's second line, its export settings, reads back as it was written.
+    <Fact>
+    Public Sub WaterNetwork_ExportSettingsReadBackAsWritten()
+        Dim net As New clsWaterNetwork With {.GUID = "W" & Now.Ticks, .exportToEpaNet = New clsWaterexporttoepanet(Nothing)}
+        net.exportToEpaNet.folderLocation = "C:\epanet\"
+        net.exportToEpaNet.cboNodeBlock = "NODE"
+        net.writeNetwork()
+        net.readnetwork()
+        Assert.Equal("C:\epanet\", net.exportToEpaNet.folderLocation)
+        Assert.Equal("NODE", net.exportToEpaNet.cboNodeBlock)
+    End Sub
 End Class
