@@ -204,7 +204,7 @@ Public Class clsSuperSurfaceMerge1
             sNum = zdat.mysurface.findSurface(ss)
             If sNum > 0 Then
                 thisSlope = zdat.mysurface.getSlope(sNum, x, y)
-                If thisSlope.slope > -1.0E+29 Then
+                If thisSlope IsNot Nothing AndAlso thisSlope.slope > -1.0E+29 Then
                     Return thisSlope
                 End If
             End If

@@ -203,12 +203,17 @@ Public Class Part001ClassesTests
     End Function
 
     ' A point off the surface's points lies in a deleted triangle: it has no slope, as a point
-    ' outside the surface has none; a point on the surface has one.
+    ' outside the surface has none; a point on the surface has one. A merged surface takes the
+    ' slope of the first of its surfaces that holds the point.
     <Fact>
     Public Sub SurfaceSlope_IsNoneInADeletedTriangle()
         Dim number As Integer = Square(0, 0)
         Assert.NotNull(zdat.mysurface.getSlope(number, 60, 30))
         Assert.Null(zdat.mysurface.getSlope(number, 150, 50))
+        Dim other As Integer = Square(200, 0)
+        Dim names As New List(Of String) From {zdat.mysurface.name(number), zdat.mysurface.name(other)}
+        Dim merged As clsSurfaceSlope = New clsSuperSurfaceMerge1().computeSlope(names, 260, 30)
+        Assert.Equal(zdat.mysurface.getSlope(other, 260, 30).slope, merged.slope, 9)
     End Sub
 
     ' Two triangles of two surfaces, one square shifted half its size over the other, overlap:
