@@ -2078,10 +2078,6 @@ Public Class frmRoadProfilePlotting
             update()
         End If
     End Sub
-    ''' <summary>
-    ''' Unlike the other add methods, this one neither assigns an ID nor appends the item. After OK
-    ''' it only refreshes the grid and marks for update.
-    ''' </summary>
     Sub rawOption79()
 
         Dim frm As New frmProfRaw79
@@ -2093,15 +2089,13 @@ Public Class frmRoadProfilePlotting
         frm.writeToForm()
         If BricsCADSPApplication.ShowModalDialog(frm) = DialogResult.OK Then
             frm.ReadFromForm()
+            frm.passedinClass.data.txtIDrawingID = getNextPlotItemID()
+            plotItems.plotProfilesAdd(frm.passedinClass)
             plotItems.writetogrid(flexProfilePlotting)
             showUpdateButton()
             update()
         End If
     End Sub
-    ''' <summary>
-    ''' Unlike the other edit methods, this one also assigns a new ID and appends the edited item to
-    ''' the list after OK.
-    ''' </summary>
     Public Sub editrawOption79()
         Dim frm As New frmProfRaw79
         Dim i As Integer = flexProfilePlotting.CurrentCell.RowIndex
@@ -2110,8 +2104,6 @@ Public Class frmRoadProfilePlotting
         frm.writeToForm()
         If BricsCADSPApplication.ShowModalDialog(frm) = DialogResult.OK Then
             frm.ReadFromForm()
-            frm.passedinClass.data.txtIDrawingID = getNextPlotItemID()
-            plotItems.plotProfilesAdd(frm.passedinClass)
             plotItems.writetogrid(flexProfilePlotting)
             showUpdateButton()
             update()

@@ -335,4 +335,32 @@ Public Class Part001ProfileTests
         Assert.True(File.Exists(pbFixed(zdat.filePaths.datafolder) & "Roads/R1/objectProfile.objProfile"))
     End Sub
 
+    ' An Option 79 band picked on the screen joins the list once, and an edit of it keeps it
+    ' there once.
+    <Fact>
+    Public Sub RoadProfile_Option79BandAddedOnceAndKeptOnceOnEdit()
+        Dim added As Integer = -1, edited As Integer = -1
+        RunCommand(AddressOf New torriRiaCommands().roadProfile, "R1" & vbLf,
+                   Sub(f)
+                       If TypeOf f Is frmProfRaw79 Then
+                           Ctl(Of Button)(f, "cmdOK").PerformClick()
+                       ElseIf TypeOf f Is frmRoadProfilePlotting Then
+                           Dim items = CType(f, frmRoadProfilePlotting).plotItems.plotProfiles
+                           Dim before As Integer = items.Count
+                           Ctl(Of ComboBox)(f, "cboUpdateMethod").Text = "Manual Update"
+                           CType(f, frmRoadProfilePlotting).rawOption79()
+                           added = items.Count - before
+                           Dim grid = Ctl(Of DataGridView)(f, "flexProfilePlotting")
+                           grid.CurrentCell = grid.Rows(items.Count - 1).Cells(0)
+                           Ctl(Of Button)(f, "cmdEdit").PerformClick()
+                           edited = items.Count - before
+                           While items.Count > before
+                               items.RemoveAt(items.Count - 1)
+                           End While
+                       End If
+                   End Sub)
+        Assert.Equal(1, added)
+        Assert.Equal(1, edited)
+    End Sub
+
 End Class
