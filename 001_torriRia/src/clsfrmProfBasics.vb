@@ -735,7 +735,7 @@ Public Class clsfrmProfBasics
                     Else
                         ansus = wrkJustifyus = "RIGHT"
                         If ansus = True Then
-                            .x = -localSettings.xrightDrawText.plotted + data.txtdXOffset
+                            .x = basicSettings.maximumXValuePlotted + basicSettings.basicClass.data.txtDTextStartEndOffset + data.txtdXOffset
                             .y = basicSettings.positionOfTopLine + basicSettings.basicClass.data.txtDTextAboveBelowOffset + data.txtdYOffset
                             wrkTextJustus = UCase(data.cboTextJustification)
                             ans2us = wrkTextJustus = "LEFT"

@@ -363,4 +363,18 @@ Public Class Part001ProfileTests
         Assert.Equal(1, edited)
     End Sub
 
+    ' The datum figure set to the right of a profile drawn without section classes stands past
+    ' the plot's right end (120), as the left setting puts it before the start.
+    <Fact>
+    Public Sub ProfileDatum_SetRightStandsPastThePlotsEnd()
+        Dim basics As New clsfrmProfBasics
+        basics.data.cboDatumJustify = "Right"
+        Dim common As New clsFrmProfilePlotCommonData With {.datumLevel = 100, .maximumXValuePlotted = 120}
+        common.passInBasicSettings(basics)
+        basics.setCommonSettings(common)
+        Dim plotting As New List(Of clsMyObjectCollection)
+        basics.drawTheDataNow(0, 0, 0, plotting, False, New clsFrmOriginAdjustments)
+        Assert.Equal(120 + basics.data.txtDTextStartEndOffset + basics.data.txtdXOffset, plotting(0).text(0).x, 6)
+    End Sub
+
 End Class
