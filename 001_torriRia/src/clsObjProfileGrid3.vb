@@ -267,11 +267,11 @@ Public Class clsObjProfileGrid3
 
         ' Default justification codes. The label routines read 2 as left, 3 as right and anything
         ' else as centred.
-        cboLevelMajorJust.setTextAndCompute(3, 3)
-        cboLevelMinorJust.setTextAndCompute(3, 3)
+        cboLevelMajorJust.setTextAndCompute(2, 2)
+        cboLevelMinorJust.setTextAndCompute(2, 2)
 
-        cboLevelMajorJustRight.setTextAndCompute(2, 2)
-        cboLevelMinorJustRight.setTextAndCompute(2, 2)
+        cboLevelMajorJustRight.setTextAndCompute(3, 3)
+        cboLevelMinorJustRight.setTextAndCompute(3, 3)
 
         cboChainMajorJust.setTextAndCompute(4, 4)
         cboChainMinorJust.setTextAndCompute(4, 4)

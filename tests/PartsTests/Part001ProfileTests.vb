@@ -377,4 +377,24 @@ Public Class Part001ProfileTests
         Assert.Equal(120 + basics.data.txtDTextStartEndOffset + basics.data.txtdXOffset, plotting(0).text(0).x, 6)
     End Sub
 
+    ' A new grid's level figures stand outside it: on the right edge (100) they run on from their
+    ' tick, on the left edge (0) they end at theirs.
+    <Fact>
+    Public Sub ProfileGrid_LevelFiguresStandOutsideTheGrid()
+        Dim locals As New clsObjLocals With {.datumElevation = 100, .maxminOfData4 = New clsMaxMinVals With {.xmin = 0, .ymax = 110}}
+        Dim grid As New clsObjProfileGrid3(False, 3) With {.parent = New clsObjPlotItems1(New clsObjGlobals With {.xScale = 1, .yScale = 1}, locals, True)}
+        grid.txtdIntervalHM.setTextAndCompute("20")
+        grid.txtdIntervalHS.setTextAndCompute("10")
+        grid.txtdIntervalVM.setTextAndCompute("10")
+        grid.txtdIntervalVS.setTextAndCompute("5")
+        grid.txtdTickVM.setTextAndCompute("1")
+        grid.txtdTextSizeVM.setTextAndCompute("2")
+        grid.roundChainages(0, 100)
+        grid.lowYValue()
+        Dim plotting As New clsMyObjectCollection
+        grid.plotHorizontals(plotting)
+        Assert.Equal("TextLeft", String.Join(",", plotting.text.Where(Function(t) t.x > 50).Select(Function(t) t.horizontalMode).Distinct()))
+        Assert.Equal("TextRight", String.Join(",", plotting.text.Where(Function(t) t.x < 50).Select(Function(t) t.horizontalMode).Distinct()))
+    End Sub
+
 End Class
