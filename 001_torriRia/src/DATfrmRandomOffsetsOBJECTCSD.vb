@@ -197,7 +197,7 @@ Public Class DATfrmRandomOffsetsOBJECTCSD
         Dim singleRow As DATfrmRandomOffsetsOBJECTCSDFLEX
         If data.updateFromForm Then
             If data.singleItemDraw Then
-                singleRow = Nothing
+                singleRow = data.singleDataItem
                 ovar = createPlotVariable(singleRow, mystyle, scaling, surfNo, surfNo2, algNO)
                 plotList.Add(ovar)
             Else

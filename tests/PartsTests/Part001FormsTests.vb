@@ -178,4 +178,21 @@ Public Class Part001FormsTests
         End With
     End Sub
 
+    ' A point just placed on an offsets item (its one row drawn from the form) gets its label
+    ' built from that row, here over a surface that covers the point, beside the example road's
+    ' alignment.
+    <Fact>
+    Public Sub RandomOffsets_DrawOfOnePlacedPointBuildsItsLabel()
+        Dim surface As String = "OffsGround" & Guid.NewGuid().ToString("N")
+        Dim xml As New Xml.XmlDocument
+        xml.LoadXml("<Surfaces><Surface name=""" & surface & """><Definition><Pnts><P id=""1"">900 900 10</P><P id=""2"">900 1100 11</P>" &
+                    "<P id=""3"">1100 1100 12</P><P id=""4"">1100 900 11</P></Pnts><Faces><F>1 2 3</F><F>1 3 4</F></Faces></Definition></Surface></Surfaces>")
+        zdat.mysurface.readInXml(xml.GetElementsByTagName("Surface"), New List(Of String) From {surface}, 1, New List(Of String), New clsUSFootConversion With {.scaleFactor = 1})
+        Dim item As New DATfrmRandomOffsetsOBJECTCSD
+        item.cboSurface1.text = surface
+        item.cboALignment.text = "R1"
+        Dim draw As New clsObjectPlanDataCollection With {.singleItemDraw = True, .singleDataItem = item.addEntry(1010, 1050), .updateFromForm = True}
+        Assert.Null(Record.Exception(Sub() item.draw(draw)))
+    End Sub
+
 End Class
