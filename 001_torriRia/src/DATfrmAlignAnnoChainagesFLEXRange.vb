@@ -106,7 +106,7 @@ Public Class DATfrmAlignAnnoChainagesFLEXRange
             End If
         Next
     End Sub
-    Public Sub compare(ByVal lastClass As DATfrmAlignTextSettings, ByVal changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
+    Public Sub compare(ByVal lastClass As DATfrmAlignAnnoChainagesFLEXRange, ByVal changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
         Dim c As clsDataChecker
         For x = 0 To formVar.Count - 1
             If Trim(formVar(x).text) <> Trim(lastClass.formVar(x).text) Then

@@ -195,4 +195,14 @@ Public Class Part001FormsTests
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
     End Sub
 
+    ' A grid row compared with its own previous state reports just the field that changed.
+    <Fact>
+    Public Sub FlexRows_CompareWithTheirPreviousStateReportTheChangedField()
+        Dim changes As New List(Of clsDataChecker)
+        Dim range As New DATfrmAlignAnnoChainagesFLEXRange
+        range.txtFlexStart.text = "20"
+        range.compare(New DATfrmAlignAnnoChainagesFLEXRange, changes, "Drawing1", "R1")
+        Assert.Equal({"txtFlexStart"}, changes.Select(Function(c) c.controlName))
+    End Sub
+
 End Class
