@@ -130,7 +130,7 @@ Public Class DATfrmObjectRoadPlotCSDFLEX
     ''' Fields are paired by index with lastClass.formVar, so lastClass needs at least as many
     ''' fields. Trimmed values are compared ignoring case under Option Compare Text.
     ''' </summary>
-    Public Sub compare(ByVal lastClass As DATfrmAlignTextSettings, ByVal changeList As List(Of clsDataChecker), ByVal drawingName As String, ByVal roadname As String)
+    Public Sub compare(ByVal lastClass As DATfrmObjectRoadPlotCSDFLEX, ByVal changeList As List(Of clsDataChecker), ByVal drawingName As String, ByVal roadname As String)
 
         Dim adc As clsDataChecker
         For i As Integer = 0 To Me.formVar.Count - 1

@@ -202,7 +202,10 @@ Public Class Part001FormsTests
         Dim range As New DATfrmAlignAnnoChainagesFLEXRange
         range.txtFlexStart.text = "20"
         range.compare(New DATfrmAlignAnnoChainagesFLEXRange, changes, "Drawing1", "R1")
-        Assert.Equal({"txtFlexStart"}, changes.Select(Function(c) c.controlName))
+        Dim road As New DATfrmObjectRoadPlotCSDFLEX
+        road.cboFlexLabelStyle.text = "Kerb"
+        road.compare(New DATfrmObjectRoadPlotCSDFLEX, changes, "Drawing1", "R1")
+        Assert.Equal({"txtFlexStart", "cboFlexLabelStyle"}, changes.Select(Function(c) c.controlName))
     End Sub
 
 End Class
