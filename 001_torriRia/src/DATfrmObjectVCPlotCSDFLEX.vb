@@ -113,7 +113,7 @@ Public Class DATfrmObjectVCPlotCSDFLEX
         Next
     End Sub
 
-    Public Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
+    Public Sub compare(lastClass As DATfrmObjectVCPlotCSDFLEX, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
         Dim userMessage As clsDataChecker
 
         For x As Integer = 0 To formVar.Count - 1

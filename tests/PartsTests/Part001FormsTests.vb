@@ -205,7 +205,10 @@ Public Class Part001FormsTests
         Dim road As New DATfrmObjectRoadPlotCSDFLEX
         road.cboFlexLabelStyle.text = "Kerb"
         road.compare(New DATfrmObjectRoadPlotCSDFLEX, changes, "Drawing1", "R1")
-        Assert.Equal({"txtFlexStart", "cboFlexLabelStyle"}, changes.Select(Function(c) c.controlName))
+        Dim vc As New DATfrmObjectVCPlotCSDFLEX
+        vc.cboFlexEndStyle.text = "VC End"
+        vc.compare(New DATfrmObjectVCPlotCSDFLEX, changes, "Drawing1", "R1")
+        Assert.Equal({"txtFlexStart", "cboFlexLabelStyle", "cboFlexEndStyle"}, changes.Select(Function(c) c.controlName))
     End Sub
 
 End Class
