@@ -618,7 +618,7 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
     ''' <summary>
     ''' The comparison runs index by index, so lastClass must have the same field count and order.
     ''' </summary>
-    Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
+    Sub compare(lastClass As DATfrmRandomLabelsOBJECTCSDFLEX, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
         'used to compare this to the last save form. compares every item
         Dim item As clsDataChecker
         For i = 0 To formVar.Count - 1

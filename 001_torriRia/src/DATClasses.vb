@@ -687,7 +687,7 @@ Public Class DATfrmObjectSlopesFLEX
         Next
     End Sub
 
-    Public Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
+    Public Sub compare(lastClass As DATfrmObjectSlopesFLEX, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
 
         For cnt = 0 To formVar.Count - 1
 

@@ -80,7 +80,7 @@ Public Class DATfrmAlignTextSettingsFlex
             End If
         Next
     End Sub
-    Public Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker), drawingName$, roadname$)
+    Public Sub compare(lastClass As DATfrmAlignTextSettingsFlex, changeList As List(Of clsDataChecker), drawingName$, roadname$)
         Dim help As clsDataChecker
         For i As Integer = 0 To formVar.Count - 1
             If Not (Trim(formVar.item(i).text) = Trim((lastClass.formVar.item(i).text))) Then

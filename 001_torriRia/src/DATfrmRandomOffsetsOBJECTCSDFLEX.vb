@@ -117,7 +117,7 @@ Public Class DATfrmRandomOffsetsOBJECTCSDFLEX
         Next
     End Sub
 
-    Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker),
+    Sub compare(lastClass As DATfrmRandomOffsetsOBJECTCSDFLEX, changeList As List(Of clsDataChecker),
                 drawingName As String, roadname As String)
         For i = 0 To formVar.Count - 1
             If Trim(formVar.Item(i).text) <> Trim(lastClass.formVar.Item(i).text) Then

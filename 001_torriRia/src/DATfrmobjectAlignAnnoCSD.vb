@@ -397,7 +397,7 @@ Public Class DATfrmobjectAlignAnnoCSDFLEX
     End Sub
 
 
-    Public Sub compare(lastClass As DATfrmAlignTextSettings, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
+    Public Sub compare(lastClass As DATfrmobjectAlignAnnoCSDFLEX, changeList As List(Of clsDataChecker), drawingName As String, roadname As String)
         For i = 0 To formVar.Count - 1
             Dim var As clsDataChecker
             If Trim(formVar(i).text) <> Trim(lastClass.formVar(i).text) Then

@@ -208,6 +208,12 @@ Public Class Part001FormsTests
         Dim vc As New DATfrmObjectVCPlotCSDFLEX
         vc.cboFlexEndStyle.text = "VC End"
         vc.compare(New DATfrmObjectVCPlotCSDFLEX, changes, "Drawing1", "R1")
+        ' unchanged rows of the other grids add nothing
+        Call New DATfrmRandomOffsetsOBJECTCSDFLEX().compare(New DATfrmRandomOffsetsOBJECTCSDFLEX, changes, "Drawing1", "R1")
+        Call New DATfrmRandomLabelsOBJECTCSDFLEX().compare(New DATfrmRandomLabelsOBJECTCSDFLEX, changes, "Drawing1", "R1")
+        Call New DATfrmObjectSlopesFLEX().compare(New DATfrmObjectSlopesFLEX, changes, "Drawing1", "R1")
+        Call New DATfrmobjectAlignAnnoCSDFLEX().compare(New DATfrmobjectAlignAnnoCSDFLEX, changes, "Drawing1", "R1")
+        Call New DATfrmAlignTextSettingsFlex().compare(New DATfrmAlignTextSettingsFlex, changes, "Drawing1", "R1")
         Assert.Equal({"txtFlexStart", "cboFlexLabelStyle", "cboFlexEndStyle"}, changes.Select(Function(c) c.controlName))
     End Sub
 
