@@ -175,6 +175,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
                 .addToPlotVarString("plBlank", "")
                 Dim slope As clsSurfaceSlope
                 slope = zdat.mysurface.getSlope(surfno, plotitem.x1, plotitem.y1)
+                If slope Is Nothing Then slope = New clsSurfaceSlope
 
                 ' The slope is written as a percentage and as 1 in N. A slopeCal of 0.02 gives 2
                 ' and 50.

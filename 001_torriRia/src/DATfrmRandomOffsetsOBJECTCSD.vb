@@ -265,6 +265,7 @@ Public Class DATfrmRandomOffsetsOBJECTCSD
                 .addToPlotVarDouble("plslevel4", dlevel2)
                 'and then slope - slope can only be computed with respect to x and y using a surface
                 Dim slopeData As clsSurfaceSlope = zdat.mysurface.getSlope(surfno1, createPlotVariable.x1, createPlotVariable.y1)
+                If slopeData Is Nothing Then slopeData = New clsSurfaceSlope
                 ' Depth is first surface level minus second. For example, 105.2 and 103.7 give
                 ' 1.5.
                 .addToPlotVarDouble("plsdepth5", dLevel - dlevel2)

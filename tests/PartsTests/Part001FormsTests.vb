@@ -180,7 +180,7 @@ Public Class Part001FormsTests
 
     ' A point just placed on an offsets item (its one row drawn from the form) gets its label
     ' built from that row, here over a surface that covers the point, beside the example road's
-    ' alignment.
+    ' alignment. A point placed off the surface gets one too.
     <Fact>
     Public Sub RandomOffsets_DrawOfOnePlacedPointBuildsItsLabel()
         Dim surface As String = "OffsGround" & Guid.NewGuid().ToString("N")
@@ -192,6 +192,13 @@ Public Class Part001FormsTests
         item.cboSurface1.text = surface
         item.cboALignment.text = "R1"
         Dim draw As New clsObjectPlanDataCollection With {.singleItemDraw = True, .singleDataItem = item.addEntry(1010, 1050), .updateFromForm = True}
+        Assert.Null(Record.Exception(Sub() item.draw(draw)))
+        ' and a point placed off a triangulated surface's points, in one of its deleted triangles,
+        ' gets a label too, with no slope
+        item.cboSurface1.text = "OffsSquare" & Guid.NewGuid().ToString("N")
+        CSDApi.Utilities.CreateCSDSurface("", item.cboSurface1.text, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(900, 900, 10),
+            New BELVETECGeom.point(1100, 900, 11), New BELVETECGeom.point(1100, 1100, 12), New BELVETECGeom.point(900, 1100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
+        draw.singleDataItem = item.addEntry(1200, 1050)
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
     End Sub
 
