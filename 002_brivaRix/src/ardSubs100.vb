@@ -254,11 +254,11 @@ Public Module ardSubs100
 
         ' Color decides which status table an item joins and which table it is tested against.
         For i = 1 To UBound(xSectItemsRed)
-            xSectItemsRed(i).Color = ERedBlue.Red
+            If Not xSectItemsRed(i) Is Nothing Then xSectItemsRed(i).Color = ERedBlue.Red
         Next
         ' Runs after the red loop, so an item placed in both arrays ends up Blue.
         For i = 1 To UBound(xSectItemsBlue)
-            xSectItemsBlue(i).Color = ERedBlue.Blue
+            If Not xSectItemsBlue(i) Is Nothing Then xSectItemsBlue(i).Color = ERedBlue.Blue
         Next
 
         PointQueue = New clsBinaryTree

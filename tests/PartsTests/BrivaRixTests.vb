@@ -50,6 +50,18 @@ Public Class BrivaRixTests
     End Sub
 
     <Fact>
+    Public Sub FindRedBlueIntersections_PassesOverEmptySlots()
+        Dim red() As IGeometricObject = {Nothing, New clsLine(Pt(0, 0), Pt(10, 10)), Nothing}
+        Dim blue() As IGeometricObject = {Nothing, Nothing, New clsLine(Pt(0, 10), Pt(10, 0))}
+        Dim found() As clsIntersection = Nothing
+        Dim n As Long
+        Dim dataError As Boolean
+        FindRedBlueIntersections(red, blue, found, False, False, n, dataError)
+        Assert.False(dataError)
+        Assert.Equal("(5,5)", Sorted(found.Skip(1)))
+    End Sub
+
+    <Fact>
     Public Sub BinaryTree_WalksInOrderAfterAddsAndRemoves()
         Dim tree As New clsBinaryTree
         For Each k In {50, 20, 80, 10, 30, 70, 90, 5, 15, 25, 35, 65, 75, 85, 95, 1, 30}
