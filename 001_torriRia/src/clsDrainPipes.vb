@@ -147,8 +147,6 @@ Public Class clsDrainPipes
         ' An item that matches no case returns Nothing.
         specItem = Trim(UCase(specItem))
         Select Case specItem
-            Case modEnums.pipedesc.flow
-                result = Trim(myUtility.fPbFormat(Me.flows.flow, 10, decimals))
             Case modEnums.pipedesc.Momentum
                 result = Trim(myUtility.fPbFormat(-9.99, 10, decimals))
             Case modEnums.pipedesc.nomcover12

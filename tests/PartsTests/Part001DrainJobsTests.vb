@@ -225,6 +225,16 @@ Public Class Part001DrainJobsTests
     End Sub
 
     <Fact>
+    Public Sub EpanetPipeTable_ShowsThePipesEpanetFlow()
+        Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+        made.pipes(0).epanetPipe.flow = 12.5
+        ' A pipes table, as the tables file holds it, of one column: the flow (item 40) to 2 places.
+        Dim table As New clsEpaTable0
+        table.breakstring("Flows|0|Standard|Standard|2.5|2|0|0|Standard|3|Pipes\G#@40|2|Flow|L/s|10\#@\G#@")
+        Assert.Equal("12.50", table.createItems(made)(0).text(1))
+    End Sub
+
+    <Fact>
     Public Sub DrainSurfaceLevels_TakesTheLevelsFromThePickedSurfaceAndSavesThem()
         ' A data folder of its own (the drawing's stored data location), so that the surface list
         ' holds this job's surfaces only; the tests' data folder is stored again after.
