@@ -207,6 +207,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
             flexData.txtY.setValueAndText(y, 12, 3)
             Dim data2 As clsObjectPlanDataCollection = New clsObjectPlanDataCollection
             data2.singleItemDraw = True
+            data2.singleDataItem = flexData
             data2.updateFromForm = True
             data2.drawToModelSpace = True
             Me.draw(data2)
@@ -680,6 +681,7 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
     Public Sub tempRedraw(thecache As clsAutocadEntities, vp As clsARDViewport, update As Boolean) Implements IlabelsUndelete.tempRedraw
         Dim data As clsObjectPlanDataCollection = New clsObjectPlanDataCollection
         data.singleItemDraw = True
+        data.singleDataItem = Me
         data.drawToModelSpace = True
         data.updateFromForm = True 'update the form
         parent.draw(data)

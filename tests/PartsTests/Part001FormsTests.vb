@@ -224,4 +224,18 @@ Public Class Part001FormsTests
         Assert.Equal({"txtFlexStart", "cboFlexLabelStyle", "cboFlexEndStyle"}, changes.Select(Function(c) c.controlName))
     End Sub
 
+    ' A random label moved by its grip, or redrawn from its row, is drawn again from that row.
+    <Fact>
+    Public Sub RandomLabels_GripMoveAndRowRedrawDrawTheRowsLabel()
+        Dim style As String = "Rnd" & Now.Ticks
+        zdat.localPlotItems.addStyle(New clsGenericLabelStyleItem(style, "ROADS"))
+        Dim item As New DATfrmRandomLabelsOBJECTCSD
+        item.cboStyle.text = style
+        Dim row = item.addEntry(500, 600)
+        Dim grip As New clsDictDATfrmRandomLabelsOBJECTCSD3049 With {.xxxPointNumber21 = row.txtEntryNumber.Value}
+        Assert.Null(Record.Exception(Sub() item.gripEdit(510, 620, grip, Nothing, Nothing, Nothing, Nothing)))
+        Assert.Equal(510.0, row.txtX.Value)
+        Assert.Null(Record.Exception(Sub() row.tempRedraw(Nothing, Nothing, False)))
+    End Sub
+
 End Class
