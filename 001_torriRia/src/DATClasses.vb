@@ -231,7 +231,7 @@ Public Class DATfrmObjectSlopes
     ''' </summary>
     Public Function createPlotVariable(data As DATfrmObjectSlopesFLEX, defaultStyle As clsPlotDrawAllItems, scaling As Double) As clsObjectPlotVariables
         Dim myvar As New clsObjectPlotVariables
-        Dim mylabelstyle As clsPlotDrawAllItems = zdat.localPlotItems.getstyle(cboStyle.text)
+        Dim mylabelstyle As clsPlotDrawAllItems = zdat.localPlotItems.getstyle(data.cboLabelStyle.text)
         Dim surfaceID As Integer = zdat.mysurface.findSurface(cboSurface1.text)
 
         With myvar
@@ -239,7 +239,7 @@ Public Class DATfrmObjectSlopes
             .isSlope = True
             .rotate = 0#
 
-            ' Falls back to the caller's style when the style named in cboStyle cannot be found.
+            ' Falls back to the caller's style when the row's own style cannot be found.
             If mylabelstyle Is Nothing Then
                 .labelStyle = defaultStyle
             Else

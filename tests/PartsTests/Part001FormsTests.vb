@@ -238,4 +238,15 @@ Public Class Part001FormsTests
         Assert.Null(Record.Exception(Sub() row.tempRedraw(Nothing, Nothing, False)))
     End Sub
 
+    ' A slope row with a style of its own is labelled in it, also once the item's style is gone.
+    <Fact>
+    Public Sub ObjectSlopes_ARowWithItsOwnStyleDrawsWhenTheItemsStyleIsGone()
+        Dim style As String = "Slp" & Now.Ticks
+        zdat.localPlotItems.addStyle(New clsGenericLabelStyleItem(style, "ROADS"))
+        Dim item As New DATfrmObjectSlopes
+        item.cboStyle.text = "Gone" & Now.Ticks
+        item.addEntry(500, 600, 510, 600).cboLabelStyle.text = style
+        Assert.True(item.draw(New clsObjectPlanDataCollection With {.updateFromForm = True}))
+    End Sub
+
 End Class
