@@ -45,7 +45,7 @@ Public Class clsLotRoadChainageAndOffset
         Next
     End Sub
     Public Function fid() As String Implements IPolyLotRelate.fid
-        Return 3116
+        Return 3117
     End Function
     Public Function zval(x As Double, y As Double, ByRef zv As Double, parent As clsPolylineLotsPoint0) As Boolean Implements IPolyLotRelate.zval
         parent.fromX = -1.0E+30

@@ -415,4 +415,16 @@ Public Class Part001CommandsTests
         Assert.DoesNotContain("6", offered)
     End Sub
 
+    ' A lot point given the defaults' road station and offset rule takes that rule, with its values.
+    <Fact>
+    Public Sub Lots_APointTakesTheDefaultsRoadStationAndOffsetRule()
+        Dim rule As New clsLotRoadChainageAndOffset
+        rule.txtdChainage.setTextAndCompute("40")
+        rule.txtdRoadOffsetOffset.setTextAndCompute("4.5")
+        Dim point As New clsPolylineLotsPoint0 With {.Relation = Nothing}
+        Call New clsfrmpolylot().setInitialRelation(point, New clsPolylineLotsPoint0 With {.Relation = rule})
+        Dim copied = Assert.IsType(Of clsLotRoadChainageAndOffset)(point.Relation)
+        Assert.Equal("4.5", copied.txtdRoadOffsetOffset.text)
+    End Sub
+
 End Class
