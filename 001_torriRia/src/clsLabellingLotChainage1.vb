@@ -163,7 +163,7 @@ Public Class clsLabellingLotChainage1
                         .addToPlotVarDouble("lotChain1", lp.roadchainage)
                         .addToPlotVarDouble("lotDist2", lp.distance)
                         .addToPlotVarString("lotBear3", fRadToDMS(lp.bearing, 2))
-                        .addToPlotVarString("lotOffset4", fRadToDMS(lp.roadoffset, 2))
+                        .addToPlotVarDouble("lotOffset4", lp.roadoffset)
                         .addToPlotVarString("lotRoadName5", j.roadname)
                     End With
                     pst.setsurfacevalues()
@@ -285,7 +285,7 @@ nextJ:
             .addToPlotVarDouble("lotChain1", lp.roadchainage)
             .addToPlotVarDouble("lotDist2", lp.distance)
             .addToPlotVarString("lotBear3", fRadToDMS(lp.bearing, 2))
-            .addToPlotVarString("lotOffset4", fRadToDMS(lp.roadoffset, 2))
+            .addToPlotVarDouble("lotOffset4", lp.roadoffset)
             .addToPlotVarString("lotRoadName5", roadname)
         End With
         plotstyle.setsurfacevalues()
@@ -432,7 +432,7 @@ nextJ:
                 .addToPlotVarDouble("lotChain1", lp.roadchainage)
                 .addToPlotVarDouble("lotDist2", lp.distance)
                 .addToPlotVarString("lotBear3", fRadToDMS(lp.bearing, 2))
-                .addToPlotVarString("lotOffset4", fRadToDMS(lp.roadoffset, 2))
+                .addToPlotVarDouble("lotOffset4", lp.roadoffset)
                 .addToPlotVarString("lotRoadName5", roadname)
             End With
             plotstyle.setsurfacevalues()
@@ -584,7 +584,7 @@ nextq:
                         .addToPlotVarDouble("lotChain1", mydata.roadchainage)
                         .addToPlotVarDouble("lotDist2", mydata.distance)
                         .addToPlotVarString("lotBear3", fRadToDMS(mydata.bearing, 2))
-                        .addToPlotVarString("lotOffset4", fRadToDMS(mydata.roadoffset, 2))
+                        .addToPlotVarDouble("lotOffset4", mydata.roadoffset)
                         .addToPlotVarString("lotRoadName5", j.roadname)
                     End With
                     pst.setsurfacevalues()
@@ -739,7 +739,7 @@ nextq:
                     .addToPlotVarDouble("lotChain1", lp.roadchainage)
                     .addToPlotVarDouble("lotDist2", lp.distance)
                     .addToPlotVarString("lotBear3", fRadToDMS(lp.bearing, 2))
-                    .addToPlotVarString("lotOffset4", fRadToDMS(lp.roadoffset, 2))
+                    .addToPlotVarDouble("lotOffset4", lp.roadoffset)
                     .addToPlotVarString("lotRoadName5", pt.roadname)
                 End With
                 plotstyle.setsurfacevalues()

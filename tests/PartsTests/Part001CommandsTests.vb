@@ -415,6 +415,16 @@ Public Class Part001CommandsTests
         Assert.DoesNotContain("6", offered)
     End Sub
 
+    ' A lot chainage label on a lot side 10 m off the example road R1 shows the offset as a distance.
+    <Fact>
+    Public Sub Lots_ChainageLabelShowsTheRoadOffsetAsADistance()
+        Dim poly As BricscadDb.AcadLWPolyline = clsACW.acadDWG().ModelSpace.AddLightWeightPolyline(New Double() {1010, 1020, 1010, 1060})
+        Dim style As New clsPlotDrawAllItems
+        Call New clsLabellingLotChainage1().additem(style, poly, "R1", New Teigha.Geometry.Point3d(1010, 1040, 0))
+        Assert.Equal("D", style.plotVar("lotOffset4").thetype)
+        Assert.Equal(10.0, Math.Abs(style.plotVar("lotOffset4").dataDub), 6)
+    End Sub
+
     ' A lot point given the defaults' road station and offset rule takes that rule, with its values.
     <Fact>
     Public Sub Lots_APointTakesTheDefaultsRoadStationAndOffsetRule()
