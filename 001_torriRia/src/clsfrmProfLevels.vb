@@ -701,7 +701,7 @@ Public Class clsfrmProfLevels
                     ' blocks
                     Dim bl As clsAutocadBlock
                     bl = New clsAutocadBlock
-                    bl.name = arr1
+                    bl.name = arr2
                     bl.blockLayer = cboNormalArrowLayer
                     bl.angle = 0
                     bl.x = endx
@@ -711,7 +711,7 @@ Public Class clsfrmProfLevels
 
 
                     bl = New clsAutocadBlock
-                    bl.name = arr2
+                    bl.name = arr1
                     bl.blockLayer = cboNormalArrowLayer
                     ' Angle is in radians: the start block is turned 180 degrees so it faces away
                     ' from the end block at angle 0.
@@ -809,7 +809,7 @@ Public Class clsfrmProfLevels
                         ' blocks
                         Dim bl As clsAutocadBlock
                         bl = New clsAutocadBlock
-                        bl.name = arr1
+                        bl.name = arr2
                         bl.blockLayer = cboNormalArrowLayer
                         bl.angle = 0
                         bl.x = endx
@@ -819,7 +819,7 @@ Public Class clsfrmProfLevels
 
 
                         bl = New clsAutocadBlock
-                        bl.name = arr2
+                        bl.name = arr1
                         bl.blockLayer = cboNormalArrowLayer
                         bl.angle = 3.14159265358979
                         bl.x = startx

@@ -397,4 +397,31 @@ Public Class Part001ProfileTests
         Assert.Equal("TextRight", String.Join(",", plotting.text.Where(Function(t) t.x < 50).Select(Function(t) t.horizontalMode).Distinct()))
     End Sub
 
+    ' A grade or length line clipped by the plot's chainage window (50 to 100) gets the
+    ' continuation arrow at its clipped end: the first grade line (0 to 60) and the curve's length
+    ' line (40 to 80) at 50, the second grade line (60 to 120) at 100; their other ends keep the
+    ' normal arrow.
+    <Fact>
+    Public Sub ProfileLevels_ClippedLinesGetTheContinuationArrowAtTheClippedEnd()
+        Dim vc As New clsVCCopy
+        vc.breakString("0,100,0,0,0,|60,103,40,0,0,|120,101,0,0,0,|")
+        Dim levels As New clsfrmProfLevels With {.chkProfileLineWork = "0", .cboNormalArrow = "Normal", .cboContinuationArrow = "Continued"}
+        levels.gradeItems2.Add(New clsFrmProflevelsItemSelect With {.item = "Grade %", .show = "1"})
+        levels.lengthItems3.Add(New clsFrmProflevelsItemSelect With {.item = "Length", .show = "1"})
+        Dim common As New clsFrmProfilePlotCommonData
+        common.passInBasicSettings(New clsfrmProfBasics)
+        common.xScale = 1
+        common.startChainage = 50
+        common.endChainage = 100
+        levels.setCommonSettings(common)
+        levels.gatherProfileAndLevelDataDRIVEWAYS(vc, Nothing)
+        levels.computeVCGradeAndLengPositions(0)
+        levels.plotProfileLine()
+        Dim plotting As New List(Of clsMyObjectCollection)
+        levels.drawTheDataNow(0, 0, 0, plotting, False, New clsFrmOriginAdjustments)
+        Dim blocks = plotting(0).blocks
+        Assert.Equal({50.0, 50.0, 100.0}, blocks.Where(Function(b) b.name = "Continued").Select(Function(b) b.x).OrderBy(Function(x) x))
+        Assert.Equal({60.0, 60.0, 80.0}, blocks.Where(Function(b) b.name = "Normal").Select(Function(b) b.x).OrderBy(Function(x) x))
+    End Sub
+
 End Class
