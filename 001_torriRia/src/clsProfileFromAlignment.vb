@@ -202,7 +202,7 @@ Public Class clsProfileFromAlignment
     End Sub
     ''' <summary>
     ''' Builds the profile from alignment and surface objects. Either one being Nothing leaves
-    ''' profile unchanged.
+    ''' profile unchanged. Any extension takes its levels from the surface named in surfaceNameToUse.
     ''' </summary>
     Public Sub setALignmentName(ByVal ardAlignment As clsMyAlignment, ByVal ardsurface As clsDelaunay, ByVal isDriveway As Boolean)
         ' this uses the name as the key to the alignment name
@@ -269,7 +269,7 @@ Public Class clsProfileFromAlignment
         existingProfile.delete()
         ReDim Preserve profile(j)
         '-- set the extension
-        Dim surfaceName As String
+        Dim surfaceName As String = surfaceNameToUse
         Dim startChainagePlotting() As modStructures.profileType
         Dim endChainagePlotting() As modStructures.profileType
         ReDim startChainagePlotting(0)
