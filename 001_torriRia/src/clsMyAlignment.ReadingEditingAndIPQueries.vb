@@ -99,7 +99,7 @@ Partial Public Class clsMyAlignment
                         Next
                     Next
                     expandCount = i
-                    Call boundingBox()
+                    If expandCount > 0 Then Call boundingBox()
 
 
                 End If

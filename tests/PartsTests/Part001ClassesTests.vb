@@ -287,4 +287,19 @@ Public Class Part001ClassesTests
         Assert.Equal("C:\epanet\", net.exportToEpaNet.folderLocation)
         Assert.Equal("NODE", net.exportToEpaNet.cboNodeBlock)
     End Sub
+
+    ' An alignment saved with one IP and a labelling range gets its range back when read: the
+    ' read goes on past the geometry to the annotation and ranges.
+    <Fact>
+    Public Sub ReadAlignment_WithoutGeometryStillReadsItsRanges()
+        Dim folder As String = IO.Path.GetTempPath() & "oneIP" & Now.Ticks & "/"
+        IO.Directory.CreateDirectory(folder)
+        Dim al As New clsMyAlignment With {.name = "E", .dataFolder = folder}
+        al.addHorizIP({1000.0, 1000.0})
+        al.annotateChainageRange.rangeSelect.Add(New clsAlignmentChainageRangeAnnotation0 With {.startCh = 0, .endCh = 100, .labelGroup = "MAJOR"})
+        al.saveAlignment(folder & "AL-E.xml", False)
+        Dim back As New clsMyAlignment With {.name = "E", .dataFolder = folder}
+        back.readAlignment(False)
+        Assert.Equal("MAJOR", back.annotateChainageRange.returnGroupName(50))
+    End Sub
 End Class
