@@ -913,6 +913,10 @@ Public Class clsChainageKeyList1
                             CFigure = sARCTable
                         Case sARCTableEnd
                             CFigure = ""
+                        Case "<TIME>"
+                            CFigure = "<TIME>"
+                        Case "</TIME>"
+                            CFigure = ""
                         Case "<STANDARD>"
                             CFigure = "<STANDARD>"
                         Case "</STANDARD>"

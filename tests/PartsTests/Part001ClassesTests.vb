@@ -302,4 +302,16 @@ Public Class Part001ClassesTests
         back.readAlignment(False)
         Assert.Equal("MAJOR", back.annotateChainageRange.returnGroupName(50))
     End Sub
+
+    ' The time a chainage key list was saved with is read back with it.
+    <Fact>
+    Public Sub ChainageKeyList_ReadsBackTheTimeItWasSavedWith()
+        Dim file As String = IO.Path.GetTempPath() & "keys" & Now.Ticks & ".chm"
+        Dim keys As New clsChainageKeyList1("G", file, Nothing, "R", New List(Of Double), False)
+        keys.genericUpdate = New Date(2021, 3, 4, 5, 6, 7)
+        keys.save("")
+        Dim back As New clsChainageKeyList1("G", file, Nothing, "R", New List(Of Double), False)
+        back.read()
+        Assert.Equal(New Date(2021, 3, 4, 5, 6, 7), back.genericUpdate)
+    End Sub
 End Class
