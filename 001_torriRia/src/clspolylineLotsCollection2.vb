@@ -483,7 +483,7 @@ Public Class clsPolylineLotsCollection2 'myPolyCollection
                                 End If
                             End If
                         ' A relation record attaches to the point read just before it.
-                        Case CType(3105, DataID) To CType(3112, DataID), CType(3114, DataID), CType(3115, DataID)
+                        Case CType(3105, DataID) To CType(3112, DataID), CType(3114, DataID), CType(3115, DataID), CType(3116, DataID), CType(3117, DataID)
                             Dim pText As IPolyLotRelate = polylotClassFactory(dType)
                             pText.breakString(mline)
                             If Not onep Is Nothing Then

@@ -437,4 +437,19 @@ Public Class Part001CommandsTests
         Assert.Equal("4.5", copied.txtdRoadOffsetOffset.text)
     End Sub
 
+    ' A lot file keeps a point's road station and offset rule: it reads back as that rule, with its values.
+    <Fact>
+    Public Sub Lots_TheRoadStationAndOffsetRuleIsReadBackFromTheLotFile()
+        Dim rule As New clsLotRoadChainageAndOffset
+        rule.txtdRoadOffsetOffset.setTextAndCompute("4.5")
+        Dim saved As New clspolylineLotsCollection2
+        saved.defaults(0).Relation = rule
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "Lots" & Now.Ticks & ".txt")
+        saved.write(file)
+        Dim read As New clspolylineLotsCollection2
+        read.read(file)
+        Dim back = Assert.IsType(Of clsLotRoadChainageAndOffset)(read.defaults(0).Relation)
+        Assert.Equal("4.5", back.txtdRoadOffsetOffset.text)
+    End Sub
+
 End Class
