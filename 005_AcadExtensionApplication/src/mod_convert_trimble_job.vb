@@ -317,7 +317,7 @@ Module mod_convert_trimble_job
         If Val(dist) <= 0.000001 Then
             'do nothing
         Else
-            If offset > 0 Then offsetpoint()  'only if theres an offset
+            If offset <> 0 Then offsetpoint()  'only if theres an offset
             offset = 0
             PrintLine(2, "SS,OP " & basestation & ",FP " & foreptnum & ",AR" & ha & ",ZE" & vz & ",SD" & dist & ",--" & plotcode & XPLOTCODE)
             ha = ""

@@ -252,6 +252,19 @@ Public Class Part005JobsTests
         Assert.Equal("Coord,100,1000.000,5000.000,100.000,,STN", surveyrec(6, 0))
     End Sub
 
+    ' A Trimble job whose shots carry negative offsets: a radial one shortens the distance, a tangential one turns
+    ' the angle to the left.
+    <Fact>
+    Public Sub FieldFile_TrimbleNegativeOffsetsAreApplied()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".job"), ".rw5")
+        convert_trimble_job(Temp(".job", "05101", "0790.0000", "0890.0000", "0910.000", "70 -2.000",
+                                 "05102", "0790.0000", "0890.0000", "0910.000", "71 -2.000"), rw5)
+        Dim shots As String() = File.ReadAllLines(rw5).Where(Function(l) l.StartsWith("SS,")).ToArray()
+        Assert.Equal(2, shots.Length)
+        Assert.Contains(",FP 101,AR90.0000,ZE90.00000,SD8,", shots(0))
+        Assert.Contains(",FP 102,AR78.41242,ZE90.00000,SD10.198", shots(1))
+    End Sub
+
     ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
     <Fact>
     Public Sub Import_PointsFileMakesSurveyPointsOnTheirCodeLayers()
