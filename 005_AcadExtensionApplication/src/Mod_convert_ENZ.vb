@@ -237,7 +237,9 @@ FAIL:
         ' continue until GPS found and then apply values to d
         On Error Resume Next
         ' From here errors are skipped, so a failed read or parse leaves the last values in place.
-        Do Until EOF(1)
+        ' At the end of the file the loop goes on until a read there has failed, so a point line
+        ' with no lines after it is still stored.
+        Do Until EOF(1) And Err.Number <> 0
             ' --DT and --TM lines are appended to the pending point's description until the next
             ' GPS line.
             Do Until Left(inputstr, 3) = "GPS" Or EOF(1)

@@ -265,6 +265,24 @@ Public Class Part005JobsTests
         Assert.Contains(",FP 102,AR78.41242,ZE90.00000,SD10.198", shots(1))
     End Sub
 
+    ' The CSV, CRD and Carlson converters fill the coordinates list and leave the coordinates form open.
+    Private Sub Coordinates(convert As Action)
+        Try
+            Answering(convert)
+        Finally
+            Stringer_globals.FORM_COORDS1.Hide()
+        End Try
+    End Sub
+
+    ' A Carlson RTK file that ends on a point line with no date or time after it: that last point is kept too.
+    <Fact>
+    Public Sub FieldFile_CarlsonLastPointWithNoNotesKept()
+        Coordinates(Sub() convert_carlsonrw(Temp(".rw5", "GPS,PN1,LA0,LN0,EL0,--KERB", "--GS,PN1,N 5000.0,E 1000.0,EL 10.0,--KERB", "--DT06-21-2003",
+                                                  "--TM10:00:00", "GPS,PN2,LA0,LN0,EL0,--FE", "--GS,PN2,N 5010.0,E 1000.0,EL 11.0,--FE"), ""))
+        Assert.Equal({"1", "2"}, vectors.Select(Function(v) v.stn).ToArray())
+        Assert.Equal("FE", coordin_reduced_pts(1).Rawdescription)
+    End Sub
+
     ' COORDIN: each point is a surveypoint block on its code's layer with its number, code and level.
     <Fact>
     Public Sub Import_PointsFileMakesSurveyPointsOnTheirCodeLayers()
