@@ -92,6 +92,7 @@ Module Mod_convert_ENZ
         Application.ShowModelessDialog(FORM_COORDS1)
         Exit Sub
 FAIL:
+        FileClose(1)
         MsgBox("Error with CSV file")
         On Error GoTo 0
     End Sub

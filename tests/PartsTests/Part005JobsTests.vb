@@ -274,6 +274,15 @@ Public Class Part005JobsTests
         End Try
     End Sub
 
+    ' A PENZ CSV file with a header line stops at it with a message; the next file then reads.
+    <Fact>
+    Public Sub FieldFile_EnzAfterAFileWithAHeaderLine()
+        Coordinates(Sub() convert_ENZ(Temp(".csv", "PN,EASTING,NORTHING,LEVEL,CODE", "1,1000,5000,10,KERB"), ""))
+        Coordinates(Sub() convert_ENZ(Temp(".csv", "2,1010,5000,11,KERB"), ""))
+        Assert.Equal({"Error with CSV file"}, shown.ToArray())
+        Assert.Equal({"2"}, vectors.Select(Function(v) v.stn).ToArray())
+    End Sub
+
     ' A Carlson RTK file that ends on a point line with no date or time after it: that last point is kept too.
     <Fact>
     Public Sub FieldFile_CarlsonLastPointWithNoNotesKept()
