@@ -98,13 +98,15 @@ FAIL:
     End Sub
     ''' <summary>
     ''' This is the same as convert_ENZ, except that field 1 is northing and field 2 is easting.
-    ''' There is no error handler, so a bad point number raises to the caller.
+    ''' There is no error handler, so a bad point number raises to the caller, after the file is
+    ''' closed.
     ''' </summary>
     Public Sub convert_NEZ(ByRef sdrfilename As String, ByRef rwfilename As String)
         Dim str_activity As String = ""
         vectors = New List(Of vector)
         num_ctl = -1
         FileOpen(1, sdrfilename, Microsoft.VisualBasic.OpenMode.Input)
+        Try
         Do While Not EOF(1)
             STR_LINE = LineInput(1)
             If Len(STR_LINE) > 5 Then
@@ -138,8 +140,9 @@ FAIL:
                 End If
             End If
         Loop
-
-        FileClose(1)
+        Finally
+            FileClose(1)
+        End Try
         coordinateonly = True
         coords_initialise()
         FORM_COORDS1.TabPage2.Hide()

@@ -283,6 +283,14 @@ Public Class Part005JobsTests
         Assert.Equal({"2"}, vectors.Select(Function(v) v.stn).ToArray())
     End Sub
 
+    ' A PNEZ CSV file with a header line raises at it; the next file then reads.
+    <Fact>
+    Public Sub FieldFile_NezAfterAFileWithAHeaderLine()
+        Assert.ThrowsAny(Of Exception)(Sub() Coordinates(Sub() convert_NEZ(Temp(".csv", "PN,NORTHING,EASTING,LEVEL,CODE", "1,5000,1000,10,KERB"), "")))
+        Coordinates(Sub() convert_NEZ(Temp(".csv", "2,5000,1010,11,KERB"), ""))
+        Assert.Equal({"2"}, vectors.Select(Function(v) v.stn).ToArray())
+    End Sub
+
     ' A Carlson RTK file that ends on a point line with no date or time after it: that last point is kept too.
     <Fact>
     Public Sub FieldFile_CarlsonLastPointWithNoNotesKept()
