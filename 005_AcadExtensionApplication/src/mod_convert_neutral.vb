@@ -27,8 +27,8 @@ Module mod_convert_neutral
     Dim AZ As Double
     Dim DATAARRAY
     ''' <summary>
-    ''' Module-level state such as DECIDEGREES, HeightTarget and OLDPN is never reset here, so a
-    ''' second call starts with the values left by the previous file.
+    ''' Module-level state such as HeightTarget and OLDPN is never reset here, so a second call
+    ''' starts with the values left by the previous file. DECIDEGREES alone is cleared for each file.
     ''' </summary>
     Sub convert_neutral(ByRef neufilename As String, ByRef rwfilename As String)
         ' Under Option Compare Text the extension test ignores case, so "job.rw5" keeps its name:
@@ -47,6 +47,7 @@ Module mod_convert_neutral
         FileOpen(2, rwfilename, OpenMode.Output)
         PrintLine(2, "--Created from file : " & neufilename)
         PrintLine(2, "--This Filename : " & rwfilename)
+        DECIDEGREES = False
         Do Until EOF(1)
             STR_LINE = LineInput(1)
             ' Records are chosen by their first two characters, and the positional fields start at

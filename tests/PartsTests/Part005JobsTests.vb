@@ -265,6 +265,16 @@ Public Class Part005JobsTests
         Assert.Contains(",FP 102,AR78.41242,ZE90.00000,SD10.198", shots(1))
     End Sub
 
+    ' A neutral file with a decimal-degree note, then one without: the second file's angles are taken as they are.
+    <Fact>
+    Public Sub FieldFile_NeutralDecimalDegreesOnlyInTheirOwnFile()
+        Dim rw5 As String = Path.ChangeExtension(Temp(".neu"), ".rw5")
+        convert_neutral(Temp(".neu", "NO,ANG=DECDEG", "SS,ID=1,HA=90.5,VA=90,SD=10"), rw5)
+        Assert.Contains(File.ReadAllLines(rw5), Function(l) l.Contains(",FP1,AR90.3000,"))
+        convert_neutral(Temp(".neu", "SS,ID=2,HA=90.5,VA=90,SD=10"), rw5)
+        Assert.Contains(File.ReadAllLines(rw5), Function(l) l.Contains(",FP2,AR90.5000,"))
+    End Sub
+
     ' The CSV, CRD and Carlson converters fill the coordinates list and leave the coordinates form open.
     Private Sub Coordinates(convert As Action)
         Try
