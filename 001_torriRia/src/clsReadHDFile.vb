@@ -107,7 +107,7 @@ getonworthy:
             ' every element read below.
             Dim ChainageWhenUpdated As Double = sstart
             n = att.ItemOf("desc")
-            Dim description As String = n.Value
+            Dim description As String = n?.Value
 
             n = att.ItemOf("length")
             Dim length As Double = Val(n.Value)

@@ -314,4 +314,26 @@ Public Class Part001ClassesTests
         back.read()
         Assert.Equal(New Date(2021, 3, 4, 5, 6, 7), back.genericUpdate)
     End Sub
+
+    ' Two alignments read from one file, the first with a desc and the second without: the second
+    ' is saved with no description, not the first one's.
+    <Fact>
+    Public Sub ReadHDFile_AnAlignmentWithoutDescKeepsNoDescriptionOfTheOneBefore()
+        Dim a As String = "HDA" & Now.Ticks, b As String = "HDB" & Now.Ticks
+        Dim file As String = IO.Path.GetTempPath() & a & ".xml"
+        Dim line As String = "<CoordGeom><Line><Start>1000 1000</Start><End>1100 1000</End></Line></CoordGeom>"
+        IO.File.WriteAllText(file, "<LandXML><Units><Metric angularUnit=""radians"" directionUnit=""radians""/></Units><Alignments>" &
+                             "<Alignment name=""" & a & """ length=""100"" staStart=""0"" desc=""Main road"">" & line & "</Alignment>" &
+                             "<Alignment name=""" & b & """ length=""100"" staStart=""0"">" & line & "</Alignment></Alignments></LandXML>")
+        Dim defaults As String = pbFixed(zdat.filePaths.datafolder) & "ARDV7Defaults.DEF"
+        Dim made As Boolean = Not IO.File.Exists(defaults)
+        If made Then IO.File.WriteAllText(defaults, "")
+        Try
+            Call New clsReadHDFile().readHDFile(file, New List(Of String) From {a, b}, 1, False)
+        Finally
+            If made Then IO.File.Delete(defaults)
+        End Try
+        Assert.Equal("Main road", myalign.get_description(myalign.findAlignment(a)))
+        Assert.True(String.IsNullOrEmpty(myalign.get_description(myalign.findAlignment(b))))
+    End Sub
 End Class
