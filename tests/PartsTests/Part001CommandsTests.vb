@@ -421,6 +421,7 @@ Public Class Part001CommandsTests
         Dim poly As BricscadDb.AcadLWPolyline = clsACW.acadDWG().ModelSpace.AddLightWeightPolyline(New Double() {1010, 1020, 1010, 1060})
         Dim style As New clsPlotDrawAllItems
         Call New clsLabellingLotChainage1().additem(style, poly, "R1", New Teigha.Geometry.Point3d(1010, 1040, 0))
+        poly.Delete()   ' the next tests find the drawing as it was
         Assert.Equal("D", style.plotVar("lotOffset4").thetype)
         Assert.Equal(10.0, Math.Abs(style.plotVar("lotOffset4").dataDub), 6)
     End Sub

@@ -200,6 +200,8 @@ Public Class Part001FormsTests
             New BELVETECGeom.point(1100, 900, 11), New BELVETECGeom.point(1100, 1100, 12), New BELVETECGeom.point(900, 1100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
         draw.singleDataItem = item.addEntry(1200, 1050)
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
+        ' the next tests find the job's surfaces as they were: none of these under the example road
+        zdat.mysurface.deleteSUrface(surface) : zdat.mysurface.deleteSUrface(item.cboSurface1.text)
     End Sub
 
     ' A grid row compared with its own previous state reports just the field that changed.
