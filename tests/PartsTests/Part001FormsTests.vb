@@ -183,7 +183,7 @@ Public Class Part001FormsTests
     ' alignment. A point placed off the surface gets one too.
     <Fact>
     Public Sub RandomOffsets_DrawOfOnePlacedPointBuildsItsLabel()
-        Dim surface As String = "OffsGround" & Guid.NewGuid().ToString("N")
+        Dim surface As String = "OFFSGROUND" & Guid.NewGuid().ToString("N").ToUpper()
         Dim xml As New Xml.XmlDocument
         xml.LoadXml("<Surfaces><Surface name=""" & surface & """><Definition><Pnts><P id=""1"">900 900 10</P><P id=""2"">900 1100 11</P>" &
                     "<P id=""3"">1100 1100 12</P><P id=""4"">1100 900 11</P></Pnts><Faces><F>1 2 3</F><F>1 3 4</F></Faces></Definition></Surface></Surfaces>")
@@ -195,12 +195,13 @@ Public Class Part001FormsTests
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
         ' and a point placed off a triangulated surface's points, in one of its deleted triangles,
         ' gets a label too, with no slope
-        item.cboSurface1.text = "OffsSquare" & Guid.NewGuid().ToString("N")
+        item.cboSurface1.text = "OFFSSQUARE" & Guid.NewGuid().ToString("N").ToUpper()
         CSDApi.Utilities.CreateCSDSurface("", item.cboSurface1.text, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(900, 900, 10),
             New BELVETECGeom.point(1100, 900, 11), New BELVETECGeom.point(1100, 1100, 12), New BELVETECGeom.point(900, 1100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
         draw.singleDataItem = item.addEntry(1200, 1050)
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
-        ' the next tests find the job's surfaces as they were: none of these under the example road
+        ' the next tests find the job's surfaces as they were, none of these under the example road (the names are
+        ' upper case, as deleteSUrface removes a surface's data folder under its upper-cased name)
         zdat.mysurface.deleteSUrface(surface) : zdat.mysurface.deleteSUrface(item.cboSurface1.text)
     End Sub
 
