@@ -180,25 +180,25 @@ Public Class Part001FormsTests
 
     ' A point just placed on an offsets item (its one row drawn from the form) gets its label
     ' built from that row, here over a surface that covers the point, beside the example road's
-    ' alignment. A point placed off the surface gets one too.
+    ' alignment (30 m east of it, clear of the road's own sections). A point placed off the surface gets one too.
     <Fact>
     Public Sub RandomOffsets_DrawOfOnePlacedPointBuildsItsLabel()
         Dim surface As String = "OFFSGROUND" & Guid.NewGuid().ToString("N").ToUpper()
         Dim xml As New Xml.XmlDocument
-        xml.LoadXml("<Surfaces><Surface name=""" & surface & """><Definition><Pnts><P id=""1"">900 900 10</P><P id=""2"">900 1100 11</P>" &
-                    "<P id=""3"">1100 1100 12</P><P id=""4"">1100 900 11</P></Pnts><Faces><F>1 2 3</F><F>1 3 4</F></Faces></Definition></Surface></Surfaces>")
+        xml.LoadXml("<Surfaces><Surface name=""" & surface & """><Definition><Pnts><P id=""1"">1020 900 10</P><P id=""2"">1020 1100 11</P>" &
+                    "<P id=""3"">1220 1100 12</P><P id=""4"">1220 900 11</P></Pnts><Faces><F>1 2 3</F><F>1 3 4</F></Faces></Definition></Surface></Surfaces>")
         zdat.mysurface.readInXml(xml.GetElementsByTagName("Surface"), New List(Of String) From {surface}, 1, New List(Of String), New clsUSFootConversion With {.scaleFactor = 1})
         Dim item As New DATfrmRandomOffsetsOBJECTCSD
         item.cboSurface1.text = surface
         item.cboALignment.text = "R1"
-        Dim draw As New clsObjectPlanDataCollection With {.singleItemDraw = True, .singleDataItem = item.addEntry(1010, 1050), .updateFromForm = True}
+        Dim draw As New clsObjectPlanDataCollection With {.singleItemDraw = True, .singleDataItem = item.addEntry(1030, 1050), .updateFromForm = True}
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
         ' and a point placed off a triangulated surface's points, in one of its deleted triangles,
         ' gets a label too, with no slope
         item.cboSurface1.text = "OFFSSQUARE" & Guid.NewGuid().ToString("N").ToUpper()
-        CSDApi.Utilities.CreateCSDSurface("", item.cboSurface1.text, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(900, 900, 10),
-            New BELVETECGeom.point(1100, 900, 11), New BELVETECGeom.point(1100, 1100, 12), New BELVETECGeom.point(900, 1100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
-        draw.singleDataItem = item.addEntry(1200, 1050)
+        CSDApi.Utilities.CreateCSDSurface("", item.cboSurface1.text, New List(Of BELVETECGeom.point) From {New BELVETECGeom.point(1020, 900, 10),
+            New BELVETECGeom.point(1220, 900, 11), New BELVETECGeom.point(1220, 1100, 12), New BELVETECGeom.point(1020, 1100, 11)}, True, False, False, "standard", Nothing, Nothing, Nothing)
+        draw.singleDataItem = item.addEntry(1320, 1050)
         Assert.Null(Record.Exception(Sub() item.draw(draw)))
         ' the next tests find the job's surfaces as they were, none of these under the example road (the names are
         ' upper case, as deleteSUrface removes a surface's data folder under its upper-cased name)
