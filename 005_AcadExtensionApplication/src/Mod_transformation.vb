@@ -413,9 +413,9 @@ Module Mod_transformation
         Dim newobsarray As List(Of structure_transformed_point) = New List(Of structure_transformed_point)
         Dim newcntonarray As List(Of structure_control_point) = New List(Of structure_control_point)
 
-        ' Rows are sized from the control count. The observed list must not hold more points than
-        ' the control list.
-        Dim currentbadistance As Double = transformation_results.control_point_data.Count - 1
+        ' Rows are kept only for the control points marked All or Hz, two per point, in the order of
+        ' their slots in weight_matrix.
+        Dim currentbadistance As Double = weight_matrix.GetUpperBound(0) \ 2
         Dim currentlimit As Long = (currentbadistance * 2) + 1
         Dim new_coef_matrix(currentlimit, 3) As Double
         Dim new_observation_vector(currentlimit) As Double
@@ -425,8 +425,12 @@ Module Mod_transformation
 
         newobsarray = transformation_results.observed_point_data
         newcntonarray = transformation_results.control_point_data
-        For currentcheckpoint = 0 To newobsarray.Count - 1
-            currentstartpoint = currentcheckpoint * 2
+        For currentcheckpoint = 0 To newcntonarray.Count - 1
+            Select Case newcntonarray(currentcheckpoint).use_for_transformation
+                Case "All", "Hz"
+                Case Else
+                    Continue For
+            End Select
 
             'Build Coefficient Matrix
             new_coef_matrix(currentstartpoint, 0) = newobsarray(currentcheckpoint).comp_easting - transformation_results.parameter_info.cone
@@ -442,6 +446,7 @@ Module Mod_transformation
             'Build Observation Vector 
             new_observation_vector(currentstartpoint) = newcntonarray(currentcheckpoint).easting - transformation_results.parameter_info.cone
             new_observation_vector(currentstartpoint + 1) = newcntonarray(currentcheckpoint).northing - transformation_results.parameter_info.conn
+            currentstartpoint = currentstartpoint + 2
         Next
 
         Dim matrix_poweroftwo As Double(,)            'A'

@@ -53,6 +53,39 @@ Public Class Part005LogicTests
         Next
     End Sub
 
+    ' A control point marked neither All nor Hz, and an observed point with no control point, stay out of the fit.
+    <Fact>
+    Public Sub Transformation_LeavesOutAnExcludedControlPoint()
+        Dim control As New List(Of structure_control_point)
+        Dim observed As New List(Of structure_transformed_point)
+        Dim grid(,) As Double = {{1000, 2000}, {1100, 2000}, {1100, 2150}, {1000, 2120}, {1050, 2050}}
+        For i As Integer = 0 To 4
+            If i < 4 Then control.Add(New structure_control_point(i + 1, grid(i, 0), grid(i, 1), 50, "CP", 1))
+            ' The observed points lie 300 west and 700 north of the control points; the third is 5 further east.
+            observed.Add(New structure_transformed_point(Nothing, i + 1, grid(i, 0) - 300 + If(i = 2, 5, 0), grid(i, 1) + 700, 50, "CP"))
+        Next
+        Dim excluded As structure_control_point = control(2)
+        excluded.use_for_transformation = "No"
+        control(2) = excluded
+        transformation_results.control_point_data = control
+        transformation_results.observed_point_data = observed
+        Dim closer As EventHandler = Sub(o, a)
+                                         For Each f As Form In Application.OpenForms.OfType(Of Form_display_transformation).ToList()
+                                             f.Close()
+                                         Next
+                                     End Sub
+        AddHandler Application.Idle, closer
+        Try
+            performtransformation()
+        Finally
+            RemoveHandler Application.Idle, closer
+        End Try
+        For i As Integer = 0 To 4
+            Assert.Equal(grid(i, 0) + If(i = 2, 5, 0), transformation_results.observed_point_data(i).comp_easting, 4)
+            Assert.Equal(grid(i, 1), transformation_results.observed_point_data(i).comp_northing, 4)
+        Next
+    End Sub
+
     Private Shared Function ConvertGsi(codeAfter As Boolean, ParamArray gsi() As String) As String()
         Dim output As String = Path.ChangeExtension(TempFile(".gsi"), ".rw5")
         codedafter = codeAfter
