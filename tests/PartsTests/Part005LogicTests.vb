@@ -86,6 +86,13 @@ Public Class Part005LogicTests
         Next
     End Sub
 
+    ' A control file with a bad line reads as Nothing and leaves the next file readable.
+    <Fact>
+    Public Sub Transformation_ControlFileAfterABadOneIsRead()
+        Assert.Null(get_points_from_file(TempFile(".csv", "12345678901234567890,3000,8000,60.1,CP"), "PENZD"))
+        Assert.Equal(2, get_points_from_file(TempFile(".csv", "1,3000,8000,60.1,CP", "3,3020,8001,60.2,CP"), "PENZD").Count)
+    End Sub
+
     Private Shared Function ConvertGsi(codeAfter As Boolean, ParamArray gsi() As String) As String()
         Dim output As String = Path.ChangeExtension(TempFile(".gsi"), ".rw5")
         codedafter = codeAfter
