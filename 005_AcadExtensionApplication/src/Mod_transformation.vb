@@ -203,6 +203,7 @@ Module Mod_transformation
             FileClose(1)
             Return control_list
         Catch
+            FileClose(1)
             Return Nothing
         End Try
     End Function

@@ -93,6 +93,13 @@ Public Class Part005LogicTests
         Assert.Equal(2, get_points_from_file(TempFile(".csv", "1,3000,8000,60.1,CP", "3,3020,8001,60.2,CP"), "PENZD").Count)
     End Sub
 
+    ' An observed file with a bad line reads as Nothing and leaves the next file readable.
+    <Fact>
+    Public Sub Transformation_ObservedFileAfterABadOneIsRead()
+        Assert.Null(get_observed_points_from_file(TempFile(".csv", "12345678901234567890,1000,2000,50,CP"), "PENZD"))
+        Assert.Equal(2, get_observed_points_from_file(TempFile(".csv", "1,1000,2000,50,CP", "3,1020,2001,50.1,CP"), "PENZD").Count)
+    End Sub
+
     Private Shared Function ConvertGsi(codeAfter As Boolean, ParamArray gsi() As String) As String()
         Dim output As String = Path.ChangeExtension(TempFile(".gsi"), ".rw5")
         codedafter = codeAfter
