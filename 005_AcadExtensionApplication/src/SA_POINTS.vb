@@ -751,7 +751,7 @@ errorhandler:
                                 startpos = InStr(currdesc, "<", vbTextCompare)
 
                                 While startpos > 0
-                                    endpos = InStr(currdesc, ">", vbTextCompare)
+                                    endpos = InStr(startpos, currdesc, ">", vbTextCompare)
                                     If endpos > 0 Then
                                         ' Each token starts visible; only an ELEV token with no
                                         ' usable elevation hides the attribute, and the state left
@@ -822,12 +822,16 @@ errorhandler:
                                                 End If
 
                                                 currdesc = Replace$(currdesc, "<DESCR>", description, 1, -1, vbTextCompare)
+                                            Case Else
+                                                ' Any other text in brackets is kept as written and
+                                                ' the search goes on after it.
+                                                startpos = endpos
                                         End Select
                                         ettributes(countit).invisible = Not blockattributes.attribute_visibility
                                     Else
                                         Exit While
                                     End If
-                                    startpos = InStr(currdesc, "<", vbTextCompare)
+                                    startpos = InStr(startpos, currdesc, "<", vbTextCompare)
                                 End While
                                 ' general_attribute keeps the last attribute filled from a
                                 ' template.
@@ -992,7 +996,7 @@ errorhandler:
                                 Dim endpos As Short
                                 startpos = InStr(currdesc, "<", vbTextCompare)
                                 While startpos > 0
-                                    endpos = InStr(currdesc, ">", vbTextCompare)
+                                    endpos = InStr(startpos, currdesc, ">", vbTextCompare)
                                     If endpos > 0 Then
                                         blockattributes.attribute_visibility = True
                                         Select Case Mid$(currdesc, startpos + 1, endpos - startpos - 1)
@@ -1054,12 +1058,16 @@ errorhandler:
                                                 End If
 
                                                 currdesc = Replace$(currdesc, "<DESCR>", description, 1, -1, vbTextCompare)
+                                            Case Else
+                                                ' Any other text in brackets is kept as written and
+                                                ' the search goes on after it.
+                                                startpos = endpos
                                         End Select
                                         ettributes(countit).invisible = Not blockattributes.attribute_visibility
                                     Else
                                         Exit While
                                     End If
-                                    startpos = InStr(currdesc, "<", vbTextCompare)
+                                    startpos = InStr(startpos, currdesc, "<", vbTextCompare)
                                 End While
                                 ettributes(countit).textString = currdesc
                                 general_attribute = ettributes(countit)

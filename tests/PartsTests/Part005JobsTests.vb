@@ -736,4 +736,23 @@ Public Class Part005JobsTests
         Assert.Equal(3, integerlength)
     End Sub
 
+    ' A style prompt with a bracketed word that is no token keeps it and fills the tokens after it.
+    <Fact>
+    Public Sub Points_StylePromptWithAnUnknownWordIsFilled()
+        Dim style As Object = sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, "surveypointPROMPT")
+        style.AddAttribute(2, 0, "", New Double() {2, 2, 0}, "Point_Number", "0")
+        style.AddAttribute(2, 0, "<PIT> <PN>", New Double() {2, -1, 0}, "Label", "")
+        Dim block As Object = sub_registry.App.ActiveDocument.ModelSpace.InsertBlock(New Double() {1000, 5000, 0}, "surveypointPROMPT", 1, 1, 1, 0)
+        block.GetAttributes()(0).TextString = "7"
+        get_all_blockpts()
+        Dim labelling As New Threading.Thread(Sub() update_attributes(all_pointsarray(7)))
+        labelling.Start()
+        Dim finished As Boolean = labelling.Join(10000)
+        If Not finished Then labelling.Abort() ' a labelling that hangs is stopped before the next test
+        Assert.True(finished)
+        Assert.Equal("<PIT> 7", block.GetAttributes()(1).TextString)
+        block.Delete()
+        style.Delete()
+    End Sub
+
 End Class
