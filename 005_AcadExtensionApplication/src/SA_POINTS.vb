@@ -1118,6 +1118,7 @@ errorhandler:
 
             blockdetails = all_point_styles(UCase(acad_block.Name))
             blockattributes = acad_block.GetAttributes
+            centrept = acad_block.InsertionPoint
             true_elevation = -999
 
             For detailcounter = 0 To UBound(blockattributes)

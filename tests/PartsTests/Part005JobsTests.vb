@@ -755,4 +755,19 @@ Public Class Part005JobsTests
         style.Delete()
     End Sub
 
+    ' Resetting a styled block writes its easting and northing from where it stands.
+    <Fact>
+    Public Sub Points_ResetBlockWritesEastingAndNorthing()
+        Dim style As Object = sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, "surveypointEN")
+        style.AddAttribute(2, 0, "", New Double() {2, 2, 0}, "num_decimals", "2")
+        style.AddAttribute(2, 0, "", New Double() {2, -1, 0}, "easting", "")
+        style.AddAttribute(2, 0, "", New Double() {2, -4, 0}, "northing", "")
+        Dim block As Object = sub_registry.App.ActiveDocument.ModelSpace.InsertBlock(New Double() {1000.5, 5000.25, 0}, "surveypointEN", 1, 1, 1, 0)
+        get_all_point_styles()
+        reset_block(block)
+        Assert.Equal({"1000.50", "5000.25"}, {block.GetAttributes()(1).TextString, block.GetAttributes()(2).TextString})
+        block.Delete()
+        style.Delete()
+    End Sub
+
 End Class
