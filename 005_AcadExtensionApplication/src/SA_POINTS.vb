@@ -1527,6 +1527,7 @@ errorhandler:
         'changes point file to all upper case
         For Each newaecpoint In all_pointsarray.Values.ToList
             newaecpoint.Rawdescription = UCase(newaecpoint.Rawdescription)
+            Call UPDATEPOINT(newaecpoint)
         Next
 
     End Sub

@@ -770,4 +770,12 @@ Public Class Part005JobsTests
         style.Delete()
     End Sub
 
+    ' ALLUPPER: every point's code goes to upper case on its block.
+    <Fact>
+    Public Sub Codes_AllChangedToUpperCase()
+        Import("1,1000,5000,10,kerb1 top", "2,1010,5000,10,fe1")
+        ALLUPPER()
+        Assert.Equal({"KERB1 TOP", "FE1"}, all_pointsarray.Values.Select(Function(p) CStr(CType(p.blockref.GetAttributes(), Object()).First(Function(a) a.TagString = "Description").TextString)).ToArray())
+    End Sub
+
 End Class
