@@ -77,7 +77,7 @@ Module SA_POINTS
 
         Public Function CompareTo(ByVal obj As Object) As Integer Implements IComparable.CompareTo
             Dim temppoint As surveypoint = CType(obj, surveypoint)
-            Return String.Compare(Me.Number, temppoint.Number)
+            Return Me.Number.CompareTo(temppoint.Number)
         End Function
     End Structure
     Public aecpoint_object As BricscadDb.AcadObject

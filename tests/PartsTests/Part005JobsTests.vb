@@ -778,4 +778,14 @@ Public Class Part005JobsTests
         Assert.Equal({"KERB1 TOP", "FE1"}, all_pointsarray.Values.Select(Function(p) CStr(CType(p.blockref.GetAttributes(), Object()).First(Function(a) a.TagString = "Description").TextString)).ToArray())
     End Sub
 
+    ' Moss Genio export: a code's points are written in point-number order, 9 before 10.
+    <Fact>
+    Public Sub Export_GenioWritesPointsInNumberOrder()
+        Import("9,1000,5000,10,KERB1", "10,1010,5000,10,KERB1")
+        Dim inp As String = Path.ChangeExtension(Temp(".tmp"), ".INP")
+        Typed("N")
+        Answering(Sub() xgeniomaster(), Temp(".TBO"), inp)
+        Assert.Equal({"00001000", "00001010"}, File.ReadAllLines(inp).Where(Function(l) l.StartsWith("0000")).Select(Function(l) l.Substring(0, 8)).ToArray())
+    End Sub
+
 End Class
