@@ -111,7 +111,8 @@ Public Class eventhandlers
             End If
             drawingfilelist()
             HandlersToAdd()
-        Catch
+        Catch ex As System.Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

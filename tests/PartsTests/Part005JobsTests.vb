@@ -788,4 +788,26 @@ Public Class Part005JobsTests
         Assert.Equal({"00001000", "00001010"}, File.ReadAllLines(inp).Where(Function(l) l.StartsWith("0000")).Select(Function(l) l.Substring(0, 8)).ToArray())
     End Sub
 
+    ' A start that finds no key file, on a drawing with no point groups: the step that fails is reported.
+    <Fact>
+    Public Sub Start_FailedStepIsReported()
+        Dim keys As keyrecord_structure() = KEYRECORDS, count As Integer = NUMRECORDS, sdb As String = stringerdb
+        Dim db As Database = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr As Transaction = db.TransactionManager.StartTransaction()
+            Dim nod As DBDictionary = tr.GetObject(db.NamedObjectsDictionaryId, OpenMode.ForWrite)
+            If nod.Contains("stringer_groups") Then nod.Remove("stringer_groups")
+            tr.Commit()
+        End Using
+        KEYRECORDS = Nothing : NUMRECORDS = -1 : stringerdb = ""
+        dynamic_storage("")
+        Try
+            Answering(Sub() Call New eventhandlers().Initialize())
+        Finally
+            KEYRECORDS = keys : NUMRECORDS = count : stringerdb = sdb : StringerData = Data : StringerDatalocation = Data
+            dynamic_storage("")
+            xrecords_class.listpointgroups()
+        End Try
+        Assert.StartsWith("Object reference not set to an instance of an object", shown.Last())
+    End Sub
+
 End Class
