@@ -54,6 +54,7 @@ Module mod_civilcadin
         gettemplatefile.cd_gettemplate.ShowDialog()
         civilcadfilename = gettemplatefile.cd_gettemplate.FileName
         gettemplatefile.Close()
+        If civilcadfilename = "" Then Exit Sub
 
         On Error GoTo fileerror
         Dim i As Integer
@@ -583,12 +584,12 @@ probno:
 
         FileClose(4)
         Exit Sub
-' Any runtime error jumps here. The message goes only to debug output, and entities already added
-' stay in the drawing.
+' Any runtime error jumps here. Its message is shown, and entities already added stay in the
+' drawing.
 fileerror:
         FileClose(1)
         FileClose(4)
-        Debug.Print(Err.Description)
+        MsgBox(Err.Description)
         Err.Clear()
 
     End Sub

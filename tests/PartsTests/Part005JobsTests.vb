@@ -810,4 +810,13 @@ Public Class Part005JobsTests
         Assert.StartsWith("Object reference not set to an instance of an object", shown.Last())
     End Sub
 
+    ' civilcadin: a point record that cannot be read stops the import with a message.
+    <Fact>
+    Public Sub Import_CivilcadBadRecordIsReported()
+        Dim as5 As String = Temp(".AS5", "[POINTS]", "ID=1,X=1000,Y=5000,Z=10,C=NS", "T=2", "ID=2,X=10l0,Y=5000,Z=10,C=NS", "T=2", "[LINES]")
+        Answering(Sub() Call New Stringer_Function_calls().sub_civilcadin(), as5)
+        Assert.Equal(2, shown.Count)
+        Assert.Contains("10l0", shown(1))
+    End Sub
+
 End Class
