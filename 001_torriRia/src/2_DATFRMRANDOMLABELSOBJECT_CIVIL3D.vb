@@ -31,7 +31,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
     Public currentDrawing As clsALLData
     Public Function returnDeleted(vp As List(Of clsARDViewport)) As clsLabelUndelete Implements ITreeViewData.returnDeleted
         'cboStyle is the CONSOLE style
-        Dim constyle As clsPlotDrawAllItems = currentDrawing.zdatNEW.localPlotItems.getstyle(cboStyle.text) 'used as the backup
+        Dim constyle As clsPlotDrawAllItems = zdat.localPlotItems.getstyle(cboStyle.text) 'used as the backup
         Dim cstyle As clsPlotDrawAllItems
         Dim temp As clsPlotDrawAllItems
         Dim out As New clsLabelUndelete
@@ -41,7 +41,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
         out.deleteHeading = tempstring
         Dim guid As String
         For Each aline In gridVar
-            cstyle = currentDrawing.zdatNEW.localPlotItems.getstyle(aline.cboLabelStyle.text)
+            cstyle = zdat.localPlotItems.getstyle(aline.cboLabelStyle.text)
             If cstyle IsNot Nothing Then
                 temp = cstyle
             Else
@@ -49,11 +49,11 @@ Public Class DATfrmRandomLabelsOBJECTCSD
             End If
             If True Then
                 Dim datLookUp As clsDictDATfrmRandomLabelsOBJECTCSD3049
-                datLookUp = New clsDictDATfrmRandomLabelsOBJECTCSD3049
+                datLookUp = New clsDictDATfrmRandomLabelsOBJECTCSD3049 With {.xxxPointNumber21 = aline.txtEntryNumber.Value}
                 guid = datLookUp.makeLookUpKeyNoitemUniqueID
                 ' Only rows whose lookup key is in the drawing's deleted-label list are offered
                 ' for undelete.
-                If currentDrawing.zdatNEW.labelsdelete.hasKey(guid) Then
+                If zdat.labelsdelete.hasKey(guid) Then
                     aline.parent = Me
                     aline.deletekey = guid
                     out.undeletes.Add(aline)
@@ -155,7 +155,7 @@ Public Class DATfrmRandomLabelsOBJECTCSD
                 .labelStyle = userclassstyle
             End If
             'provide the dictionary
-            item = New clsDictDATfrmRandomLabelsOBJECTCSD3049
+            item = New clsDictDATfrmRandomLabelsOBJECTCSD3049 With {.xxxPointNumber21 = data.txtEntryNumber.Value}
             .dictDraw = item
             'start the plot variables
             Dim pv = New clsPlotDrawAllItems

@@ -241,6 +241,22 @@ Public Class Part001FormsTests
         Assert.Null(Record.Exception(Sub() row.tempRedraw(Nothing, Nothing, False)))
     End Sub
 
+    ' Of three random label rows, just the two whose drawn labels were deleted are offered back.
+    <Fact>
+    Public Sub RandomLabels_UndeleteOffersJustTheRowsWhoseLabelsWereDeleted()
+        Dim item As New DATfrmRandomLabelsOBJECTCSD
+        Dim rows = {item.addEntry(500, 600), item.addEntry(510, 600), item.addEntry(520, 600)}
+        Dim keys = rows.Select(Function(r) item.createPlotVariable(r, Nothing, 1, 0, 0).dictDraw.makeLookUpKeyNoitemUniqueID).ToList()
+        Dim plan As New clsObjectPlanHolder
+        plan.addItem(item)
+        zdat.labelsdelete.addkey(keys(1)) : zdat.labelsdelete.addkey(keys(2))
+        Try
+            Assert.Equal(New IlabelsUndelete() {rows(1), rows(2)}, plan.findDeletes(Nothing).Single().undeletes)
+        Finally
+            keys.ForEach(Sub(k) zdat.labelsdelete.removeKey(k))
+        End Try
+    End Sub
+
     ' A slope row with a style of its own is labelled in it, also once the item's style is gone.
     <Fact>
     Public Sub ObjectSlopes_ARowWithItsOwnStyleDrawsWhenTheItemsStyleIsGone()
