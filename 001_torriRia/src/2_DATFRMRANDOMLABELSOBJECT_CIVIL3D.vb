@@ -713,12 +713,12 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
         Dim defaultStyle As clsPlotDrawAllItems = getplotstyle()
         Dim target As String
         Dim item As clsDictDATfrmRandomLabelsOBJECTCSD3049
-        item = New clsDictDATfrmRandomLabelsOBJECTCSD3049
+        item = New clsDictDATfrmRandomLabelsOBJECTCSD3049 With {.xxxPointNumber21 = txtEntryNumber.Value}
         target = item.makeLookUpKeyNoitemUniqueID
         ' Removing the key and clearing IDeleted lets draw include the row again.
-        If parent.currentDrawing.zdatNEW.labelsdelete.hasKey(target) Then
+        If zdat.labelsdelete.hasKey(target) Then
             'its in the list of lost deleted format the label
-            parent.currentDrawing.zdatNEW.labelsdelete.removeKey(target)
+            zdat.labelsdelete.removeKey(target)
             ideleted.text = "0"
         End If
     End Sub
@@ -726,11 +726,11 @@ Public Class DATfrmRandomLabelsOBJECTCSDFLEX
         'get the plotstyle
         Dim temp As clsPlotDrawAllItems
         ' An empty or unknown row style falls back to the form-level style.
-        temp = parent.currentDrawing.zdatNEW.localPlotItems.getstyle(cboLabelStyle.text)
+        temp = zdat.localPlotItems.getstyle(cboLabelStyle.text)
         If temp IsNot Nothing Then
             Return temp
         Else
-            Return parent.currentDrawing.zdatNEW.localPlotItems.getstyle(parent.cboStyle.text) 'uses the form style not the deleted style
+            Return zdat.localPlotItems.getstyle(parent.cboStyle.text) 'uses the form style not the deleted style
         End If
     End Function
     Function hasRow(rownum As Integer) As Boolean Implements IlabelsUndelete.hasRow

@@ -257,6 +257,23 @@ Public Class Part001FormsTests
         End Try
     End Sub
 
+    ' Undeleting one random label row takes just its own label off the deleted list.
+    <Fact>
+    Public Sub RandomLabels_UndeletingOneRowRestoresJustItsLabel()
+        Dim item As New DATfrmRandomLabelsOBJECTCSD
+        Dim rows = {item.addEntry(500, 600), item.addEntry(510, 600)}
+        Dim keys = rows.Select(Function(r) item.createPlotVariable(r, Nothing, 1, 0, 0).dictDraw.makeLookUpKeyNoitemUniqueID).ToList()
+        rows(0).ideleted.text = "1" : rows(1).ideleted.text = "1"
+        zdat.labelsdelete.addkey(keys(0)) : zdat.labelsdelete.addkey(keys(1))
+        Try
+            rows(1).removefromDeletedList(Nothing, Nothing)
+            Assert.Equal({True, False}, keys.Select(Function(k) zdat.labelsdelete.hasKey(k)))
+            Assert.Equal({"1", "0"}, rows.Select(Function(r) r.ideleted.text))
+        Finally
+            keys.ForEach(Sub(k) zdat.labelsdelete.removeKey(k))
+        End Try
+    End Sub
+
     ' A slope row with a style of its own is labelled in it, also once the item's style is gone.
     <Fact>
     Public Sub ObjectSlopes_ARowWithItsOwnStyleDrawsWhenTheItemsStyleIsGone()
