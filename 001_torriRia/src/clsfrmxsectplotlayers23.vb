@@ -154,14 +154,14 @@ Public Class clsfrmxsectplotlayers23
         With data
             ' Gives at least one integer digit and up to three decimals. For example, 2.5 gives
             ' "2.5", 0 gives "0" and 1.23456 gives "1.235".
-            s += Trim(Format(.txtDRowHeight, "#######0.###")) & csep
+            s += Trim(.txtDRowHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
             ' Text fields are written raw. A heading containing the separator would shift every
             ' later field when breakString reads it back.
             s += .txtSHeadingLine1 & csep
             s += .txtSHeadingLine2 & csep
             s += .cboHeadingLayer & csep
             s += .cboHeadingStyle & csep
-            s += Trim(Format(.txtDHeadingHeight, "#######0.###")) & csep
+            s += Trim(.txtDHeadingHeight.ToString("#######0.###", System.Globalization.CultureInfo.InvariantCulture)) & csep
             s += CStr(.txtIDrawingID) & csep
             s += .chkMergeWithDesign & csep
             s += .chkSeparateBand & csep
@@ -169,8 +169,8 @@ Public Class clsfrmxsectplotlayers23
             s += .cboSUrfaceLabelStyle & csep
             s += .cboBandLabelStyle & csep
             s += CStr(.opttagselection) & csep
-            s += .txtdleftoffset.ToString & csep
-            s += .txtdrightoffset.ToString & csep
+            s += .txtdleftoffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & csep
+            s += .txtdrightoffset.ToString(System.Globalization.CultureInfo.InvariantCulture) & csep
             s += .chkMergeWithPrevious & csep
             s += .cboCodeBand & csep
             s += CStr(.optBandSelection) & csep

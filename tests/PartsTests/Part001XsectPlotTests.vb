@@ -390,6 +390,28 @@ Public Class Part001XsectPlotTests
         Assert.True(opened)
     End Sub
 
+    ' A layers band saved where the decimal mark is a comma reads back its fractional offsets and heights.
+    <Fact>
+    Public Sub LayersBand_SavedUnderACommaCultureReadsBackItsFractions()
+        Dim band As New clsfrmxsectplotlayers23
+        band.data.txtdleftoffset = -7.5 : band.data.txtdrightoffset = 12.25 : band.data.txtDRowHeight = 2.5 : band.data.txtDHeadingHeight = 1.75
+        Dim list As New clsMultiPlottingInputData(modEnums.plotEngineType.sections, "R1")
+        list.plotProfiles.Add(band)
+        Dim file As String = Path.GetTempFileName()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            list.save(file)
+            list.read(file, zdat.plotFormatSections)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            IO.File.Delete(file)
+        End Try
+        With CType(list.plotProfiles.Single(), clsfrmxsectplotlayers23).data
+            Assert.Equal({-7.5, 12.25, 2.5, 1.75}, {.txtdleftoffset, .txtdrightoffset, .txtDRowHeight, .txtDHeadingHeight})
+        End With
+    End Sub
+
     ' The stations (n of the key DRV|n|band|) of the band's section lines in model space.
     Private Shared Function stationsDrawn(db As Database, band As Integer) As List(Of Integer)
         Using tr As Transaction = db.TransactionManager.StartTransaction()
