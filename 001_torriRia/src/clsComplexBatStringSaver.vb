@@ -292,7 +292,7 @@ Public Class clsComplexBatStringSaver
 		Dim li() As String
 		Dim i As Integer
 		' A sorted copy is used, so the stored line order is unchanged.
-		li = VB6.CopyArray(cutdata(loc).Data)
+		li = If(loc = 0, New String(0) {}, VB6.CopyArray(cutdata(loc).Data))
         Call PBSortStringArray(li, UBound(li), 1)
         combo.Items.Clear()
 		If UBound(li) < 1 Then Exit Sub

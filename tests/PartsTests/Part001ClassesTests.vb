@@ -336,4 +336,16 @@ Public Class Part001ClassesTests
         Assert.Equal("Main road", myalign.get_description(myalign.findAlignment(a)))
         Assert.True(String.IsNullOrEmpty(myalign.get_description(myalign.findAlignment(b))))
     End Sub
+
+    ' A list name that is not saved clears the combo and leaves it empty.
+    <Fact>
+    Public Sub ComplexBatStringSaver_AnUnknownListGivesAnEmptyCombo()
+        Dim saver As New clsComplexBatStringSaver With {.fileName = IO.Path.GetTempPath() & "batters" & Now.Ticks & ".txt"}
+        saver.passInData("A", {"", "Stop"}, modEnums.complexBattersCutFillEnum.cut)
+        Using combo As New ComboBox
+            combo.Items.Add("old")
+            saver.writeItemIntoCombo("B", combo)
+            Assert.Empty(combo.Items)
+        End Using
+    End Sub
 End Class
