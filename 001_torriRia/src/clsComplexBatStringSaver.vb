@@ -307,7 +307,7 @@ Public Class clsComplexBatStringSaver
 		loc = checkForName(listName)
 		Dim li() As String
 		Dim i As Integer
-		li = VB6.CopyArray(cutdata(loc).Data)
+		li = If(loc = 0, New String(0) {}, VB6.CopyArray(cutdata(loc).Data))
         Call PBSortStringArray(li, UBound(li), 1)
         ' The result starts with a four-space entry. For example, lines B and A give "|    |A|B|".
         listT = "|    |"

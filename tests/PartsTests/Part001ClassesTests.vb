@@ -348,4 +348,14 @@ Public Class Part001ClassesTests
             Assert.Empty(combo.Items)
         End Using
     End Sub
+
+    ' A list name that is not saved gives only the leading four-space entry.
+    <Fact>
+    Public Sub ComplexBatStringSaver_AnUnknownListGivesOnlyTheBlankEntry()
+        Dim saver As New clsComplexBatStringSaver With {.fileName = IO.Path.GetTempPath() & "batters" & Now.Ticks & ".txt"}
+        saver.passInData("A", {"", "Stop"}, modEnums.complexBattersCutFillEnum.cut)
+        Dim listT As String = Nothing
+        saver.returnPipeData("B", listT)
+        Assert.Equal("|    |", listT)
+    End Sub
 End Class
