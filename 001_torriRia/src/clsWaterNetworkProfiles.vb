@@ -236,13 +236,15 @@ Public Class clsWaterNetworkProfiles0
 
     End Function
     ''' <summary>
-    ''' Reads only the first three fields. Input with fewer than three "|"-separated fields throws.
+    ''' Reads the four fields in the makeString order. Input with fewer than four "|"-separated
+    ''' fields throws.
     ''' </summary>
     Public Sub breakstring(data As String)
         Dim Values() As String = Split(data, "|", , CompareMethod.Text)
         chkDesign = Values(0)
         chkPlot = Values(1)
         chkLabel = Values(2)
+        chkRoadProfile = Values(3)
     End Sub
     Public Sub flagpipes()
         Dim pipe1 As clsDrainPipes

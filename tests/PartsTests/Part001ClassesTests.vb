@@ -358,4 +358,19 @@ Public Class Part001ClassesTests
         saver.returnPipeData("B", listT)
         Assert.Equal("|    |", listT)
     End Sub
+
+    ' A water network profile's settings, the road-profile flag too, read back as they were saved.
+    <Fact>
+    Public Sub WaterNetworkProfiles_SettingsReadBackAsSaved()
+        Dim net As New clsDrainNetwork1
+        net.profiles.profiles.Add(New clsWaterNetworkProfiles0 With {.profileName = "P", .chkDesign = "1", .chkPlot = "0", .chkLabel = "1", .chkRoadProfile = "1"})
+        Dim folder As String = pbFixed(clsWaterNetworkFiles.waterNetworkFolder()) & net.networkGUID.text
+        Try
+            net.profiles.save()
+            net.profiles.read()
+        Finally
+            IO.Directory.Delete(folder, True)
+        End Try
+        Assert.Equal("1|0|1|1", String.Join("|", net.profiles.profiles.Select(Function(p) p.chkDesign & "|" & p.chkPlot & "|" & p.chkLabel & "|" & p.chkRoadProfile)))
+    End Sub
 End Class
