@@ -326,11 +326,12 @@ Public Class clsEPAPump0
         appendItem(sb, txtsPumpSTatus)
         appendItem(sb, txtsPumpTag)
         appendItem(sb, txtsPumpDesc)
+        appendItem(sb, txtsPumpCurve)
         Return sb.ToString
     End Function
     ''' <summary>
-    ''' Nine fields are read by position: ID, flow, head, power, speed, pattern, status, tag and
-    ''' description. This order must match makeString.
+    ''' Ten fields are read by position: ID, flow, head, power, speed, pattern, status, tag,
+    ''' description and curve. This order must match makeString.
     ''' </summary>
     Public Sub breakstring(data As String)
         If data.StartsWith("2005/*\", StringComparison.Ordinal) Then data = data.Substring(7)
@@ -344,6 +345,7 @@ Public Class clsEPAPump0
         txtsPumpSTatus = ss(6)
         txtsPumpTag = ss(7)
         txtsPumpDesc = ss(8)
+        txtsPumpCurve = ss(9)
         If pipe IsNot Nothing Then pipe.ptype = pipesEnumNew.epaNETPump
     End Sub
 End Class

@@ -373,4 +373,14 @@ Public Class Part001ClassesTests
         End Try
         Assert.Equal("1|0|1|1", String.Join("|", net.profiles.profiles.Select(Function(p) p.chkDesign & "|" & p.chkPlot & "|" & p.chkLabel & "|" & p.chkRoadProfile)))
     End Sub
+
+    ' A pump's curve is read back from the line it was saved as.
+    <Fact>
+    Public Sub EPAPump_CurveReadsBackAsSaved()
+        Dim saved As New clsEPAPump0 With {.pumpID = 3, .txtsPumpCurve = "C1", .txtsPumpDesc = "main"}
+        Dim back As New clsEPAPump0
+        back.breakstring(Split(saved.makeString(), "/*\")(1))
+        Assert.Equal("C1", back.txtsPumpCurve)
+        Assert.Equal("main", back.txtsPumpDesc)
+    End Sub
 End Class
