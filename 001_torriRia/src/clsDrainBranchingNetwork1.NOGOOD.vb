@@ -2067,17 +2067,17 @@ Public Class clsDrainBranchingNetwork1NOGOOD
                             Dim swmmPipe As clsDrainSWMMPipe
                             swmmPipe = pipeOnBranch.pipeObject
                             If swmmPipe.HGL Is Nothing Then
-                                ' The HGL item spans eight fields, four x,y pairs or eight empty
-                                ' ones, where the header has one.
-                                sb.Append(",,,,,,,")
+                                ' The HGL item is one field, as its one heading: four x y pairs
+                                ' parted by spaces, or a blank.
+                                sb.Append(" ")
                             Else
                                 swmmPipe.checkHGLfornothing()
                                 For j = 0 To 3
                                     sb.Append(swmmPipe.HGL.hgl(j).x.ToString("G17"))
-                                    sb.Append(",")
+                                    sb.Append(" ")
                                     sb.Append(swmmPipe.HGL.hgl(j).y.ToString("G17"))
                                     If j <> 3 Then
-                                        sb.Append(",")
+                                        sb.Append(" ")
                                     End If
                                 Next
                                 'Pit Level
@@ -2086,7 +2086,7 @@ Public Class clsDrainBranchingNetwork1NOGOOD
                                 'Hf
                             End If
                         Else
-                            sb.Append(",,,,,,,")
+                            sb.Append(" ")
                         End If
 
                     Case Else

@@ -631,14 +631,12 @@ Partial Public Class clsDrainNetwork1
                     Case 26
 
 
-                        ' One heading expands here to eight values, four HGL points as x,y pairs,
-                        ' so later columns shift against the header. hgl must hold at least four
-                        ' points.
+                        ' The four HGL points, x y pairs parted by spaces, fill this one column.
                         For j = 0 To 3
                             mystring.Append(pipe.flows.hgl(j).x.ToString("G17"))
-                            mystring.Append(",")
+                            mystring.Append(" ")
                             mystring.Append(pipe.flows.hgl(j).y.ToString("G17"))
-                            If j <> 3 Then mystring.Append(",")
+                            If j <> 3 Then mystring.Append(" ")
                         Next
 
                     Case Else

@@ -269,4 +269,22 @@ Public Class Part001DrainJobsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub DrainExport_TheColumnAfterTheHglStandsUnderItsHeading()
+        Dim made As clsDrainNetwork1 = Network(Unique("Net"))
+        Dim config As New clsExportDrainage1
+        For Each line As String In {"1|26|HGL", "2|21|Pipe ID"}
+            Dim item As New clsExportDrainage0
+            item.breakString(line)
+            config.items.Add(item)
+        Next
+        Dim file As String = Path.Combine(Path.GetTempPath(), Unique("Export") & ".csv")
+        made.export(config, file, "10")
+        Dim lines() As String = IO.File.ReadAllLines(file)
+        IO.File.Delete(file)
+        ' The HGL's four points take one column, so the pipe's number stands under "Pipe ID".
+        Dim column As Integer = Array.IndexOf(Split(lines(0), ","), "Pipe ID")
+        Assert.Equal(CStr(made.pipes(0).globalPipeID), Split(lines(1), ",")(column))
+    End Sub
+
 End Class
