@@ -620,10 +620,9 @@ Public Class clsAutocadEntities
                             Dim selitem As New clsTags
                             selitem.tagText = tagText
                             selitem.layer = ent.Layer
-                            ' Bounds is nullable. An entity without extents throws on .Value, the
-                            ' outer Catch ends the scan there, and selectedItems keeps only the
-                            ' entries added before it.
-                            selitem.ext = ent.Bounds.Value
+                            ' Bounds is nullable. An entity without extents, such as an infinite
+                            ' construction line, is listed with an empty ext.
+                            If ent.Bounds.HasValue Then selitem.ext = ent.Bounds.Value
                             selitem.objectType = ent.GetType.Name
                             selitem.objectID = ide
                             Dim o As BricscadDb.AcadEntity

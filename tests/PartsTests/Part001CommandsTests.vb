@@ -453,4 +453,37 @@ Public Class Part001CommandsTests
         Assert.Equal("4.5", back.txtdRoadOffsetOffset.text)
     End Sub
 
+    ' A layer scan lists an entity without extents (a solid, here) and goes on to the line after it.
+    <Fact>
+    Public Sub LayerScan_AnEntityWithoutExtentsDoesNotEndTheScan()
+        Dim layer As String = "NOEXTENTS" & Now.Ticks
+        clsACW.addLayer(layer)
+        Dim db = CadApp.DocumentManager.MdiActiveDocument.Database
+        Dim drawn As New List(Of Teigha.DatabaseServices.Entity) From {New Teigha.DatabaseServices.Solid3d(),
+            New Teigha.DatabaseServices.Line(New Teigha.Geometry.Point3d(0, 0, 0), New Teigha.Geometry.Point3d(1, 0, 0))}
+        Using tr = db.TransactionManager.StartTransaction()
+            Dim table = CType(tr.GetObject(db.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable)
+            Dim space = CType(tr.GetObject(table(Teigha.DatabaseServices.BlockTableRecord.ModelSpace), Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
+            For Each ent In drawn
+                ent.Layer = layer
+                space.AppendEntity(ent)
+                tr.AddNewlyCreatedDBObject(ent, True)
+            Next
+            tr.Commit()
+        End Using
+        Dim found As New List(Of clsTags)
+        Try
+            Call New clsAutocadEntities().scanDrawingReturnTagTextsAndLayers("", New List(Of String) From {layer}, modEnums.taggedselection.layersonly, found)
+        Finally
+            Using tr = db.TransactionManager.StartTransaction()   ' the next tests find the drawing as it was
+                For Each ent In drawn
+                    tr.GetObject(ent.ObjectId, Teigha.DatabaseServices.OpenMode.ForWrite).Erase()
+                Next
+                tr.Commit()
+            End Using
+            clsACW.acadDWG().Layers.Item(layer).Delete()
+        End Try
+        Assert.Equal({"Solid3d", "Line"}, found.Select(Function(t) t.objectType))
+    End Sub
+
 End Class
