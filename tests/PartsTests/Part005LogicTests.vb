@@ -30,18 +30,7 @@ Public Class Part005LogicTests
         Next
         transformation_results.control_point_data = control
         transformation_results.observed_point_data = observed
-        ' The results dialog is closed as soon as it shows.
-        Dim closer As EventHandler = Sub(o, a)
-                                         For Each f As Form In Application.OpenForms.OfType(Of Form_display_transformation).ToList()
-                                             f.Close()
-                                         Next
-                                     End Sub
-        AddHandler Application.Idle, closer
-        Try
-            performtransformation()
-        Finally
-            RemoveHandler Application.Idle, closer
-        End Try
+        PerformClosingResults()
         With transformation_results.parameter_info
             Assert.Equal(theta, Math.IEEERemainder(.rotation, 2 * Math.PI), 7)
             Assert.Equal(s, .scalefactor, 7)
@@ -69,6 +58,15 @@ Public Class Part005LogicTests
         control(2) = excluded
         transformation_results.control_point_data = control
         transformation_results.observed_point_data = observed
+        PerformClosingResults()
+        For i As Integer = 0 To 4
+            Assert.Equal(grid(i, 0) + If(i = 2, 5, 0), transformation_results.observed_point_data(i).comp_easting, 4)
+            Assert.Equal(grid(i, 1), transformation_results.observed_point_data(i).comp_northing, 4)
+        Next
+    End Sub
+
+    ''' <summary>Runs performtransformation, closing its results dialog as soon as it shows.</summary>
+    Private Shared Sub PerformClosingResults()
         Dim closer As EventHandler = Sub(o, a)
                                          For Each f As Form In Application.OpenForms.OfType(Of Form_display_transformation).ToList()
                                              f.Close()
@@ -80,10 +78,6 @@ Public Class Part005LogicTests
         Finally
             RemoveHandler Application.Idle, closer
         End Try
-        For i As Integer = 0 To 4
-            Assert.Equal(grid(i, 0) + If(i = 2, 5, 0), transformation_results.observed_point_data(i).comp_easting, 4)
-            Assert.Equal(grid(i, 1), transformation_results.observed_point_data(i).comp_northing, 4)
-        Next
     End Sub
 
     ' A control file with a bad line reads as Nothing and leaves the next file readable.
