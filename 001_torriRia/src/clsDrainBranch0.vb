@@ -837,7 +837,8 @@ nextstep:
         Dim chainageatpit As Double, offset As Double, errormessage As String
 
         ' Equal IP counts: each IP of the edited alignment is copied into the old alignment at the
-        ' same counter. Chainages and pipe lengths are then recomputed and the files saved.
+        ' same counter. The old alignment is rebuilt first, then the old branch's chainages and pipe
+        ' lengths are recomputed from it and the files saved.
         If oldalignment.getNumIps = branchAlignment.getNumIps Then
             Dim startIP As Integer = branchAlignment.getNumIps
             Dim endIP As Integer = startIP
@@ -847,19 +848,19 @@ nextstep:
                 oldalignment.editHorizIP(IPCounterA, oldx, oldy)
             Next
 
-            'ugly patch to htis routine.
-            'here we just change the number of IP-s in both alignments,
-            'now we have to reflect this change in the pits.
-            assignChainagesToPits()
-            oldbranch.amendPipeChainagesAndLengths()
-
-            'save the branch
-            oldbranch.save()
-
             'saving alignment should not be necessary since it should have been saved upon edit
             oldalignment.makeAlign(0)
             oldalignment.expandAlign()
             oldalignment.saveAlignment()
+
+            'ugly patch to htis routine.
+            'here we just change the number of IP-s in both alignments,
+            'now we have to reflect this change in the pits.
+            oldbranch.assignChainagesToPits()
+            oldbranch.amendPipeChainagesAndLengths()
+
+            'save the branch
+            oldbranch.save()
 
             GoTo nextstep
 
@@ -900,7 +901,7 @@ nextstep:
                     'before writing we should reset the chainages of the pits
                     'pipe chainages are derived directly from pits so do not need to be reset here.
 
-                    assignChainagesToPits()
+                    oldbranch.assignChainagesToPits()
                     oldbranch.amendPipeChainagesAndLengths()
 
                     'save the branch
@@ -930,7 +931,7 @@ nextstep:
                     'before writing we should reset the chainages of the pits
                     'pipe chainages are derived directly from pits so do not need to be reset here.
 
-                    assignChainagesToPits()
+                    oldbranch.assignChainagesToPits()
                     oldbranch.amendPipeChainagesAndLengths()
 
                     'save the branch

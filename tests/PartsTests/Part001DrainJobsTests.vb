@@ -287,4 +287,32 @@ Public Class Part001DrainJobsTests
         Assert.Equal(CStr(made.pipes(0).globalPipeID), Split(lines(1), ",")(column))
     End Sub
 
+    ' A branch laid on (0,0), (50,0), (100,0) whose middle IP is moved to (50,30): the old branch
+    ' takes the edited alignment and its pits and pipes, as saved, follow it.
+    <Fact>
+    Public Sub MovedPits_TheOldBranchsPitsAndPipesFollowItsMovedIP()
+        Dim net As New clsDrainBranchingNetwork1NOGOOD With {.networkGUID = Unique("Moved"), .ignoreSAVE = True}
+        Dim laid = Function(middleY As Double)
+                       Dim al As New clsMyAlignment
+                       For Each ip As Double() In {New Double() {0, 0}, New Double() {50, middleY}, New Double() {100, 0}}
+                           al.addHorizIP(ip)
+                       Next
+                       al.makeAlign(0)
+                       al.expandAlign()
+                       Return New clsDrainBranch0 With {.ParentNetwork = net, .branchNumber = 1, .branchAlignment = al}
+                   End Function
+        Dim oldBranch As clsDrainBranch0 = laid(0)
+        oldBranch.createpitsfromAlignment(oldBranch.branchAlignment, 0)
+        Try
+            laid(30).checkformovedpits(net, oldBranch)
+            Dim saved As New clsDrainBranch0 With {.ParentNetwork = net, .branchNumber = 1}
+            saved.read()
+            ' Each pipe is now Sqr(50^2 + 30^2) = 58.31 long, the middle pit at (50,30) and chainage 58.31.
+            Assert.Equal({"50,30,58.31"}, saved.pits.Where(Function(p) p.localLinePitIPTPid = "2").Select(Function(p) p.x & "," & p.y & "," & Math.Round(p.chainage, 2)))
+            Assert.Equal({58.31, 58.31}, saved.pipes.Select(Function(p) Math.Round(p.pipeLength, 2)))
+        Finally
+            Directory.Delete(net.networkFolder(), True)
+        End Try
+    End Sub
+
 End Class
