@@ -146,22 +146,19 @@ Public Class clsAutocadEntities
                             iot = resBuf.GetEnumerator()
                             Dim iotag As Boolean = False
                             Dim tgname As String
-                            ' Reads the entity's extended data in order. The loop stops at the
-                            ' first application-name entry that is not "_A_A". Data under any
-                            ' other application is never read, and if another application's group
-                            ' comes first the entity is skipped completely.
+                            ' Reads the entity's extended data in order. Only strings inside the
+                            ' "_A_A" group are read; the groups of other applications, before or
+                            ' after it, are passed over.
                             While (iot.MoveNext())
                                 Dim td As TypedValue = CType(iot.Current, TypedValue)
                                 If (td.TypeCode = DxfCode.ExtendedDataRegAppName) Then
                                     tgname = (td.Value).ToString
-                                    If tgname <> "_A_A" Then
-                                        Exit While
-                                    End If
+                                    iotag = (tgname = "_A_A")
                                 End If
                                 ' Every 1000-code string inside the group is treated as a separate
                                 ' tag. An entity holding two such strings is added to two buckets,
                                 ' or to the same bucket twice.
-                                If (td.TypeCode = 1000) Then
+                                If (td.TypeCode = 1000) And iotag Then
                                     Dim result As String = CStr(td.Value)
                                     ' The tag string holds the bucket key and optional extra data
                                     ' joined by "\G#@". Only the first part picks the bucket, so
@@ -224,8 +221,8 @@ Public Class clsAutocadEntities
     End Sub
 
     ''' <summary>
-    ''' Highlights or unhighlights every entity whose extended data starts with tagName and holds at
-    ''' least one string. This is called once per matching string, which is harmless when repeated.
+    ''' Highlights or unhighlights every entity whose extended data has a tagName group that holds
+    ''' at least one string. This is called once per matching string, which is harmless when repeated.
     ''' </summary>
     Public Sub scanDrawingHighlightTag(tagName As String, tagsetting As Boolean)
         If (Bricscad.ApplicationServices.Application.DocumentManager.MdiActiveDocument Is Nothing) Then Return
@@ -279,11 +276,9 @@ Public Class clsAutocadEntities
                                 Dim td As TypedValue = CType(iot.Current, TypedValue)
                                 If (td.TypeCode = DxfCode.ExtendedDataRegAppName) Then
                                     tgname = (td.Value).ToString
-                                    If tgname <> tagName Then
-                                        Exit While
-                                    End If
+                                    iotag = (tgname = tagName)
                                 End If
-                                If (td.TypeCode = 1000) Then
+                                If (td.TypeCode = 1000) And iotag Then
                                     If tagsetting Then
                                         ent.Highlight()
                                     Else
@@ -370,11 +365,9 @@ Public Class clsAutocadEntities
                                 Dim td As TypedValue = CType(iot.Current, TypedValue)
                                 If (td.TypeCode = DxfCode.ExtendedDataRegAppName) Then
                                     tgname = (td.Value).ToString
-                                    If tgname <> tagName Then
-                                        Exit While
-                                    End If
+                                    iotag = (tgname = tagName)
                                 End If
-                                If (td.TypeCode = 1000) Then
+                                If (td.TypeCode = 1000) And iotag Then
                                     Dim tg As New clsTags
                                     ' The collections are recreated for every string, so grip
                                     ' points from one entity never carry over to the next.
@@ -959,12 +952,12 @@ Public Class clsAutocadEntities
 
     End Sub
     ''' <summary>
-    ''' Returns the first 1000-code string of the extended data, but only while the application name
-    ''' matches tagname. It returns "" for Nothing, for another application first, or for no string.
+    ''' Returns the first 1000-code string inside the tagname group of the extended data. It returns
+    ''' "" for Nothing, for no tagname group, or for no string in it.
     ''' Callers treat "" the same as untagged.
     ''' </summary>
     Public Function checkTag(resBuf As ResultBuffer, tagname As String) As String
-        'this returns the tag test if the resbuf starts with the taglabel.
+        'this returns the tag test if the resbuf holds the taglabel.
         If resBuf Is Nothing Then Return ""
         Dim iot As System.Collections.IEnumerator
         iot = resBuf.GetEnumerator()
@@ -972,11 +965,9 @@ Public Class clsAutocadEntities
         While (iot.MoveNext())
             Dim td As TypedValue = CType(iot.Current, TypedValue)
             If (td.TypeCode = DxfCode.ExtendedDataRegAppName) Then
-                If (td.Value).ToString <> tagname Then
-                    Exit While
-                End If
+                iotag = ((td.Value).ToString = tagname)
             End If
-            If (td.TypeCode = 1000) Then
+            If (td.TypeCode = 1000) And iotag Then
                 Return (td.Value).ToString
             End If
         End While

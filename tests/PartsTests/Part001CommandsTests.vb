@@ -486,4 +486,36 @@ Public Class Part001CommandsTests
         Assert.Equal({"Solid3d", "Line"}, found.Select(Function(t) t.objectType))
     End Sub
 
+    ' A tagged entity that also carries another application's extended data, stored first, is put
+    ' into the bucket of its own tag by the drawing scan; the other application's string makes none.
+    <Fact>
+    Public Sub TagScan_AnEntityWithAnotherApplicationsDataFirstLandsInItsBucket()
+        Dim tag As String = "TAGGED" & Now.Ticks
+        Dim db = CadApp.DocumentManager.MdiActiveDocument.Database
+        Dim line As New Teigha.DatabaseServices.Line(New Teigha.Geometry.Point3d(0, 0, 0), New Teigha.Geometry.Point3d(1, 0, 0))
+        line.XData = New Teigha.DatabaseServices.ResultBuffer(New Teigha.DatabaseServices.TypedValue(1001, "ACAD"), New Teigha.DatabaseServices.TypedValue(1000, "OTHER" & tag),
+            New Teigha.DatabaseServices.TypedValue(1001, "_A_A"), New Teigha.DatabaseServices.TypedValue(1000, tag & "\G#@extra"))
+        Using tr = db.TransactionManager.StartTransaction()
+            Dim table = CType(tr.GetObject(db.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable)
+            Dim space = CType(tr.GetObject(table(Teigha.DatabaseServices.BlockTableRecord.ModelSpace), Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
+            space.AppendEntity(line)
+            tr.AddNewlyCreatedDBObject(line, True)
+            tr.Commit()
+        End Using
+        Dim entities As New clsAutocadEntities
+        Try
+            entities.scanDrawing()
+        Finally
+            Using tr = db.TransactionManager.StartTransaction()   ' the next tests find the drawing as it was
+                tr.GetObject(line.ObjectId, Teigha.DatabaseServices.OpenMode.ForWrite).Erase()
+                tr.Commit()
+            End Using
+        End Try
+        Dim buckets = entities.returnEntitiesDictBucket()
+        Assert.True(buckets.ContainsKey(tag))
+        Assert.Equal(1, buckets(tag).totalcount())
+        Assert.False(buckets.ContainsKey("OTHER" & tag))
+        Assert.Equal(tag & "\G#@extra", entities.checkTag(line.XData, "_A_A"))
+    End Sub
+
 End Class
