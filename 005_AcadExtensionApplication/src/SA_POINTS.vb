@@ -437,8 +437,9 @@ errorhandler:
     End Function
     ''' <summary>
     ''' The style block and symbol come from the key record matching the description's code; an
-    ''' unmatched code falls back to "surveypoint". A point number already in the index replaces
-    ''' that index entry, and the entry is written again by update_attributes once the block exists.
+    ''' unmatched code falls back to "surveypoint". A point number of 0 first takes the first free
+    ''' number. A point number already in the index replaces that index entry, and the entry is
+    ''' written again by update_attributes once the block exists.
     ''' </summary>
     Public Function stringer_addpoint(ByRef incomingpoint As surveypoint) As Object
         'this function adds a requested point
@@ -446,6 +447,8 @@ errorhandler:
 
         Dim pstyleblock As String = incomingpoint.pointstyleblock
         If all_pointsarray Is Nothing Then all_pointsarray = New Generic.Dictionary(Of Long, SA_POINTS.surveypoint)
+        ' A zero number asks for the first free number counting up from 1.
+        If incomingpoint.Number = 0 Then incomingpoint.Number = getnextnumber(1)
         ' Dictionary.Add throws on an existing key, so any earlier entry under this number is
         ' removed first; the earlier entry's drawing block is not touched here.
         If all_pointsarray.ContainsKey(incomingpoint.Number) Then all_pointsarray.Remove(incomingpoint.Number)
@@ -510,8 +513,6 @@ errorhandler:
         centrept(0) = incomingpoint.Easting
         centrept(1) = incomingpoint.Northing
         curscale = currentscale()
-        ' A zero number asks for the first free number counting up from 1.
-        If incomingpoint.Number = 0 Then incomingpoint.Number = getnextnumber(1)
 
         Dim blockref As BricscadDb.AcadBlockReference
         blockref = New BricscadDb.AcadBlockReference

@@ -819,4 +819,12 @@ Public Class Part005JobsTests
         Assert.Contains("10l0", shown(1))
     End Sub
 
+    ' str_create_point: a picked point, given the first free number, is indexed under that number alone.
+    <Fact>
+    Public Sub Points_PickedPointLeavesNoEntryUnderZero()
+        Typed("1000,5000", "12.5", "NS", "1005,5000", "13", "NS", "")
+        Call New Stringer_Function_calls().create_point()
+        Assert.Equal({1L, 2L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
+    End Sub
+
 End Class
