@@ -1576,7 +1576,8 @@ errorhandler:
     ''' Marks near-coincident points. Two points match when both their easting and their northing
     ''' differ by no more than the separation, which is a square test: with 0.1, offsets of 0.08 and
     ''' 0.09 match although the points are 0.12 apart. In each pair the higher-numbered point is
-    ''' relabelled "DUPLICATE n", with n the lower number, and its block is updated.
+    ''' relabelled "DUPLICATE n", with n the lower number, the lower point takes both descriptions
+    ''' when they differ, and both blocks are updated.
     ''' </summary>
     Public Sub delduplicate()
         Dim b, i, tempvar2
@@ -1632,6 +1633,7 @@ errorhandler:
                         ' first label.
                         If Left(aecpoint2.Rawdescription, 9) <> "DUPLICATE" Then
                             aecpoint2.Rawdescription = "DUPLICATE " & Format$(aecpoint.Number, "")
+                            Call update_attributes(aecpoint)
                             Call update_attributes(aecpoint2)
 
                         End If

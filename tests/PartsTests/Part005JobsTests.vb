@@ -827,4 +827,14 @@ Public Class Part005JobsTests
         Assert.Equal({1L, 2L}, all_pointsarray.Keys.OrderBy(Function(k) k).ToArray())
     End Sub
 
+    ' dup: of two near-coincident points the lower keeps both descriptions on its block, the higher is marked.
+    <Fact>
+    Public Sub Points_DuplicateKeepsTheMergedDescription()
+        Import("1,1000,5000,10,KERB1", "2,1000.05,5000,10,FE1")
+        Typed("0.1", "all")
+        Answering(Sub() delduplicate())
+        get_all_blockpts()
+        Assert.Equal({"KERB1 FE1", "DUPLICATE 1"}, {all_pointsarray(1).Rawdescription, all_pointsarray(2).Rawdescription})
+    End Sub
+
 End Class
