@@ -2489,6 +2489,7 @@ errorhandler:
             For Each aent In insertedobjects
                 aent.Delete()
             Next
+            blockref.Delete()
 
             Return newsurveyblockname
         Catch

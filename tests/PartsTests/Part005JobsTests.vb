@@ -837,4 +837,15 @@ Public Class Part005JobsTests
         Assert.Equal({"KERB1 FE1", "DUPLICATE 1"}, {all_pointsarray(1).Rawdescription, all_pointsarray(2).Rawdescription})
     End Sub
 
+    ' copyblock without a layer code: the block becomes a point style written to the symbols folder, and neither
+    ' the insert it was written from nor its pieces stay in the drawing.
+    <Fact>
+    Public Sub Blocks_ConvertedBlockLeavesNothingInTheDrawing()
+        sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, "CONVERTED").AddCircle(New Double() {0, 0, 0}, 1)
+        Assert.Equal("surveypoint_CONVERTED", copyblock("CONVERTED", "CONVERTED"))
+        File.Delete(blockdirectory & "surveypoint_CONVERTED.dwg")
+        Assert.Empty(Model())
+        sub_registry.App.ActiveDocument.Blocks.Item("surveypoint_CONVERTED").Delete()
+    End Sub
+
 End Class
