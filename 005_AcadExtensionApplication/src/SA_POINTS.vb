@@ -2542,6 +2542,7 @@ errorhandler:
                 For Each aent In insertedobjects
                     aent.Delete()
                 Next
+                blockref.Delete()
             End If
         Next
 

@@ -848,4 +848,23 @@ Public Class Part005JobsTests
         sub_registry.App.ActiveDocument.Blocks.Item("surveypoint_CONVERTED").Delete()
     End Sub
 
+    ' str_copyblock (after the licence check): each block is written to its own drawing in the fixed folder (here
+    ' under a temporary working folder), and neither its insert nor its pieces stay in the drawing.
+    <Fact>
+    Public Sub Blocks_ExportedBlocksLeaveNothingInTheDrawing()
+        sub_registry.App.ActiveDocument.Blocks.Add(New Double() {0, 0, 0}, "EXPORTED").AddCircle(New Double() {0, 0, 0}, 1)
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")), before As String = Environment.CurrentDirectory
+        Directory.CreateDirectory(Path.Combine(folder, "c:\programdata\misatix"))
+        Environment.CurrentDirectory = folder
+        Try
+            exportallblocks()
+            Assert.Single(Directory.GetFiles(folder, "EXPORTED.dwg", SearchOption.AllDirectories))
+        Finally
+            Environment.CurrentDirectory = before
+            Directory.Delete(folder, True)
+        End Try
+        Assert.Empty(Model())
+        sub_registry.App.ActiveDocument.Blocks.Item("EXPORTED").Delete()
+    End Sub
+
 End Class
