@@ -25,6 +25,30 @@ Public Class Part001CommandsTests
         Return output.ToString
     End Function
 
+    ' Draws the entities in model space, runs the job, then erases them, so the next tests find the drawing as it was
+    Private Shared Sub WithDrawn(drawn As IEnumerable(Of Teigha.DatabaseServices.Entity), job As Action)
+        Dim db = CadApp.DocumentManager.MdiActiveDocument.Database
+        Using tr = db.TransactionManager.StartTransaction()
+            Dim table = CType(tr.GetObject(db.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable)
+            Dim space = CType(tr.GetObject(table(Teigha.DatabaseServices.BlockTableRecord.ModelSpace), Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
+            For Each ent In drawn
+                space.AppendEntity(ent)
+                tr.AddNewlyCreatedDBObject(ent, True)
+            Next
+            tr.Commit()
+        End Using
+        Try
+            job()
+        Finally
+            Using tr = db.TransactionManager.StartTransaction()
+                For Each ent In drawn
+                    tr.GetObject(ent.ObjectId, Teigha.DatabaseServices.OpenMode.ForWrite).Erase()
+                Next
+                tr.Commit()
+            End Using
+        End Try
+    End Sub
+
     ' A right-click on the Object Plan tree's node of the item so described, then a pick of the menu
     ' item whose text starts so (a pick in the menu raises it; PerformClick raises only the item's Click)
     Private Shared Sub PickFromTreeMenu(view As TreeView, description As String, itemText As String)
@@ -458,29 +482,13 @@ Public Class Part001CommandsTests
     Public Sub LayerScan_AnEntityWithoutExtentsDoesNotEndTheScan()
         Dim layer As String = "NOEXTENTS" & Now.Ticks
         clsACW.addLayer(layer)
-        Dim db = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim drawn As New List(Of Teigha.DatabaseServices.Entity) From {New Teigha.DatabaseServices.Solid3d(),
             New Teigha.DatabaseServices.Line(New Teigha.Geometry.Point3d(0, 0, 0), New Teigha.Geometry.Point3d(1, 0, 0))}
-        Using tr = db.TransactionManager.StartTransaction()
-            Dim table = CType(tr.GetObject(db.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable)
-            Dim space = CType(tr.GetObject(table(Teigha.DatabaseServices.BlockTableRecord.ModelSpace), Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
-            For Each ent In drawn
-                ent.Layer = layer
-                space.AppendEntity(ent)
-                tr.AddNewlyCreatedDBObject(ent, True)
-            Next
-            tr.Commit()
-        End Using
+        drawn.ForEach(Sub(ent) ent.Layer = layer)
         Dim found As New List(Of clsTags)
         Try
-            Call New clsAutocadEntities().scanDrawingReturnTagTextsAndLayers("", New List(Of String) From {layer}, modEnums.taggedselection.layersonly, found)
+            WithDrawn(drawn, Sub() Call New clsAutocadEntities().scanDrawingReturnTagTextsAndLayers("", New List(Of String) From {layer}, modEnums.taggedselection.layersonly, found))
         Finally
-            Using tr = db.TransactionManager.StartTransaction()   ' the next tests find the drawing as it was
-                For Each ent In drawn
-                    tr.GetObject(ent.ObjectId, Teigha.DatabaseServices.OpenMode.ForWrite).Erase()
-                Next
-                tr.Commit()
-            End Using
             clsACW.acadDWG().Layers.Item(layer).Delete()
         End Try
         Assert.Equal({"Solid3d", "Line"}, found.Select(Function(t) t.objectType))
@@ -491,26 +499,11 @@ Public Class Part001CommandsTests
     <Fact>
     Public Sub TagScan_AnEntityWithAnotherApplicationsDataFirstLandsInItsBucket()
         Dim tag As String = "TAGGED" & Now.Ticks
-        Dim db = CadApp.DocumentManager.MdiActiveDocument.Database
         Dim line As New Teigha.DatabaseServices.Line(New Teigha.Geometry.Point3d(0, 0, 0), New Teigha.Geometry.Point3d(1, 0, 0))
         line.XData = New Teigha.DatabaseServices.ResultBuffer(New Teigha.DatabaseServices.TypedValue(1001, "ACAD"), New Teigha.DatabaseServices.TypedValue(1000, "OTHER" & tag),
             New Teigha.DatabaseServices.TypedValue(1001, "_A_A"), New Teigha.DatabaseServices.TypedValue(1000, tag & "\G#@extra"))
-        Using tr = db.TransactionManager.StartTransaction()
-            Dim table = CType(tr.GetObject(db.BlockTableId, Teigha.DatabaseServices.OpenMode.ForRead), Teigha.DatabaseServices.BlockTable)
-            Dim space = CType(tr.GetObject(table(Teigha.DatabaseServices.BlockTableRecord.ModelSpace), Teigha.DatabaseServices.OpenMode.ForWrite), Teigha.DatabaseServices.BlockTableRecord)
-            space.AppendEntity(line)
-            tr.AddNewlyCreatedDBObject(line, True)
-            tr.Commit()
-        End Using
         Dim entities As New clsAutocadEntities
-        Try
-            entities.scanDrawing()
-        Finally
-            Using tr = db.TransactionManager.StartTransaction()   ' the next tests find the drawing as it was
-                tr.GetObject(line.ObjectId, Teigha.DatabaseServices.OpenMode.ForWrite).Erase()
-                tr.Commit()
-            End Using
-        End Try
+        WithDrawn({line}, AddressOf entities.scanDrawing)
         Dim buckets = entities.returnEntitiesDictBucket()
         Assert.True(buckets.ContainsKey(tag))
         Assert.Equal(1, buckets(tag).totalcount())
